@@ -1,0 +1,52 @@
+Partial Class DalroNor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents LinkLabel24 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel26 As System.Windows.Forms.LinkLabel
+    Friend WithEvents MenuItem19 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem20 As System.Windows.Forms.MenuItem
+    Friend WithEvents LinkLabel28 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel29 As System.Windows.Forms.LinkLabel
+    Friend WithEvents MenuItem21 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem22 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem24 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem23 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem25 As System.Windows.Forms.MenuItem
+    Friend WithEvents LinkLabel32 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel31 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel30 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel33 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Protected WithEvents TextBox20 As System.Windows.Forms.TextBox
+    Friend WithEvents BindingSource3 As System.Windows.Forms.BindingSource
+    Private WithEvents CheckBox6 As System.Windows.Forms.CheckBox
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel27 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel34 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents LinkLabel35 As System.Windows.Forms.LinkLabel
+    Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
+    Friend WithEvents LinkLabel36 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel37 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel38 As System.Windows.Forms.LinkLabel
+    Private WithEvents CheckBox7 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Protected WithEvents TextBox19 As System.Windows.Forms.TextBox
+    Friend WithEvents LinkLabel25 As System.Windows.Forms.LinkLabel
+    Protected WithEvents TextBox21 As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Private WithEvents CheckBox8 As System.Windows.Forms.CheckBox
+    Friend WithEvents RadioButton4 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents LinkLabel39 As System.Windows.Forms.LinkLabel
+    Protected WithEvents TextBox22 As System.Windows.Forms.TextBox
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents RadioButton5 As System.Windows.Forms.RadioButton
+    Friend WithEvents MenuItem26 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem27 As System.Windows.Forms.MenuItem
+End Class
