@@ -1,0 +1,20 @@
+#!/usr/bin/env bash
+# Builds every part in AlveRa.sln, then runs each test project under Mono in Xvfb.
+# Usage: bash build.sh          (build and test)
+set -uo pipefail
+cd "$(dirname "$0")"
+export MONO_IOMAP=all DOTNET_CLI_TELEMETRY_OPTOUT=1 DOTNET_NOLOGO=1
+dotnet build AlveRa.sln -nologo -v:q || { echo "build failed"; exit 1; }
+runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+passed=0; failed=0; status=0
+for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
+  out=$(xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1); rc=$?
+  echo "$out"
+  line=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' <<<"$out" | tail -1)
+  read -r t e f s < <(sed 's/[^0-9 ]//g' <<<"$line")
+  if [[ -z $line ]]; then status=1; continue; fi
+  passed=$((passed + t - e - f - s)); failed=$((failed + e + f))
+  [[ $rc -ne 0 ]] && status=1
+done
+echo "Tests: $passed passed, $failed failed"
+exit $status

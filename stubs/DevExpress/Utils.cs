@@ -1,0 +1,2 @@
+// Stand-in for DevExpress: not the vendor code.
+namespace DevExpress.Utils { public class SuperToolTip { } }
