@@ -695,5 +695,40 @@ Partial Public Class AddSearch
         CallOutcomes(sender.text)
     End Sub
 
+    Private Sub Outcome5ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles Outcome5ToolStripMenuItem.Click
+        callLogsTag = sender.tag
+        CallOutcomes(sender.text)
+    End Sub
+
+    Private Sub Outcome6ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles Outcome6ToolStripMenuItem.Click
+        callLogsTag = sender.tag
+        CallOutcomes(sender.text)
+    End Sub
+
+    Private Sub Outcome7ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles Outcome7ToolStripMenuItem.Click
+        callLogsTag = sender.tag
+        CallOutcomes(sender.text)
+    End Sub
+
+    Private Sub Outcome8ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles Outcome8ToolStripMenuItem.Click
+        callLogsTag = sender.tag
+        CallOutcomes(sender.text)
+    End Sub
+
+    Private Sub CallOutcomes(outcome As String)
+        ClearChecks()
+        GroupBox5.Enabled = True
+        currentType = "CallLogs"
+        ComboBox1.Items.Clear()
+        ComboBox1.Text = "Equals"
+        ComboBox2.Items.Clear()
+        ComboBox2.Text = "CallLogs"
+        ComboBox3.Text = outcome
+        ComboBox4.Visible = False
+        Label6.Visible = False
+        ComboBox3.Enabled = True
+        Button3.PerformClick()
+    End Sub
+
 #End Region
 End Class
