@@ -99,7 +99,7 @@ Partial Public Class CompanyPanel
         Try
 
             ListBox1.Items.Clear()
-            Dim rowAddress() As Data.DataRow
+            Dim rowAddress() As System.Data.DataRow
             ' Addresses are tied to the company through ContactId = the company key in column 0.
             rowAddress = objParent.dsData.Tables("Addresses").Select(
                 String.Format("ContactId = '{0}' AND Department = 'Main'", (BindingSource1.Current(0))))

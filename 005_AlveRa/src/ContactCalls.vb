@@ -6,7 +6,7 @@ Public Class ContactCalls
 
     Dim fillBrush As LinearGradientBrush
 
-    Private Datasource As Business.BusinessComponent
+    Private Datasource As BusinessComponent
     Dim dsData As DataSet
     Dim sContactId As String
     Dim sName As String

@@ -276,7 +276,7 @@ Partial Public Class DalroNor
         RemoveHandlers()
         Try
             Cursor.Current = Cursors.WaitCursor
-            BindingSource1.Current("Sector") = Application.DataService.DataServer.GetItem("Companies", CType(sender, MenuItem).Tag, "Sector")
+            BindingSource1.Current("Sector") = Application.DataService.DataServer.GetItem("Companies", CType(sender, System.Windows.Forms.MenuItem).Tag, "Sector")
             ' The company address is copied only for Descriptor 1 and only from the company's
             ' 'main' address row. If no such row exists, the current address fields are left as
             ' they are.
@@ -299,7 +299,7 @@ Partial Public Class DalroNor
             End If
             Button2.BackColor = SystemColors.Window
             ' The work phone is always replaced by the company's TelNo, whatever the Descriptor.
-            BindingSource1.Current("WorkTel") = Application.DataService.DataServer.GetItem("Companies", CType(sender, MenuItem).Tag, "TelNo")
+            BindingSource1.Current("WorkTel") = Application.DataService.DataServer.GetItem("Companies", CType(sender, System.Windows.Forms.MenuItem).Tag, "TelNo")
             TextBox4.Text = BindingSource1.Current("WorkTel")
 
         Catch ex As Exception
@@ -446,7 +446,7 @@ Partial Public Class DalroNor
     Private Sub MakeThatCall(telNo As String)
         ' An empty number, or no phone object, means no call and no message.
         If String.IsNullOrEmpty(telNo) Then Exit Sub
-        Dim _voip = Factory.PhoneObj
+        Dim _voip = Application.Factory.PhoneObj
         If _voip IsNot Nothing Then
             If Not _voip.PlaceCall(telNo) Then MessageBox.Show("Call Not made")
         End If

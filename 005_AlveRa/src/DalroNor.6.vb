@@ -40,7 +40,7 @@ Imports Contact2020
 Partial Public Class DalroNor
     Inherits System.Windows.Forms.Form
 
-    Private Address As Contact2020.ContactAddress
+    Private Address As ContactAddress
 
     Private Sub Users4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
@@ -62,7 +62,7 @@ Partial Public Class DalroNor
 
             ' ContextMenu1 is shared by the type, location and status pickers. Each handler
             ' detaches itself after one pick so a later pick is not also handled as a type change.
-            For Each menuItem As MenuItem In ContextMenu1.MenuItems
+            For Each menuItem As System.Windows.Forms.MenuItem In ContextMenu1.MenuItems
                 RemoveHandler menuItem.Click, AddressOf Users4_Click
             Next
 
@@ -100,7 +100,7 @@ Partial Public Class DalroNor
             ToolTip7.SetToolTip(TextBox12, TextBox12.Text)
 
             TextBox12.BackColor = SystemColors.Window
-            For Each menuItem As MenuItem In ContextMenu1.MenuItems
+            For Each menuItem As System.Windows.Forms.MenuItem In ContextMenu1.MenuItems
                 RemoveHandler menuItem.Click, AddressOf Users6_Click
             Next
             TextBox13.Text = ""
@@ -216,7 +216,7 @@ Partial Public Class DalroNor
                 Next
             End If
 
-            For Each menuItem As MenuItem In ContextMenu1.MenuItems
+            For Each menuItem As System.Windows.Forms.MenuItem In ContextMenu1.MenuItems
                 RemoveHandler menuItem.Click, AddressOf Users5_Click
             Next
 

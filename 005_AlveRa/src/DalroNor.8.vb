@@ -67,61 +67,61 @@ Partial Public Class DalroNor
             'change old contactid values to new
             Dim strSQLAttach As String
             strSQLAttach = "Update Attachments Set Id = '{0}' Where Id = '{1}'"
-            DataService.Datasave.SQLNonQuery(String.Format(strSQLAttach, EscapeSqlText(sContactId), EscapeSqlText(Id)))
+            Application.DataService.Datasave.SQLNonQuery(String.Format(strSQLAttach, EscapeSqlText(sContactId), EscapeSqlText(Id)))
 
             Dim strSQLLog As String
             strSQLLog = "Update LogItems Set ItemId = '{0}' Where ItemId = '{1}'"
-            DataService.Datasave.SQLNonQuery(String.Format(strSQLLog, EscapeSqlText(sContactId), EscapeSqlText(Id)))
+            Application.DataService.Datasave.SQLNonQuery(String.Format(strSQLLog, EscapeSqlText(sContactId), EscapeSqlText(Id)))
 
             Dim strSQLSkills As String
             strSQLSkills = "Update SkillInstances Set ObjectId = '{0}' Where ObjectId = '{1}'"
-            DataService.Datasave.SQLNonQuery(String.Format(strSQLSkills, EscapeSqlText(sContactId), EscapeSqlText(Id)))
+            Application.DataService.Datasave.SQLNonQuery(String.Format(strSQLSkills, EscapeSqlText(sContactId), EscapeSqlText(Id)))
 
             Dim strSQLSgmts As String
             strSQLSgmts = "Update SgmtInstances Set ObjectId = '{0}' Where ObjectId = '{1}'"
-            DataService.Datasave.SQLNonQuery(String.Format(strSQLSgmts, EscapeSqlText(sContactId), EscapeSqlText(Id)))
+            Application.DataService.Datasave.SQLNonQuery(String.Format(strSQLSgmts, EscapeSqlText(sContactId), EscapeSqlText(Id)))
 
             Select Case BindingSource1.Current(1)
                 Case 1
                     'Client
                     Dim strSQLAddress As String
                     strSQLAddress = "Update Addresses Set ContactId = '{0}' Where ContactId = '{1}'"
-                    DataService.Datasave.SQLNonQuery(String.Format(strSQLAddress, EscapeSqlText(sContactId), EscapeSqlText(Id)))
+                    Application.DataService.Datasave.SQLNonQuery(String.Format(strSQLAddress, EscapeSqlText(sContactId), EscapeSqlText(Id)))
 
                     Dim strSQLInterview As String
                     ' Names are set while the rows still carry the dragged Id. Once the next
                     ' statement moves ClientId, this WHERE matches nothing, so the two statements
                     ' must stay in this order.
                     strSQLInterview = "Update Interviews Set ClientName = N'{0}' Where ClientId = '{1}'"
-                    DataService.Datasave.SQLNonQuery(String.Format(strSQLInterview, EscapeSqlText(curContact.Item("DisplayName").ToString), EscapeSqlText(Id)))
+                    Application.DataService.Datasave.SQLNonQuery(String.Format(strSQLInterview, EscapeSqlText(curContact.Item("DisplayName").ToString), EscapeSqlText(Id)))
 
                     ' This runs only after ClientName is set. The same name-then-Id order applies
                     ' to Vacancies and to both candidate tables below.
                     strSQLInterview = "Update Interviews Set ClientId = '{0}' Where ClientId = '{1}'"
-                    DataService.Datasave.SQLNonQuery(String.Format(strSQLInterview, EscapeSqlText(sContactId), EscapeSqlText(Id)))
+                    Application.DataService.Datasave.SQLNonQuery(String.Format(strSQLInterview, EscapeSqlText(sContactId), EscapeSqlText(Id)))
 
                     Dim strSQLVacancy As String
                     strSQLVacancy = "Update Vacancies Set DisplayName = N'{0}' Where ContactId = '{1}'"
-                    DataService.Datasave.SQLNonQuery(String.Format(strSQLVacancy, EscapeSqlText(curContact.Item("DisplayName").ToString), EscapeSqlText(Id)))
+                    Application.DataService.Datasave.SQLNonQuery(String.Format(strSQLVacancy, EscapeSqlText(curContact.Item("DisplayName").ToString), EscapeSqlText(Id)))
 
                     strSQLVacancy = "Update Vacancies Set ContactId = '{0}' Where ContactId = '{1}'"
-                    DataService.Datasave.SQLNonQuery(String.Format(strSQLVacancy, EscapeSqlText(sContactId), EscapeSqlText(Id)))
+                    Application.DataService.Datasave.SQLNonQuery(String.Format(strSQLVacancy, EscapeSqlText(sContactId), EscapeSqlText(Id)))
                 Case 2
                     'Candidate
                     Dim strSQLInterview As String
                     strSQLInterview = "Update Interviews Set CandidateName = N'{0}' Where CandidateId = '{1}'"
-                    DataService.Datasave.SQLNonQuery(String.Format(strSQLInterview, EscapeSqlText(curContact.Item("DisplayName").ToString), EscapeSqlText(Id)))
+                    Application.DataService.Datasave.SQLNonQuery(String.Format(strSQLInterview, EscapeSqlText(curContact.Item("DisplayName").ToString), EscapeSqlText(Id)))
 
                     strSQLInterview = "Update Interviews Set CandidateId = '{0}' Where CandidateId = '{1}'"
-                    DataService.Datasave.SQLNonQuery(String.Format(strSQLInterview, EscapeSqlText(sContactId), EscapeSqlText(Id)))
+                    Application.DataService.Datasave.SQLNonQuery(String.Format(strSQLInterview, EscapeSqlText(sContactId), EscapeSqlText(Id)))
 
                     'Update Candidates list for Referral selection
                     Dim strSQLCandidateList As String
                     strSQLCandidateList = "Update CandidatesList2 Set DisplayName = N'{0}' Where ContactId = '{1}'"
-                    DataService.Datasave.SQLNonQuery(String.Format(strSQLCandidateList, EscapeSqlText(curContact.Item("DisplayName").ToString), EscapeSqlText(Id)))
+                    Application.DataService.Datasave.SQLNonQuery(String.Format(strSQLCandidateList, EscapeSqlText(curContact.Item("DisplayName").ToString), EscapeSqlText(Id)))
 
                     strSQLCandidateList = "Update CandidatesList2 Set ContactId = '{0}' Where ContactId = '{1}'"
-                    DataService.Datasave.SQLNonQuery(String.Format(strSQLCandidateList, EscapeSqlText(sContactId), EscapeSqlText(Id)))
+                    Application.DataService.Datasave.SQLNonQuery(String.Format(strSQLCandidateList, EscapeSqlText(sContactId), EscapeSqlText(Id)))
 
                     'if candidate refs existing retain those of this contact & delete same we created in database previously as CandidateRefs may be populated
                     'We are assuming a maximum of 1 referee entry only
@@ -214,7 +214,7 @@ Partial Public Class DalroNor
                     "                                        Values('{0}','{1}','{2}','Deleted after merge', 0,'{3}',1,'false')"
 
             RRdata.DataSave.SQLNonQuery(String.Format(strSQL, _
-                Factory.GetStringKey, EscapeSqlText(drMerge.Item(0).ToString), DateTime.Now.ToString("yyyy-MM-ddTHH:mm:00"), EscapeSqlText(ShortUser)))
+                Application.Factory.GetStringKey, EscapeSqlText(drMerge.Item(0).ToString), DateTime.Now.ToString("yyyy-MM-ddTHH:mm:00"), EscapeSqlText(ShortUser)))
             dsMerge.Dispose()
             MessageBox.Show("Please close and save this Contact and then re-open to see changes")
         Catch ex As Exception
@@ -271,13 +271,13 @@ Partial Public Class DalroNor
 
     Private Sub Users1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The menu item's Text is used as the company name and its Tag as the company Id.
-        BindingSource1.Current("Company") = CType(sender, MenuItem).Text
-        BindingSource1.Current("CompanyId") = CType(sender, MenuItem).Tag
+        BindingSource1.Current("Company") = CType(sender, System.Windows.Forms.MenuItem).Text
+        BindingSource1.Current("CompanyId") = CType(sender, System.Windows.Forms.MenuItem).Tag
         ' The work number is taken from the company only when it is empty, so an entered number is
         ' never overwritten.
         If BindingSource1.Current("WorkTel").ToString = "" Then
-            BindingSource1.Current("WorkTel") = DataService.DataServer.GetItem( _
-            "Companies", CType(sender, MenuItem).Tag, "TelNo")
+            BindingSource1.Current("WorkTel") = Application.DataService.DataServer.GetItem( _
+            "Companies", CType(sender, System.Windows.Forms.MenuItem).Tag, "TelNo")
         End If
 
         BindingSource1.EndEdit()

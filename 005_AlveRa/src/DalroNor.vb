@@ -12,9 +12,7 @@ Partial Public Class DalroNor
     Inherits System.Windows.Forms.Form
 
     Public hasRestricted As Boolean = False
-    Public includesSectorInstances = True
     Public Diary As DataTable = RRdata.DiaryData
-    Dim ListBox2 As New ListBox
     Dim isPartForm As Boolean = False
     Public windowsUsername As String = Environment.UserName
     Public hasCurrentSalary As Boolean = False
@@ -70,21 +68,21 @@ Partial Public Class DalroNor
     Friend WithEvents ToolTip3 As System.Windows.Forms.ToolTip
     Friend WithEvents ToolTip4 As System.Windows.Forms.ToolTip
     Friend WithEvents ContextMenu6 As ContextMenu
-    Friend WithEvents MenuItem4 As MenuItem
-    Friend WithEvents MenuItem5 As MenuItem
-    Friend WithEvents MenuItem6 As MenuItem
-    Friend WithEvents MenuItem7 As MenuItem
-    Friend WithEvents MenuItem8 As MenuItem
-    Friend WithEvents MenuItem9 As MenuItem
-    Friend WithEvents MenuItem10 As MenuItem
-    Friend WithEvents MenuItem11 As MenuItem
+    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem7 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem8 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem9 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem10 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem11 As System.Windows.Forms.MenuItem
     Friend WithEvents ToolTip5 As ToolTip
-    Friend WithEvents MenuItem12 As MenuItem
+    Friend WithEvents MenuItem12 As System.Windows.Forms.MenuItem
     Private WithEvents CheckBox3 As CheckBox
     Protected WithEvents TextBox15 As TextBox
     Friend WithEvents ToolTip6 As ToolTip
     Friend WithEvents ToolTip7 As ToolTip
-    Friend WithEvents MenuItem1 As MenuItem
+    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
     Friend WithEvents Label4 As Label
 
     Public Sub New()

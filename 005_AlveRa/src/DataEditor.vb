@@ -1,7 +1,7 @@
 Public Class DataEditor
     Inherits System.Windows.Forms.Form
     Private DataSource As BusinessComponent
-    Private dsData As Data.DataSet
+    Private dsData As System.Data.DataSet
     Public Sub New(ByRef dsource As BusinessComponent)
         MyBase.New()
         InitializeComponent()
@@ -26,7 +26,7 @@ Public Class DataEditor
         SaveFileDialog1.Title = "Select a data file"
         If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
             ' IgnoreSchema writes only the rows, with no inline schema.
-            dsData.WriteXml(SaveFileDialog1.FileName, Data.XmlWriteMode.IgnoreSchema)
+            dsData.WriteXml(SaveFileDialog1.FileName, System.Data.XmlWriteMode.IgnoreSchema)
         End If
     End Sub
 

@@ -20,7 +20,7 @@ Public Class MainMenu4
         AddHandler RSObjectModel.Application.OnSetStyle, AddressOf OnUIStyleSelected
     End Sub
 
-    Private Sub OnUIStyleSelected(source As Object, e As StringArgs)
+    Private Sub OnUIStyleSelected(source As Object, e As RSObjectModel.StringArgs)
         Style(e.Data)
     End Sub
 

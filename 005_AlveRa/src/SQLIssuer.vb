@@ -861,7 +861,7 @@ Public Class SQLIssuer
         Dim form As New Emailer3
         Try
             Dim mailer As Emailer3 = DisplayForms.ShowForm(GetType(Emailer3), "E-Mailer")
-            Dim doc As ActiveDocument = Application.ActiveDocument
+            Dim doc As RSObjectModel.Document = Application.ActiveDocument
             mailer.CreateCallBacks = False
             Cursor.Current = Cursors.WaitCursor
             For Each item As DataGridViewRow In DataGridView1.SelectedRows
