@@ -16,6 +16,11 @@ Partial Public Class DalroNor
 
 	Private drContact As DataRow, dvContacts As DataRowView
 	Private includesSectorInstances As Boolean
+	Private ReadOnly Property Settings As Settings
+		Get
+			Return CType(RSObjectModel.Application.Settings, Settings)
+		End Get
+	End Property
 
     Private drCandidate As DataRow, dtCandidates As DataTable, sContactId As String
 
