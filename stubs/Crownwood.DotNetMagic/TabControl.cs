@@ -1,0 +1,149 @@
+// Stand-in for Crownwood.DotNetMagic tabs (TabControl, TabPage), written from the callers: not the vendor's library.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Drawing;
+using System.Linq;
+using System.Windows.Forms;
+using Crownwood.DotNetMagic.Common;
+
+namespace Crownwood.DotNetMagic.Controls
+{
+    public class TabPage : System.Windows.Forms.TabPage
+    {
+        Control control;
+        public TabPage() { }
+        public TabPage(string title) : base(title) { }
+        public TabPage(string title, Control control) : base(title) { Control = control; }
+
+        public string Title { get => Text; set => Text = value; }
+
+        // The hosted control fills the page; a form is shown as a child window.
+        public Control Control
+        {
+            get => control;
+            set
+            {
+                if (control != null) Controls.Remove(control);
+                control = value;
+                if (value == null) return;
+                if (value is Form f) { f.TopLevel = false; f.FormBorderStyle = FormBorderStyle.None; }
+                value.Dock = DockStyle.Fill;
+                Controls.Add(value);
+                value.Visible = true;
+            }
+        }
+
+        public bool Selected
+        {
+            get => Parent is System.Windows.Forms.TabControl t && t.SelectedTab == this;
+            set { if (value && Parent is System.Windows.Forms.TabControl t) t.SelectedTab = this; }
+        }
+    }
+
+    public class TabPageCollection : IEnumerable
+    {
+        readonly TabControl owner;
+        internal TabPageCollection(TabControl owner) { this.owner = owner; }
+        System.Windows.Forms.TabControl.TabPageCollection Inner => ((System.Windows.Forms.TabControl)owner).TabPages;
+
+        public int Count => Inner.Count;
+        public TabPage this[int index] => (TabPage)Inner[index];
+        public TabPage this[string title] => this.Cast<TabPage>().FirstOrDefault(p => p.Title == title);
+        public bool Contains(TabPage page) => page != null && Inner.Contains(page);
+        public TabPage Add(TabPage page) { Inner.Add(page); owner.CheckSelection(); return page; }
+        public void Remove(TabPage page) { if (Contains(page)) Inner.Remove(page); owner.CheckSelection(); }
+        public void Clear() { Inner.Clear(); owner.CheckSelection(); }
+        // A copy, so pages may be removed or disposed while callers walk the collection.
+        public IEnumerator GetEnumerator() => Inner.OfType<TabPage>().ToList().GetEnumerator();
+    }
+
+    public class TabControl : System.Windows.Forms.TabControl
+    {
+        public delegate void SelectTabHandler(TabControl sender, TabPage oldPage, TabPage newPage);
+        public event SelectTabHandler SelectionChanged;
+        public event EventHandler ClosePressed;
+
+        readonly Controls.TabPageCollection pages;
+        TabPage shown;
+        HideTabsModes hideTabsMode;
+
+        public TabControl() { pages = new Controls.TabPageCollection(this); }
+
+        public new Controls.TabPageCollection TabPages => pages;
+        public new TabPage SelectedTab { get => base.SelectedTab as TabPage; set => base.SelectedTab = value; }
+        public new VisualAppearance Appearance { get; set; }
+        public VisualStyle Style { get; set; }
+        public BorderStyle BorderStyle { get; set; }
+        public bool ShowClose { get; set; } = true;
+        public bool TextTips { get => ShowToolTips; set => ShowToolTips = value; }
+        public bool ShowDropSelect { get; set; }
+        public bool DragOverSelect { get => AllowDrop; set => AllowDrop = value; }
+        public bool OfficeDockSides { get; set; }
+        public bool OfficePixelBorder { get; set; }
+        public bool IDE2005PixelBorder { get; set; }
+        public bool Apply2007ClearType { get; set; }
+        public bool AutoScroll { get; set; }
+
+        // Hidden tabs: the pages cover the whole control, tab strip included.
+        public HideTabsModes HideTabsMode
+        {
+            get => hideTabsMode;
+            set
+            {
+                hideTabsMode = value;
+                foreach (Control page in Controls) page.Bounds = DisplayRectangle;
+                Invalidate();
+            }
+        }
+
+        public override Rectangle DisplayRectangle => hideTabsMode == HideTabsModes.HideAlways ? ClientRectangle : base.DisplayRectangle;
+
+        internal void CheckSelection()
+        {
+            Invalidate();
+            var now = SelectedTab;
+            if (now == shown) return;
+            var old = shown;
+            shown = now;
+            SelectionChanged?.Invoke(this, old, now);
+        }
+
+        protected override void OnSelectedIndexChanged(EventArgs e) { base.OnSelectedIndexChanged(e); CheckSelection(); }
+
+        protected override void OnDragOver(DragEventArgs e)
+        {
+            base.OnDragOver(e);
+            var p = PointToClient(new Point(e.X, e.Y));
+            for (int i = 0; i < TabCount; i++) if (GetTabRect(i).Contains(p)) SelectedIndex = i;
+        }
+
+        // With ShowClose, a middle click on a tab selects it and asks for it to close.
+        protected override void OnMouseUp(MouseEventArgs e)
+        {
+            base.OnMouseUp(e);
+            if (e.Button != MouseButtons.Middle || !ShowClose) return;
+            for (int i = 0; i < TabCount; i++)
+                if (GetTabRect(i).Contains(e.Location)) { SelectedIndex = i; ClosePressed?.Invoke(this, EventArgs.Empty); return; }
+        }
+    }
+
+    public class ButtonWithStyle : Button
+    {
+        public VisualStyle Style { get; set; }
+        public bool IDE2005GradBack { get; set; }
+    }
+
+    public class TitleButton : System.ComponentModel.Component
+    {
+        public Image Image { get; set; }
+    }
+
+    public class TitleBar : Label
+    {
+        public TitleBar() { ImageAlign = ContentAlignment.MiddleLeft; TextAlign = ContentAlignment.MiddleLeft; Padding = new Padding(20, 0, 0, 0); }
+        public VisualStyle Style { get; set; }
+        public GradientColoring GradientColoring { get; set; }
+        public Color MouseOverColor { get; set; }
+    }
+}
