@@ -1,0 +1,162 @@
+// Stand-in for the data server: the SQLite store behind the remoting objects (one connection, one lock).
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.IO;
+using System.Linq;
+using System.Text.RegularExpressions;
+using Mono.Data.Sqlite;
+
+namespace GarteLix
+{
+    static class Db
+    {
+        static SqliteConnection conn;
+        // Table name -> (columns in order, primary key columns), both case-insensitive as in SQL Server.
+        static readonly Dictionary<string, (string Name, List<string> Columns, string[] Key)> tables =
+            new Dictionary<string, (string, List<string>, string[])>(StringComparer.OrdinalIgnoreCase);
+
+        public static IEnumerable<string> Tables => tables.Values.Select(t => t.Name);
+
+        public static void Open(string file, string dataFolder)
+        {
+            bool isNew = !File.Exists(file);
+            SqlTranslator.RegisterFunctions();
+            conn = new SqliteConnection("Data Source=" + file);
+            conn.Open();
+            if (isNew)
+                foreach (var script in new[] { "schema.sql", "firstdata.sql" })
+                    Exec(File.ReadAllText(Path.Combine(dataFolder, script)));
+            SqlTranslator.AttachInformationSchema(conn);
+            foreach (DataRow t in Query("SELECT name FROM sqlite_master WHERE type = 'table'").Rows)
+            {
+                var info = Query($"PRAGMA table_info([{t[0]}])").Rows.Cast<DataRow>().ToList();
+                tables[(string)t[0]] = ((string)t[0], info.Select(r => (string)r["name"]).ToList(),
+                    info.Where(r => Convert.ToInt32(r["pk"]) > 0).OrderBy(r => Convert.ToInt32(r["pk"])).Select(r => (string)r["name"]).ToArray());
+            }
+        }
+
+        // Canonical table name, or null when the database has no such table.
+        public static string Table(string name) => name != null && tables.TryGetValue(name.Trim('[', ']'), out var t) ? t.Name : null;
+
+        public static string[] Key(string table) => tables[table].Key;
+
+        public static bool Has(string table, string column) => tables[table].Columns.Contains(column, StringComparer.OrdinalIgnoreCase);
+
+        public static DataTable Query(string sql, params object[] args)
+        {
+            lock (conn)
+                try
+                {
+                    var dt = new DataTable("Table");
+                    using (var cmd = Command(sql, args)) new SqliteDataAdapter(cmd).Fill(dt);
+                    return dt;
+                }
+                catch (SqliteException e) { throw new DataException(e.Message + " in: " + sql); }
+        }
+
+        public static int Exec(string sql, params object[] args)
+        {
+            lock (conn)
+                try { using (var cmd = Command(sql, args)) return cmd.ExecuteNonQuery(); }
+                catch (SqliteException e) { throw new DataException(e.Message + " in: " + sql); }
+        }
+
+        // The client's T-SQL, run as SQLite; the table is named after its first FROM table and keyed when it can be.
+        public static DataTable Run(string clientSql, string name = null)
+        {
+            var dt = Query(SqlTranslator.Translate(clientSql));
+            var from = Regex.Match(clientSql, @"\bFROM\s+(?:\w+\.)?\[?(\w+)", RegexOptions.IgnoreCase).Groups[1].Value;
+            return Keyed(dt, name ?? Table(from) ?? (from == "" ? "Table" : from));
+        }
+
+        public static DataTable Select(string table, string where, params object[] args) =>
+            Keyed(Query($"SELECT * FROM [{table}] WHERE {where}", args), table);
+
+        public static DataTable Empty(string table) => Select(table, "0");
+
+        public static DataSet EmptySet() => Set(t => Empty(t));
+
+        public static DataSet Set(Func<string, DataTable> table)
+        {
+            var ds = new DataSet();
+            foreach (var t in Tables) ds.Tables.Add(table(t));
+            return ds;
+        }
+
+        public static DataTable Keyed(DataTable dt, string name)
+        {
+            dt.TableName = name;
+            var table = Table(name);
+            if (table != null && Key(table).All(dt.Columns.Contains))
+                try { dt.PrimaryKey = Key(table).Select(c => dt.Columns[c]).ToArray(); }
+                catch (ArgumentException) { } // rows repeat the key (a join): left unkeyed
+            return dt;
+        }
+
+        // Applies the Added, Modified and Deleted rows of every table the database has, matched by primary key.
+        public static string Save(DataSet ds)
+        {
+            if (ds == null) return "ok";
+            lock (conn)
+            {
+                using (var tx = conn.BeginTransaction())
+                {
+                    try
+                    {
+                        foreach (DataTable dt in ds.Tables)
+                        {
+                            var table = Table(dt.TableName);
+                            if (table == null) continue;
+                            var cols = dt.Columns.Cast<DataColumn>().Where(c => Has(table, c.ColumnName)).ToList();
+                            var key = Key(table);
+                            string where = string.Join(" AND ", key.Select((k, i) => $"[{k}] = @k{i}"));
+                            foreach (DataRow row in dt.Rows)
+                            {
+                                var args = new List<object>();
+                                string sql;
+                                if (row.RowState == DataRowState.Added)
+                                {
+                                    sql = $"INSERT OR REPLACE INTO [{table}] ({string.Join(", ", cols.Select(c => $"[{c.ColumnName}]"))}) VALUES ({string.Join(", ", cols.Select((c, i) => "@p" + i))})";
+                                    args.AddRange(cols.Select(c => row[c]));
+                                }
+                                else if (row.RowState == DataRowState.Modified && key.All(dt.Columns.Contains))
+                                {
+                                    sql = $"UPDATE [{table}] SET {string.Join(", ", cols.Select((c, i) => $"[{c.ColumnName}] = @p{i}"))} WHERE {where}";
+                                    args.AddRange(cols.Select(c => row[c]));
+                                }
+                                else if (row.RowState == DataRowState.Deleted && key.All(dt.Columns.Contains))
+                                    sql = $"DELETE FROM [{table}] WHERE {where}";
+                                else continue;
+                                using (var cmd = Command(sql, args.ToArray()))
+                                {
+                                    for (int i = 0; i < key.Length && row.RowState != DataRowState.Added; i++)
+                                        cmd.Parameters.AddWithValue("@k" + i, Value(row[key[i], DataRowVersion.Original]));
+                                    cmd.ExecuteNonQuery();
+                                }
+                            }
+                        }
+                        tx.Commit();
+                        return "ok";
+                    }
+                    catch (Exception e)
+                    {
+                        tx.Rollback();
+                        Console.Error.WriteLine("SaveData: " + e.Message);
+                        return e.Message;
+                    }
+                }
+            }
+        }
+
+        static SqliteCommand Command(string sql, object[] args)
+        {
+            var cmd = new SqliteCommand(sql, conn);
+            for (int i = 0; i < args.Length; i++) cmd.Parameters.AddWithValue("@p" + i, Value(args[i]));
+            return cmd;
+        }
+
+        // Dates are kept as text in the form the translator gives the client's date literals.
+        static object Value(object v) => v is DateTime d ? d.ToString("yyyy-MM-dd HH:mm:ss") : v is DBNull ? null : v;
+    }
+}
