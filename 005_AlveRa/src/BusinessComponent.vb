@@ -498,6 +498,18 @@ Public Class BusinessComponent
         Return newrow
     End Function
 
+    Public Enum enuAttachmentType
+        Notes
+    End Enum
+
+    Public Enum enuAttachmentId
+        CompanyBanner = 44
+    End Enum
+
+    Public Function CreateLog(ByVal iType As Integer, ByVal Id As String, ByVal Subject As String, Optional ByVal Text As String = "") As String
+        Return CreateLog(iType, Id, Subject, Text, 0, DateTime.Now, "")
+    End Function
+
     Public Function CreateLog(ByVal iType As Integer, ByVal Id As String, ByVal Subject As String, ByVal Text As String, ByVal icon As Integer, ByVal logdate As Date, ByVal companyId As String) As String
         Dim logId As String = RSObjectModel.Application.Factory.GetStringKey()
 

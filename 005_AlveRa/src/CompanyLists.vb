@@ -328,7 +328,7 @@ Public Class CompanyLists
         Dim id As String = BindingSource1(DataGridview1.SelectedRows(0).Index)("CompanyId").ToString
 
 
-        Dim rowView As DataRowView = Datasource.FindCompany(id)
+        Dim rowView As DataRow = Datasource.FindCompany(id)
         If rowView IsNot Nothing Then
 
             ' LogItems is cleared first so logs from the previously clicked company do not remain.

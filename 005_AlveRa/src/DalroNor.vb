@@ -12,7 +12,7 @@ Partial Public Class DalroNor
     Inherits System.Windows.Forms.Form
 
     Public hasRestricted As Boolean = False
-    Public Diary As DataTable = RRdata.DiaryData
+    Public Diary As DiaryBEDO = RRdata.DiaryData
     Dim isPartForm As Boolean = False
     Public windowsUsername As String = Environment.UserName
     Public hasCurrentSalary As Boolean = False

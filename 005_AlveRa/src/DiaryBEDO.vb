@@ -485,7 +485,7 @@ Public Class DiaryBEDO
 
     End Sub
 
-    Public Function AddJournalEntry(ByVal item As Integer, ByVal value As Integer) As DataRow
+    Public Function AddJournalEntry(ByVal item As Integer, Optional ByVal value As Integer = 0) As DataRow
 
         Dim nRow As DataRow
 
