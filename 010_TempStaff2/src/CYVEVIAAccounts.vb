@@ -47,7 +47,7 @@ Public Class CYVEVIAAccounts
             Dim query As String = query1.ToString
             ' Covers the seven days ending on the week end, from midnight on the first day to
             ' 23:59:59 on the last.
-            Dim dtData As DataTable = DataServer.SQLQuery(String.Format(query, weekEnding.AddDays(-6).ToString("yyyy-MM-dd"), weekEnding.ToString("yyyy-MM-dd")))
+            Dim dtData As DataTable = DataService.DataServer.SQLQuery(String.Format(query, weekEnding.AddDays(-6).ToString("yyyy-MM-dd"), weekEnding.ToString("yyyy-MM-dd")))
             ' A null result exits without any message and no spreadsheet is produced.
             If dtData Is Nothing Then Exit Sub
             If dtData.Rows.Count = 0 Then
@@ -78,7 +78,7 @@ Public Class CYVEVIAAccounts
                         ' reports it and skips the export.
                         .PersonnelRef = CInt(row("CandidateRef"))
                         .Client = row("DisplayName").ToString
-                        .ClientRef = CInt(DataServer.GetItem("Contacts", row("ClientId").ToString, "CandidateRef"))
+                        .ClientRef = CInt(DataService.DataServer.GetItem("Contacts", row("ClientId").ToString, "CandidateRef"))
                         .WorkLocation = row("SiteName").ToString
                         .JobDescription = row("Description").ToString
                         .BookedBy = row("Description").ToString

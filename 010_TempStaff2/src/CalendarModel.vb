@@ -362,7 +362,7 @@ Public Class CalendarModel
             ' Confirmation is asked only when several bookings share the day. A lone booking is
             ' cancelled without a prompt.
             If lines.Count > 1 Then
-                If MessageBox.Show("Do you want to cancel the booking with " & line.CompanyName & "?", "Cancel Booking", vbYesNo) = vbNo Then Continue For
+                If MessageBox.Show("Do you want to cancel the booking with " & line.CompanyName & "?", "Cancel Booking", MessageBoxButtons.YesNo) = DialogResult.No Then Continue For
             End If
 
 
@@ -423,7 +423,7 @@ Public Class CalendarModel
 
         For Each line As CalendarDayDetails In lines
             If lines.Count > 1 Then
-                If MessageBox.Show("Do you want to amend the booking with " & line.CompanyName & "?", "Change Booking", vbYesNo) = vbNo Then Continue For
+                If MessageBox.Show("Do you want to amend the booking with " & line.CompanyName & "?", "Change Booking", MessageBoxButtons.YesNo) = DialogResult.No Then Continue For
             End If
             'Need to modify the details of the Contract Record
             Dim avail As Availability = CDS.AvailabilityItems.Find(Function(v) v.AvailabilityId = line.AvailabilityId) ' get the relevant Avail Record
@@ -487,7 +487,7 @@ Public Class CalendarModel
 
         For Each line As CalendarDayDetails In lines
             If lines.Count > 1 Then
-                If MessageBox.Show("Do you want to amend the booking with " & line.CompanyName & "?", "Change Booking", vbYesNo) = vbNo Then Continue For
+                If MessageBox.Show("Do you want to amend the booking with " & line.CompanyName & "?", "Change Booking", MessageBoxButtons.YesNo) = DialogResult.No Then Continue For
             End If
 
             Dim avail As Availability = CDS.AvailabilityItems.Find(Function(v) v.AvailabilityId = line.AvailabilityId) ' get the relevant Avail Record

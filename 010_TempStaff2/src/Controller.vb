@@ -1398,6 +1398,7 @@ Public Class Controller
     ''' </summary>
     Public Sub ShowClientView(Id As String, companyId As String, companyName As String, dt As DateTime)
 
+        If ClientContracts1 Is Nothing Then ClientContracts1 = New ClientViewData(Me)
         Try
 
             With ClientContracts1
@@ -1459,6 +1460,7 @@ Public Class Controller
 
     Public Sub ShowSearchResults(dt As DataTable, jdata As JobData)
 
+        TabItem1 = New TabItem
         Dim c As New SearchResults(Me, dt)
 
         With jdata

@@ -187,7 +187,7 @@ Public Class OperativesExcel
 
         Try
 
-            Dim OpData As DataTable = RSDataSave2.RSObjectModel.Application.DataService.DataServer.SQLQuery(strsql)
+            Dim OpData As DataTable = RSObjectModel.Application.DataService.DataServer.SQLQuery(strsql)
             Dim excelData As ExcelView
 
             For Each myrow As DataRow In OpData.Rows
@@ -207,7 +207,7 @@ Public Class OperativesExcel
             Next
             OpData.Dispose()
 
-            Dim SkillsData As DataTable = RSDataSave2.RSObjectModel.Application.DataService.DataServer.SQLQuery(strskill)
+            Dim SkillsData As DataTable = RSObjectModel.Application.DataService.DataServer.SQLQuery(strskill)
 
             For Each myrow As DataRow In SkillsData.Rows
                 excelData = Operatives.Find(Function(p) Object.Equals(p.ContactId, myrow("ContactId").ToString))

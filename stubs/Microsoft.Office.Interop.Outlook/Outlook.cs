@@ -1,0 +1,239 @@
+// Stand-in for Microsoft.Office.Interop.Outlook, not Microsoft's library. Nothing leaves the machine:
+// a sent mail item is written as an .eml file to the folder OUTLOOK_OUTBOX names (default:
+// <temp>/Outlook), a displayed or saved draft to its Drafts subfolder, and a saved appointment as an
+// .ics file to Calendar (Calendar/<name> for another user's calendar). The folders list this run's items.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.IO;
+using System.Linq;
+using System.Net;
+using System.Net.Mail;
+using System.Runtime.InteropServices;
+using System.Text;
+using System.Text.RegularExpressions;
+using System.Threading;
+
+namespace Microsoft.Office.Interop.Outlook
+{
+    public enum OlItemType { olMailItem = 0, olAppointmentItem = 1, olContactItem = 2 }
+    public enum OlBodyFormat { olFormatPlain = 1, olFormatHTML = 2 }
+    public enum OlInspectorClose { olSave = 0, olDiscard = 1 }
+    public enum OlMailRecipientType { olTo = 1, olCC = 2, olBCC = 3 }
+    public enum OlDefaultFolders { olFolderCalendar = 9 }
+
+    [ProgId("Outlook.Application")]
+    public class Application
+    {
+        public string Version => "16.0.0.0";
+        public ArrayList COMAddIns { get; } = new ArrayList();
+        public object CreateItem(OlItemType ItemType) =>
+            ItemType == OlItemType.olAppointmentItem ? new AppointmentItem(Store.Calendar) : (object)new MailItem();
+        public NameSpace GetNamespace(string Type) => new NameSpace();
+    }
+
+    static class Store
+    {
+        internal static readonly MAPIFolder Outbox = new MAPIFolder("Outbox",
+            Environment.GetEnvironmentVariable("OUTLOOK_OUTBOX") ?? Path.Combine(Path.GetTempPath(), "Outlook"), OlItemType.olMailItem, null);
+        internal static readonly MAPIFolder Drafts = Outbox.Child("Drafts", OlItemType.olMailItem);
+        internal static readonly MAPIFolder Calendar = Outbox.Child("Calendar", OlItemType.olAppointmentItem);
+        static Store() { Outbox.Child("Contacts", OlItemType.olContactItem); }
+    }
+
+    public class NameSpace
+    {
+        public ArrayList Accounts { get; } = new ArrayList();
+        public Folders Folders => new Folders { Store.Outbox };
+        public Recipient CreateRecipient(string RecipientName) => new Recipient(RecipientName);
+        public MAPIFolder GetSharedDefaultFolder(Recipient Recipient, OlDefaultFolders FolderType) =>
+            Store.Calendar.Child(Recipient.Name, OlItemType.olAppointmentItem);
+    }
+
+    public class MAPIFolder
+    {
+        static int count;
+        readonly string dir;
+
+        internal MAPIFolder(string name, string dir, OlItemType type, MAPIFolder parent)
+        {
+            Name = name;
+            this.dir = dir;
+            DefaultItemType = type;
+            Parent = parent;
+            Items = new Items(this);
+        }
+
+        public string Name { get; }
+        public OlItemType DefaultItemType { get; }
+        public object Parent { get; }
+        public Folders Folders { get; } = new Folders();
+        public Items Items { get; }
+
+        internal MAPIFolder Child(string name, OlItemType type)
+        {
+            var f = Folders.FirstOrDefault(x => x.Name == name);
+            if (f == null) Folders.Add(f = new MAPIFolder(name, Path.Combine(dir, string.Concat(name.Split(Path.GetInvalidFileNameChars()))), type, this));
+            return f;
+        }
+
+        // Writes an item to this folder's directory (again to the same file when it was written before).
+        internal string Keep(object item, string file, string extension, string content)
+        {
+            Directory.CreateDirectory(dir);
+            file = file ?? Path.Combine(dir, DateTime.Now.ToString("yyyyMMdd-HHmmss-") + Interlocked.Increment(ref count) + extension);
+            File.WriteAllText(file, content);
+            if (!Items.Contains(item)) ((List<object>)Items).Add(item);
+            return file;
+        }
+    }
+
+    public class Folders : List<MAPIFolder>
+    {
+        public new MAPIFolder this[int Index] => base[Index - 1];
+        public MAPIFolder GetFirst() => Count > 0 ? base[0] : null;
+    }
+
+    public class Items : List<object>
+    {
+        readonly MAPIFolder folder;
+        internal Items(MAPIFolder folder) { this.folder = folder; }
+        public new object this[int Index] => base[Index - 1];
+        public object Add(object Type = null) =>
+            folder.DefaultItemType == OlItemType.olAppointmentItem ? new AppointmentItem(folder) : (object)new MailItem();
+    }
+
+    public interface _MailItem { void Close(OlInspectorClose SaveMode); }
+
+    public class MailItem : _MailItem
+    {
+        readonly Word.Document body = new Word.Application().Documents.Add();
+        MAPIFolder savedIn;
+        string file;
+
+        public string Subject { get; set; }
+        public OlBodyFormat BodyFormat { get; set; } = OlBodyFormat.olFormatPlain;
+        public string HTMLBody { get => body.Content.Text; set { body.Content.Text = value; BodyFormat = OlBodyFormat.olFormatHTML; } }
+        public string Body
+        {
+            get => BodyFormat == OlBodyFormat.olFormatHTML
+                ? WebUtility.HtmlDecode(Regex.Replace(Regex.Replace(HTMLBody, @"(?is)<(head|style|script)\b.*?</\1>", ""), "<[^>]*>", ""))
+                : body.Content.Text;
+            set { body.Content.Text = value; BodyFormat = OlBodyFormat.olFormatPlain; }
+        }
+        public Recipients Recipients { get; } = new Recipients();
+        public Attachments Attachments { get; } = new Attachments();
+        public NameSpace Session => new NameSpace();
+        public object SendUsingAccount { get; set; }
+        public string SenderName => Environment.UserName;
+        public Inspector GetInspector => new Inspector(body);
+
+        public void Display(object Modal = null) => Write(Store.Drafts);
+        public void Send() => Write(Store.Outbox);
+        public void Close(OlInspectorClose SaveMode) { if (SaveMode == OlInspectorClose.olSave && savedIn != Store.Outbox) Write(Store.Drafts); }
+
+        void Write(MAPIFolder to)
+        {
+            if (savedIn != null && savedIn != to) { File.Delete(file); savedIn.Items.Remove(this); file = null; }
+            savedIn = to;
+            file = to.Keep(this, file, ".eml", Mime(to == Store.Drafts));
+        }
+
+        string Mime(bool draft)
+        {
+            var b = "=_" + Guid.NewGuid().ToString("N");
+            var sb = new StringBuilder();
+            void Header(string name, string value) { if (!string.IsNullOrEmpty(value)) sb.Append(name).Append(": ").Append(value).Append("\r\n"); }
+            string To(OlMailRecipientType t) => string.Join(", ", Recipients.Where(r => r.Type == (int)t).Select(r => r.Address));
+            Header("Date", DateTime.UtcNow.ToString("r"));
+            Header("From", Environment.UserName + "@localhost");
+            Header("To", To(OlMailRecipientType.olTo));
+            Header("Cc", To(OlMailRecipientType.olCC));
+            Header("Bcc", To(OlMailRecipientType.olBCC));
+            var subject = Subject ?? "";
+            Header("Subject", subject.All(c => c < 128) ? subject : "=?utf-8?B?" + Convert.ToBase64String(Encoding.UTF8.GetBytes(subject)) + "?=");
+            Header("MIME-Version", "1.0");
+            Header("X-Unsent", draft ? "1" : null);
+            Header("Content-Type", "multipart/mixed; boundary=\"" + b + "\"");
+            sb.Append("\r\n--").Append(b).Append("\r\nContent-Type: text/").Append(BodyFormat == OlBodyFormat.olFormatHTML ? "html" : "plain")
+              .Append("; charset=utf-8\r\nContent-Transfer-Encoding: 8bit\r\n\r\n").Append(body.Content.Text).Append("\r\n");
+            foreach (var a in Attachments)
+                sb.Append("--").Append(b).Append("\r\nContent-Type: application/octet-stream; name=\"").Append(a.FileName)
+                  .Append("\"\r\nContent-Disposition: attachment; filename=\"").Append(a.FileName)
+                  .Append("\"\r\nContent-Transfer-Encoding: base64\r\n\r\n").Append(Convert.ToBase64String(a.Data, Base64FormattingOptions.InsertLineBreaks)).Append("\r\n");
+            return sb.Append("--").Append(b).Append("--\r\n").ToString();
+        }
+    }
+
+    public class Inspector
+    {
+        internal Inspector(Word.Document editor) { WordEditor = editor; }
+        public Word.Document WordEditor { get; }
+        public void Close(OlInspectorClose SaveMode) { }
+    }
+
+    public class Recipient
+    {
+        internal Recipient(string name) { Name = name; }
+        public string Name { get; }
+        public string Address => Name;
+        public int Type { get; set; } = (int)OlMailRecipientType.olTo;
+        public bool Resolved { get; private set; }
+
+        // An address resolves when it is a well-formed e-mail address.
+        public bool Resolve()
+        {
+            try { Resolved = new MailAddress(Name).Address == Name.Trim(); }
+            catch (Exception) { Resolved = false; }
+            return Resolved;
+        }
+    }
+
+    public class Recipients : List<Recipient>
+    {
+        public new Recipient this[int Index] => base[Index - 1];
+        public Recipient Add(string Name) { var r = new Recipient(Name); base.Add(r); return r; }
+    }
+
+    public class Attachment
+    {
+        internal readonly byte[] Data;
+        internal Attachment(string path) { FileName = Path.GetFileName(path); Data = File.ReadAllBytes(path); }
+        public string FileName { get; }
+        public void SaveAsFile(string Path) => File.WriteAllBytes(Path, Data);
+    }
+
+    public class Attachments : List<Attachment>
+    {
+        public new Attachment this[int Index] => base[Index - 1];
+        public Attachment Add(object Source) { var a = new Attachment((string)Source); base.Add(a); return a; }
+    }
+
+    public class AppointmentItem
+    {
+        readonly MAPIFolder folder;
+        readonly Guid uid = Guid.NewGuid();
+        string file;
+        DateTime? end;
+        internal AppointmentItem(MAPIFolder folder) { this.folder = folder; }
+
+        public DateTime Start { get; set; }
+        public DateTime End { get => end ?? Start.AddMinutes(30); set => end = value; }
+        public int Duration { get => (int)(End - Start).TotalMinutes; set => end = Start.AddMinutes(value); }
+        public bool AllDayEvent { get; set; }
+        public string Subject { get; set; }
+        public string Body { get; set; }
+        public NameSpace Session => new NameSpace();
+        public object SendUsingAccount { get; set; }
+
+        public void Save()
+        {
+            string Text(string s) => (s ?? "").Replace("\\", "\\\\").Replace(";", "\\;").Replace(",", "\\,").Replace("\r\n", "\\n").Replace("\n", "\\n");
+            string When(string name, DateTime t) => AllDayEvent ? name + ";VALUE=DATE:" + t.ToString("yyyyMMdd") : name + ":" + t.ToString("yyyyMMdd'T'HHmmss");
+            var last = AllDayEvent && End.Date <= Start.Date ? Start.Date.AddDays(1) : End;
+            file = folder.Keep(this, file, ".ics", string.Join("\r\n", "BEGIN:VCALENDAR", "VERSION:2.0", "PRODID:-//Outlook stand-in//EN", "BEGIN:VEVENT",
+                "UID:" + uid, "DTSTAMP:" + DateTime.UtcNow.ToString("yyyyMMdd'T'HHmmss'Z'"), When("DTSTART", Start), When("DTEND", last),
+                "SUMMARY:" + Text(Subject), "DESCRIPTION:" + Text(Body), "END:VEVENT", "END:VCALENDAR", ""));
+        }
+    }
+}
