@@ -1,0 +1,52 @@
+''' <summary>
+''' The diary's task list (DiaryTable rows of Type 2) for the diary shown: the tasks of the day and
+''' the earlier ones not yet done. Ticking Done marks a task completed in the diary data, which the
+''' diary saves; a double-click opens the task.
+''' </summary>
+Public Class TasksForm
+    Private ReadOnly tasks As New DataView(RRdata.DiaryData.DiaryTable)
+    Private diaryUser As String = RRdata.sLogInName
+    Private shownDate As Date = Date.Today
+
+    Public WriteOnly Property SetDiary As String
+        Set(value As String)
+            diaryUser = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The diary window holding this list; the list needs nothing from it.
+    ''' </summary>
+    Public WriteOnly Property SetParent As Object
+        Set(value As Object)
+        End Set
+    End Property
+
+    Friend Shared Function TaskFilter(user As String, day As Date) As String
+        Return String.Format("Type = 2 AND Username = '{0}' AND ItemDate < '{2}T00:00:00' AND (ItemDate >= '{1}T00:00:00' OR TaskCompleted IS NULL OR TaskCompleted = false)",
+                             If(user, "").Replace("'", "''"), day.ToString("yyyy-MM-dd"), day.AddDays(1).ToString("yyyy-MM-dd"))
+    End Function
+
+    Public Sub ShowTasks(day As Date)
+        shownDate = day
+        tasks.RowFilter = TaskFilter(diaryUser, day)
+        tasks.Sort = "ItemDate ASC"
+        If DataGridView1.DataSource Is Nothing Then DataGridView1.DataSource = tasks
+        Label1.Text = "Tasks to " & day.ToString("dd MMM yyyy") & If(String.Equals(diaryUser, RRdata.sLogInName), "", " (" & diaryUser & ")")
+    End Sub
+
+    Public Sub ShowOnlyForm()
+        ShowTasks(shownDate)
+    End Sub
+
+    Private Sub DataGridView1_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles DataGridView1.CurrentCellDirtyStateChanged
+        If DataGridView1.IsCurrentCellDirty Then DataGridView1.CommitEdit(DataGridViewDataErrorContexts.Commit)
+    End Sub
+
+    Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
+        Using entry As New DiaryEntry(tasks(e.RowIndex)(0).ToString, False)
+            entry.ShowDialog()
+        End Using
+    End Sub
+End Class
