@@ -1,0 +1,60 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class WebEntry
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.SuspendLayout()
+        Me.Label1 = New Label With {.Name = "Label1", .Text = "Job Title", .AutoSize = True, .Location = New Point(12, 15)}
+        Me.TextBox1 = New TextBox With {.Name = "TextBox1", .Location = New Point(80, 12), .Size = New Size(300, 20)}
+        Me.Label2 = New Label With {.Name = "Label2", .Text = "Location", .AutoSize = True, .Location = New Point(12, 41)}
+        Me.TextBox2 = New TextBox With {.Name = "TextBox2", .Location = New Point(80, 38), .Size = New Size(300, 20)}
+        Me.Label3 = New Label With {.Name = "Label3", .Text = "Salary", .AutoSize = True, .Location = New Point(12, 67)}
+        Me.TextBox3 = New TextBox With {.Name = "TextBox3", .Location = New Point(80, 64), .Size = New Size(300, 20)}
+        Me.Label4 = New Label With {.Name = "Label4", .Text = "Expires", .AutoSize = True, .Location = New Point(12, 93)}
+        Me.DateTimePicker1 = New DateTimePicker With {.Name = "DateTimePicker1", .Format = DateTimePickerFormat.Custom, .CustomFormat = "dd MMM yyyy", .Location = New Point(80, 90), .Size = New Size(120, 20)}
+        Me.CheckBox1 = New CheckBox With {.Name = "CheckBox1", .Text = "Show on site", .AutoSize = True, .Location = New Point(220, 92)}
+        Me.TextBox4 = New TextBox With {.Name = "TextBox4", .Multiline = True, .ScrollBars = ScrollBars.Vertical, .Location = New Point(12, 118), .Size = New Size(368, 160)}
+        Me.Button1 = New Button With {.Name = "Button1", .Text = "OK", .Location = New Point(224, 292), .Size = New Size(75, 23)}
+        Me.Button2 = New Button With {.Name = "Button2", .Text = "Cancel", .DialogResult = DialogResult.Cancel, .Location = New Point(305, 292), .Size = New Size(75, 23)}
+        Me.AcceptButton = Me.Button1
+        Me.CancelButton = Me.Button2
+        Me.AutoScaleDimensions = New SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = AutoScaleMode.Font
+        Me.ClientSize = New Size(392, 327)
+        Me.Controls.AddRange(New Control() {Me.Label1, Me.TextBox1, Me.Label2, Me.TextBox2, Me.Label3, Me.TextBox3, Me.Label4, Me.DateTimePicker1, Me.CheckBox1, Me.TextBox4, Me.Button1, Me.Button2})
+        Me.FormBorderStyle = FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "WebEntry"
+        Me.StartPosition = FormStartPosition.CenterParent
+        Me.Text = "Web Vacancy"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
+    Friend WithEvents Label1 As Label
+    Friend WithEvents TextBox1 As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents TextBox2 As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents TextBox3 As TextBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents DateTimePicker1 As DateTimePicker
+    Friend WithEvents CheckBox1 As CheckBox
+    Friend WithEvents TextBox4 As TextBox
+    Friend WithEvents Button1 As Button
+    Friend WithEvents Button2 As Button
+End Class
