@@ -121,7 +121,7 @@ Public Class OrganiserMain
 
     Private Sub OnOpenForm()
         If Not String.IsNullOrEmpty(OrgModel.CandidateList(currentIndex).ContactId) Then
-            RRdata.DisplayForms.ShowForm(GetType(Candidate.Contact2), OrgModel.CandidateList(currentIndex).CandidateName, OrgModel.CandidateList(currentIndex).ContactId, OrgModel.CandidateList(currentIndex).Descriptor)
+            RRdata.DisplayForms.ShowForm(GetType(Contact2), OrgModel.CandidateList(currentIndex).CandidateName, OrgModel.CandidateList(currentIndex).ContactId, OrgModel.CandidateList(currentIndex).Descriptor)
         End If
     End Sub
     Private Sub OnRemove()

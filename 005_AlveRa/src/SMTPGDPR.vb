@@ -221,7 +221,7 @@ Public Class SMTPGDPR
             Return
         End If
 
-        Dim client As New SendGrid.SendGridClient(sendGridAPI)
+        Dim client As New SendGrid.SendGridClient(sendGridAPI, System.Configuration.ConfigurationManager.AppSettings("SendGridHost"))
         Dim from = New SendGrid.Helpers.Mail.EmailAddress(fromEmail, RSObjectModel.Application.LoginName)
         Dim [to] = New SendGrid.Helpers.Mail.EmailAddress(recipientEmail, recipientName)
         Dim textContent = WinFormHtmlEditor1.Content.GetBodyHtml(False)

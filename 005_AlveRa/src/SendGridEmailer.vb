@@ -133,7 +133,7 @@ Public Class SendGridEmailer
             ' False.
             Dim xx = JsonConvert.DeserializeObject(Of Object)(personalised)
             Cursor.Current = Cursors.WaitCursor
-            Dim client As Object = New SendGridClient(SendGridAPI)
+            Dim client As Object = New SendGridClient(SendGridAPI, System.Configuration.ConfigurationManager.AppSettings("SendGridHost"))
             Dim Response As SendGrid.Response = Task.Run(Async Function() Await client.RequestAsync(method:=SendGrid.BaseClient.Method.POST, requestBody:=xx.ToString, urlPath:="mail/send")).Result
 
             If Response Is Nothing Then Return False

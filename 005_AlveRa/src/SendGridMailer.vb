@@ -96,7 +96,7 @@ Public Class SendGridMailer
             Return
         End If
         Try
-            Dim client As New SendGridClient(SendGridAPI)
+            Dim client As New SendGridClient(SendGridAPI, System.Configuration.ConfigurationManager.AppSettings("SendGridHost"))
             Dim personalization = New Personalization
             Dim tos = New List(Of EmailAddress)
             Dim to1 = New EmailAddress(recipEmail)
@@ -129,7 +129,7 @@ Public Class SendGridMailer
             Return
         End If
         Try
-            Dim client As New SendGridClient(SendGridAPI)
+            Dim client As New SendGridClient(SendGridAPI, System.Configuration.ConfigurationManager.AppSettings("SendGridHost"))
             Dim personalization As Personalization
             Dim count As Integer = 0
             emailsSent = 0

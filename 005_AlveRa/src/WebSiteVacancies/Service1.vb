@@ -69,7 +69,7 @@ Namespace WebSiteVacancies
         ''' </summary>
         Public Sub New()
             MyBase.New
-            Me.Url = "https://www.drameno.co.uk/service1.asmx"
+            Me.Url = My.MySettings.Default.AlveRa_WebSiteVacancies_Service1
             ' Only a local endpoint turns default credentials on here. The flag is left False so
             ' that a later move to a remote Url can turn them off again.
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
