@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
-# Starts the data server's stand-in on 127.0.0.1, then the program pointed at it.
-# The stand-in stops when the program does. Build first with: bash build.sh
+# Starts the data server's and the web services' stand-ins on 127.0.0.1, then the program
+# pointed at them.
+# The stand-ins stop when the program does. Build first with: bash build.sh
 # Settings: ALVERA_RUN (folder for the database, the server's files and the configuration;
 # default ./run) and ALVERA_PORT (default 19999).
 set -euo pipefail
@@ -13,5 +14,17 @@ cat > "$XDG_CONFIG_HOME/Recruitstudio/RSConfiguration.xml" <<XML
 <RSConfiguration><Connections><Name>Local</Name><Connection>127.0.0.1</Connection><Protocol>tcp</Protocol><ChannelNo>$port</ChannelNo></Connections></RSConfiguration>
 XML
 mono stubs/GarteLixServer/bin/Debug/net48/GarteLixServer.exe -port "$port" -db "$run/alvera.db" -files "$run/files" -parent $$ &
+# the outside web services' stand-ins, on the ports the first data and app.config name
+out=$run/services; mkdir -p "$out/dotdigital"
+svc() { mono "stubs/$1/bin/Debug/net48/$1.exe" "${@:2}" & }
+svc PostcodeService -port 5101
+svc SmsGateway -port 5102 -out "$out/sms.txt"
+svc SendGridApi -port 5103 -out "$out/mail.jsonl"
+svc WebsiteVacancies -port 5104 -data "$out/vacancies.xml" -password webpass
+svc JobBoard -port 5105 -token exectoken -out "$out/jobs.jsonl"
+svc DotDigitalApi -port 5106 -out "$out/dotdigital"
+svc PhoneDialler -port 5107 -out "$out/calls.txt"
+svc TimeSheetPortal -port 5108 -out "$out/tsp.jsonl"
 sleep 2
-exec mono 005_AlveRa/src/bin/Debug/net48/AlveRa.exe
+trap 'kill $(jobs -p) 2>/dev/null' EXIT
+mono 005_AlveRa/src/bin/Debug/net48/AlveRa.exe

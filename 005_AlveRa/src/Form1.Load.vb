@@ -158,6 +158,7 @@ Partial Public Class Form1
             Case "Contacts"
                 If Not data.GetContactData(e.ItemId) Then Return
                 data.ActiveContact = e.ItemId
+                data.contactType = e.Descriptor
                 doc.InspectorType = GetType(Contact2)
             Case "Companies"
                 If Not data.GetCompanyData(e.ItemId) Then Return
