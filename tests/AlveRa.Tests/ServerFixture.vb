@@ -5,7 +5,7 @@ Imports System.Runtime.Remoting.Channels.Tcp
 
 ' Test helper: starts the data server's stand-in on a free loopback port with a new database,
 ' registers the program's GarteLix proxies the way Form1.ConnectToServer does, and runs the
-' start-up steps of Form1_Load up to the settings object.
+' start-up steps of Form1_Load up to the settings object (the configuration in a new folder).
 Public Class ServerFixture
     Implements IDisposable
 
@@ -34,6 +34,8 @@ Public Class ServerFixture
             End Try
         Loop
 
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Folder, "config"))
+        RRdata.ConfigObject = New RSConfiguration()
         ChannelServices.RegisterChannel(New TcpChannel(New Hashtable, New BinaryClientFormatterSinkProvider, New BinaryServerFormatterSinkProvider), False)
         Dim url As String = "tcp://127.0.0.1:" & port & "/"
         RemotingConfiguration.RegisterWellKnownClientType(GetType(GarteLix.RSFunctions1), url & "RSFunctions1.rem")

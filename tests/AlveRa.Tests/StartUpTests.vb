@@ -14,23 +14,9 @@ Public Class StartUpTests
         Assert.NotNull(RRdata.menuSource.Users())
     End Sub
 
-    Private Function LogIn(user As String, password As String) As (Result As DialogResult, Messages As List(Of String))
-        Using dialog As New LoginForm1(False)
-            Dim result As DialogResult = DialogResult.None
-            Dim messages = Dialogs.Answering(Sub()
-                                                  dialog.Show()
-                                                  dialog.UsernameTextBox.Text = user
-                                                  dialog.PasswordTextBox.Text = password
-                                                  dialog.OK.PerformClick()
-                                                  result = dialog.DialogResult
-                                              End Sub)
-            Return (result, messages)
-        End Using
-    End Function
-
     <Fact>
     Public Sub TheFirstUserLogsInWithTheRightPassword()
-        Dim answer = LogIn("Admin", "admin")
+        Dim answer = Workspace.LogIn("Admin", "admin")
         Assert.Equal(DialogResult.OK, answer.Result)
         Assert.Equal("Admin", RRdata.sLogInName)
         Assert.Equal("Admin", RSObjectModel.Application.LoginName)
@@ -38,14 +24,14 @@ Public Class StartUpTests
 
     <Fact>
     Public Sub AWrongPasswordIsRefused()
-        Dim answer = LogIn("Admin", "wrong")
+        Dim answer = Workspace.LogIn("Admin", "wrong")
         Assert.NotEqual(DialogResult.OK, answer.Result)
         Assert.Contains("Password not recognised", answer.Messages)
     End Sub
 
     <Fact>
     Public Sub AnUnknownUserIsRefused()
-        Dim answer = LogIn("nobody", "admin")
+        Dim answer = Workspace.LogIn("nobody", "admin")
         Assert.NotEqual(DialogResult.OK, answer.Result)
     End Sub
 End Class
