@@ -20,18 +20,17 @@ Public Class Contract2
     End Sub
 
     ''' <summary>
-    ''' The reason the entries cannot make a contract, or "" when they can.
+    ''' The rate that is not a number, as a message, or "" when both are.
     ''' </summary>
-    Public Shared Function CheckContract(ByVal start As Date, ByVal finish As Date, ByVal payRate As String, ByVal chargeRate As String) As String
-        If finish.Date < start.Date Then Return "The end date may not be before the start date"
+    Public Shared Function CheckContract(ByVal payRate As String, ByVal chargeRate As String) As String
         Dim pay, charge As Decimal
-        If Not Decimal.TryParse(payRate, pay) OrElse pay < 0 Then Return "Please enter the pay rate"
-        If Not Decimal.TryParse(chargeRate, charge) OrElse charge < 0 Then Return "Please enter the charge rate"
+        If Not Decimal.TryParse(payRate, pay) Then Return "Please enter the pay rate"
+        If Not Decimal.TryParse(chargeRate, charge) Then Return "Please enter the charge rate"
         Return ""
     End Function
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim problem As String = CheckContract(DateTimePicker1.Value, DateTimePicker2.Value, TextBox1.Text, TextBox2.Text)
+        Dim problem As String = CheckContract(TextBox1.Text, TextBox2.Text)
         If problem <> "" Then
             MessageBox.Show(problem)
             Exit Sub

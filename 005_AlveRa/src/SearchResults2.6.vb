@@ -143,7 +143,7 @@ Partial Public Class SearchResults2
             ' The row is added before the dialog opens so that NewInterview can find it by Id.
             dsData.Tables("Interviews").Rows.Add(newRow)
 
-            Dim dlg As NewInterview = New NewInterview(Datasource, newRow("Id"))
+            Dim dlg As NewInterview = New NewInterview(Datasource, newRow("InterviewId"))
             dlg.IsNewInterview = True
             If dlg.ShowDialog() = DialogResult.OK Then
                 ' A journal entry is written only when the interview dialog is confirmed.
@@ -151,7 +151,7 @@ Partial Public Class SearchResults2
                 NewJRow("Text") = newRow("Company")
                 NewJRow("Name") = newRow("CandidateName")
                 NewJRow("Value") = newRow("InterviewNo")
-                NewJRow("EntityId") = newRow("Id")
+                NewJRow("EntityId") = newRow("InterviewId")
                 NewJRow.EndEdit()
             Else
                 ' On cancel, Delete on a row that was only added removes it from the table, so
