@@ -309,6 +309,7 @@ Partial Public Class Form1
         DisplayForms.ShowForm(GetType(OutLookInterface), "Outlook")
     End Sub
     Private Sub VacanciesToWebsiteToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles VacanciesToWebsiteToolStripMenuItem.Click
+        DisplayForms.ShowForm(GetType(WebManager), "WebManager")
     End Sub
 
     Private Sub StartSMSServiceToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StartSMSServiceToolStripMenuItem.Click

@@ -30,7 +30,7 @@ Partial Public Class SearchResults2
     ''' </summary>
     Private Async Function UploadContacts2(ByVal data As String, ByVal apiKey As String, ByVal accountId As Integer, ByVal groupId As Integer, ByVal sourceId As Integer, ByVal notify As Boolean) As Task(Of Boolean)
 
-        Dim uploadUri = New Uri("https://rest-api.e-shot.net/ContactImports/Upload")
+        Dim uploadUri = New Uri(System.Configuration.ConfigurationManager.AppSettings("EShotHost") & "/ContactImports/Upload")
         Dim Email = String.Empty
         Dim user = RRdata.dtUsers.Rows.Find(RRdata.userId)
 

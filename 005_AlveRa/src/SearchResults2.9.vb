@@ -303,7 +303,7 @@ Partial Public Class SearchResults2
     Private Function GetSetGroupName(apiKey As String, accountId As Integer, groupName As String) As Integer
 
         'Check if group exists - return Id if it does
-        Dim uri_Group As New Uri("https://rest-api.e-shot.net/Groups?$top=50")
+        Dim uri_Group As New Uri(System.Configuration.ConfigurationManager.AppSettings("EShotHost") & "/Groups?$top=50")
         Dim encoded As String = "Token " + apiKey
 
         Using client As New Net.Http.HttpClient
@@ -320,7 +320,7 @@ Partial Public Class SearchResults2
             Next
 
             'Create group
-            Dim newMessage As New Net.Http.HttpRequestMessage(Net.Http.HttpMethod.Post, New Uri("https://rest-api.e-shot.net/Groups"))
+            Dim newMessage As New Net.Http.HttpRequestMessage(Net.Http.HttpMethod.Post, New Uri(System.Configuration.ConfigurationManager.AppSettings("EShotHost") & "/Groups"))
             newMessage.Headers.Add("Authorization", encoded)
             newMessage.Headers.Add("Accept", "application/json")
             newMessage.Headers.Add("OData-Version", "4.0")

@@ -10,7 +10,7 @@ Public Class SendSMS
     Dim urlUsername As String
     Dim urlPassword As String
     Dim sourceAddress As String
-    Dim url As String = If(System.Configuration.ConfigurationManager.AppSettings("SmsPostUrl"), "http://messaging.icetrak.com/postmsg.php?")
+    Dim url As String = System.Configuration.ConfigurationManager.AppSettings("SmsPostUrl")
     Dim sReply As String = ""
 
     Public Function Connect(serviceType As Integer) As String

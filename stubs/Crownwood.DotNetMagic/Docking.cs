@@ -65,6 +65,7 @@ namespace Crownwood.DotNetMagic.Docking
         {
             content.Window = this;
             Caption.Text = content.FullTitle;
+            if (content.Control is Form f) { f.TopLevel = false; f.FormBorderStyle = FormBorderStyle.None; }
             content.Control.Dock = DockStyle.Fill;
             Controls.Add(content.Control);
             Controls.Add(Caption);

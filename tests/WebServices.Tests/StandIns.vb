@@ -1,0 +1,62 @@
+Imports System.Configuration
+Imports System.Net
+
+' Test helper: starts the web services' stand-ins (stubs/) on free loopback ports, each writing to
+' a new temporary folder, and points the program's settings at them: the postcode address and the
+' app settings SmsPostUrl and SendGridHost; the website's address goes in its Services row.
+Public Class StandIns
+    Implements IDisposable
+
+    Private ReadOnly processes As New List(Of Process)
+    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "WebServices.Tests." & Guid.NewGuid().ToString("N"))
+    Public ReadOnly Postcode, Sms, SendGrid, Website As String
+
+    Public Sub New()
+        Directory.CreateDirectory(Folder)
+        Postcode = Start("PostcodeService") & "/uk/lookup.asmx"
+        Sms = Start("SmsGateway", "-out", Path.Combine(Folder, "sms.txt")) & "/postmsg.php?"
+        SendGrid = Start("SendGridApi", "-out", Path.Combine(Folder, "mail.jsonl"))
+        Website = Start("WebsiteVacancies", "-data", Path.Combine(Folder, "vacancies.xml"), "-password", "webpass") & "/service1.asmx"
+        Global.AlveRa.My.MySettings.Default("AlveRa_uk_co_postcodeanywhere_services_LookupUK") = Postcode
+        SetAppSetting("SmsPostUrl", Sms)
+        SetAppSetting("SendGridHost", SendGrid)
+    End Sub
+
+    ' The stand-in's address; it prints its first line once it listens.
+    Private Function Start(name As String, ParamArray args As String()) As String
+        Dim listener As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim port As Integer = CType(listener.LocalEndpoint, IPEndPoint).Port
+        listener.Stop()
+        Dim exe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", name, "bin", "Debug", "net48", name & ".exe"))
+        Dim p As Process = Process.Start(New ProcessStartInfo("mono", String.Join(" ", {"""" & exe & """", "-port", port.ToString}.Concat(args.Select(Function(a) """" & a & """")))) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        processes.Add(p)
+        If p.StandardOutput.ReadLine() Is Nothing Then Throw New InvalidOperationException(name & " did not start")
+        Return "http://127.0.0.1:" & port
+    End Function
+
+    Public Function Read(file As String) As String
+        Dim name As String = Path.Combine(Folder, file)
+        Return If(IO.File.Exists(name), IO.File.ReadAllText(name), "")
+    End Function
+
+    ' Under Mono, once a SOAP proxy is made (the program's postcode and website proxies are), app settings come from one writable collection.
+    Public Shared Sub SetAppSetting(key As String, value As String)
+        Using New Global.AlveRa.WebSiteVacancies.Service1
+        End Using
+        ConfigurationManager.AppSettings.Set(key, value)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each p As Process In processes
+            Try
+                p.Kill()
+            Catch ex As InvalidOperationException
+            End Try
+        Next
+        Try
+            Directory.Delete(Folder, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+End Class
