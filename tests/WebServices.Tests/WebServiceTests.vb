@@ -25,8 +25,6 @@ Public Class WebServiceTests
                               End Sub)
         End Using
         RSObjectModel.Application.SetStyle(Nothing, CType(RSObjectModel.Application.Settings, Settings).UIStyle)
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", services.Folder)
-        RRdata.ConfigObject = New RSConfiguration()
         Dim main As New Form
         main.Controls.Add(tabs)
         main.Show()
