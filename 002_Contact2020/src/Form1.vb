@@ -314,12 +314,12 @@ Public Class Form1
     End Sub
     Private Sub ShowAttachments()
         Model.GetAttachments()
-        If FindFormIndex(SplitContainerControl1.Panel2, "C2Attachment") = -1 Then
+        If FindFormIndex(SplitContainerControl1.Panel2, "C3Attachment") = -1 Then
             C2AttachmentForm = RSObjectModel.Application.Factory.GetAttachments(Datasource)
             C2AttachmentForm.OnOpenContact(contactId)
             SetPanel(1, C2AttachmentForm, "Attachments")
         End If
-        Dim i As Integer = FindFormIndex(SplitContainerControl1.Panel2, "C2Attachment")
+        Dim i As Integer = FindFormIndex(SplitContainerControl1.Panel2, "C3Attachment")
         If i >= 0 Then
             SplitContainerControl1.Panel2.Controls(i).BringToFront()
         End If
@@ -370,8 +370,7 @@ Public Class Form1
             Datasource.CreateLog(0, Contact.contactid, "Deleted", "", 1, DateTime.Now, "")
             'Move to Deleted folder
             RSObjectModel.Application.DataService.DataFiles.SaveDataSet("Deleted\" + Contact.DisplayName.ToString.Replace("\", "").Replace("/", "") + ".xml", dsData)
-            ' This passes "Applicant" as the item type, where CloseTab passes "Contact".
-            Dim Itm As New RSObjectModel.RSItemArgs(Contact.DisplayName.ToString, "Applicant", Contact.ContactId.ToString, Contact.Descriptor)
+            Dim Itm As New RSObjectModel.RSItemArgs(Contact.DisplayName.ToString, "Contact", Contact.ContactId.ToString, Contact.Descriptor)
             Datasource.DeleteContact(Contact.ContactId.ToString)
             dsData.Dispose()
             dsData = Nothing

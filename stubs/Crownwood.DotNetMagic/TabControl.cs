@@ -51,7 +51,8 @@ namespace Crownwood.DotNetMagic.Controls
         public TabPage this[int index] => (TabPage)Inner[index];
         public TabPage this[string title] => this.Cast<TabPage>().FirstOrDefault(p => p.Title == title);
         public bool Contains(TabPage page) => page != null && Inner.Contains(page);
-        public TabPage Add(TabPage page) { Inner.Add(page); owner.CheckSelection(); return page; }
+        // Sized first: a first page shows at once, and Mono recurses without end showing a form hosted at no size.
+        public TabPage Add(TabPage page) { page.Bounds = owner.DisplayRectangle; Inner.Add(page); owner.CheckSelection(); return page; }
         public void Remove(TabPage page) { if (Contains(page)) Inner.Remove(page); owner.CheckSelection(); }
         public void Clear() { Inner.Clear(); owner.CheckSelection(); }
         // A copy, so pages may be removed or disposed while callers walk the collection.
