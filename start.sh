@@ -11,7 +11,7 @@ run=${ALVERA_RUN:-$PWD/run}; port=${ALVERA_PORT:-19999}
 export XDG_CONFIG_HOME=$run/config
 mkdir -p "$XDG_CONFIG_HOME/Recruitstudio" "$run/files"
 cat > "$XDG_CONFIG_HOME/Recruitstudio/RSConfiguration.xml" <<XML
-<RSConfiguration><Connections><Name>Local</Name><Connection>127.0.0.1</Connection><Protocol>tcp</Protocol><ChannelNo>$port</ChannelNo></Connections></RSConfiguration>
+<RSConfiguration><Connections><Name>Local</Name><Connection>127.0.0.1</Connection><Protocol>tcp</Protocol><ChannelNo>$port</ChannelNo></Connections><RSAddIns><Name>TempStaff2</Name></RSAddIns></RSConfiguration>
 XML
 mono stubs/GarteLixServer/bin/Debug/net48/GarteLixServer.exe -port "$port" -db "$run/alvera.db" -files "$run/files" -parent $$ &
 # the outside web services' stand-ins, on the ports the first data and app.config name

@@ -201,7 +201,7 @@ Public Class WeekViewForm
             .Columns("WorkSun").Visible = False
             .Columns("Role").Visible = True
             .Columns("Site").Visible = True
-            .Columns("Username").Visible = True
+            .Columns("UserName").Visible = True
             .Columns("ContractType").Visible = False
             .Columns("LastName").Visible = False
             .Columns("ContractId").Visible = False
@@ -257,7 +257,7 @@ Public Class WeekViewForm
             .Columns("Shift").DisplayIndex = 6
             .Columns("Site").DisplayIndex = 13
             .Columns("StartDate").DisplayIndex = 14
-            .Columns("Username").DisplayIndex = 15
+            .Columns("UserName").DisplayIndex = 15
             Dim count As Integer = 0
             While count <= 6
                 ' Runs after the fixed DisplayIndex assignments above, so the seven day columns
@@ -267,8 +267,8 @@ Public Class WeekViewForm
                 count = count + 1
             End While
 
-            .Columns("Username").Width = 80
-            .Columns("Username").HeaderText = "Consultant"
+            .Columns("UserName").Width = 80
+            .Columns("UserName").HeaderText = "Consultant"
             .Columns("Company").ReadOnly = True
             .Columns("Operative").ReadOnly = True
             .Columns("Shift").ReadOnly = True
@@ -386,7 +386,7 @@ Public Class WeekViewForm
                 End If
                 ' Finds this row's own contract among the operative's contracts by ContractId, so
                 ' a worker with several bookings gets per-booking day states.
-                Dim day As WeekViewObj = WVModel.Operatives(Me.BindingSource1(e.RowIndex).OperativeId).NewContracts.Find(Function(p) p.ContractId = Me.BindingSource1(e.RowIndex).ContractId)
+                Dim day As WeekViewObj = WVModel.Operatives(CType(Me.BindingSource1(e.RowIndex), WeekViewObj).OperativeId).NewContracts.Find(Function(p) p.ContractId = Me.BindingSource1(e.RowIndex).ContractId)
                 If Not day.Days(theDate) Is Nothing Then
                     If day.Days(theDate).Descriptor.ToString = "Booked" Then
                         thecolor = Me.booked
