@@ -11,6 +11,7 @@ Public Class Accounts
     Private Sub ExportButton_Click(sender As Object, e As EventArgs) Handles ExportButton.Click
         Dim export As New CYVEVIAAccounts
         BindingSource1.DataSource = export.RecordsList
+        DataGridView1.DataSource = BindingSource1
         WeekLabel.Text = "Week ending " & export.WeekEnd.ToString("dd MMM yyyy")
     End Sub
 

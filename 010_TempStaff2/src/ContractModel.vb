@@ -1051,6 +1051,7 @@ Public Class ContractModel
                 CreateRateInstance(Controller.WeekEnding.AddDays(-6))
             End If
             Application.ShowStatus(Me, "Changes Saved")
+            Return True
         Catch ex As Exception
             MessageBox.Show("Update Booking " & ex.ToString)
 

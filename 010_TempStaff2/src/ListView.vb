@@ -26,6 +26,7 @@ Public Class ListView
     Private Sub OnRefresh()
         If String.IsNullOrEmpty(currentList) OrElse Not Model.GetData(currentList) Then Return
         BindingSource1.DataSource = Model.ListData
+        DataGridView1.DataSource = BindingSource1
         For Each name As String In {"HotListId", "ObjectId", "HotListName"}
             If DataGridView1.Columns.Contains(name) Then DataGridView1.Columns(name).Visible = False
         Next

@@ -1,11 +1,11 @@
 ''' <summary>
-''' Starts a booking without a booking request: a client from the clients list, an operative from
-''' the operatives list, the role and the dates. The booking opens in a booking tab to be completed
-''' and saved there.
+''' Starts a booking without an earlier booking request: a client from the clients list, an
+''' operative from the operatives list, the role and the dates. A one-position request for those
+''' dates is saved and booked for the operative from the client view, so the booking opens in a
+''' booking tab to be completed and saved there.
 ''' </summary>
 Public Class NewBookingForm
     Private Controller1 As Controller
-    Private Checks As New NewBookingControl
 
     Public Sub New()
         InitializeComponent()
@@ -32,37 +32,30 @@ Public Class NewBookingForm
             Return
         End If
         Dim client As DataRowView = CType(ComboBox1.SelectedItem, DataRowView)
-        Dim operative As DataRowView = CType(ComboBox2.SelectedItem, DataRowView)
-        Dim companyId As String = client("CompanyId").ToString
-        If Controller1.HasBlacklist AndAlso Checks.IsBlacklisted(operative("ContactId").ToString, companyId) AndAlso
-           MessageBox.Show("This candidate is blacklisted at this company - Continue anyway ?", "Blacklist Warning", MessageBoxButtons.YesNo) = DialogResult.No Then Return
-        Dim bk As New Contract
-        bk.NewContract()
-        bk.TextOperative = False
-        bk.ClientId = client("ContactId").ToString
-        bk.DisplayName = client("DisplayName").ToString
-        bk.ClientName = bk.DisplayName
-        bk.CompanyName = client("Company").ToString
-        bk.CompanyId = companyId
-        bk.Sector = If(RSObjectModel.Application.DataService.DataServer.GetItem("Companies", companyId, "Sector"), String.Empty)
-        bk.OperativeId = operative("ContactId").ToString
-        bk.Operative = operative("DisplayName").ToString
-        bk.Description = TextBox1.Text.Trim
-        bk.StartDate = DateTimePicker1.Value.Date
-        bk.EndDate = DateTimePicker2.Value.Date
-        bk.UserId = Controller1.UserId
-        bk.KeySkill1 = ""
-        bk.KeySkill2 = ""
+        Dim request As New PendingContract With {
+            .PendingId = RSObjectModel.Application.Factory.GetStringKey, .Position = TextBox1.Text.Trim,
+            .StartDate = DateTimePicker1.Value.Date, .EndDate = DateTimePicker2.Value.Date, .PositionsCount = 1,
+            .Company = client("Company").ToString, .CompanyId = client("CompanyId").ToString, .ClientId = client("ContactId").ToString,
+            .Mon = True, .Tue = True, .Wed = True, .Thu = True, .Fri = True}
         If Controller1.Shifts.Rows.Count > 0 Then
-            bk.ShiftId = Controller1.Shifts.Rows(0)(0).ToString
-            bk.Shift = Controller1.Shifts.Rows(0)("Text").ToString
+            request.Shift = Controller1.Shifts.Rows(0)("Text").ToString
+            request.ShiftHours = CDate(Controller1.Shifts.Rows(0)("StartTime")).ToString("HH:mm") & "-" & CDate(Controller1.Shifts.Rows(0)("EndTime")).ToString("HH:mm")
         End If
-        bk.WorkMon = True
-        bk.WorkTue = True
-        bk.WorkWed = True
-        bk.WorkThu = True
-        bk.WorkFri = True
-        Controller1.OpenContractForm(bk)
+        If Not request.Save() Then
+            MessageBox.Show("The booking could not be saved")
+            Return
+        End If
+        Controller1.ShowClientView(request.ClientId, request.CompanyId, request.Company, request.StartDate)
+        Dim data As ClientViewData = Controller1.ClientViewData
+        data.SetClientViewWeek(Controller1.GetWeekEnding(request.StartDate))
+        Dim tile As ClientViewItem = data.TilesDays.Find(Function(t) t.ContractId = request.PendingId)
+        If tile Is Nothing Then
+            MessageBox.Show("The booking has no working day in its first week")
+            Return
+        End If
+        data.SetSelected(tile)
+        Controller1.OperativesModel.SelectedOperativeId = CType(ComboBox2.SelectedItem, DataRowView)("ContactId").ToString
+        data.BookSelectedDays()
     End Sub
 
     Public Sub CloseForm()
@@ -70,7 +63,6 @@ Public Class NewBookingForm
     End Sub
 
     Public Function CloseRequested() As Boolean
-        Checks.CloseDown()
         Return True
     End Function
 

@@ -53,26 +53,17 @@ Public Class PendingDetails
         End If
         p.StartDate = p.StartDate.Date
         p.EndDate = If(p.EndDate.Date < p.StartDate, p.StartDate, p.EndDate.Date)
+        Dim saved As Boolean
         Try
             Cursor.Current = Cursors.WaitCursor
-            Dim saved As Boolean = InsertRow("PendingContracts", New Dictionary(Of String, Object) From {
-                {"PendingId", p.PendingId}, {"StartDate", p.StartDate}, {"EndDate", p.EndDate}, {"Position", p.Position},
-                {"CompanyName", p.CompanyName}, {"CompanyId", p.CompanyId}, {"ContactId", p.ContactId}, {"Notes", p.Notes},
-                {"RequestedBy", p.RequestedBy}, {"Shift", p.Shift}, {"ShiftHours", p.ShiftHours}, {"KeySkill1", p.KeySkill1},
-                {"KeySkill2", p.KeySkill2}, {"Sitename", p.Sitename}, {"Postcode", p.Postcode}, {"PositionsCount", p.PositionsCount},
-                {"Mon", p.Mon}, {"Tue", p.Tue}, {"Wed", p.Wed}, {"Thu", p.Thu}, {"Fri", p.Fri}, {"Sat", p.Sat}, {"Sun", p.Sun}})
-            saved = saved AndAlso InsertRow("Availability", New Dictionary(Of String, Object) From {
-                {"AvailabilityId", RSObjectModel.Application.Factory.GetStringKey}, {"Designator", "Pending"},
-                {"ContactId", p.ContactId}, {"OperativeId", ""}, {"ContractId", p.PendingId}, {"CompanyId", p.CompanyId},
-                {"StartDate", p.StartDate}, {"EndDate", p.EndDate}, {"DateAvailable", p.StartDate},
-                {"AllocatedTo", If(p.EndDate > p.StartDate, 4, 3)}, {"PositionsCount", p.PositionsCount}})
-            If Not saved Then
-                MessageBox.Show("The booking request could not be saved")
-                Return
-            End If
+            saved = p.Save()
         Finally
             Cursor.Current = Cursors.Default
         End Try
+        If Not saved Then
+            MessageBox.Show("The booking request could not be saved")
+            Return
+        End If
         dateToShow1 = p.StartDate
         DialogResult = DialogResult.OK
         Close()
@@ -106,5 +97,22 @@ Public Class PendingContract
             ContactId = value
         End Set
     End Property
+
+    ''' <summary>
+    ''' Inserts the request and its "Pending" Availability row, the one the client view shows as tiles.
+    ''' </summary>
+    Public Function Save() As Boolean
+        Return InsertRow("PendingContracts", New Dictionary(Of String, Object) From {
+            {"PendingId", PendingId}, {"StartDate", StartDate}, {"EndDate", EndDate}, {"Position", Position},
+            {"CompanyName", CompanyName}, {"CompanyId", CompanyId}, {"ContactId", ContactId}, {"Notes", Notes},
+            {"RequestedBy", RequestedBy}, {"Shift", Shift}, {"ShiftHours", ShiftHours}, {"KeySkill1", KeySkill1},
+            {"KeySkill2", KeySkill2}, {"Sitename", Sitename}, {"Postcode", Postcode}, {"PositionsCount", PositionsCount},
+            {"Mon", Mon}, {"Tue", Tue}, {"Wed", Wed}, {"Thu", Thu}, {"Fri", Fri}, {"Sat", Sat}, {"Sun", Sun}}) AndAlso
+            InsertRow("Availability", New Dictionary(Of String, Object) From {
+            {"AvailabilityId", RSObjectModel.Application.Factory.GetStringKey}, {"Designator", "Pending"},
+            {"ContactId", ContactId}, {"OperativeId", ""}, {"ContractId", PendingId}, {"CompanyId", CompanyId},
+            {"StartDate", StartDate}, {"EndDate", EndDate}, {"DateAvailable", StartDate},
+            {"AllocatedTo", If(EndDate > StartDate, 4, 3)}, {"PositionsCount", PositionsCount}})
+    End Function
 
 End Class

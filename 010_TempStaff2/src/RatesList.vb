@@ -17,6 +17,7 @@ Public Class RatesList
 
     Private Sub RatesList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         BindingSource1.DataSource = Model.Rates
+        DataGridView1.DataSource = BindingSource1
         For Each name As String In {"RateId", "CompanyId", "UserId", "PublicRate"}
             If DataGridView1.Columns.Contains(name) Then DataGridView1.Columns(name).Visible = False
         Next

@@ -441,7 +441,7 @@ Public Class SearchTemps
                 itemRow1("SearchString") = item.SearchString
                 itemRow1("StringValue") = item.StringValue
                 itemRow1("Operator") = item.Oper
-                itemRow1("HitsCount") = item.HitsCount
+                itemRow1("HitsCount") = If(item.HitsCount, DBNull.Value)
                 itemRow1("IsNumeric") = item.IsNumeric
                 itemRow1("CertificateId") = item.CertificateId
                 itemRow1.EndEdit()

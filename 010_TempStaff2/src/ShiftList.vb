@@ -14,6 +14,7 @@ Public Class ShiftList
 
     Private Sub ShiftList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         BindingSource1.DataSource = Controller1.Shifts
+        DataGridView1.DataSource = BindingSource1
         DataGridView1.Columns(0).Visible = False
     End Sub
 

@@ -13,7 +13,7 @@ Public Class TempRecControl
 
     Private Sub Model_DataInput() Handles Model.DataInput
         Dim contacts As DataTable = Model.ModelDataset.Tables("Contacts")
-        If contacts.Rows.Count > 0 Then Label1.Text = contacts.Rows(0)("DisplayName").ToString & "   born " & Model.DoB.ToString("dd MMM yyyy")
+        If contacts.Rows.Count > 0 Then Label1.Text = contacts.Rows(0)("DisplayName").ToString & If(Model.DoB > Date.MinValue, "   born " & Model.DoB.ToString("dd MMM yyyy"), "")
         Dim weeks As New DataView(Model.ModelDataTable) With {.Sort = "WeekEnding DESC"}
         DataGridView1.DataSource = weeks
         DataGridView2.DataSource = Model.Clearances

@@ -51,7 +51,7 @@ Public Class TilesView
             who = tile.TempsRequired.ToString & " required"
         End If
         Dim lbl As New Label With {.Text = String.Join(Environment.NewLine, tile.PrimarySkill, tile.Shift & " " & tile.ShiftHours, who, tile.Status),
-            .Width = Math.Max(width, 80), .Height = 64, .BorderStyle = BorderStyle.FixedSingle, .Tag = tile,
+            .Width = Math.Max(width, 80), .Height = 80, .BorderStyle = BorderStyle.FixedSingle, .Tag = tile,
             .BackColor = If(tile.IsSelected, tile.SelectedBackColor, tile.BackColor)}
         If Not tile.ForeColor.IsEmpty Then lbl.ForeColor = tile.ForeColor
         AddHandler lbl.Click, AddressOf Tile_Click

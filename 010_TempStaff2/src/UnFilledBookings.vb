@@ -16,6 +16,7 @@ Public Class UnFilledBookings
 
     Private Sub Model_DataInput() Handles Model.DataInput
         BindingSource1.DataSource = Model.DataTable
+        DataGridView1.DataSource = BindingSource1
         WeekLabel.Text = "Week ending " & Model.WeekEnd.ToString("dd MMM yyyy")
     End Sub
 

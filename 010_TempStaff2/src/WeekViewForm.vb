@@ -386,7 +386,7 @@ Public Class WeekViewForm
                 End If
                 ' Finds this row's own contract among the operative's contracts by ContractId, so
                 ' a worker with several bookings gets per-booking day states.
-                Dim day As WeekViewObj = WVModel.Operatives(Me.BindingSource1(e.RowIndex).OperativeId).NewContracts.Find(Function(p) p.ContractId = Me.BindingSource1(e.RowIndex).ContractId)
+                Dim day As WeekViewObj = WVModel.Operatives(CStr(Me.BindingSource1(e.RowIndex).OperativeId)).NewContracts.Find(Function(p) p.ContractId = Me.BindingSource1(e.RowIndex).ContractId)
                 If Not day.Days(theDate) Is Nothing Then
                     If day.Days(theDate).Descriptor.ToString = "Booked" Then
                         thecolor = Me.booked

@@ -61,7 +61,7 @@ Public Class WeekViewObj
             operative1 = value
         End Set
     End Property
-    Public Property UserName() As String
+    Public Property Username() As String
         Get
             Return userName1
         End Get

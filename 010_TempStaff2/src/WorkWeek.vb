@@ -22,10 +22,12 @@ Public Class WorkWeek
 
     ''' <summary>
     ''' The date a day column stands for in the given week; "Mon" of the week ending the 14th is the
-    ''' 8th.
+    ''' 8th. Any other column gives Nothing, the default date.
     ''' </summary>
     Public Function GetCellDate(ByVal columnName As String, ByVal weekEnding As DateTime) As DateTime
-        Return weekEnding.Date.AddDays(Array.IndexOf(dayNames, columnName) - 6)
+        Dim i As Integer = Array.IndexOf(dayNames, columnName)
+        If i < 0 Then Return Nothing
+        Return weekEnding.Date.AddDays(i - 6)
     End Function
 
 End Class

@@ -37,6 +37,15 @@ namespace GarteLix
             if (m2.Success)
                 s = $"DELETE FROM {m2.Groups[1].Value} WHERE rowid IN (SELECT {m2.Groups[1].Value}.rowid FROM {m2.Groups[2].Value}{Where(m2.Groups[3])})";
 
+            // ORDER BY a bare name the select list gives as t.name: SQL Server takes that column, SQLite finds it ambiguous.
+            var ob = Regex.Match(s, @"^(SELECT\s+(.*?)\s+FROM\s+.*\bORDER\s+BY\s+)(.*)$", Opt);
+            if (ob.Success)
+                s = ob.Groups[1].Value + Regex.Replace(ob.Groups[3].Value, @"(?<![\w.\[])\w+(?![\w.(])", m =>
+                {
+                    var q = Regex.Match(ob.Groups[2].Value, @"\b\w+\." + m.Value + @"\b(?!\.)", RegexOptions.IgnoreCase);
+                    return q.Success ? q.Value : m.Value;
+                });
+
             // DATEADD(dd, ...) / DATEDIFF(dd, ...): the date part becomes a string for the functions below.
             s = Regex.Replace(s, @"\b(DATEADD|DATEDIFF)\s*\(\s*(\w+)\s*,", "$1('$2',", Opt);
 

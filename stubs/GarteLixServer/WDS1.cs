@@ -38,6 +38,7 @@ namespace GarteLix
             var args = new List<object>();
             string P(object v) { args.Add(v); return "@p" + (args.Count - 1); }
             string In(string ids) => $"[{key}] IN ({ids})";
+            Hashtable centre = null;
 
             string Condition(string name)
             {
@@ -71,7 +72,11 @@ namespace GarteLix
                         return In($"SELECT a.Id FROM Attachments a JOIN Status s ON a.Ref = s.StatusId WHERE a.AttachmentType = 42 AND s.StatusValue = {P(value)}");
                     case "TempAvailability":
                         return In($"SELECT OperativeId FROM Availability WHERE Designator LIKE 'Available%' AND date(StartDate) = {P(DateTime.Parse(value).ToString("yyyy-MM-dd"))}");
+                    case "TempsUnknown":
+                        string day = P(DateTime.Parse(value).ToString("yyyy-MM-dd"));
+                        return $"[{key}] NOT IN (SELECT OperativeId FROM Availability WHERE date(StartDate) <= {day} AND date(EndDate) >= {day} AND OperativeId IS NOT NULL)";
                     case "Proximity":
+                        centre = GeoCodes(value);
                         return Near(value, decimal.Parse(oper, CultureInfo.InvariantCulture), P);
                     case "CVs":
                         return In(string.Join(", ", CVContacts("CVSummaries", value).Select(P).DefaultIfEmpty("NULL")));
@@ -83,7 +88,28 @@ namespace GarteLix
             string where = Parse((string)searchObj["SearchString"], Condition, (l, op, r) => $"({l} {(op == "NOT" ? "AND NOT" : op)} {r})");
             string scope = searchFor == "Candidates" ? "Descriptor = 2" + (searchObj["IncludePlaced"] is true ? "" : " AND ContactId NOT IN (SELECT ContactId FROM Candidates WHERE Placed = 1)")
                 : searchFor == "Clients" ? "Descriptor = 1" : searchFor == "Vacancies" ? "Status = 0" : "1";
-            return Db.Select(table, $"{scope} AND {where}", args.ToArray());
+            var found = Db.Select(table, $"{scope} AND {where}", args.ToArray());
+            if (searchFor == "Candidates") AddCandidateColumns(found, centre);
+            return found;
+        }
+
+        // What the results show of each candidate: miles from the proximity centre (none without one), key skills and bookings held.
+        static void AddCandidateColumns(DataTable dt, Hashtable centre)
+        {
+            dt.Columns.Add("Distance", typeof(double));
+            dt.Columns.Add("KeySkills");
+            dt.Columns.Add("PrevAssigned", typeof(int));
+            foreach (DataRow r in dt.Rows)
+            {
+                if (centre != null && centre.Count > 0 && !(r["GridEast"] is DBNull) && !(r["GridNorth"] is DBNull))
+                {
+                    double dx = Convert.ToDouble(r["GridEast"]) - Convert.ToDouble(centre["XCoord"]), dy = Convert.ToDouble(r["GridNorth"]) - Convert.ToDouble(centre["YCoord"]);
+                    r["Distance"] = Math.Round(Math.Sqrt(dx * dx + dy * dy) / MetresPerMile, 1);
+                }
+                r["KeySkills"] = string.Join(", ", Db.Query("SELECT s.Skill FROM SkillInstances i JOIN Skills s ON i.SkillId = s.SkillId WHERE i.ObjectId = @p0 AND s.SkillType = 0",
+                    r["ContactId"]).Rows.Cast<DataRow>().Select(x => x[0].ToString()));
+                r["PrevAssigned"] = Convert.ToInt32(Db.Query("SELECT COUNT(*) FROM Contracts2 WHERE OperativeId = @p0", r["ContactId"]).Rows[0][0]);
+            }
         }
 
         // "=", "LIKE" or a range on one column; dates given as text take the whole day.
@@ -205,12 +231,14 @@ namespace GarteLix
             return $"(GridEast - {x}) * (GridEast - {x}) + (GridNorth - {y}) * (GridNorth - {y}) <= {r} * {r}";
         }
 
-        // The grid reference already recorded for the postcode on a contact or company; empty when none is.
+        // The grid reference already recorded for the postcode (or, for an outward code such as "SW1A", one in that district)
+        // on a contact or company; empty when none is.
         static Hashtable GeoCodes(string postcode)
         {
-            var rows = Db.Query(@"SELECT GridEast, GridNorth FROM Contacts WHERE replace(upper(Postcode), ' ', '') = @p0 AND GridEast IS NOT NULL
-                UNION ALL SELECT GridEast, GridNorth FROM Companies WHERE replace(upper(Postcode), ' ', '') = @p0 AND GridEast IS NOT NULL LIMIT 1",
-                (postcode ?? "").Replace(" ", "").ToUpperInvariant()).Rows;
+            const string match = "(replace(upper(Postcode), ' ', '') = @p0 OR upper(Postcode) LIKE @p1) AND GridEast IS NOT NULL";
+            string code = (postcode ?? "").Replace(" ", "").ToUpperInvariant();
+            var rows = Db.Query($@"SELECT GridEast, GridNorth FROM Contacts WHERE {match}
+                UNION ALL SELECT GridEast, GridNorth FROM Companies WHERE {match} LIMIT 1", code, code + " %").Rows;
             return rows.Count == 0 ? new Hashtable() : new Hashtable { ["XCoord"] = rows[0][0], ["YCoord"] = rows[0][1] };
         }
 
