@@ -1,0 +1,132 @@
+Imports TempStaff2
+
+' Booking a temp at a client, and seeing and changing the booking in the tile view and week view.
+<Collection("Server")>
+Public Class BookingTests
+    Public Sub New(server As ServerFixture)
+    End Sub
+
+    <Fact>
+    Public Sub NewBookingSavesTheTempsBookingAtTheClient()
+        Using Start()
+            ControllerObj.ShowBookingForm()
+            Dim form As NewBookingForm = Opened(Of NewBookingForm)()
+            Ctl(Of ComboBox)(form, "ComboBox2").SelectedValue = "T1"
+            Ctl(Of TextBox)(form, "TextBox1").Text = "Welder"
+            Ctl(Of DateTimePicker)(form, "DateTimePicker1").Value = Monday
+            Ctl(Of DateTimePicker)(form, "DateTimePicker2").Value = Monday.AddDays(2)
+            Assert.Empty(Dialogs.Answering(Sub() Ctl(Of Button)(form, "Button1").PerformClick()))
+            Dim booking As ContractForm = Opened(Of ContractForm)()
+            Assert.Contains("Booking saved", Dialogs.Answering(Sub() Ctl(Of ToolStripButton)(booking, "SaveButton").PerformClick()))
+
+            Dim saved As DataRow = Query("Select * From Contracts2 Where OperativeId='T1' AND Description='Welder'").Rows(0)
+            Assert.Equal(Monday, CDate(saved("StartDate")))
+            Assert.Equal(Monday.AddDays(2), CDate(saved("EndDate")))
+            Assert.Equal("C1", saved("ClientId"))
+            Dim booked As DataTable = Query("Select * From Availability Where Designator='Booked' AND ContractId='" & saved("ContractId").ToString & "'")
+            Assert.Equal(Monday.AddDays(2), CDate(booked.Rows(0)("EndDate")))
+            Assert.Equal(1, Query("Select * From Journal Where Event=36 AND Text='" & saved("ContractId").ToString & "'").Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ABookingCannotEndBeforeItStarts()
+        Using Start()
+            ControllerObj.ShowBookingForm()
+            Dim form As NewBookingForm = Opened(Of NewBookingForm)()
+            Ctl(Of DateTimePicker)(form, "DateTimePicker1").Value = Monday.AddDays(3)
+            Ctl(Of DateTimePicker)(form, "DateTimePicker2").Value = Monday
+            Dim before As Integer = Query("Select * From PendingContracts").Rows.Count
+            Assert.Contains("The booking cannot end before it starts", Dialogs.Answering(Sub() Ctl(Of Button)(form, "Button1").PerformClick()))
+            Assert.Equal(before, Query("Select * From PendingContracts").Rows.Count)
+            Assert.Null(Opened(Of ContractForm)())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheClientsTileViewShowsRequestsAndBookings()
+        SeedBooking("TV1", "T2", 12D)
+        Using Start()
+            Assert.True(New PendingContract With {.PendingId = "PR-TV", .Position = "Painter", .StartDate = Monday.AddDays(2), .EndDate = Monday.AddDays(2),
+                        .PositionsCount = 2, .Company = "Acme Ltd", .CompanyId = "CO1", .ClientId = "C1"}.Save())
+            Assert.Empty(Dialogs.Answering(Sub() ControllerObj.ShowClientView("C1", "CO1", "Acme Ltd", Monday)))
+            Dim tiles As List(Of ClientViewItem) = ControllerObj.ClientViewData.TilesDays
+            Dim request As ClientViewItem = tiles.Single(Function(t) t.ContractId = "PR-TV")
+            Assert.Equal(("Pending", 3, 2, Monday.AddDays(2)), (request.TileType, request.AllocatedTo, request.TempsRequired, request.DayDate))
+            Assert.Equal(5, tiles.Where(Function(t) t.ContractId = "TV1" AndAlso t.TileType = "Booked" AndAlso t.OperativeId = "T2").Count())
+            Dim shown As New List(Of String)
+            Dim walk As Action(Of Control) = Sub(c)
+                                                  shown.Add(c.Text)
+                                                  For Each child As Control In c.Controls
+                                                      walk(child)
+                                                  Next
+                                              End Sub
+            walk(ControllerObj.ClientViewObj)
+            Assert.Contains(shown, Function(text) text.Contains("Tina Worker") AndAlso text.Contains("Filled"))
+            Assert.Contains(shown, Function(text) text.Contains("Painter") AndAlso text.Contains("2 required"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PickingARequestTileSelectsItsDaysAndBookingNeedsAnOperative()
+        Using Start()
+            Assert.True(New PendingContract With {.PendingId = "PR-SEL", .Position = "Porter", .StartDate = Monday, .EndDate = Monday.AddDays(4),
+                        .PositionsCount = 1, .Company = "Acme Ltd", .CompanyId = "CO1", .ClientId = "C1", .Mon = True, .Tue = True, .Wed = True, .Thu = True}.Save())
+            Assert.Empty(Dialogs.Answering(Sub() ControllerObj.ShowClientView("C1", "CO1", "Acme Ltd", Monday)))
+            Dim data As ClientViewData = ControllerObj.ClientViewData
+            Dim first As ClientViewItem = data.TilesDays.First(Function(t) t.ContractId = "PR-SEL")
+            data.SetSelected(first)
+            Assert.Equal(4, data.SelectedItems.Count)
+            ControllerObj.OperativesModel.SelectedOperativeId = ""
+            Assert.Contains("There is no Operative selected in the left panel", Dialogs.Answering(Sub() data.BookSelectedDays()))
+            Assert.Null(Opened(Of ContractForm)())
+            data.SetSelected(first)
+            Assert.Empty(data.SelectedItems)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheWeekViewShowsTheBooking()
+        SeedBooking("WV1", "T2", 12D)
+        Using Start()
+            ControllerObj.ShowPlan()
+            Application.DoEvents()
+            Dim row As WeekViewObj = WeekViewModelObj.WeekViewData.Single(Function(w) w.ContractId = "WV1")
+            Assert.Equal(("Acme Ltd", "Tina Worker", 12D), (row.Company, row.Operative, row.PayRate))
+            Assert.Equal(Monday.AddDays(2), New WorkWeek().GetCellDate("Wed", Monday.AddDays(6)))
+            Assert.Equal(Nothing, New WorkWeek().GetCellDate("Company", Monday.AddDays(6)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChangingRatesSavesThemToTheBooking()
+        SeedBooking("RC1", "T2", 12D)
+        Using Start()
+            ControllerObj.ShowPlan()
+            Application.DoEvents()
+            Using change As New RateChange(WeekViewModelObj.WeekViewData.Single(Function(w) w.ContractId = "RC1"))
+                change.Show()
+                Ctl(Of TextBox)(change, "TextBox1").Text = "abc"
+                Assert.Contains("Please enter the rates as amounts", Dialogs.Answering(Sub() Ctl(Of Button)(change, "Button1").PerformClick()))
+                Ctl(Of TextBox)(change, "TextBox1").Text = "15.50"
+                Ctl(Of TextBox)(change, "TextBox2").Text = "25.00"
+                Ctl(Of Button)(change, "Button1").PerformClick()
+            End Using
+            Dim saved As DataRow = Query("Select PayRate, ChargeRate From Contracts2 Where ContractId='RC1'").Rows(0)
+            Assert.Equal((15.5D, 25D), (CDec(saved(0)), CDec(saved(1))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ABookingsNewEndDateIsSavedAndLogged()
+        SeedBooking("UP1", "T2", 12D)
+        Using Start()
+            ControllerObj.OpenContractForm("UP1")
+            Dim form As ContractForm = Opened(Of ContractForm)()
+            CType(Ctl(Of PropertyGrid)(form, "PropertyGrid1").SelectedObject, Contract).EndDate = Monday.AddDays(3)
+            Assert.Contains("Booking saved", Dialogs.Answering(Sub() Ctl(Of ToolStripButton)(form, "SaveButton").PerformClick()))
+            Assert.Equal(Monday.AddDays(3), CDate(Query("Select EndDate From Contracts2 Where ContractId='UP1'").Rows(0)(0)))
+            Assert.Equal(1, Query("Select * From LogItems Where ItemId='T2' AND Subject LIKE 'Contract End date changed%'").Rows.Count)
+        End Using
+    End Sub
+End Class

@@ -1,0 +1,91 @@
+Imports System.IO
+Imports TempStaff2
+
+' The shifts, search, unfilled bookings, work record and accounts export screens.
+<Collection("Server")>
+Public Class ScreensTests
+    Private ReadOnly server As ServerFixture
+
+    Public Sub New(server As ServerFixture)
+        Me.server = server
+    End Sub
+
+    <Fact>
+    Public Sub ANewShiftIsSaved()
+        Using Start()
+            ControllerObj.ShowShifts()
+            Dim form As ShiftList = Opened(Of ShiftList)()
+            ControllerObj.NewShift()
+            ControllerObj.Shifts.Rows.Cast(Of DataRow).Last()("Text") = "Night"
+            Ctl(Of ToolStripButton)(form, "SaveButton").PerformClick()
+            Assert.Equal(1, Query("Select * From Shifts Where Text='Night'").Rows.Count)
+            Assert.Contains(ControllerObj.Shifts.Rows.Cast(Of DataRow), Function(r) r("Text").ToString = "Night")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TempsAreFoundBySkillAndWithinTheRadiusOfThePostcode()
+        Using Start()
+            Dim search As New ComposePreSearch(ControllerObj)
+            Dim wanted As New PreSearchObj With {.PrimarySkill = "Welding", .Status = "", .Postcode = "SW1A 1AA", .Radius = "30"}
+            Dim text As String = search.CreateSearchString(wanted)
+            Assert.Equal("Proximity1 AND PrimarySkill1", text)
+            Assert.Equal({"T1"}, search.PerformSearch(text).Rows.Cast(Of DataRow).Select(Function(r) r("ContactId").ToString))
+            search.Clear()
+            wanted.Postcode = ""
+            Assert.Equal({"T1", "T2"}, search.PerformSearch(search.CreateSearchString(wanted)).Rows.Cast(Of DataRow).Select(Function(r) r("ContactId").ToString).OrderBy(Function(id) id))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnfilledBookingsListTheOpenPositionsOfTheWeek()
+        Using Start()
+            Assert.True(New PendingContract With {.PendingId = "PR-UN", .Position = "Scaffolder", .StartDate = Monday.AddDays(3), .EndDate = Monday.AddDays(3),
+                        .PositionsCount = 3, .Company = "Acme Ltd", .CompanyId = "CO1", .ClientId = "C1"}.Save())
+            ControllerObj.ShowUnFilled()
+            Dim grid As DataGridView = Ctl(Of DataGridView)(Opened(Of UnFilledBookings)(), "DataGridView1")
+            Dim row As DataRowView = CType(grid.DataSource, BindingSource).Cast(Of DataRowView).Single(Function(r) r("Position").ToString = "Scaffolder")
+            Assert.Equal(("Acme Ltd", "Jane Client", 3), (row("Company").ToString, row("Client").ToString, CInt(row("UnFilled"))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ATempsWorkRecordTotalsTheHoursOfEachWeek()
+        SeedBooking("WR1", "T3", 10D)
+        Seed("TimeRegister", "RegisterId", "TR-WR1", "OperativeId", "T3", "ContractId", "WR1", "StartTime", Monday, "UnitsWorked", 8D, "AllocateTimeTo", 0)
+        Seed("TimeRegister", "RegisterId", "TR-WR2", "OperativeId", "T3", "ContractId", "WR1", "StartTime", Monday.AddDays(1), "UnitsWorked", 6.5D, "AllocateTimeTo", 0)
+        Using Start()
+            ControllerObj.ShowWorkRecord("T3", "Terry Hand")
+            Dim record As TempRecControl = Opened(Of TempRecord)().Controls.OfType(Of TempRecControl).Single()
+            Assert.StartsWith("Terry Hand", Ctl(Of Label)(record, "Label1").Text)
+            Dim week As DataRowView = CType(Ctl(Of DataGridView)(record, "DataGridView1").DataSource, DataView).Cast(Of DataRowView).Single()
+            Assert.Equal(("Acme Ltd", "Welder", 14.5D, "Hours"), (week("Company").ToString, week("Role").ToString, CDec(week("Worked")), week("Units").ToString))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheAccountsExportWritesTheWeeksHoursToTheSheet()
+        SeedBooking("AC1", "T2", 11D)
+        For Each t In {("TR-AC1", 1, 7.5D), ("TR-AC2", 2, 8D)}
+            Seed("TimeRegister", "RegisterId", t.Item1, "OperativeId", "T2", "ContractId", "AC1", "StartTime", Monday.AddDays(t.Item2),
+                 "UnitsWorked", t.Item3, "PayRate", 11D, "ChargeRate", 21D, "AllocateTimeTo", 0)
+        Next
+        Dim template As String = Path.Combine(server.Folder, "files", "Templates", "Documents")
+        Directory.CreateDirectory(template)
+        File.WriteAllText(Path.Combine(template, "CYVEVIA Tempest.xlsx"), "")
+        Dim output As String = Path.Combine(server.Folder, "excel")
+        Environment.SetEnvironmentVariable("EXCEL_OUTPUT", output)
+        RSObjectModel.Application.FileServer = New DBFiles
+        Using Start()
+            ControllerObj.ShowAccounts()
+            Dim form As Accounts = Opened(Of Accounts)()
+            Assert.Empty(Dialogs.Answering(Sub() Ctl(Of ToolStripButton)(form, "ExportButton").PerformClick()))
+            Dim line As AccountsCYVEVIA = CType(Ctl(Of BindingSource)(form, "BindingSource1").DataSource, List(Of AccountsCYVEVIA)).Single(Function(a) a.ContractId = "AC1")
+            Assert.Equal(("Tina Worker", "Jane Client", 15.5D), (line.Candidate, line.Client, line.Hours1))
+            Threading.Thread.Sleep(1500)
+            Dim sheet As String = File.ReadAllText(Directory.GetFiles(output, "*.csv").Single())
+            Assert.Contains(",Tina Worker,100,501,Jane Client,", sheet)
+            Assert.Contains(",15.50,11.00,21.00,", sheet)
+        End Using
+    End Sub
+End Class
