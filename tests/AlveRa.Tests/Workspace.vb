@@ -6,6 +6,7 @@ Public Module Workspace
     Public Sub Open()
         If tabs IsNot Nothing Then Return
         RRdata.DiaryData = New DiaryBEDO
+        RRdata.DiaryData.SetTimer(New Timer)
         tabs = New Crownwood.DotNetMagic.Controls.TabControl With {.Dock = DockStyle.Fill}
         Dim host As New Form With {.Size = New Drawing.Size(1200, 800)}
         host.Controls.Add(tabs)
