@@ -125,7 +125,7 @@ Partial Class DalroNor
         Me.Button2 = New Button With {.Name = "Button2", .Text = "...", .Location = New Point(272, 60), .Size = New Size(22, 23)}
         Me.Label5 = New Label With {.Name = "Label5", .Text = "Co Status", .Location = New Point(300, 63), .Size = New Size(80, 15)}
         Me.TextBox19 = New TextBox With {.Name = "TextBox19", .Location = New Point(386, 60), .Size = New Size(160, 20)}
-        Me.LinkLabel5 = New LinkLabel With {.Name = "LinkLabel5", .Text = "E-Mail", .Location = New Point(8, 92), .Size = New Size(80, 15)}
+        Me.LinkLabel5 = New LinkLabel With {.Name = "LinkLabel5", .Text = "Letter", .AutoSize = True, .Location = New Point(177, 520)}
         Me.TextBox7 = New TextBox With {.Name = "TextBox7", .Location = New Point(94, 89), .Size = New Size(200, 20), .AllowDrop = True}
         Me.LinkLabel20 = New LinkLabel With {.Name = "LinkLabel20", .Text = "Source", .Location = New Point(300, 92), .Size = New Size(80, 15)}
         Me.TextBox11 = New TextBox With {.Name = "TextBox11", .Location = New Point(386, 89), .Size = New Size(160, 20)}
@@ -183,7 +183,7 @@ Partial Class DalroNor
         Me.LinkLabel6 = New LinkLabel With {.Name = "LinkLabel6", .Text = "Call Back", .AutoSize = True, .Location = New Point(8, 520)}
         Me.LinkLabel7 = New LinkLabel With {.Name = "LinkLabel7", .Text = "More", .AutoSize = True, .Location = New Point(83, 520)}
         Me.LinkLabel8 = New LinkLabel With {.Name = "LinkLabel8", .Text = "Skills", .AutoSize = True, .Location = New Point(123, 520)}
-        Me.LinkLabel10 = New LinkLabel With {.Name = "LinkLabel10", .Text = "Options", .AutoSize = True, .Location = New Point(177, 520)}
+        Me.LinkLabel10 = New LinkLabel With {.Name = "LinkLabel10", .Text = "E-Mail", .Location = New Point(8, 92), .Size = New Size(80, 15)}
         Me.LinkLabel12 = New LinkLabel With {.Name = "LinkLabel12", .Text = "Terms", .AutoSize = True, .Location = New Point(238, 520)}
         Me.LinkLabel15 = New LinkLabel With {.Name = "LinkLabel15", .Text = "Clearances", .AutoSize = True, .Location = New Point(285, 520)}
         Me.LinkLabel21 = New LinkLabel With {.Name = "LinkLabel21", .Text = "Languages", .AutoSize = True, .Location = New Point(367, 520)}

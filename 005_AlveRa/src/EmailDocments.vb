@@ -313,12 +313,12 @@ Public Class EmailDocments
                         objItem.SendUsingAccount = account
                         ' Released only on a match. The session and accounts objects are released
                         ' after the loop.
-                        Runtime.InteropServices.Marshal.ReleaseComObject(account)
+                        If Runtime.InteropServices.Marshal.IsComObject(account) Then Runtime.InteropServices.Marshal.ReleaseComObject(account)
                         Exit For
                     End If
                 Next
-                Runtime.InteropServices.Marshal.ReleaseComObject(outhObj)
-                Runtime.InteropServices.Marshal.ReleaseComObject(accounts)
+                If Runtime.InteropServices.Marshal.IsComObject(outhObj) Then Runtime.InteropServices.Marshal.ReleaseComObject(outhObj)
+                If Runtime.InteropServices.Marshal.IsComObject(accounts) Then Runtime.InteropServices.Marshal.ReleaseComObject(accounts)
             Catch ex As Exception
                 MessageBox.Show(ex.ToString)
             End Try

@@ -63,12 +63,6 @@ Partial Public Class Emailer2
 
             WinFormHtmlEditor1.BodyStyle = String.Format("FONT-SIZE: {0}pt; CURSOR: default; FONT-FAMILY: '{1}'; BACKGROUND-COLOR: white", fontsize1, fontname1)
 
-            If System.Deployment.Application.ApplicationDeployment.IsNetworkDeployed = True Then
-                Dim csDir1 As String = programFolder & "EVRORO\RSAddIns2\"
-                Dim DicDir1 As String = csDir1 & "Dictionaries\"
-                Dim isPresent2 As Boolean = Directory.Exists(DicDir1)
-            End If
-
             'Get list of signatures
             Dim HashList As List(Of String) = SignaturesObj.ListOfSignatures
             For Each aSig As String In HashList

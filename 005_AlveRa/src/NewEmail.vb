@@ -231,12 +231,12 @@ Public Class NewEmail
                     tempStr = account.DisplayName.ToString.ToLower
                     If String.Equals(userEmail, tempStr) Then
                         objItem.SendUsingAccount = account
-                        ReleaseComObject(account)
+                        If IsComObject(account) Then ReleaseComObject(account)
                         Exit For
                     End If
                 Next
-                ReleaseComObject(ns)
-                ReleaseComObject(accounts)
+                If IsComObject(ns) Then ReleaseComObject(ns)
+                If IsComObject(accounts) Then ReleaseComObject(accounts)
 
             Catch ex As System.Exception
                 MessageBox.Show("SetAccount " & ex.ToString)

@@ -15,10 +15,9 @@ Public Class OutlookMailer3
     Public Sub New()
         Try
             'Instantiate Outlook Application instance to ObjOutlook object
-            Dim typeOutlook As Type = Type.GetTypeFromProgID("Outlook.Application")
             ' Binds late by ProgID, so a missing or unreachable Outlook lands in the Catch and
             ' leaves ObjOutlook as Nothing.
-            ObjOutlook = CType(Activator.CreateInstance(typeOutlook), Microsoft.Office.Interop.Outlook.Application)
+            ObjOutlook = CType(CreateObject("Outlook.Application"), Microsoft.Office.Interop.Outlook.Application)
             NewEmailer1 = New NewEmail(ObjOutlook)
         Catch ex As System.Exception
             MessageBox.Show("Please check that Outlook is open")
@@ -59,7 +58,7 @@ Public Class OutlookMailer3
                             End If
                             ' Releases each item inside the loop so Outlook does not keep one open
                             ' per recipient.
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(ObjItem)
+                            If System.Runtime.InteropServices.Marshal.IsComObject(ObjItem) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(ObjItem)
                             ObjItem = Nothing
                             counter += 1
                         End If
@@ -152,11 +151,11 @@ Public Class OutlookMailer3
             If ObjItem IsNot Nothing Then
                 ' Closing with olSave keeps a message still held here instead of discarding it.
                 TryCast(ObjItem, _MailItem).Close(OlInspectorClose.olSave)
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(ObjItem)
+                If System.Runtime.InteropServices.Marshal.IsComObject(ObjItem) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(ObjItem)
                 ObjItem = Nothing
             End If
 
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(ObjOutlook)
+            If System.Runtime.InteropServices.Marshal.IsComObject(ObjOutlook) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(ObjOutlook)
             ObjOutlook = Nothing
             ' Collects and finalizes leftover COM wrappers so Outlook is not kept alive by this
             ' process.

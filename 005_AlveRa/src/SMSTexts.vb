@@ -18,7 +18,7 @@ Public Class SMSTexts
     End Function
 
     Friend Shared Function TextNames() As List(Of String)
-        Return RRdata.DataFiles.GetTemplatesList(Folder).Cast(Of String).Select(Function(f) IO.Path.GetFileNameWithoutExtension(f)).ToList
+        Return If(RRdata.DataFiles.GetTemplatesList(Folder), New ArrayList).Cast(Of String).Select(Function(f) IO.Path.GetFileNameWithoutExtension(f)).ToList
     End Function
 
     Private Sub ShowNames()

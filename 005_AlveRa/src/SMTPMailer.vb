@@ -342,6 +342,11 @@ Public Class SMTPMailer
                         message.Body = ""
                     End If
 
+                    ' Mono leaves a sent attachment's stream at its end, so each is rewound for the next send.
+                    For Each att As System.Net.Mail.Attachment In message.Attachments
+                        att.ContentStream.Position = 0
+                    Next
+                    If resource IsNot Nothing Then resource.ContentStream.Position = 0
                     ' The recipient is passed as user state so OnSendCompleted can mark it.
                     SmtpClient.SendAsync(message, RecipientObj.RecipientsList(index))
                     emailCount += 1
@@ -390,7 +395,8 @@ Public Class SMTPMailer
             ' index advances whether or not this send succeeded, so one failure does not stop the
             ' run.
             index += 1 'get next
-            SendMessage()
+            ' Mono's client is still busy while it raises SendCompleted, so the next send is posted.
+            Form1.FormObj.BeginInvoke(New MethodInvoker(AddressOf SendMessage))
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)

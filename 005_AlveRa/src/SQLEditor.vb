@@ -23,7 +23,7 @@ Public Class SQLEditor
 
     Private Sub SQLEditor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            ComboBox1.Items.AddRange(RRdata.DataFiles.GetTemplatesList(Folder).ToArray)
+            ComboBox1.Items.AddRange(If(RRdata.DataFiles.GetTemplatesList(Folder), New ArrayList).ToArray)
         Catch ex As Net.Sockets.SocketException
             MessageBox.Show("Data Service not available")
         End Try

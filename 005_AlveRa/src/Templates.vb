@@ -11,7 +11,7 @@ Public Class Templates
 
     Private Sub ShowFiles()
         ListBox1.Items.Clear()
-        ListBox1.Items.AddRange(RRdata.DataFiles.GetTemplatesList(ComboBox1.Text).ToArray)
+        ListBox1.Items.AddRange(If(RRdata.DataFiles.GetTemplatesList(ComboBox1.Text), New ArrayList).ToArray)
     End Sub
 
     Private Sub Templates_Load(sender As Object, e As EventArgs) Handles MyBase.Load

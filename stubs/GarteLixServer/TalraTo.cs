@@ -81,7 +81,8 @@ namespace GarteLix
 
         public int GetCVsCount() => Directory.Exists(Full("CVDatabase")) ? Directory.GetFiles(Full("CVDatabase"), "*", SearchOption.AllDirectories).Length : 0;
 
-        public ArrayList GetTemplatesList(string folder) => Names(@"Templates\" + folder);
+        // A folder that does not exist gives no list at all (callers test for Nothing).
+        public ArrayList GetTemplatesList(string folder) => Directory.Exists(Full(@"Templates\" + folder)) ? Names(@"Templates\" + folder) : null;
 
         public bool SaveDataSet(string FileRef, DataSet ds)
         {
