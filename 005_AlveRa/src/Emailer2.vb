@@ -178,6 +178,8 @@ Partial Public Class Emailer2
 
             TabControl1.TabPages.Remove(TabPage1)
             TabControl1.TabPages.Remove(TabPage2)
+            ' Mono leaves the page that takes the removed selected page's place hidden.
+            TabControl1.SelectedTab.Show()
 
             For Each template1 As String In GDPRTemplates1
                 ComboBox4.Items.Add(template1)
