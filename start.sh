@@ -25,6 +25,9 @@ svc JobBoard -port 5105 -token exectoken -out "$out/jobs.jsonl"
 svc DotDigitalApi -port 5106 -out "$out/dotdigital"
 svc PhoneDialler -port 5107 -out "$out/calls.txt"
 svc TimeSheetPortal -port 5108 -out "$out/tsp.jsonl"
+# the SMTP server the first data's Services row names (127.0.0.1, port 25, so root only): Debian's
+# python3-aiosmtpd keeps each mail in the Maildir $out/mail
+/usr/bin/python3 -m aiosmtpd -n -l 127.0.0.1:25 -c aiosmtpd.handlers.Mailbox "$out/mail" &
 sleep 2
 trap 'kill $(jobs -p) 2>/dev/null' EXIT
 mono 005_AlveRa/src/bin/Debug/net48/AlveRa.exe

@@ -1,0 +1,164 @@
+' The e-mailer's jobs: an email to one contact, a mailshot to a search's results and a GDPR email
+' go by SMTP to the Services row's server and are journalled; without SMTP the mail goes to Outlook.
+<Collection("Mail")>
+Public Class EmailTests
+    Implements IDisposable
+    Private ReadOnly smtp As SmtpSink
+
+    Public Sub New(server As ServerFixture, smtp As SmtpSink)
+        Me.smtp = smtp
+        Desk.Open()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Form1.FormObj.Dispose()
+    End Sub
+
+    ' The record's E-Mail link opens the e-mailer with the address (DalroNor.Email_Select); the user
+    ' writes the mail, attaches a file, picks SMTP under SMTP Settings and sends.
+    <Fact>
+    Public Sub AnEmailToOneContactArrivesAndIsJournalled()
+        Dim record = Candidate("Olive", "olive@example.com")
+        Using emailer As New Emailer2(record)
+            Dim messages = Drive(emailer, Sub()
+                                              Show(emailer)
+                                              emailer.Recipient(Id(record), "olive@example.com")
+                                              emailer.MailSubject("Interview on Monday")
+                                              emailer.AddBody("Hello Olive, see you at ten.")
+                                              emailer.AddLocalAttachment(Attachment("olive-notes.txt", "Directions to the office"))
+                                              emailer.BarCheckItem13.PerformClick()
+                                              emailer.BarButtonItem14.PerformClick()
+                                          End Sub)
+            Assert.Contains("1 E-Mails sent", messages)
+        End Using
+        Dim mail = Assert.Single(smtp.MessagesTo("olive@example.com"))
+        Assert.Contains("Subject: Interview on Monday", mail)
+        Assert.Contains("Hello Olive, see you at ten.", mail)
+        Assert.Contains("Attachment: olive-notes.txt" & vbLf & "Directions to the office", mail)
+        Assert.Equal({4}, Journal(Id(record)))
+    End Sub
+
+    ' Each selected search result becomes a recipient (SearchResults2.EmailSelected). With Individual
+    ' E-Mails and the 7 Day Rule each person gets a message of his own with the attachment; someone
+    ' mailed this week, or with a broken address, gets none.
+    <Fact>
+    Public Sub AMailshotSendsEachResultItsOwnMessageAndSkipsTheRecentlyMailed()
+        Dim people = {Candidate("Ann", "ann@example.com"), Candidate("Bob", "bob@example.com"),
+                      Candidate("Cy", "cy@example.com", Date.Today.AddDays(-2).ToString("yyyy-MM-dd")), Candidate("Di", "di@example")}
+        Using emailer As New Emailer2()
+            Dim messages = Drive(emailer, Sub()
+                                              Show(emailer)
+                                              emailer.IsMailShot = True
+                                              For Each p In people
+                                                  Dim row As DataRow = p.ContactsTable.Rows(0)
+                                                  emailer.Recipient(row(0).ToString, 2, row("DisplayName").ToString, row("Email").ToString)
+                                              Next
+                                              emailer.MailSubject("New roles")
+                                              emailer.AddBody("Roles this month are attached.")
+                                              emailer.AddLocalAttachment(Attachment("roles.txt", "Two roles in London"))
+                                              emailer.BarCheckItem6.PerformClick()
+                                              emailer.BarCheckItem5.PerformClick()
+                                              emailer.BarCheckItem13.PerformClick()
+                                              emailer.BarButtonItem14.PerformClick()
+                                          End Sub)
+            Assert.Contains("2 E-Mails sent", messages)
+        End Using
+        For Each address In {"ann@example.com", "bob@example.com"}
+            Dim mail = Assert.Single(smtp.MessagesTo(address))
+            Assert.Contains("To: " & address & vbLf, mail)
+            Assert.Contains("Subject: New roles", mail)
+            Assert.Contains("Roles this month are attached.", mail)
+            Assert.Contains("Attachment: roles.txt" & vbLf & "Two roles in London", mail)
+        Next
+        Assert.Empty(smtp.MessagesTo("cy@example.com"))
+        Assert.Empty(smtp.MessagesTo("di@example"))
+        Assert.Equal({"4", "4", "", ""}, people.Select(Function(p) String.Join(",", Journal(Id(p)))))
+    End Sub
+
+    ' The search results' GDPR E-Mail opens the e-mailer for GDPR (SearchResults2.EmailGDPR): the
+    ' server's GDPR templates are listed, and each person gets the template with his name filled in.
+    <Fact>
+    Public Sub AGdprEmailFillsTheTemplateForEachPersonAndRecordsTheRequest()
+        RRdata.DataFiles.SaveStringToFile("<p>Dear [FirstName] [LastName],</p><p>May we keep your details?</p>", "Templates\GDPR\Consent.htm")
+        Dim people = {Candidate("Eve", "eve@example.com"), Candidate("Fay", "fay@example.com")}
+        Using emailer As New Emailer2()
+            Dim messages = Drive(emailer, Sub()
+                                              emailer.Show()
+                                              emailer.IsMailShot = True
+                                              emailer.IsGDPR = True
+                                              emailer.MailSubject("GDPR Consent Request")
+                                              For Each p In people
+                                                  Dim row As DataRow = p.ContactsTable.Rows(0)
+                                                  emailer.Recipient(row(0).ToString, 2, row("DisplayName").ToString, row("Email").ToString)
+                                              Next
+                                              Pump()
+                                              Assert.True(emailer.ComboBox4.Visible)
+                                              Assert.Equal("Consent.htm", emailer.ComboBox4.Text)
+                                              emailer.AddLocalAttachment(Attachment("privacy.txt", "Our privacy notice"))
+                                              emailer.BarCheckItem13.PerformClick()
+                                              emailer.BarButtonItem14.PerformClick()
+                                          End Sub)
+            Assert.Contains("2 E-Mails sent", messages)
+            emailer.TabPage1.Dispose() ' the page the GDPR e-mailer took out of its tabs is not disposed with it
+        End Using
+        For Each p In people
+            Dim first As String = p.ContactsTable.Rows(0)("FirstName").ToString
+            Dim mail = Assert.Single(smtp.MessagesTo(first.ToLower & "@example.com"))
+            Assert.Contains("Subject: GDPR Consent Request", mail)
+            Assert.Contains("Dear " & first & " Test,", mail)
+            Assert.Contains("Attachment: privacy.txt" & vbLf & "Our privacy notice", mail)
+            Assert.Equal({40}, Journal(Id(p)))
+            Assert.Equal("Requested Consents", RRdata.DataServer.GetItem("Contacts", Id(p), "GDPRStatus").ToString)
+        Next
+    End Sub
+
+    ' A send without a subject, or a shared message whose body greets each person by name, is refused.
+    <Fact>
+    Public Sub ASendWithoutSubjectOrWithAGreetingInASharedMessageIsRefused()
+        Dim record = Candidate("Gus", "gus@example.com")
+        Using emailer As New Emailer2(record)
+            Dim messages = Drive(emailer, Sub()
+                                              Show(emailer)
+                                              emailer.Recipient(Id(record), "gus@example.com")
+                                              emailer.AddBody("Dear [FirstName], hello")
+                                              emailer.BarCheckItem13.PerformClick()
+                                              emailer.BarButtonItem14.PerformClick()
+                                              emailer.MailSubject("Hello")
+                                              emailer.BarButtonItem14.PerformClick()
+                                          End Sub, wait:=False)
+            Assert.Contains("Please enter a Subject for the email.", messages)
+            Assert.Contains("This email contains a salutation - you must use Individual E-Mails", messages)
+        End Using
+        Assert.Empty(smtp.MessagesTo("gus@example.com"))
+        Assert.Empty(Journal(Id(record)))
+    End Sub
+
+    ' The e-mailer opens on Outlook; sent so with Preview off, the mail goes to Outlook's outbox, with
+    ' no message on the way but the count.
+    <Fact>
+    Public Sub WithoutSmtpTheMailGoesToOutlooksOutbox()
+        Dim outbox As String = Path.Combine(Path.GetTempPath(), "Email.Tests.Outlook." & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("OUTLOOK_OUTBOX", outbox)
+        Dim record = Candidate("Hal", "hal@example.com")
+        Using emailer As New Emailer2(record)
+            Dim messages = Drive(emailer, Sub()
+                                              Show(emailer)
+                                              emailer.Recipient(Id(record), "hal@example.com")
+                                              emailer.MailSubject("Your contract")
+                                              emailer.AddBody("Please sign the contract.")
+                                              emailer.AddLocalAttachment(Attachment("contract.txt", "Terms"))
+                                              emailer.BarCheckItem7.Checked = False
+                                              emailer.BarButtonItem14.PerformClick()
+                                          End Sub)
+            Assert.Equal({"1 E-Mails sent"}, messages)
+        End Using
+        Dim mail As String = File.ReadAllText(Assert.Single(Directory.GetFiles(outbox, "*.eml")))
+        Assert.Contains("To: hal@example.com", mail)
+        Assert.Contains("Subject: Your contract", mail)
+        Assert.Contains("Please sign the contract.", mail)
+        Assert.Contains("filename=""contract.txt""", mail)
+        Assert.Empty(smtp.MessagesTo("hal@example.com"))
+        Assert.Equal({4}, Journal(Id(record)))
+        Directory.Delete(outbox, True)
+    End Sub
+End Class
