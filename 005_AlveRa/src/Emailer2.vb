@@ -63,12 +63,6 @@ Partial Public Class Emailer2
 
             WinFormHtmlEditor1.BodyStyle = String.Format("FONT-SIZE: {0}pt; CURSOR: default; FONT-FAMILY: '{1}'; BACKGROUND-COLOR: white", fontsize1, fontname1)
 
-            If System.Deployment.Application.ApplicationDeployment.IsNetworkDeployed = True Then
-                Dim csDir1 As String = programFolder & "EVRORO\RSAddIns2\"
-                Dim DicDir1 As String = csDir1 & "Dictionaries\"
-                Dim isPresent2 As Boolean = Directory.Exists(DicDir1)
-            End If
-
             'Get list of signatures
             Dim HashList As List(Of String) = SignaturesObj.ListOfSignatures
             For Each aSig As String In HashList
@@ -184,6 +178,8 @@ Partial Public Class Emailer2
 
             TabControl1.TabPages.Remove(TabPage1)
             TabControl1.TabPages.Remove(TabPage2)
+            ' Mono leaves the page that takes the removed selected page's place hidden.
+            TabControl1.SelectedTab.Show()
 
             For Each template1 As String In GDPRTemplates1
                 ComboBox4.Items.Add(template1)
