@@ -162,6 +162,8 @@ Partial Public Class Form1
                 doc.InspectorType = GetType(Contact2)
             Case "Companies"
                 If Not data.GetCompanyData(e.ItemId) Then Return
+                ' Company2 takes row 0 as the new company.
+                If e.ItemId = "" Then data.CompaniesTable.Rows.Add(RSObjectModel.Application.Factory.GetStringKey())
                 data.ActiveCompany = e.ItemId
                 doc.InspectorType = GetType(Company2)
             Case "Vacancies"

@@ -57,7 +57,7 @@ Partial Public Class ListCandidates3
                 .Columns("DateCVSent").Visible = True
 
                 .Columns("DateCVSent").DisplayIndex = 4
-                .Columns("UserName").Visible = True
+                .Columns("Username").Visible = True
                 .Columns("Type").Visible = True
                 .Columns("ContactStatus").Visible = True
                 .Columns("ContactStatus").HeaderText = "Status"

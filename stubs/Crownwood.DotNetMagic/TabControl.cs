@@ -30,8 +30,15 @@ namespace Crownwood.DotNetMagic.Controls
                 if (value is Form f) { f.TopLevel = false; f.FormBorderStyle = FormBorderStyle.None; }
                 value.Dock = DockStyle.Fill;
                 Controls.Add(value);
-                value.Visible = true;
+                if (IsHandleCreated) value.Visible = true;
             }
+        }
+
+        // The hosted control is shown once the page has its window: a form shown before would get a window of its own under Mono.
+        protected override void OnHandleCreated(EventArgs e)
+        {
+            base.OnHandleCreated(e);
+            if (control != null) control.Visible = true;
         }
 
         public bool Selected
