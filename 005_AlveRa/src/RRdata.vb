@@ -247,7 +247,7 @@ Module RRdata
         dtContactsIndex.Columns.Add(mycolumn)
         mycolumn = New DataColumn
         mycolumn.DataType = System.Type.GetType("System.String")
-        mycolumn.ColumnName = "UserName"
+        mycolumn.ColumnName = "Username"
         dtContactsIndex.Columns.Add(mycolumn)
         mycolumn = New DataColumn
         mycolumn.DataType = System.Type.GetType("System.String")
@@ -259,7 +259,7 @@ Module RRdata
         dtContactsIndex.Columns.Add(mycolumn)
         mycolumn = New DataColumn
         mycolumn.DataType = System.Type.GetType("System.String")
-        mycolumn.ColumnName = "PostCode"
+        mycolumn.ColumnName = "Postcode"
         dtContactsIndex.Columns.Add(mycolumn)
         mycolumn = New DataColumn
 
