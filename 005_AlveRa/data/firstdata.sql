@@ -9,3 +9,4 @@ INSERT INTO Countries (CountryId, Country) VALUES ('CO1', 'United Kingdom');
 INSERT INTO Locations (LocationId, Location, Collation) VALUES ('L1', 'London', 0);
 INSERT INTO Status (StatusId, StatusType, StatusValue) VALUES ('ST1', 1, 'Active'), ('ST2', 2, 'Available'), ('ST3', 2, 'Placed'), ('ST4', 3, 'Client'), ('ST5', 3, 'Prospect'), ('ST6', 4, 'Open'), ('ST7', 4, 'Filled'), ('ST8', 5, 'Arranged'), ('ST9', 6, 'British'), ('ST10', 7, 'Call back'), ('ST11', 10, 'Immediate');
 INSERT INTO Types (TypeId, TypeIdentifier, TypeValue) VALUES ('TY1', 0, 'Permanent'), ('TY2', 0, 'Contract'), ('TY3', 0, 'Temporary'), ('TY4', 1, 'Client'), ('TY5', 4, 'Permanent'), ('TY6', 7, 'Website'), ('TY7', 8, 'GBP'), ('TY8', 11, 'Website');
+INSERT INTO Certificates (CertificateId, Certificate, Description, Issuer) VALUES ('CE1', 'DBS Check', 'Criminal record check', 'DBS'), ('CE2', 'Right to Work', 'Passport or visa', 'Home Office');

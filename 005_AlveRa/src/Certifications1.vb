@@ -210,6 +210,11 @@ Public Class Certifications1
         Datasource = Nothing
         Close()
     End Sub
+    ' Mono validates every bound box on Close, and an empty date box never parses: the dialog closes as on Windows.
+    Private Sub Certifications1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        e.Cancel = False
+    End Sub
+
     Private Sub CreateJournalRecords()
         Dim dr As DataRow
         For Each dr In dsData.Tables("Certifications").Rows
