@@ -287,6 +287,7 @@ Private Sub LinkLabel12_LinkClicked(ByVal sender As System.Object, ByVal e As Sy
         ' Cancelling leaves the checkbox and journal untouched. Finally still disposes the dialog.
         If d.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
         CheckBox2.Checked = True
+        BindingSource1.Current("AgreedTerms") = True
         ' log it
         Dim row As DataRow = Datasource.AddJournalEntry(8, 1)
         row("Text") = "Terms Agreed"

@@ -23,6 +23,7 @@ Partial Public Class DalroNor
             If CustomTables.Tables("Disciplines").Columns.Contains("ParentId") Then
                 Dim selectDiscipline = New SelectDisciplines
                 If selectDiscipline.ShowDialog = DialogResult.OK Then
+                    TextBox8.Text = selectDiscipline.SelectedDiscipline
                     BindingSource1.Current("Discipline") = selectDiscipline.SelectedDiscipline
                     Datasource.DiscplineChanged(sContactId, selectDiscipline.SelectedDiscipline)
                 End If

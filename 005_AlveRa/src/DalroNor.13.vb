@@ -179,7 +179,7 @@ Partial Public Class DalroNor
             BindingSource1.Current("Username2") = usrex.SelectedUser
             BindingSource1.EndEdit()
             usrex.Dispose()
-            Datasource.CreateLog(WDS2.Core.enumTaskType.LogCreation, BindingSource1.Current(0), "User2 changed from " & sUser2Start & " to " & TextBox18.Text & " by " & RRdata.sLogInName, "", WDS2.Core.enumTaskType.Note, DateTime.Now, "")
+            Datasource.CreateLog(WDS2.Core.enumTaskType.LogCreation, BindingSource1.Current(0), "User2 changed from " & sUser2Start & " to " & TextBox22.Text & " by " & RRdata.sLogInName, "", WDS2.Core.enumTaskType.Note, DateTime.Now, "")
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try

@@ -57,7 +57,7 @@ Partial Public Class ListCandidates3
                 .Columns("DateCVSent").Visible = True
 
                 .Columns("DateCVSent").DisplayIndex = 4
-                .Columns("UserName").Visible = True
+                .Columns("Username").Visible = True
                 .Columns("Type").Visible = True
                 .Columns("ContactStatus").Visible = True
                 .Columns("ContactStatus").HeaderText = "Status"
@@ -290,6 +290,7 @@ Partial Public Class ListCandidates3
                                                                                     CheckBox5.Click, CheckBox6.Click, CheckBox7.Click, _
                                                                                     CheckBox8.Click, CheckBox9.Click, CheckBox10.Click
         Try
+            For Each b As Binding In CType(sender, Control).DataBindings : b.WriteValue() : Next
             BindingSource3.EndEdit()
 
             If BindingSource1.Current Is Nothing Then Exit Sub

@@ -50,12 +50,12 @@ Public Class Whiteboard
 
             .SelectionMode = DataGridViewSelectionMode.FullRowSelect
 
-            .DataSource = BindingSource1
             .ColumnHeadersVisible = False
         End With
 
         BindingSource1.DataSource = dsData
         BindingSource1.DataMember = "DiaryTable"
+        DataGridView1.DataSource = BindingSource1
 
         'Get the Teams from CustomTables
         If RSObjectModel.Application.CustomTables.Tables.Contains("Teams") Then

@@ -62,12 +62,13 @@ namespace GarteLix
                 catch (SqliteException e) { throw new DataException(e.Message + " in: " + sql); }
         }
 
-        // The client's T-SQL, run as SQLite; the table is named after its first FROM table and keyed when it can be.
+        // The client's T-SQL, run as SQLite; the table is named after the one whose columns it selects (SELECT t.*) or its first FROM table, and keyed when it can be.
         public static DataTable Run(string clientSql, string name = null)
         {
             var dt = Query(SqlTranslator.Translate(clientSql));
+            var star = Regex.Match(clientSql, @"^\s*SELECT\s+(?:DISTINCT\s+)?(?:TOP\s+\d+\s+)?\[?(\w+)\]?\.\*", RegexOptions.IgnoreCase).Groups[1].Value;
             var from = Regex.Match(clientSql, @"\bFROM\s+(?:\w+\.)?\[?(\w+)", RegexOptions.IgnoreCase).Groups[1].Value;
-            return Keyed(dt, name ?? Table(from) ?? (from == "" ? "Table" : from));
+            return Keyed(dt, name ?? Table(star) ?? Table(from) ?? (from == "" ? "Table" : from));
         }
 
         public static DataTable Select(string table, string where, params object[] args) =>
