@@ -51,7 +51,7 @@ CREATE TABLE Blacklists (BlacklistId TEXT PRIMARY KEY, ContactId TEXT, CompanyId
 CREATE TABLE CandidateRefs (RefsId TEXT PRIMARY KEY);
 CREATE TABLE BankDetails (BankDetailsId TEXT PRIMARY KEY);
 CREATE TABLE Searches (SearchId TEXT PRIMARY KEY, Name TEXT, SearchTable TEXT, SearchFor TEXT, SearchString TEXT, IncludePlaced BIT, Access TEXT, Originator TEXT, Description TEXT, TeamCode TEXT);
-CREATE TABLE SearchItems (SearchItemId TEXT PRIMARY KEY, SearchId TEXT, Name TEXT, SearchType TEXT, SearchField TEXT, ItemIndex INT, SearchString TEXT, StringValue TEXT, Operator TEXT, HitsCount INT, IsNumeric BIT, CertificateId TEXT);
+CREATE TABLE SearchItems (SearchItemId TEXT PRIMARY KEY, SearchId TEXT, Name TEXT, SearchType TEXT, SearchField TEXT, ItemIndex INT, SearchString TEXT, StringValue TEXT, Operator TEXT, HitsCount TEXT, IsNumeric BIT, CertificateId TEXT);
 CREATE TABLE UserActivities (ActivityId TEXT PRIMARY KEY, Username TEXT, ActivityDate DATETIME, Event INT, Descriptor INT, Identifier TEXT);
 CREATE TABLE Leads (LeadId TEXT PRIMARY KEY, LeadDate DATETIME, Username1 TEXT, Username2 TEXT, Closed BIT, FeePercent DECIMAL(18,2));
 CREATE TABLE RecoveryEvents (RecoveryEventId TEXT PRIMARY KEY, EntityId TEXT, EventDate DATETIME);

@@ -1,31 +1,18 @@
 ''' <summary>
-''' Changes the logged-in user's password. The current password must be given and the new one must
-''' pass CheckNewPassword. It is stored trimmed and in lower case in Users.Password and in the
-''' user's dtUsers row, so LoginForm1 accepts it at the next log-in.
+''' Changes the logged-in user's password. The current password must be given, and the new one
+''' twice. It is stored trimmed and in lower case in Users.Password and in the user's dtUsers row,
+''' so LoginForm1 accepts it at the next log-in.
 ''' </summary>
 Public Class ChangePW
 
     ''' <summary>
-    ''' The rule for any new password: at least 6 characters, with letters and digits. Returns ""
-    ''' when it passes, else the reason.
-    ''' </summary>
-    Friend Shared Function PasswordRule(password As String) As String
-        Dim pw As String = If(password, "").Trim
-        If pw.Length < 6 Then Return "A password must have at least 6 characters"
-        If Not (pw.Any(AddressOf Char.IsLetter) AndAlso pw.Any(AddressOf Char.IsDigit)) Then Return "A password must contain both letters and digits"
-        Return ""
-    End Function
-
-    ''' <summary>
     ''' Returns "" when the change is allowed, else the reason. Passwords compare as LoginForm1
-    ''' compares them: trimmed and ignoring case.
+    ''' compares them: trimmed and ignoring case. A blank password is the one LoginForm1 replaces.
     ''' </summary>
     Friend Shared Function CheckNewPassword(current As String, typedCurrent As String, newPassword As String, confirm As String) As String
         Dim pw As String = If(newPassword, "").Trim
         If Not String.Equals(If(current, "").Trim, If(typedCurrent, "").Trim, StringComparison.OrdinalIgnoreCase) Then Return "Current password not recognised"
-        Dim rule As String = PasswordRule(pw)
-        If rule <> "" Then Return rule
-        If String.Equals(pw, If(current, "").Trim, StringComparison.OrdinalIgnoreCase) Then Return "The new password must differ from the current one"
+        If pw = "" Then Return "Please enter the new password"
         If Not String.Equals(pw, If(confirm, "").Trim, StringComparison.OrdinalIgnoreCase) Then Return "The new passwords do not match"
         Return ""
     End Function

@@ -422,7 +422,7 @@ Partial Public Class Form1
 
         ' LinkedIn processing requires a settings row with Id 244. Without it the user gets a
         ' message and nothing opens.
-        If Application.CustomTables.Tables("Settings").Select().Count(Function(p) p("Id") = 244) = 0 Then
+        If CType(Application.CustomTables, DataSet).Tables("Settings").Select().Count(Function(p) p("Id") = 244) = 0 Then
             MessageBox.Show("You need a database setting to process LinkedIn profiles - Contact Contoso Support")
             Exit Sub
         End If

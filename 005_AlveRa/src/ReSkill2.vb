@@ -20,4 +20,9 @@ Public Class ReSkill2
             Cursor.Current = Cursors.Default
         End Try
     End Sub
+
+    ' Shown modeless, so the Cancel result alone does not close it.
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        Close()
+    End Sub
 End Class

@@ -6,7 +6,7 @@ Partial Class TasksForm
     Private Sub InitializeComponent()
         Me.Label1 = New System.Windows.Forms.Label With {.Name = "Label1", .Dock = DockStyle.Top, .Height = 22, .TextAlign = ContentAlignment.MiddleLeft, .Font = New Font("Segoe UI", 9.0!, FontStyle.Bold)}
         Me.DataGridView1 = New System.Windows.Forms.DataGridView With {.Name = "DataGridView1", .Dock = DockStyle.Fill, .AutoGenerateColumns = False, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False, .RowHeadersVisible = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill, .BackgroundColor = Color.White, .BorderStyle = BorderStyle.None, .TabIndex = 0}
-        Me.Column1 = New System.Windows.Forms.DataGridViewCheckBoxColumn With {.Name = "Column1", .HeaderText = "Done", .DataPropertyName = "TaskCompleted", .FillWeight = 15}
+        Me.Column1 = New System.Windows.Forms.DataGridViewCheckBoxColumn With {.Name = "Column1", .HeaderText = "Done", .DataPropertyName = "TaskCompleted", .ReadOnly = True, .FillWeight = 15}
         Me.Column2 = New System.Windows.Forms.DataGridViewTextBoxColumn With {.Name = "Column2", .HeaderText = "Date", .DataPropertyName = "ItemDate", .ReadOnly = True, .FillWeight = 25}
         Me.Column3 = New System.Windows.Forms.DataGridViewTextBoxColumn With {.Name = "Column3", .HeaderText = "Task", .DataPropertyName = "Subject", .ReadOnly = True}
         Me.SuspendLayout()

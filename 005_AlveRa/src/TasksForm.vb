@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The diary's task list (DiaryTable rows of Type 2) for the diary shown: the tasks of the day and
-''' the earlier ones not yet done. Ticking Done marks a task completed in the diary data, which the
-''' diary saves; a double-click opens the task.
+''' the earlier ones not yet done. Ticking Done marks a task completed (or not) in the diary data,
+''' which the diary saves; a double-click opens the task.
 ''' </summary>
 Public Class TasksForm
     Private ReadOnly tasks As New DataView(RRdata.DiaryData.DiaryTable)
@@ -39,8 +39,13 @@ Public Class TasksForm
         ShowTasks(shownDate)
     End Sub
 
-    Private Sub DataGridView1_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles DataGridView1.CurrentCellDirtyStateChanged
-        If DataGridView1.IsCurrentCellDirty Then DataGridView1.CommitEdit(DataGridViewDataErrorContexts.Commit)
+    ' Done is read-only in the grid and toggled here, so the row's edit ends at once and the diary's
+    ' next save carries it (a grid edit would stay open until the cell is left).
+    Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
+        If e.RowIndex < 0 OrElse e.ColumnIndex <> Column1.Index Then Exit Sub
+        Dim task As DataRowView = CType(DataGridView1.Rows(e.RowIndex).DataBoundItem, DataRowView)
+        task("TaskCompleted") = Not (TypeOf task("TaskCompleted") Is Boolean AndAlso CBool(task("TaskCompleted")))
+        task.EndEdit()
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick

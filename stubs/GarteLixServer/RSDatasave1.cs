@@ -1,9 +1,11 @@
-// Stand-in for the data server: RSDatasave1, the writes (changed DataSets, SQL commands, counters, deletions) to the SQLite store.
+// Stand-in for the data server: RSDatasave1, the writes (changed DataSets, SQL commands, counters, deletions, re-skilling) to the SQLite store.
 using System;
 using System.Collections;
 using System.Data;
+using System.IO;
 using System.Linq;
 using System.Net;
+using System.Text.RegularExpressions;
 
 namespace GarteLix
 {
@@ -54,6 +56,34 @@ namespace GarteLix
                 foreach (var c in links.Where(c => Db.Has(other, c)))
                     Db.Exec($"DELETE FROM [{other}] WHERE [{c}] = @p0", Id);
             return Db.Exec($"DELETE FROM [{t}] WHERE [{Db.Key(t)[0]}] = @p0", Id) > 0;
+        }
+
+        // The sector's candidates get that sector's skills anew from their CV files (attachment types 2, 4, 21, 40): for each
+        // skill, the whole-word hits of its name and aliases. Returns the number of candidates with a CV read.
+        public int ReSkillCandidates(string sector)
+        {
+            var skills = Db.Query("SELECT k.SkillId, k.Skill FROM Skills k JOIN Sectors s ON k.SectorId = s.SectorId WHERE s.Sector = @p0", sector).Rows.Cast<DataRow>()
+                .Select(k => (Id: k[0].ToString(), Terms: Db.Query("SELECT SkillAlias, CaseSensitive FROM SkillAliases WHERE SkillId = @p0", k[0]).Rows.Cast<DataRow>()
+                    .Select(a => new Regex($@"(?<!\w){Regex.Escape(a[0].ToString().Trim())}(?!\w)", a[1] is DBNull || !Convert.ToBoolean(a[1]) ? RegexOptions.IgnoreCase : RegexOptions.None))
+                    .Prepend(new Regex($@"(?<!\w){Regex.Escape(k[1].ToString().Trim())}(?!\w)", RegexOptions.IgnoreCase)).ToList())).ToList();
+            var candidates = Db.Query(@"SELECT ContactId FROM Contacts WHERE Descriptor = 2 AND (Sector = @p0 OR ContactId IN
+                (SELECT i.ObjectId FROM SectorInstances i JOIN Sectors s ON i.SectorId = s.SectorId WHERE s.Sector = @p0))", sector).Rows;
+            int n = 0;
+            foreach (DataRow c in candidates)
+            {
+                var text = string.Join("\n", Db.Query("SELECT Ref FROM Attachments WHERE Id = @p0 AND AttachmentType IN (2, 4, 21, 40)", c[0]).Rows.Cast<DataRow>()
+                    .Select(a => TalraTo.Full(a[0].ToString())).Where(File.Exists).Select(WDS1.Text));
+                if (text == "") continue;
+                foreach (var k in skills)
+                {
+                    Db.Exec("DELETE FROM SkillInstances WHERE ObjectId = @p0 AND SkillId = @p1", c[0], k.Id);
+                    int hits = k.Terms.Sum(t => t.Matches(text).Count);
+                    if (hits > 0) Db.Exec("INSERT INTO SkillInstances (SkillInstId, ObjectId, SkillId, HitsCount) VALUES (@p0, @p1, @p2, @p3)", Guid.NewGuid().ToString(), c[0], k.Id, hits);
+                }
+                Db.Exec("UPDATE Contacts SET HasSkills = EXISTS (SELECT 1 FROM SkillInstances WHERE ObjectId = @p0) WHERE ContactId = @p0", c[0]);
+                n++;
+            }
+            return n;
         }
 
         public bool SQLNonQuery(string command)

@@ -148,7 +148,7 @@ namespace GarteLix
         }
 
         // Word documents (.docx) are read from their XML, other files as plain text.
-        static string Text(string file)
+        internal static string Text(string file)
         {
             if (!file.EndsWith(".docx", StringComparison.OrdinalIgnoreCase)) return File.ReadAllText(file);
             using (var zip = ZipFile.OpenRead(file))
