@@ -1,3 +1,5 @@
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("MenuForms.Tests")>
+
 ''' <summary>
 ''' Changes the logged-in user's password. The current password must be given, and the new one
 ''' twice. It is stored trimmed and in lower case in Users.Password and in the user's dtUsers row,

@@ -75,17 +75,23 @@ Public Class ImportExcel
 
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         Using dlg As New OpenFileDialog With {.Filter = "Excel or CSV files|*.xls;*.xlsx;*.csv", .InitialDirectory = RRdata.sMyDocs, .Title = "Select the file to import"}
-            If dlg.ShowDialog <> DialogResult.OK Then Exit Sub
-            Try
-                Cursor.Current = Cursors.WaitCursor
-                sheet = ReadSheet(dlg.FileName)
-            Catch ex As Exception
-                MessageBox.Show("The file cannot be read - " & ex.Message)
-                Exit Sub
-            Finally
-                Cursor.Current = Cursors.Default
-            End Try
+            If dlg.ShowDialog = DialogResult.OK Then OpenSheet(dlg.FileName)
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Shows the file's first sheet and the fields matched to its columns.
+    ''' </summary>
+    Friend Sub OpenSheet(filename As String)
+        Try
+            Cursor.Current = Cursors.WaitCursor
+            sheet = ReadSheet(filename)
+        Catch ex As Exception
+            MessageBox.Show("The file cannot be read - " & ex.Message)
+            Exit Sub
+        Finally
+            Cursor.Current = Cursors.Default
+        End Try
         If sheet Is Nothing Then
             MessageBox.Show("There is no data present")
             Exit Sub

@@ -1,0 +1,115 @@
+Imports System.IO
+
+' The jobs that bring in or keep data: an Excel import, a standard SMS text, a reminder, a named list.
+<Collection("Server")>
+Public Class DataTests
+    Private ReadOnly server As ServerFixture
+
+    Public Sub New(server As ServerFixture)
+        Me.server = server
+    End Sub
+
+    ' The sheet holds two new people, a blank row and a third person with the first one's address.
+    <Fact>
+    Public Sub AnExcelSheetIsImportedAsCandidates()
+        Using form = Shown(New ImportExcel)
+            form.OpenSheet(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "candidates.xlsx"))
+            Assert.Contains("2 imported, 2 skipped", Dialogs.Answering(Sub() form.ToolStripButton2.PerformClick()))
+        End Using
+        Dim imported As DataTable = RRdata.DataServer.SQLQuery("Select c.DisplayName, c.Type, c.City, k.Placed From Contacts c Join Candidates k On k.ContactId = c.ContactId Where c.Email Like '%@example.com' Order By c.LastName")
+        Assert.Equal({"Bob O'Neill|Candidate|York|False", "Alice Walker|Candidate|Leeds|False"},
+                     imported.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
+    End Sub
+
+    <Fact>
+    Public Sub SheetHeadingsMatchFieldsIgnoringCaseSpacesAndPunctuation()
+        Dim map = ImportExcel.MapColumns({"E-mail Address", "SURNAME", "first name", "Town", "Email", "Shoe Size"})
+        Assert.Equal(New Dictionary(Of String, String) From {{"Email", "E-mail Address"}, {"LastName", "SURNAME"}, {"FirstName", "first name"}, {"City", "Town"}}, map)
+    End Sub
+
+    <Fact>
+    Public Sub AStandardSMSTextIsSavedAndOfferedWhenTexting()
+        Using form = Shown(New SMSTexts)
+            form.TextBox1.Text = "Interview"
+            form.TextBox2.Text = "Hi [FirstName], see you at 10"
+            Assert.Empty(Dialogs.Answering(Sub() form.Button1.PerformClick()))
+        End Using
+        Assert.Equal("Hi [FirstName], see you at 10", File.ReadAllText(Path.Combine(server.Folder, "files", "Templates", "SMS", "Interview.txt")))
+        Using form = Shown(New QuickText(""))
+            Assert.Contains("Interview", form.ComboBox1.Items.Cast(Of String))
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData("Interview 2", True)>
+    <InlineData(" ", False)>
+    <InlineData("a/b", False)>
+    <InlineData("a\b", False)>
+    <InlineData("a:b", False)>
+    Public Sub ATextsNameIsAFileName(name As String, valid As Boolean)
+        Assert.Equal(valid, SMSTexts.ValidName(name))
+    End Sub
+
+    <Fact>
+    Public Sub RecipientsAreNumbersWithNamesAndTheTextTakesEachFirstName()
+        Dim recipients = QuickText.ParseRecipients(" 0770 | Alice Walker | Alice , ,0771")
+        Assert.Equal({"0770,Alice Walker,Alice", "0771"}, recipients.Select(Function(r) String.Join(",", r)))
+        Assert.Equal("Hi Alice, hi Alice", QuickText.Personalise("Hi [FIRSTNAME], hi [firstname]", "Alice"))
+        Assert.Equal("Hi ", QuickText.Personalise("Hi [FirstName]", Nothing))
+    End Sub
+
+    <Fact>
+    Public Sub ADueReminderIsShownAndCleared()
+        NewDiary()
+        RRdata.sLogInName = "Admin"
+        Dim note As DataRow = RRdata.DiaryData.GetNewEntry
+        note("Type") = 0
+        note("Username") = "Admin"
+        note("ItemDate") = Date.Now
+        note("Time") = "09:30"
+        note("Subject") = "Call Dan"
+        note("Text") = "About the finance vacancy"
+        note("Reminder") = Date.Now.AddMinutes(-1)
+        RRdata.DiaryData.DiaryTable.Rows.Add(note)
+        Using main As New Form1
+            GetType(Form1).GetMethod("OnDiaryUpdate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, Nothing)
+            Dim item As ToolStripItem = main.ToolStripDropDownButton3.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text.StartsWith("Call Dan"))
+            Dim shown As String = ""
+            Dim timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       For Each r In Application.OpenForms.OfType(Of Reminder).ToList
+                                           shown = r.Label2.Text & ": " & r.TextBox1.Text
+                                           r.Close()
+                                       Next
+                                   End Sub
+            timer.Start()
+            item.PerformClick()
+            timer.Dispose()
+            Assert.Equal("Call Dan: About the finance vacancy", shown)
+            Assert.DoesNotContain(item, main.ToolStripDropDownButton3.DropDownItems.Cast(Of ToolStripItem))
+        End Using
+        RRdata.DiaryData.Save()
+        Assert.Equal("", RRdata.DataServer.GetItem("DiaryTable", note(0), "Reminder"))
+    End Sub
+
+    <Fact>
+    Public Sub ANamedListIsMadeAndTakesContacts()
+        RSObjectModel.Application.LoginName = "Admin"
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName) Values ('L1', 2, 'Lee Ray', 'Ray')")
+        InDocumentArea(Sub()
+                           Dim form = CType(RRdata.DisplayForms.ShowForm(GetType(ListsForm), "Lists"), ListsForm)
+                           Typing("Leeds accountants", Sub() form.ToolStripButton2.PerformClick())
+                           Dim list As DataRow = RRdata.DataServer.SQLQuery("Select ListId, AccessModifier, Username From Collections Where ListName = 'Leeds accountants'").Rows(0)
+                           Assert.Equal({"Private", "Admin"}, {list("AccessModifier"), list("Username")})
+                           Dim model As New ListsModel With {.CurrentListName = "Leeds accountants", .CurrentListId = list("ListId").ToString}
+                           model.GetListContacts(model.CurrentListId, False)
+                           model.AddContactToList("L1", model.CurrentListName, model.CurrentListId)
+                           Assert.Empty(Dialogs.Answering(Sub() model.GetListContacts(model.CurrentListId, False)))
+                           Assert.Equal({"Lee Ray"}, model.ListTable.Rows.Cast(Of DataRow).Select(Function(r) r("DisplayName").ToString))
+                           Dim again = Dialogs.Answering(Sub()
+                                                             Typing("Leeds accountants", Sub() form.ToolStripButton2.PerformClick())
+                                                         End Sub)
+                           Assert.Contains("already exists", String.Join("", again))
+                       End Sub)
+    End Sub
+End Class
