@@ -52,7 +52,7 @@ CREATE TABLE CandidateRefs (RefsId TEXT PRIMARY KEY);
 CREATE TABLE BankDetails (BankDetailsId TEXT PRIMARY KEY, BankName TEXT, AccountName TEXT, SortCode TEXT, AccountNo TEXT, RollNo TEXT, CISNo TEXT, BankAddr1 TEXT, BankAddr2 TEXT, BankAddr3 TEXT, BankPostCode TEXT);
 CREATE TABLE MarketMap (MarketMapId TEXT PRIMARY KEY, ContactId TEXT, Relationship TEXT, Notes TEXT, Username TEXT, Lastupdate DATETIME);
 CREATE TABLE Searches (SearchId TEXT PRIMARY KEY, Name TEXT, SearchTable TEXT, SearchFor TEXT, SearchString TEXT, IncludePlaced BIT, Access TEXT, Originator TEXT, Description TEXT, TeamCode TEXT);
-CREATE TABLE SearchItems (SearchItemId TEXT PRIMARY KEY, SearchId TEXT, Name TEXT, SearchType TEXT, SearchField TEXT, ItemIndex INT, SearchString TEXT, StringValue TEXT, Operator TEXT, HitsCount INT, IsNumeric BIT, CertificateId TEXT);
+CREATE TABLE SearchItems (SearchItemId TEXT PRIMARY KEY, SearchId TEXT, Name TEXT, SearchType TEXT, SearchField TEXT, ItemIndex INT, SearchString TEXT, StringValue TEXT, Operator TEXT, HitsCount TEXT, IsNumeric BIT, CertificateId TEXT);
 CREATE TABLE UserActivities (ActivityId TEXT PRIMARY KEY, Username TEXT, ActivityDate DATETIME, Event INT, Descriptor INT, Identifier TEXT);
 CREATE TABLE Leads (LeadId TEXT PRIMARY KEY, LeadDate DATETIME, Username1 TEXT, Username2 TEXT, Closed BIT, FeePercent DECIMAL(18,2), Company TEXT, CompanyId TEXT, Position TEXT, HiringClient TEXT, ClientId TEXT, ReferredBy TEXT, Status TEXT, Notes TEXT, LastUpdated DATETIME, NextContactDate DATETIME, FeeShare1 INT, FeeShare2 INT);
 CREATE TABLE RecoveryEvents (RecoveryEventId TEXT PRIMARY KEY, EntityId TEXT, EventDate DATETIME);

@@ -218,8 +218,8 @@ Partial Public Class SearchResults2
                         .Columns("Location").DisplayIndex = 5
                         .Columns("Username").Visible = True
                         .Columns("Username").DisplayIndex = 6
-                        .Columns("Lastupdate").Visible = True
-                        .Columns("Lastupdate").DisplayIndex = 7
+                        .Columns("LastUpdate").Visible = True
+                        .Columns("LastUpdate").DisplayIndex = 7
 
                         'save columns
                         If listOfColumns Is Nothing Then
