@@ -254,7 +254,9 @@ Partial Public Class SearchResults2
             If BindingSource1.DataMember <> table Then
                 BindingSource1.DataMember = table
             End If
-            DataGridView1.DataSource = Nothing : DataGridView1.DataSource = BindingSource1
+            ' Mono's grid makes no columns for a new data member until it is bound again.
+            DataGridView1.DataSource = Nothing
+            DataGridView1.DataSource = BindingSource1
             ' Reset so the column setup below rebuilds it. Table names other than these three get
             ' no column setup.
             listOfColumns = Nothing

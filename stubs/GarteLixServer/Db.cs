@@ -62,13 +62,16 @@ namespace GarteLix
                 catch (SqliteException e) { throw new DataException(e.Message + " in: " + sql); }
         }
 
-        // The client's T-SQL, run as SQLite; the table is named after the one whose columns it selects (SELECT t.*) or its first FROM table, and keyed when it can be.
+        // The client's T-SQL, run as SQLite; the table is named after its first FROM table and keyed when it can be,
+        // a join's result left unkeyed as a server's query result is (the client keys it itself).
         public static DataTable Run(string clientSql, string name = null)
         {
             var dt = Query(SqlTranslator.Translate(clientSql));
-            var star = Regex.Match(clientSql, @"^\s*SELECT\s+(?:DISTINCT\s+)?(?:TOP\s+\d+\s+)?\[?(\w+)\]?\.\*", RegexOptions.IgnoreCase).Groups[1].Value;
             var from = Regex.Match(clientSql, @"\bFROM\s+(?:\w+\.)?\[?(\w+)", RegexOptions.IgnoreCase).Groups[1].Value;
-            return Keyed(dt, name ?? Table(star) ?? Table(from) ?? (from == "" ? "Table" : from));
+            name = name ?? Table(from) ?? (from == "" ? "Table" : from);
+            if (!Regex.IsMatch(clientSql, @"\bJOIN\b", RegexOptions.IgnoreCase)) return Keyed(dt, name);
+            dt.TableName = name;
+            return dt;
         }
 
         public static DataTable Select(string table, string where, params object[] args) =>

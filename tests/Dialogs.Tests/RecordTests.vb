@@ -198,4 +198,57 @@ Public Class RecordTests
         Dim vacancy As DataRow = vacancies.Rows.Add(" Welder ", "", #7/4/2024#)
         Assert.Equal({"JobTitle: Welder", "StartDate: 04 Jul 2024"}, PrintVacancy.VacancyLines(vacancy))
     End Sub
+
+    <Fact>
+    Public Sub ClientTermsAddsTheTermsRowThatTheRecordSaves()
+        Dim record As BusinessComponent = OpenContact("Terms")
+        Dim id As String = record.ContactsTable.Rows(0)(0).ToString
+        Dim agreed As String = ""
+        Using dialog As New ClientTerms(id)
+            AddHandler dialog.TermsAgreed, Sub(contact) agreed = contact
+            dialog.Show()
+            dialog.TextBox1.Text = "30 days"
+            dialog.TextBox3.Text = "20%"
+            dialog.Button1.PerformClick()
+        End Using
+        Assert.Equal("ok", RRdata.DataSave.SaveData(record.GetDataSet.GetChanges))
+        Assert.Equal((id, "30 days", "20%"), (agreed, Saved("ClientTerms", id, "PaymentTerms"), Saved("ClientTerms", id, "Fee")))
+        Using dialog As New ClientTerms(id)
+            dialog.Show()
+            Assert.Equal("30 days", dialog.TextBox1.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LogItem2RenamesAnExistingLogButNotToNothing()
+        Dim logId As String = RSObjectModel.Application.Factory.GetStringKey
+        RRdata.DataSave.SQLNonQuery(String.Format("Insert Into LogItems (LogItemId, ItemId, Subject) Values ('{0}', 'C-LOG', 'Entered')", logId))
+        Using dialog As New LogItem2(logId, False, "Log Test")
+            dialog.Show()
+            Assert.Equal("Entered", dialog.TextBox1.Text)
+            dialog.TextBox1.Text = " "
+            Assert.Equal({"Please enter the subject of the log"}, Dialogs.Answering(Sub() dialog.Button1.PerformClick()))
+            dialog.TextBox1.Text = "Registered by phone"
+            dialog.Button1.PerformClick()
+        End Using
+        Assert.Equal("Registered by phone", Saved("LogItems", logId, "Subject"))
+    End Sub
+
+    <Fact>
+    Public Sub TwitterAccountNeedsATokenAndJoinsTheLookups()
+        Dim services As DataTable = CType(RSObjectModel.Application.CustomTables, DataSet).Tables("Services")
+        Using dialog As New TwitterAccount
+            dialog.Show()
+            dialog.TextBox1.Text = "@acmejobs"
+            Assert.Equal({"Please paste the account's access token"}, Dialogs.Answering(Sub() dialog.Button1.PerformClick()))
+            dialog.TextBox3.Text = "tok-1"
+            dialog.Button1.PerformClick()
+        End Using
+        Dim account As DataRow = services.Select("ServiceName = '@acmejobs'").Single
+        Try
+            Assert.Equal(("17", "tok-1"), (Saved("Services", account(0).ToString, "ServiceType"), Saved("Services", account(0).ToString, "ConnectionString")))
+        Finally
+            services.Rows.Remove(account)
+        End Try
+    End Sub
 End Class
