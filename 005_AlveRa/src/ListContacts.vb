@@ -195,6 +195,7 @@ Public Class ListContacts
             End If
 
             ' now set the gird's data source to our dataView
+            DataGridView1.AutoGenerateColumns = True
             DataGridView1.DataSource = BindingSource1
 
             BindingSource1.Sort = "LastName ASC"
