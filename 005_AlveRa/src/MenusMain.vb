@@ -29,11 +29,7 @@ Public Class MenusMain
         Dim programfolder As String
         ' A network-deployed install reads the help file from its data directory. A missing file
         ' leaves the help pane blank.
-        If System.Deployment.Application.ApplicationDeployment.IsNetworkDeployed Then
-            programfolder = System.Deployment.Application.ApplicationDeployment.CurrentDeployment.DataDirectory
-        Else
-            programfolder = RRdata.programFolder + "EVRORO\RSClient"
-        End If
+        programfolder = RRdata.programFolder + "EVRORO\RSClient"
         programfolder += "\Docs\Menu Tables.rtf"
         If IO.File.Exists(programfolder) Then RichTextBox1.LoadFile(programfolder)
 
