@@ -18,7 +18,7 @@ CREATE TABLE Countries (CountryId TEXT PRIMARY KEY, Country TEXT);
 CREATE TABLE LogNotes2 (LogNoteId TEXT PRIMARY KEY, Text TEXT, NoteType INT);
 CREATE TABLE Disciplines (DisciplineId TEXT PRIMARY KEY, Discipline TEXT, ParentId TEXT, DiscType INT);
 CREATE TABLE Certificates (CertificateId TEXT PRIMARY KEY, Certificate TEXT, Description TEXT, Issuer TEXT, IssuerReference TEXT);
-CREATE TABLE Profiles (ProfileId TEXT PRIMARY KEY, Description TEXT, ItemIndex INT, ReportHeaderText TEXT, Entity INT);
+CREATE TABLE Profiles (ProfileId TEXT PRIMARY KEY, Description TEXT, ItemIndex INT, ReportHeaderText TEXT, Entity INT, IsPublic BIT);
 CREATE TABLE DeskTop (DeskTopId TEXT PRIMARY KEY, DeskTopType INT, UserName TEXT, UserId TEXT, Ref TEXT, Folder TEXT, Filename TEXT, Text TEXT, XCoord INT, YCoord INT);
 CREATE TABLE DiaryTable (DiaryItemId TEXT PRIMARY KEY, ItemDate DATETIME, Time TEXT, Subject TEXT, Text TEXT, Type INT, ContactId TEXT, Username TEXT, UserId TEXT, Icon INT, Descriptor INT, RegDate DATETIME, Reminder DATETIME, TaskCompleted BIT);
 CREATE TABLE Journal (EventId TEXT PRIMARY KEY, EventDate DATETIME, Event INT, Username TEXT, Text TEXT, Value INT, Type TEXT, EntityId TEXT, Name TEXT, UserId TEXT, RegDate DATETIME);
