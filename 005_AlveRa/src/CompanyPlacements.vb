@@ -63,7 +63,7 @@ Public Class CompanyPlacements
         Dim dateStyle As New DataGridViewCellStyle
         dateStyle.Format = "dd MMM yyyy"
         With Me.DataGridView1
-            .Columns("placementId").Visible = False
+            .Columns("PlacementId").Visible = False
             .Columns("DisplayName").HeaderText = "Candidate"
             .Columns("Username").HeaderText = "Consultant"
             .Columns("DatePlaced").DefaultCellStyle = dateStyle

@@ -16,7 +16,7 @@ Partial Public Class DalroNor
     ''' This event is Shared, so it fires for every instance and carries no sender. Listeners cannot
     ''' tell which contact form closed.
     ''' </summary>
-    Public Shared Event ContactDetailsClosed As ContactDetailsClosedEventHandler
+    Public Event ContactDetailsClosed As ContactDetailsClosedEventHandler
 
     Sub CloseDown()
         ' Every step is in one Try. If any step throws, the remaining cleanup and Me.Close are

@@ -32,6 +32,16 @@ namespace Owf.Controls
             }
         }
 
+        // Windows takes the focus off a child as it is taken out, for every container above; Mono only tells the
+        // nearest one, and the others leave the child later, once its form has shut.
+        protected override void OnControlRemoved(ControlEventArgs e)
+        {
+            base.OnControlRemoved(e);
+            for (Control c = Parent; c != null; c = c.Parent)
+                if (c is ContainerControl cc && cc.ActiveControl != null && (cc.ActiveControl == e.Control || e.Control.Contains(cc.ActiveControl)))
+                    cc.SelectNextControl(this, true, true, true, true);
+        }
+
         protected override void OnPaint(PaintEventArgs e)
         {
             base.OnPaint(e);

@@ -1,0 +1,148 @@
+' The record jobs from the program's start: add a client, a candidate, a company and a vacancy,
+' open them again, shortlist, interview, place and add a clearance. Each result is read back from
+' the data server, as the program reads it after a restart.
+<Collection("Server")>
+Public Class RecordTests
+    Public Sub New(server As ServerFixture)
+        Workspace.Ready()
+    End Sub
+
+    <Fact>
+    Public Sub ANewClientIsSavedWhenItsWindowCloses()
+        Dim window = Workspace.NewContact(1, "Clara", "Client")
+        Assert.True(Workspace.CloseActive())
+        Dim row = Workspace.Stored("Contacts", $"ContactId = '{window.Id}'").Single()
+        Assert.Equal("Clara Client", row("DisplayName"))
+        Assert.Equal(1, CInt(row("Descriptor")))
+        Assert.Equal("Client", row("Type"))
+    End Sub
+
+    <Fact>
+    Public Sub ANewCandidateIsSavedWithItsCandidatesRow()
+        Dim window = Workspace.NewContact(2, "Carl", "Candidate")
+        Assert.True(Workspace.CloseActive())
+        Assert.Equal(2, CInt(Workspace.Stored("Contacts", $"ContactId = '{window.Id}'").Single()("Descriptor")))
+        Assert.False(CBool(Workspace.Stored("Candidates", $"ContactId = '{window.Id}'").Single()("Placed")))
+    End Sub
+
+    <Fact>
+    Public Sub ANewCompanyIsSavedUnderTheNameGiven()
+        Dim window = Workspace.NewCompany("Brick Works")
+        Assert.True(Workspace.CloseActive())
+        Assert.Equal("Brick Works", Workspace.Stored("Companies", $"CompanyId = '{window.Id}'").Single()("CompanyName"))
+    End Sub
+
+    <Fact>
+    Public Sub ANewVacancyIsSavedWithItsCompanyAndClient()
+        Dim job = Workspace.NewVacancy("Crane Hire", "Crane Driver")
+        Dim vacancy = Workspace.Stored("Vacancies", $"JobNumber = '{job}'").Single()
+        Assert.Equal("Crane Driver", vacancy("JobTitle"))
+        Assert.Equal("Crane Hire", vacancy("Company"))
+        Assert.Equal("Harry Crane Hire", Workspace.Stored("Contacts", $"ContactId = '{vacancy("ContactId")}'").Single()("DisplayName"))
+        Assert.Equal(0, CInt(vacancy("Status")))
+    End Sub
+
+    <Fact>
+    Public Sub SavedRecordsOpenAgainFromTheExplorers()
+        Dim candidate = Workspace.NewContact(2, "Erin", "Explorer")
+        Workspace.CloseActive()
+        Workspace.Contacts.CandidateSelect()
+        Workspace.Part(Of ToolStrip)(Workspace.Contacts, "ToolStrip1").Items("ToolStripTextBox1").Text = "Explorer"
+        Workspace.Raise(Workspace.Contacts, "Textbox1_KeyUp", Workspace.Enter())
+        Workspace.Raise(Workspace.Contacts, "DataGridView1_KeyDown", Workspace.Enter())
+        Assert.Equal(candidate.Id, Workspace.Active(Of Contact2)().Id)
+
+        Dim job = Workspace.NewVacancy("Dredging Co", "Diver")
+        Workspace.Companies.TextBox1.Text = "Dredging"
+        Workspace.Raise(Workspace.Companies, "TextBox1_KeyUp", Workspace.Enter())
+        Workspace.Raise(Workspace.Companies, "DataGridView1_KeyDown", Workspace.Enter())
+        Assert.Equal("Dredging Co", Workspace.Active(Of Company2)().DataSource.CompaniesTable.Rows(0)("CompanyName"))
+
+        Assert.Equal(job, Workspace.OpenVacancy("Dredging Co").DataSource.ActiveVacancy)
+    End Sub
+
+    <Fact>
+    Public Sub OpenedRecordsOpenAgainFromTheRecentList()
+        Dim candidate = Workspace.NewContact(2, "Rita", "Recent")
+        Workspace.CloseActive()
+        Workspace.Contacts.CandidateSelect()
+        Workspace.Part(Of ToolStrip)(Workspace.Contacts, "ToolStrip1").Items("ToolStripTextBox1").Text = "Recent"
+        Workspace.Raise(Workspace.Contacts, "Textbox1_KeyUp", Workspace.Enter())
+        Workspace.Raise(Workspace.Contacts, "DataGridView1_KeyDown", Workspace.Enter())
+        Workspace.CloseActive()
+
+        Workspace.Raise(Workspace.Main, "ToolStripDropDownButton1_Click")
+        Dim item = Workspace.Main.ToolStripDropDownButton1.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Rita Recent")
+        Workspace.Raise(Workspace.Main, "Users_Click", sender:=item)
+        Assert.Equal(candidate.Id, Workspace.Active(Of Contact2)().Id)
+    End Sub
+
+    <Fact>
+    Public Sub ACandidateDroppedOnTheVacancyIsShortlisted()
+        Dim candidate = Workspace.NewContact(2, "Sam", "Shortlist")
+        Workspace.CloseActive()
+        Dim job = Workspace.NewVacancy("Scaffold Ltd", "Scaffolder")
+        Dim list = Workspace.Shortlist(Workspace.OpenVacancy("Scaffold Ltd"), candidate.Id, "Sam Shortlist")
+        Assert.Equal(1, list.ListControl.Shortlist.Rows.Count)
+        Dim row = Workspace.Stored("CandidatesList2", $"JobNumber = '{job}'").Single()
+        Assert.Equal(candidate.Id, row("ContactId"))
+        Assert.Equal("Harry Scaffold Ltd", row("ClientName"))
+    End Sub
+
+    <Fact>
+    Public Sub AnInterviewIsRecordedForTheShortlistedCandidate()
+        Dim candidate = Workspace.NewContact(2, "Ivy", "Interview")
+        Workspace.CloseActive()
+        Dim job = Workspace.NewVacancy("Iron Foundry", "Caster")
+        Dim list = Workspace.Shortlist(Workspace.OpenVacancy("Iron Foundry"), candidate.Id, "Ivy Interview")
+        Workspace.Filling(Of NewInterview)(Sub(f)
+                                               f.TextBox9.Text = "First interview"
+                                               f.Button1.PerformClick()
+                                           End Sub, Sub() Workspace.Raise(list, "ToolStripButton1_Click"))
+        Assert.True(Workspace.CloseActive())
+        Dim interview = Workspace.Stored("Interviews", $"VacancyId = '{job}'").Single()
+        Assert.Equal(candidate.Id, interview("CandidateId"))
+        Assert.Equal("Harry Iron Foundry", interview("Interviewer"))
+        Assert.Equal("First interview", interview("Notes"))
+        Assert.Equal("1", Workspace.Stored("CandidatesList2", $"JobNumber = '{job}'").Single()("InterviewNumber").ToString)
+    End Sub
+
+    <Fact>
+    Public Sub APlacementIsRecordedAndTheVacancyClosed()
+        Dim candidate = Workspace.NewContact(2, "Paul", "Placed")
+        Workspace.CloseActive()
+        Dim job = Workspace.NewVacancy("Pipe Layers", "Pipe Fitter")
+        Dim list = Workspace.Shortlist(Workspace.OpenVacancy("Pipe Layers"), candidate.Id, "Paul Placed")
+        Dim accepted = Workspace.Part(Of CheckBox)(list, "CheckBox8")
+        accepted.Checked = True
+        Workspace.Raise(list, "CheckBox_Click", sender:=accepted)
+        Workspace.Filling(Of Placed)(Sub(f)
+                                         f.TextBox1.Text = "42000"
+                                         f.Button1.PerformClick()
+                                     End Sub, Sub() Workspace.Raise(list, "Button1_Click"))
+        Assert.True(Workspace.CloseActive())
+        Dim placement = Workspace.Stored("Placements", $"VacancyId = '{job}'").Single()
+        Assert.Equal(candidate.Id, placement("ContactId"))
+        Assert.Equal(42000D, CDec(placement("Salary")))
+        Assert.Equal("Pipe Layers", placement("Company"))
+        Assert.Equal(1, CInt(Workspace.Stored("Vacancies", $"JobNumber = '{job}'").Single()("Status")))
+        Assert.True(CBool(Workspace.Stored("Candidates", $"ContactId = '{candidate.Id}'").Single()("Placed")))
+    End Sub
+
+    <Fact>
+    Public Sub AClearanceAddedToACandidateIsSavedWithIt()
+        Dim window = Workspace.NewContact(2, "Clare", "Cleared")
+        Workspace.Filling(Of Certifications1)(Sub(f)
+                                                  f.ToolStripDropDownButton1.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Right to Work").PerformClick()
+                                                  f.TextBox3.Text = "P1234567"
+                                                  f.TextBox3.DataBindings("Text").WriteValue()
+                                                  f.Button1.PerformClick()
+                                              End Sub, Sub() Workspace.Raise(window.PersonalPanel, "LinkLabel15_LinkClicked", New LinkLabelLinkClickedEventArgs(Nothing)))
+        Assert.True(Workspace.CloseActive())
+        Dim clearance = Workspace.Stored("Certifications", $"ContactId = '{window.Id}'").Single()
+        Assert.Equal("CE2", clearance("CertificateId"))
+        Assert.Equal("Home Office", clearance("Issuer"))
+        Assert.Equal("P1234567", clearance("IssuerReference"))
+        Assert.True(CBool(Workspace.Stored("Contacts", $"ContactId = '{window.Id}'").Single()("HasCertifications")))
+    End Sub
+End Class
