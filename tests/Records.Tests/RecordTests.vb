@@ -47,7 +47,7 @@ Public Class RecordTests
         Dim candidate = Workspace.NewContact(2, "Erin", "Explorer")
         Workspace.CloseActive()
         Workspace.Contacts.CandidateSelect()
-        Workspace.Part(Of ToolStrip)(Workspace.Contacts, "ToolStrip1").Items("ToolStripTextBox1").Text = "Explorer"
+        Workspace.Contacts.ToolStripTextBox1.Text = "Explorer"
         Workspace.Raise(Workspace.Contacts, "Textbox1_KeyUp", Workspace.Enter())
         Workspace.Raise(Workspace.Contacts, "DataGridView1_KeyDown", Workspace.Enter())
         Assert.Equal(candidate.Id, Workspace.Active(Of Contact2)().Id)
@@ -66,7 +66,7 @@ Public Class RecordTests
         Dim candidate = Workspace.NewContact(2, "Rita", "Recent")
         Workspace.CloseActive()
         Workspace.Contacts.CandidateSelect()
-        Workspace.Part(Of ToolStrip)(Workspace.Contacts, "ToolStrip1").Items("ToolStripTextBox1").Text = "Recent"
+        Workspace.Contacts.ToolStripTextBox1.Text = "Recent"
         Workspace.Raise(Workspace.Contacts, "Textbox1_KeyUp", Workspace.Enter())
         Workspace.Raise(Workspace.Contacts, "DataGridView1_KeyDown", Workspace.Enter())
         Workspace.CloseActive()
@@ -115,6 +115,7 @@ Public Class RecordTests
         Dim list = Workspace.Shortlist(Workspace.OpenVacancy("Pipe Layers"), candidate.Id, "Paul Placed")
         Dim accepted = Workspace.Part(Of CheckBox)(list, "CheckBox8")
         accepted.Checked = True
+        accepted.DataBindings("Checked").WriteValue()
         Workspace.Raise(list, "CheckBox_Click", sender:=accepted)
         Workspace.Filling(Of Placed)(Sub(f)
                                          f.TextBox1.Text = "42000"

@@ -52,6 +52,11 @@ Public Module Workspace
         Return CType(RSObjectModel.Application.ActiveDocument.Inspector, T)
     End Function
 
+    ' Brings a record window's tab to the front, as clicking the tab does.
+    Public Sub Activate(window As Object)
+        RSObjectModel.Application.Tabs.Cast(Of RSObjectModel.Tab).Single(Function(t) t.Document.Inspector Is window).Show()
+    End Sub
+
     ' Runs a private event handler of a window (a click, a key or a drop); the sender is the
     ' window unless given.
     Public Sub Raise(target As Object, handler As String, Optional e As EventArgs = Nothing, Optional sender As Object = Nothing)
@@ -83,11 +88,11 @@ Public Module Workspace
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
-                                       If TypeOf f Is T Then
-                                           fill(CType(f, T))
-                                       ElseIf f.GetType().Name = "MessageBoxForm" Then
+                                       If f.GetType().Name = "MessageBoxForm" Then
                                            seen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                                            f.DialogResult = answer
+                                       ElseIf TypeOf f Is T Then
+                                           fill(CType(f, T))
                                        End If
                                    Next
                                End Sub
