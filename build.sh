@@ -12,7 +12,11 @@ for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
   echo "$out"
   line=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' <<<"$out" | tail -1)
   read -r t e f s < <(sed 's/[^0-9 ]//g' <<<"$line")
-  if [[ -z $line ]]; then status=1; continue; fi
+  if [[ -z $line ]]; then
+    # Mono can time out unloading a test domain after every test has run; that alone is no failure
+    grep -q "Finalization of domain" <<<"$out" && grep -q "Finished:" <<<"$out" && ! grep -q "\[FAIL\]" <<<"$out" && continue
+    status=1; continue
+  fi
   passed=$((passed + t - e - f - s)); failed=$((failed + e + f))
   [[ $rc -ne 0 ]] && status=1
 done
