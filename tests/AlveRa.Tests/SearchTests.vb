@@ -7,7 +7,7 @@ Public Class SearchTests
 
     <Fact>
     Public Sub EachCallOutcomeItemAddsACallLogCriterionWithItsCode()
-        Workspace.LogIn("Admin", "admin")
+        Dialogs.LogIn("Admin", "admin")
         Workspace.Open()
         Dim gui As SearchGUI = Nothing
         Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() gui = CType(RRdata.DisplayForms.ShowForm(GetType(SearchGUI), "Search"), SearchGUI))))

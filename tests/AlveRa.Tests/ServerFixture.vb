@@ -15,11 +15,8 @@ Public Class ServerFixture
     Public Sub New()
         Folder = Path.Combine(Path.GetTempPath(), "AlveRa.Tests." & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(Folder, "files"))
-        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        listener.Start()
-        Dim port As Integer = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
-        listener.Stop()
-        Dim exe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", "GarteLixServer", "bin", "Debug", "net48", "GarteLixServer.exe"))
+        Dim exe As String = StandIn("GarteLixServer")
+        Dim port As Integer = FreePort()
         server = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" -port {1} -db ""{2}"" -files ""{3}"" -parent {4}",
             exe, port, Path.Combine(Folder, "test.db"), Path.Combine(Folder, "files"), Process.GetCurrentProcess().Id)) With {.UseShellExecute = False})
         Dim deadline As Date = Date.Now.AddSeconds(30)
@@ -64,12 +61,32 @@ Public Class ServerFixture
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        CleanUp({server}, Folder)
+    End Sub
+
+    ' A loopback port free now.
+    Public Shared Function FreePort() As Integer
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        FreePort = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+        listener.Stop()
+    End Function
+
+    ' The built program of the stand-in stubs/<name>.
+    Public Shared Function StandIn(name As String) As String
+        Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", name, "bin", "Debug", "net48", name & ".exe"))
+    End Function
+
+    ' Ends the processes a fixture started and deletes its folder.
+    Public Shared Sub CleanUp(processes As IEnumerable(Of Process), folder As String)
+        For Each p As Process In processes
+            Try
+                p.Kill()
+            Catch ex As InvalidOperationException
+            End Try
+        Next
         Try
-            server.Kill()
-        Catch ex As InvalidOperationException
-        End Try
-        Try
-            Directory.Delete(Folder, True)
+            Directory.Delete(folder, True)
         Catch ex As IOException
         End Try
     End Sub
@@ -80,17 +97,14 @@ Public Class ServerCollection
     Implements ICollectionFixture(Of ServerFixture)
 End Class
 
-' Test helper: answers the message boxes that a call shows, so a modal box doesn't stop the run.
+' Test helper: answers the dialogs that a call shows, so a modal box doesn't stop the run.
 Public Module Dialogs
-    Public Function Answering(action As Action) As List(Of String)
-        Dim seen As New List(Of String)
+    ' Runs the action while a timer hands each modal form that is open to handle.
+    Public Sub Handling(handle As Action(Of Form), action As Action)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If f.Modal AndAlso f.GetType().Name = "MessageBoxForm" Then
-                                           seen.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                                           f.Close()
-                                       End If
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                       handle(f)
                                    Next
                                End Sub
         timer.Start()
@@ -99,6 +113,37 @@ Public Module Dialogs
         Finally
             timer.Dispose()
         End Try
+    End Sub
+
+    ' The text of a message box; Nothing for another form.
+    Public Function MessageText(box As Form) As String
+        Dim field = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(field Is Nothing, Nothing, CStr(field.GetValue(box)))
+    End Function
+
+    ' Closes the message boxes that the action shows and returns their texts.
+    Public Function Answering(action As Action) As List(Of String)
+        Dim seen As New List(Of String)
+        Handling(Sub(f)
+                     If MessageText(f) Is Nothing Then Return
+                     seen.Add(MessageText(f))
+                     f.Close()
+                 End Sub, action)
         Return seen
+    End Function
+
+    ' Logs in through the login dialog, answering its message boxes.
+    Public Function LogIn(user As String, password As String) As (Result As DialogResult, Messages As List(Of String))
+        Using dialog As New LoginForm1(False)
+            Dim result As DialogResult = DialogResult.None
+            Dim messages = Answering(Sub()
+                                         dialog.Show()
+                                         dialog.UsernameTextBox.Text = user
+                                         dialog.PasswordTextBox.Text = password
+                                         dialog.OK.PerformClick()
+                                         result = dialog.DialogResult
+                                     End Sub)
+            Return (result, messages)
+        End Using
     End Function
 End Module

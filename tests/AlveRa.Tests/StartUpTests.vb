@@ -16,7 +16,7 @@ Public Class StartUpTests
 
     <Fact>
     Public Sub TheFirstUserLogsInWithTheRightPassword()
-        Dim answer = Workspace.LogIn("Admin", "admin")
+        Dim answer = Dialogs.LogIn("Admin", "admin")
         Assert.Equal(DialogResult.OK, answer.Result)
         Assert.Equal("Admin", RRdata.sLogInName)
         Assert.Equal("Admin", RSObjectModel.Application.LoginName)
@@ -24,14 +24,14 @@ Public Class StartUpTests
 
     <Fact>
     Public Sub AWrongPasswordIsRefused()
-        Dim answer = Workspace.LogIn("Admin", "wrong")
+        Dim answer = Dialogs.LogIn("Admin", "wrong")
         Assert.NotEqual(DialogResult.OK, answer.Result)
         Assert.Contains("Password not recognised", answer.Messages)
     End Sub
 
     <Fact>
     Public Sub AnUnknownUserIsRefused()
-        Dim answer = Workspace.LogIn("nobody", "admin")
+        Dim answer = Dialogs.LogIn("nobody", "admin")
         Assert.NotEqual(DialogResult.OK, answer.Result)
     End Sub
 End Class

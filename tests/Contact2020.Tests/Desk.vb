@@ -1,30 +1,13 @@
-' Test helper: the main window's document area as Form1_Load joins it (a tab control with its
-' TabController, every added document shown in a tab), a logged-in user, records put on the data
-' server, and the Contact2020 window's parts found by name.
+' Test helper: the main window's document area (Workspace) with a logged-in user, records put on
+' the data server, and the Contact2020 window's parts found by name.
 Public Module Desk
     Public Tabs As TabController
-    Private host As Form
 
     Public Sub Open()
-        If host IsNot Nothing Then Return
-        RRdata.DiaryData = New DiaryBEDO
-        RRdata.DiaryData.SetTimer(New Timer)
-        Dim control As New Crownwood.DotNetMagic.Controls.TabControl With {.Dock = DockStyle.Fill}
-        host = New Form With {.Size = New Drawing.Size(1400, 880)}
-        host.Controls.Add(control)
-        host.Show()
-        Tabs = New TabController(control)
-        RRdata.DisplayForms = New DisplayForm(control)
-        AddHandler RSObjectModel.Application.Documents.OnItemCollectionAdd,
-            Sub(c, e) If TypeOf e.Item Is RSObjectModel.Document Then e.Item.Show()
-        Using dialog As New LoginForm1(False)
-            Dialogs.Answering(Sub()
-                                  dialog.Show()
-                                  dialog.UsernameTextBox.Text = "Admin"
-                                  dialog.PasswordTextBox.Text = "admin"
-                                  dialog.OK.PerformClick()
-                              End Sub)
-        End Using
+        If Tabs IsNot Nothing Then Return
+        Workspace.Open()
+        Tabs = Workspace.Controller
+        Dialogs.LogIn("Admin", "admin")
     End Sub
 
     Public Sub AddContact(id As String, descriptor As Integer, name As String)
@@ -73,21 +56,11 @@ Public Module Desk
     ' class names with their message texts.
     Public Function Answer(result As DialogResult, action As Action) As List(Of String)
         Dim seen As New List(Of String)
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If Not f.Modal Then Continue For
-                                       Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                       seen.Add(f.GetType().Name & If(text Is Nothing, "", ": " & CStr(text.GetValue(f))))
-                                       f.DialogResult = result
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Dispose()
-        End Try
+        Dialogs.Handling(Sub(f)
+                             Dim text = Dialogs.MessageText(f)
+                             seen.Add(f.GetType().Name & If(text Is Nothing, "", ": " & text))
+                             f.DialogResult = result
+                         End Sub, action)
         Return seen
     End Function
 End Module

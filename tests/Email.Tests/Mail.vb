@@ -37,16 +37,7 @@ Public Module Desk
     ' Logs in as the first data's user through the login dialog, and makes what Form1_Load makes for
     ' the mailers: the logger and the main window (its progress bar and message queue).
     Public Sub Open()
-        If RRdata.userId <> "U1" Then
-            Using dialog As New LoginForm1(False)
-                Dialogs.Answering(Sub()
-                                      dialog.Show()
-                                      dialog.UsernameTextBox.Text = "Admin"
-                                      dialog.PasswordTextBox.Text = "admin"
-                                      dialog.OK.PerformClick()
-                                  End Sub)
-            End Using
-        End If
+        If RRdata.userId <> "U1" Then Dialogs.LogIn("Admin", "admin")
         RRdata.Logger1 = New Logger
         Form1.FormObj = New Form1
         Dim handle As IntPtr = Form1.FormObj.Handle

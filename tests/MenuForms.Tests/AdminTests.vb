@@ -15,8 +15,8 @@ Public Class AdminTests
             form.TextBox3.Text = "n3w"
             Assert.Contains("Your password has been changed", Dialogs.Answering(Sub() form.Button1.PerformClick()))
         End Using
-        Assert.NotEqual(DialogResult.OK, LogIn("Pat Lee", "old"))
-        Assert.Equal(DialogResult.OK, LogIn("Pat Lee", "n3w"))
+        Assert.NotEqual(DialogResult.OK, LogIn("Pat Lee", "old").Result)
+        Assert.Equal(DialogResult.OK, LogIn("Pat Lee", "n3w").Result)
     End Sub
 
     ' Passwords compare as at login (trimmed, any case); no length or character rule.
@@ -39,7 +39,7 @@ Public Class AdminTests
         End Using
         Dim saved As DataRow = RRdata.DataServer.SQLQuery("Select ShortUser, Password, UserStatus From Users Where UserName = 'Sam  Green'").Rows(0)
         Assert.Equal({"SG", "start1", "1"}, saved.ItemArray.Select(Function(v) v.ToString))
-        Assert.Equal(DialogResult.OK, LogIn("sam  green", "START1"))
+        Assert.Equal(DialogResult.OK, LogIn("sam  green", "START1").Result)
     End Sub
 
     <Theory>

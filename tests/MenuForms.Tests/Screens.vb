@@ -1,23 +1,9 @@
-' Test helpers: a form shown as the menu handler shows it, the login dialog, the document area the
-' main window gives tabbed forms, and the answer typed into an input box.
+' Test helpers: a form shown as the menu handler shows it, the document area the main window
+' gives tabbed forms, and the answer typed into an input box.
 Public Module Screens
     Public Function Shown(Of T As Form)(form As T) As T
         form.Show()
         Return form
-    End Function
-
-    Public Function LogIn(user As String, password As String) As DialogResult
-        Using dialog As New LoginForm1(False)
-            Dim result As DialogResult = DialogResult.None
-            Dialogs.Answering(Sub()
-                                  dialog.Show()
-                                  dialog.UsernameTextBox.Text = user
-                                  dialog.PasswordTextBox.Text = password
-                                  dialog.OK.PerformClick()
-                                  result = dialog.DialogResult
-                              End Sub)
-            Return result
-        End Using
     End Function
 
     Public Sub NewDiary()
@@ -46,19 +32,12 @@ Public Module Screens
 
     ' Runs the action, typing the answer into the first modal box with a text box that it shows.
     Public Sub Typing(answer As String, action As Action)
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick, Sub()
-                                   Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Controls.OfType(Of TextBox).Any)
-                                   If box Is Nothing Then Return
-                                   timer.Stop()
-                                   box.Controls.OfType(Of TextBox).First.Text = answer
-                                   box.AcceptButton.PerformClick()
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Dispose()
-        End Try
+        Dim typed As Boolean
+        Dialogs.Handling(Sub(box)
+                             If typed OrElse Not box.Controls.OfType(Of TextBox).Any Then Return
+                             typed = True
+                             box.Controls.OfType(Of TextBox).First.Text = answer
+                             box.AcceptButton.PerformClick()
+                         End Sub, action)
     End Sub
 End Module

@@ -12,12 +12,7 @@ Public Module Workspace
 
     Public Sub Ready()
         If Main IsNot Nothing Then Return
-        Using login As New LoginForm1(False)
-            login.Show()
-            login.UsernameTextBox.Text = "Admin"
-            login.PasswordTextBox.Text = "admin"
-            login.OK.PerformClick()
-        End Using
+        Dialogs.LogIn("Admin", "admin")
         RRdata.DiaryData = New DiaryBEDO
         RRdata.DiaryData.SetTimer(New Timer)
         RRdata.TeamAccessRules = New AccessControl
@@ -85,23 +80,14 @@ Public Module Workspace
     ' message boxes get the answer given and their texts are returned.
     Public Function Filling(Of T As Form)(fill As Action(Of T), action As Action, Optional answer As DialogResult = DialogResult.Yes) As List(Of String)
         Dim seen As New List(Of String)
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
-                                       If f.GetType().Name = "MessageBoxForm" Then
-                                           seen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                                           f.DialogResult = answer
-                                       ElseIf TypeOf f Is T Then
-                                           fill(CType(f, T))
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Dispose()
-        End Try
+        Dialogs.Handling(Sub(f)
+                             If Dialogs.MessageText(f) IsNot Nothing Then
+                                 seen.Add(Dialogs.MessageText(f))
+                                 f.DialogResult = answer
+                             ElseIf TypeOf f Is T Then
+                                 fill(CType(f, T))
+                             End If
+                         End Sub, action)
         Return seen
     End Function
 

@@ -1,5 +1,4 @@
 Imports System.Configuration
-Imports System.Net
 
 ' Test helper: starts the web services' stand-ins (stubs/) on free loopback ports, each writing to
 ' a new temporary folder, and points the program's settings at them: the postcode address and the
@@ -24,11 +23,8 @@ Public Class StandIns
 
     ' The stand-in's address; it prints its first line once it listens.
     Private Function Start(name As String, ParamArray args As String()) As String
-        Dim listener As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        listener.Start()
-        Dim port As Integer = CType(listener.LocalEndpoint, IPEndPoint).Port
-        listener.Stop()
-        Dim exe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", name, "bin", "Debug", "net48", name & ".exe"))
+        Dim port As Integer = ServerFixture.FreePort()
+        Dim exe As String = ServerFixture.StandIn(name)
         Dim p As Process = Process.Start(New ProcessStartInfo("mono", String.Join(" ", {"""" & exe & """", "-port", port.ToString}.Concat(args.Select(Function(a) """" & a & """")))) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         processes.Add(p)
         If p.StandardOutput.ReadLine() Is Nothing Then Throw New InvalidOperationException(name & " did not start")
@@ -48,15 +44,6 @@ Public Class StandIns
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each p As Process In processes
-            Try
-                p.Kill()
-            Catch ex As InvalidOperationException
-            End Try
-        Next
-        Try
-            Directory.Delete(Folder, True)
-        Catch ex As IOException
-        End Try
+        ServerFixture.CleanUp(processes, Folder)
     End Sub
 End Class

@@ -16,14 +16,7 @@ Public Class WebServiceTests
         ' Once: log in, and what Form1's start sets up for these screens; a contact and two vacancies.
         If prepared Then Return
         prepared = True
-        Using dialog As New LoginForm1(False)
-            Dialogs.Answering(Sub()
-                                  dialog.Show()
-                                  dialog.UsernameTextBox.Text = "Admin"
-                                  dialog.PasswordTextBox.Text = "admin"
-                                  dialog.OK.PerformClick()
-                              End Sub)
-        End Using
+        Dialogs.LogIn("Admin", "admin")
         RSObjectModel.Application.SetStyle(Nothing, CType(RSObjectModel.Application.Settings, Settings).UIStyle)
         Dim main As New Form
         main.Controls.Add(tabs)
@@ -38,17 +31,9 @@ Public Class WebServiceTests
         Return bedo
     End Function
 
-    ' Runs action while each open form of type T is handed to answer; message boxes are closed.
+    ' Runs action while each modal form of type T is handed to answer; message boxes are closed.
     Private Shared Function Handling(Of T As Form)(action As Action, answer As Action(Of T)) As List(Of String)
-        Using timer As New Timer With {.Interval = 100}
-            AddHandler timer.Tick, Sub()
-                                       For Each f As T In Application.OpenForms.OfType(Of T).Where(Function(x) x.Visible).ToList()
-                                           answer(f)
-                                       Next
-                                   End Sub
-            timer.Start()
-            Return Dialogs.Answering(action)
-        End Using
+        Return Dialogs.Answering(Sub() Dialogs.Handling(Sub(f) If TypeOf f Is T AndAlso f.Visible Then answer(CType(f, T)), action))
     End Function
 
     Private Shared Function Box(form As Form, name As String) As Control
