@@ -18,6 +18,8 @@ Public Class ContactsView
         Presenter = New ContactsPresenter(Me)
 
         dragsize = SystemInformation.DragSize
+        ' Added before the grid binds: Mono raises DataBindingComplete then, not after each reload.
+        AddHandler DataGridView1.DataBindingComplete, AddressOf OnBindingComplete
         With DataGridView1
             .RowsDefaultCellStyle.BackColor = SystemColors.Window
             .DefaultCellStyle.Font = New Font("Segoe UI", 9.5, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
@@ -30,7 +32,6 @@ Public Class ContactsView
             .ScrollBars = ScrollBars.Both
             .Show()
         End With
-        AddHandler DataGridView1.DataBindingComplete, AddressOf OnBindingComplete
         AddHandler RSObjectModel.Application.OnDelete, AddressOf OnDelete
         AddHandler Presenter.Model.QuickSearchComplete, AddressOf OnQuickSearchComplete
         AddHandler Presenter.ListShown, AddressOf OnListShown
