@@ -15,7 +15,7 @@ Public Class CVAttachDetail
 
     Public Shared Function IsPlainFileName(ByVal fileName As String) As Boolean
         If String.IsNullOrWhiteSpace(fileName) OrElse fileName = "." OrElse fileName = ".." Then Return False
-        Return fileName.IndexOfAny(IO.Path.GetInvalidFileNameChars()) < 0
+        Return fileName.IndexOfAny(IO.Path.GetInvalidFileNameChars()) < 0 AndAlso Not fileName.Contains("\")
     End Function
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click

@@ -103,6 +103,8 @@ Partial Public Class Form1
 
         RRdata.Logger1 = New Logger
         RRdata.RSEmailerFolder = RRdata.configFoldername & "RSEmailer"
+        RRdata.sNewCVs = RRdata.configFoldername & "NewCVs\"
+        Directory.CreateDirectory(RRdata.sNewCVs)
         RRdata.EmailLogger1 = New EMailLogger
         RRdata.EmailLogger1.Run()
 

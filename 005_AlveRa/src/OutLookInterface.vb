@@ -138,8 +138,8 @@ Public Class OutLookInterface
             .Columns("Imported").DisplayIndex = 0
             .Columns("SenderName").Visible = True
             .Columns("AttachmentName").Visible = True
-            .Columns("SaveAs").Visible = True
-            .Columns("SaveAs").HeaderText = "Save As"
+            .Columns("Saveas").Visible = True
+            .Columns("Saveas").HeaderText = "Save As"
         End With
     End Sub
 
@@ -462,12 +462,13 @@ Public Class OutLookInterface
 
     ''' <summary>
     ''' Accepts only a bare file name. Empty, ".", ".." or any character from
-    ''' Path.GetInvalidFileNameChars gives False.
+    ''' Path.GetInvalidFileNameChars gives False, and so does a backslash, a separator where
+    ''' MONO_IOMAP maps paths.
     ''' </summary>
     Private Function IsPlainFileName(ByVal fileName As String) As Boolean
         If String.IsNullOrEmpty(fileName) Then Return False
         If fileName = "." OrElse fileName = ".." Then Return False
-        Return fileName.IndexOfAny(Path.GetInvalidFileNameChars()) < 0
+        Return fileName.IndexOfAny(Path.GetInvalidFileNameChars()) < 0 AndAlso Not fileName.Contains("\")
     End Function
 
     Private Sub Import()
@@ -706,7 +707,7 @@ Public Class OutLookInterface
         Return True
     End Function
 
-    Private Sub DataGrid1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub DataGrid1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseDown
         If e.Button <> MouseButtons.Right Then
             Try
                 Dim rowIndex As Integer = DataGridView1.HitTest(e.X, e.Y).RowIndex

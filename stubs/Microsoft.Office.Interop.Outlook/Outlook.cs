@@ -1,7 +1,8 @@
 // Stand-in for Microsoft.Office.Interop.Outlook, not Microsoft's library. Nothing leaves the machine:
 // a sent mail item is written as an .eml file to the folder OUTLOOK_OUTBOX names (default:
 // <temp>/Outlook), a displayed or saved draft to its Drafts subfolder, and a saved appointment as an
-// .ics file to Calendar (Calendar/<name> for another user's calendar). The folders list this run's items.
+// .ics file to Calendar (Calendar/<name> for another user's calendar). The folders list this run's items;
+// Inbox instead lists the .eml files in its subfolder Inbox, received mails a user drops there (read with MimeKit).
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -13,6 +14,7 @@ using System.Runtime.InteropServices;
 using System.Text;
 using System.Text.RegularExpressions;
 using System.Threading;
+using MimeKit;
 
 namespace Microsoft.Office.Interop.Outlook
 {
@@ -36,6 +38,7 @@ namespace Microsoft.Office.Interop.Outlook
     {
         internal static readonly MAPIFolder Outbox = new MAPIFolder("Outbox",
             Environment.GetEnvironmentVariable("OUTLOOK_OUTBOX") ?? Path.Combine(Path.GetTempPath(), "Outlook"), OlItemType.olMailItem, null);
+        internal static readonly MAPIFolder Inbox = Outbox.Child("Inbox", OlItemType.olMailItem);
         internal static readonly MAPIFolder Drafts = Outbox.Child("Drafts", OlItemType.olMailItem);
         internal static readonly MAPIFolder Calendar = Outbox.Child("Calendar", OlItemType.olAppointmentItem);
         static Store() { Outbox.Child("Contacts", OlItemType.olContactItem); }
@@ -54,6 +57,7 @@ namespace Microsoft.Office.Interop.Outlook
     {
         static int count;
         readonly string dir;
+        readonly Items items;
 
         internal MAPIFolder(string name, string dir, OlItemType type, MAPIFolder parent)
         {
@@ -61,14 +65,23 @@ namespace Microsoft.Office.Interop.Outlook
             this.dir = dir;
             DefaultItemType = type;
             Parent = parent;
-            Items = new Items(this);
+            items = new Items(this);
         }
 
         public string Name { get; }
         public OlItemType DefaultItemType { get; }
         public object Parent { get; }
         public Folders Folders { get; } = new Folders();
-        public Items Items { get; }
+        public Items Items
+        {
+            get
+            {
+                if (this != Store.Inbox || !Directory.Exists(dir)) return items;
+                var received = new Items(this);
+                received.AddRange(Directory.GetFiles(dir, "*.eml").OrderBy(f => f).Select(f => new MailItem(MimeMessage.Load(f))));
+                return received;
+            }
+        }
 
         internal MAPIFolder Child(string name, OlItemType type)
         {
@@ -83,7 +96,7 @@ namespace Microsoft.Office.Interop.Outlook
             Directory.CreateDirectory(dir);
             file = file ?? Path.Combine(dir, DateTime.Now.ToString("yyyyMMdd-HHmmss-") + Interlocked.Increment(ref count) + extension);
             File.WriteAllText(file, content);
-            if (!Items.Contains(item)) ((List<object>)Items).Add(item);
+            if (!items.Contains(item)) ((List<object>)items).Add(item);
             return file;
         }
     }
@@ -111,6 +124,22 @@ namespace Microsoft.Office.Interop.Outlook
         MAPIFolder savedIn;
         string file;
 
+        public MailItem() { }
+
+        internal MailItem(MimeMessage received)
+        {
+            Subject = received.Subject;
+            if (received.TextBody == null && received.HtmlBody != null) HTMLBody = received.HtmlBody; else Body = received.TextBody ?? "";
+            var from = received.From.Mailboxes.FirstOrDefault();
+            SenderName = from == null ? "" : string.IsNullOrEmpty(from.Name) ? from.Address : from.Name;
+            foreach (var part in received.Attachments.OfType<MimePart>())
+                using (var data = new MemoryStream())
+                {
+                    part.Content.DecodeTo(data);
+                    ((List<Attachment>)Attachments).Add(new Attachment(part.FileName, data.ToArray()));
+                }
+        }
+
         public string Subject { get; set; }
         public OlBodyFormat BodyFormat { get; set; } = OlBodyFormat.olFormatPlain;
         public string HTMLBody { get => body.Content.Text; set { body.Content.Text = value; BodyFormat = OlBodyFormat.olFormatHTML; } }
@@ -125,7 +154,7 @@ namespace Microsoft.Office.Interop.Outlook
         public Attachments Attachments { get; } = new Attachments();
         public NameSpace Session => new NameSpace();
         public object SendUsingAccount { get; set; }
-        public string SenderName => Environment.UserName;
+        public string SenderName { get; } = Environment.UserName;
         public Inspector GetInspector => new Inspector(body);
 
         public void Display(object Modal = null) => Write(Store.Drafts);
@@ -198,7 +227,8 @@ namespace Microsoft.Office.Interop.Outlook
     public class Attachment
     {
         internal readonly byte[] Data;
-        internal Attachment(string path) { FileName = Path.GetFileName(path); Data = File.ReadAllBytes(path); }
+        internal Attachment(string path) : this(Path.GetFileName(path), File.ReadAllBytes(path)) { }
+        internal Attachment(string fileName, byte[] data) { FileName = fileName; Data = data; }
         public string FileName { get; }
         public void SaveAsFile(string Path) => File.WriteAllBytes(Path, Data);
     }
