@@ -216,10 +216,11 @@ Partial Public Class SearchResults2
         End If
         Cursor.Current = Cursors.WaitCursor
 
-        'Check if group name exists. Create if not. Return Group Id
-        Dim groupId As Integer = GetSetGroupName(authCode, accountId, groupName)
-        If groupId = 0 Then
+        'Check if group name exists. Create if not. Return Group Id (a CSV file, made without a key, needs none)
+        Dim groupId As Integer = If(eshotCSVFile, 0, GetSetGroupName(authCode, accountId, groupName))
+        If groupId = 0 And eshotCSVFile = False Then
             MessageBox.Show("Error creating E-Shot List")
+            Exit Sub
         End If
 
         Dim ArrayList As New ArrayList
@@ -279,8 +280,8 @@ Partial Public Class SearchResults2
                 ' Cancelling here leaves the temporary CSV in the temp folder.
                 If String.IsNullOrEmpty(fileName) Then Exit Sub
                 ' File.Move throws if the target file already exists; the catch below reports it.
-                File.Move(fName, RRdata.sMyDocs + fileName + ".csv")
-                MessageBox.Show("File " + RRdata.sMyDocs + fileName + ".csv created")
+                File.Move(fName, RRdata.sMyDocs + "\" + fileName + ".csv")
+                MessageBox.Show("File " + RRdata.sMyDocs + "\" + fileName + ".csv created")
                 Exit Sub
             End If
             UploadContacts2(sb.ToString, authCode, accountId, groupId, isDefault, notify)

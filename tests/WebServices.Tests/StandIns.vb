@@ -3,7 +3,7 @@ Imports System.Net
 
 ' Test helper: starts the web services' stand-ins (stubs/) on free loopback ports, each writing to
 ' a new temporary folder, and points the program's settings at them: the postcode address and the
-' app settings SmsPostUrl and SendGridHost; the website's address goes in its Services row.
+' app settings SmsPostUrl, SendGridHost and EShotHost; the website's address goes in its Services row.
 Public Class StandIns
     Implements IDisposable
 
@@ -20,6 +20,7 @@ Public Class StandIns
         Global.AlveRa.My.MySettings.Default("AlveRa_uk_co_postcodeanywhere_services_LookupUK") = Postcode
         SetAppSetting("SmsPostUrl", Sms)
         SetAppSetting("SendGridHost", SendGrid)
+        SetAppSetting("EShotHost", Start("EShotApi", "-token", "eshotkey", "-out", Path.Combine(Folder, "eshot.jsonl")))
     End Sub
 
     ' The stand-in's address; it prints its first line once it listens.

@@ -1,0 +1,147 @@
+Imports Newtonsoft.Json.Linq
+
+' The search screen's E-Shot upload (SearchGUI's Upload → SearchResults2.EShotFileUpload) against
+' stubs/EShotApi: the list found or made, the selected contacts posted, each one's activity logged.
+<Collection("Server")>
+Public Class EShotTests
+    Implements IClassFixture(Of StandIns)
+
+    Private ReadOnly services As StandIns
+    Private Shared gui As SearchGUI
+
+    Public Sub New(server As ServerFixture, services As StandIns)
+        Me.services = services
+        ' Once: log in, a document area as Form1 joins it, and a search for three contacts, all selected.
+        If gui IsNot Nothing Then Return
+        Using dialog As New LoginForm1(False)
+            Dialogs.Answering(Sub()
+                                  dialog.Show()
+                                  dialog.UsernameTextBox.Text = "Admin"
+                                  dialog.PasswordTextBox.Text = "admin"
+                                  dialog.OK.PerformClick()
+                              End Sub)
+        End Using
+        RRdata.DiaryData = New DiaryBEDO
+        RRdata.DiaryData.SetTimer(New Timer)
+        Dim tabs As New Crownwood.DotNetMagic.Controls.TabControl With {.Dock = DockStyle.Fill}
+        Dim host As New Form
+        host.Controls.Add(tabs)
+        host.Show()
+        Dim controller As New TabController(tabs)
+        RRdata.DisplayForms = New DisplayForm(tabs)
+        AddHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, Sub(c, e) If TypeOf e.Item Is RSObjectModel.Document Then e.Item.Show()
+        RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Email, Location) VALUES " &
+                                    "('ES-C1', 2, 'Ann', 'O''Neil', 'Ann O''Neil', 'ann@example.com', 'Eshotville'), ('ES-C2', 2, 'Bob', 'Ray', 'Bob Ray', 'MAILTO:Bob@Example.com', 'Eshotville'), " &
+                                    "('ES-C3', 2, 'Cy', 'Low', 'Cy Low', 'cy-at-example', 'Eshotville')")
+        Dim search As New MiniController
+        search.SetSearch(0, True)
+        search.SearchItem("Location", "Equals", "Eshotville", "Properties")
+        search.DoSearch(False)
+        gui = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI)
+        gui.SearchResults1.SelectAll()
+    End Sub
+
+    ' Runs a step of the E-Shot group, giving each input box (under Mono a modal form with a text
+    ' box) the next answer; returns the messages shown, with those of an upload's reply if sends.
+    Private Function Run(action As Action, sends As Boolean, ParamArray answers As String()) As List(Of String)
+        Dim given As New Queue(Of String)(answers)
+        Dim before As String = services.Read("eshot.jsonl")
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       For Each box As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Controls.OfType(Of TextBox).Any()).ToList()
+                                           box.Controls.OfType(Of TextBox).Single().Text = given.Dequeue()
+                                           CType(box.AcceptButton, Button).PerformClick()
+                                       Next
+                                   End Sub
+            timer.Start()
+            Return Dialogs.Answering(Sub()
+                                         action()
+                                         If sends Then Pump(15, Function() services.Read("eshot.jsonl") <> before)
+                                         Pump(0.5, Function() False)
+                                     End Sub)
+        End Using
+    End Function
+
+    Private Shared Sub Pump(seconds As Double, done As Func(Of Boolean))
+        Dim deadline As Date = Date.Now.AddSeconds(seconds)
+        Do Until done() OrElse Date.Now > deadline
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    ' The Upload button for account Main.
+    Private Function Upload(list As String, Optional sends As Boolean = True) As List(Of String)
+        gui.BarEditItem8.EditValue = "Main"
+        Return Run(Sub() gui.BarButtonItem25.PerformClick(), sends, list)
+    End Function
+
+    Private Function Uploads() As List(Of JObject)
+        Return services.Read("eshot.jsonl").Split({ChrW(10)}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) JObject.Parse(l)).ToList()
+    End Function
+
+    Private Shared Function Logged(list As String) As String()
+        Return RRdata.DataServer.SQLQuery("SELECT ItemId FROM LogItems WHERE Subject = 'E-Mailed via E-Shot using account Main/" & list & "' ORDER BY ItemId").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub SelectedContactsGoToANewListAndEachOneIsLogged()
+        Assert.Equal({"Uploaded OK"}, Upload("Spring list"))
+        Dim sent As JObject = Uploads().Last()
+        Assert.Equal(1, CInt(sent("SubaccountID")))
+        Assert.Single(sent("GroupIds"))
+        Assert.Equal({"ann@example.com,Ann,O_Neil", "bob@example.com,Bob,Ray"},
+                     sent("Contacts").Select(Function(c) c("Email").ToString() & "," & c("Firstname").ToString() & "," & c("Lastname").ToString()).OrderBy(Function(s) s))
+        Assert.Equal({"ES-C1", "ES-C2"}, Logged("Spring list"))
+    End Sub
+
+    <Fact>
+    Public Sub AnExistingListIsFoundWhateverItsCase()
+        Upload("Autumn list")
+        Upload("AUTUMN LIST")
+        Dim last = Uploads().Skip(Uploads().Count - 2).ToList()
+        Assert.Equal(last(0)("GroupIds").ToString(), last(1)("GroupIds").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub WithoutAnAccountOrAKeyNothingIsSent()
+        Dim account As DataRow = RRdata.dtServices.Select("ServiceType = 19").Single()
+        Dim before = Uploads().Count
+        Try
+            account("AuthorisationCode") = ""
+            Assert.Equal({"You must have an API key to use the E-Shot service"}, Upload("Winter list", False))
+            account("ServiceType") = 0
+            Assert.Equal({"You must have an account to use the E-Shot emailing service"}, Upload("Winter list", False))
+        Finally
+            account("ServiceType") = 19
+            account("AuthorisationCode") = "eshotkey"
+        End Try
+        Assert.Equal(before, Uploads().Count)
+        Assert.Empty(Logged("Winter list"))
+    End Sub
+
+    <Fact>
+    Public Sub AListTheServiceWillNotMakeStopsTheUpload()
+        Dim before = Uploads().Count
+        Assert.Equal({"Error creating E-Shot List"}, Upload("   ", False))
+        Assert.Equal(before, Uploads().Count)
+        Assert.Empty(Logged("   "))
+    End Sub
+
+    ' The CSV variant (SearchGUI's Create CSV) writes the file to the Documents folder, with no key.
+    <Fact>
+    Public Sub TheCsvVariantWritesTheFileWithoutAKey()
+        Dim account As DataRow = RRdata.dtServices.Select("ServiceType = 19").Single()
+        Dim documents As String = RRdata.sMyDocs
+        RRdata.sMyDocs = services.Folder
+        Try
+            account("AuthorisationCode") = ""
+            Assert.Equal({"File " & services.Folder & "\eshot-export.csv created"}, Run(Sub() gui.SearchResults1.CreateCSV("Main", False), False, "Summer list", "eshot-export"))
+        Finally
+            account("AuthorisationCode") = "eshotkey"
+            RRdata.sMyDocs = documents
+        End Try
+        Assert.Equal({"Email,Firstname,Lastname", "bob@example.com,Bob,Ray", "ann@example.com,Ann,O_Neil"}.OrderBy(Function(s) s),
+                     services.Read("eshot-export.csv").Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).OrderBy(Function(s) s))
+    End Sub
+End Class
