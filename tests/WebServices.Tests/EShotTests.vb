@@ -13,23 +13,8 @@ Public Class EShotTests
         Me.services = services
         ' Once: log in, a document area as Form1 joins it, and a search for three contacts, all selected.
         If gui IsNot Nothing Then Return
-        Using dialog As New LoginForm1(False)
-            Dialogs.Answering(Sub()
-                                  dialog.Show()
-                                  dialog.UsernameTextBox.Text = "Admin"
-                                  dialog.PasswordTextBox.Text = "admin"
-                                  dialog.OK.PerformClick()
-                              End Sub)
-        End Using
-        RRdata.DiaryData = New DiaryBEDO
-        RRdata.DiaryData.SetTimer(New Timer)
-        Dim tabs As New Crownwood.DotNetMagic.Controls.TabControl With {.Dock = DockStyle.Fill}
-        Dim host As New Form
-        host.Controls.Add(tabs)
-        host.Show()
-        Dim controller As New TabController(tabs)
-        RRdata.DisplayForms = New DisplayForm(tabs)
-        AddHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, Sub(c, e) If TypeOf e.Item Is RSObjectModel.Document Then e.Item.Show()
+        Dialogs.LogIn("Admin", "admin")
+        Workspace.Open()
         RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Email, Location) VALUES " &
                                     "('ES-C1', 2, 'Ann', 'O''Neil', 'Ann O''Neil', 'ann@example.com', 'Eshotville'), ('ES-C2', 2, 'Bob', 'Ray', 'Bob Ray', 'MAILTO:Bob@Example.com', 'Eshotville'), " &
                                     "('ES-C3', 2, 'Cy', 'Low', 'Cy Low', 'cy-at-example', 'Eshotville')")
