@@ -105,6 +105,7 @@ Partial Class Form1
         Me.ToolStripButton11 = New ToolStripButton("SMS")
         Me.ToolStripDropDownButton2 = New ToolStripDropDownButton("Find")
         Me.ToolStripTextBox1 = New ToolStripTextBox With {.Visible = False}
+        Me.ToolStripTextBox1.TextBox.MinimumSize = New Size(100, 0) ' Mono sizes an empty tool-strip text box to its text
         Me.ToolStripDropDownButton3 = New ToolStripDropDownButton("Reminders")
         Me.ToolStripButton12 = New ToolStripButton("Help")
         Me.ToolStripMenuItem3 = New ToolStripMenuItem("Contact ID")
