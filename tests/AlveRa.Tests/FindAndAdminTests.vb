@@ -120,6 +120,17 @@ Public Class FindAndAdminTests
     End Sub
 
     <Fact>
+    Public Sub AnRSFileRepeatingAKeyIsImportedUnderNewKeys()
+        Dim xml As String = Path.Combine(server.Folder, "twice.xml")
+        File.WriteAllText(xml, "<NewDataSet><Contacts><ContactId>DUP-1</ContactId><DisplayName>First Dup</DisplayName></Contacts>" &
+                          "<Contacts><ContactId>DUP-1</ContactId><DisplayName>Second Dup</DisplayName></Contacts></NewDataSet>")
+        Assert.Equal({"Constraint error in Contacts - this is being corrected", "Data Import ok"}, Confirming(Sub() main.ImportRSFileToolStripMenuItem.PerformClick(), xml))
+        ' each row in error gets "X" + its key + a running count
+        Assert.Equal("First Dup", RRdata.DataServer.GetItem("Contacts", "XDUP-10", "DisplayName"))
+        Assert.Equal("Second Dup", RRdata.DataServer.GetItem("Contacts", "XDUP-11", "DisplayName"))
+    End Sub
+
+    <Fact>
     Public Sub BackingUpWritesACopyOfTheDatabase()
         Assert.Equal({"Database backup successful - please check the backup file"}, Confirming(Sub() main.BackupDatabaseToolStripMenuItem.PerformClick()))
         Assert.NotEmpty(Directory.GetFiles(server.Folder, "test.db.*.bak"))
