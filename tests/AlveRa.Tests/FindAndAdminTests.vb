@@ -54,6 +54,12 @@ Public Class FindAndAdminTests
         Return seen
     End Function
 
+    ' A file on this PC, as a user picks it.
+    Private Function LocalFile(name As String, text As String) As String
+        LocalFile = Path.Combine(server.Folder, name)
+        File.WriteAllText(LocalFile, text)
+    End Function
+
     <Fact>
     Public Sub FindCandidateNoOpensTheCandidate()
         AddCandidate("FND-1", "Finder", 4711)
@@ -111,8 +117,7 @@ Public Class FindAndAdminTests
 
     <Fact>
     Public Sub ImportingAnRSFileSavesItsRecords()
-        Dim xml As String = Path.Combine(server.Folder, "import.xml")
-        File.WriteAllText(xml, "<NewDataSet><Contacts><ContactId>IMP-1</ContactId><Descriptor>1</Descriptor><DisplayName>Ivan Import</DisplayName></Contacts>" &
+        Dim xml As String = LocalFile("import.xml", "<NewDataSet><Contacts><ContactId>IMP-1</ContactId><Descriptor>1</Descriptor><DisplayName>Ivan Import</DisplayName></Contacts>" &
                           "<Companies><CompanyId>IMP-CO</CompanyId><CompanyName>Imported Ltd</CompanyName></Companies></NewDataSet>")
         Assert.Equal({"Data Import ok"}, Confirming(Sub() main.ImportRSFileToolStripMenuItem.PerformClick(), xml))
         Assert.Equal("Ivan Import", RRdata.DataServer.GetItem("Contacts", "IMP-1", "DisplayName"))
@@ -121,8 +126,7 @@ Public Class FindAndAdminTests
 
     <Fact>
     Public Sub AnRSFileRepeatingAKeyIsImportedUnderNewKeys()
-        Dim xml As String = Path.Combine(server.Folder, "twice.xml")
-        File.WriteAllText(xml, "<NewDataSet><Contacts><ContactId>DUP-1</ContactId><DisplayName>First Dup</DisplayName></Contacts>" &
+        Dim xml As String = LocalFile("twice.xml", "<NewDataSet><Contacts><ContactId>DUP-1</ContactId><DisplayName>First Dup</DisplayName></Contacts>" &
                           "<Contacts><ContactId>DUP-1</ContactId><DisplayName>Second Dup</DisplayName></Contacts></NewDataSet>")
         Assert.Equal({"Constraint error in Contacts - this is being corrected", "Data Import ok"}, Confirming(Sub() main.ImportRSFileToolStripMenuItem.PerformClick(), xml))
         ' each row in error gets "X" + its key + a running count
@@ -138,8 +142,7 @@ Public Class FindAndAdminTests
 
     <Fact>
     Public Sub ATemplateSavedFromThisPCIsListedInItsFolder()
-        Dim local As String = Path.Combine(server.Folder, "welcome.htm")
-        File.WriteAllText(local, "<p>Dear {FirstName}</p>")
+        Dim local As String = LocalFile("welcome.htm", "<p>Dear {FirstName}</p>")
         Using form As New Templates
             form.Show()
             form.ComboBox1.SelectedItem = "Letters"
@@ -168,8 +171,7 @@ Public Class FindAndAdminTests
 
     <Fact>
     Public Sub EMailAddressesAreExtractedFromTheChosenCVs()
-        Dim cv As String = Path.Combine(server.Folder, "cv.txt")
-        File.WriteAllText(cv, "Ann Lee, Ann.Lee@Example.com; ann.lee@example.com, referee: bob@mail.example.org. Not: ann@home")
+        Dim cv As String = LocalFile("cv.txt", "Ann Lee, Ann.Lee@Example.com; ann.lee@example.com, referee: bob@mail.example.org. Not: ann@home")
         Using form As New ExtractEmailAddresses
             form.Show()
             Confirming(Sub() form.Button1.PerformClick(), cv)
