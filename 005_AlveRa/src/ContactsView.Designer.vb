@@ -536,6 +536,7 @@ Partial Class ContactsView
         '
         Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
         Me.ToolStripTextBox1.Size = New System.Drawing.Size(130, 23)
+        Me.ToolStripTextBox1.TextBox.MinimumSize = New System.Drawing.Size(130, 0) ' Mono sizes an empty tool-strip text box to its text
         '
         'DataGridView1
         '
