@@ -1,5 +1,5 @@
-' The Contacts explorer's search as its search box runs it: the list fills without an error, in
-' name order, with the record keys out of sight.
+' The Contacts explorer's search as its search box runs it: the box wide enough to see, the list
+' filled without an error, in name order, with the record keys out of sight.
 <Collection("Server")>
 Public Class ExplorerSearchTests
     Public Sub New(server As ServerFixture)
@@ -20,6 +20,7 @@ Public Class ExplorerSearchTests
                                            Workspace.Raise(view, "Textbox1_KeyUp", Workspace.Enter())
                                        End Sub)
         Assert.Empty(seen)
+        Assert.True(view.ToolStripTextBox1.GetPreferredSize(Drawing.Size.Empty).Width >= 100, "the search box is laid out too narrow to see")
         Assert.Equal({"Adam Seeker", "Zoe Seeker"}, view.DataGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DisplayName").Value.ToString()))
         Assert.False(view.DataGrid.Columns("ContactId").Visible)
     End Sub
