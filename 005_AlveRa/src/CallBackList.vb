@@ -97,10 +97,6 @@ Public Class CallBackList
             .AlternatingRowsDefaultCellStyle.BackColor = Color.WhiteSmoke
             .GridColor = Color.Gainsboro
             .SelectionMode = DataGridViewSelectionMode.FullRowSelect
-            ' Handlers read a row as BindingSource1(row.Index). That only holds while the grid
-            ' shows the binding source's rows one to one and in the same order, so any sorting
-            ' must go through BindingSource1.
-            .DataSource = BindingSource1
         End With
         ' Refreshes the cached diary table, which later Rows.Find lookups by DiaryItemId depend
         ' on.
@@ -231,6 +227,11 @@ Public Class CallBackList
                                                                  SqlEscape(currentUser),
                                                                  Controller.Descriptor.ToString))
             BindingSource1.DataSource = callsTable
+            ' Bound after its data (Mono builds no columns for a source that had none when bound).
+            ' Handlers read a row as BindingSource1(row.Index). That only holds while the grid
+            ' shows the binding source's rows one to one and in the same order, so any sorting
+            ' must go through BindingSource1.
+            DataGridView1.DataSource = BindingSource1
             ' These columns are written in place when calls are marked or moved, so they are made
             ' writable after each load.
             callsTable.Columns("ItemDate").ReadOnly = False

@@ -11,23 +11,12 @@ Public Module Screens
         RRdata.DiaryData.SetTimer(New Timer)
     End Sub
 
-    ' Runs the action with a main window's document area, closed at the end.
+    ' Runs the action in the message loop with the main window's document area (one for the whole
+    ' run: each TabController stays joined to the application's tabs).
     Public Sub InDocumentArea(action As Action)
+        Workspace.Open()
         NewDiary()
-        Dim tabs As New Crownwood.DotNetMagic.Controls.TabControl With {.Dock = DockStyle.Fill}
-        Using host As New Form
-            host.Controls.Add(tabs)
-            host.Show()
-            Dim controller As New TabController(tabs)
-            RRdata.DisplayForms = New DisplayForm(tabs)
-            Dim show As RSObjectModel.CollectionAddHandler = Sub(c, e) If TypeOf e.Item Is RSObjectModel.Document Then e.Item.Show()
-            AddHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, show
-            Try
-                action()
-            Finally
-                RemoveHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, show
-            End Try
-        End Using
+        Workspace.InLoop(action)
     End Sub
 
     ' Runs the action, typing the answer into the first modal box with a text box that it shows.

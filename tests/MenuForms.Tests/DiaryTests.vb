@@ -1,0 +1,52 @@
+' The diary and call-back jobs: an entry made in the week view, a call-back set on a contact and listed.
+<Collection("Server")>
+Public Class DiaryTests
+    Public Sub New(server As ServerFixture)
+        RRdata.sLogInName = "Admin"
+        RSObjectModel.Application.LoginName = "Admin"
+    End Sub
+
+    ' Right-click Wednesday > New Diary Entry, then OK in the entry dialog with a subject and a time.
+    <Fact>
+    Public Sub AWeekEntryIsSavedAndShownInTheWeekAndTheDay()
+        Dim wednesday As Date = Date.Today.AddDays(2 - (CInt(Date.Today.DayOfWeek) + 6) Mod 7)
+        InDocumentArea(Sub()
+                           Dim diary = CType(RRdata.DisplayForms.ShowForm(GetType(IDEDiary), "Diary"), IDEDiary)
+                           diary.ShowForm(1)
+                           Dialogs.Handling(Sub(box)
+                                                Dim entry = TryCast(box, DiaryEntry)
+                                                If entry Is Nothing OrElse Not entry.Visible Then Return
+                                                entry.TextBox3.Text = "Interview prep"
+                                                entry.ComboBox1.Text = "14:00"
+                                                entry.ValidateChildren()
+                                                entry.Button1.PerformClick()
+                                            End Sub, Sub() diary.weekForm.NewEntry(2))
+                           Assert.Equal({"14:00", "Interview prep"}, diary.weekForm.ListView4.Items.Cast(Of ListViewItem).Single.SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(1).Select(Function(s) s.Text))
+                           diary.DisplayDay(wednesday)
+                           Assert.Equal("Interview prep", diary.dayForm1.TextBox14.Text)
+                           Assert.True(diary.dayForm1.TextBox14.Visible)
+                           Assert.Empty(Dialogs.Answering(Sub() diary.Close()))
+                       End Sub)
+        Dim saved As DataRow = RRdata.DataServer.SQLQuery("Select ItemDate, Time, Username, Type From DiaryTable Where Subject = 'Interview prep'").Rows(0)
+        Assert.Equal({wednesday, "14:00", "Admin", "0"}, {CDate(saved(0)).Date, saved(1), saved(2), saved(3).ToString})
+    End Sub
+
+    ' Set Call Back on a candidate of the Contacts explorer, then Call Backs > Candidates lists it today.
+    <Fact>
+    Public Sub ACallBackSetOnACandidateIsListedInCallBacks()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName, MobileTel) Values ('CB1', 2, 'Cal Back', 'Back', '0777')")
+        Using form = Shown(New C3CallBack("CB1"))
+            form.DateTimePicker1.Value = Date.Today.AddHours(15)
+            form.CheckBox4.Checked = False
+            Assert.Empty(Dialogs.Answering(Sub() form.Button1.PerformClick()))
+        End Using
+        InDocumentArea(Sub()
+                           Dim calls = CType(RRdata.DisplayForms.ShowForm(GetType(CallBacks), "Call Backs"), CallBacks)
+                           Assert.Empty(Dialogs.Answering(Sub() calls.Controller.SelectCandidates()))
+                           Dim list = Application.OpenForms.OfType(Of CallBackList).Single
+                           Assert.Equal({"Cal Back"}, list.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DisplayName").Value.ToString))
+                       End Sub)
+        Dim saved As DataRow = RRdata.DataServer.SQLQuery("Select Type, Time, Username, Subject From DiaryTable Where ContactId = 'CB1'").Rows(0)
+        Assert.Equal({"3", "15:00", "Admin", "Cal Back Call Back on "}, saved.ItemArray.Select(Function(v) v.ToString))
+    End Sub
+End Class
