@@ -58,6 +58,8 @@ Public Class Contact2
         End If
         Id = drContact(0).ToString
         descriptor = CInt(drContact("Descriptor"))
+        ' a candidate inserted as a Contacts row alone (AddCV2's parsed CV) gets its Candidates row here
+        If descriptor = 2 Then AddCandidateRow(dsData.Tables("Candidates"), Id)
         ' The document takes the id, so the record's tab is found (and closed) by it.
         doc.Id = Id
         DataSource.ActiveContact = Id

@@ -1,0 +1,86 @@
+Imports System.IO
+Imports System.Reflection
+
+' The CV jobs from the program's start: a CV in the new-CVs folder made into a candidate (Add CVs,
+' Create Candidate), and a file attached to a contact and opened again; results read back from
+' the data server.
+<Collection("Server")>
+Public Class CVJobsTests
+    Public Sub New(server As ServerFixture)
+        Workspace.Ready()
+        RRdata.sNewCVs = Path.Combine(server.Folder, "NewCVs") & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(RRdata.sNewCVs)
+    End Sub
+
+    ' The CV parsing service's Services row (type 22), running until the date given.
+    Private Shared Sub Parser(expiry As Date)
+        RRdata.DataSave.SQLNonQuery("Delete From Services Where ServiceType = 22")
+        RRdata.DataSave.SQLNonQuery($"Insert Into Services (ServiceId, ServiceName, ServiceType, ConnectionString, LogonName, ExpiryDate) Values ('CV1', 'CV parser', 22, 'local', 'cvuser', '{expiry:yyyy-MM-ddT00:00:00}')")
+    End Sub
+
+    ' A CV in the new-CVs folder, made into a candidate as Add CVs' Create Candidate does once the
+    ' file is picked; returns the texts of the message boxes shown.
+    Private Shared Function CreateCandidate(name As String, lines As String) As (File As String, Seen As List(Of String))
+        Dim cv = Path.Combine(RRdata.sNewCVs, name)
+        File.WriteAllText(cv, lines)
+        ' a new screen each time: it reads the parser's row as it loads
+        Using screen As New AddCV2
+            screen.Show()
+            Return (cv, Workspace.Answering(Sub() GetType(AddCV2).GetMethod("OnCreateCandidate", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(screen, {cv})))
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub ACVInTheNewCVsFolderBecomesAParsedCandidate()
+        Parser(Date.Today.AddDays(30))
+        Dim made = CreateCandidate("paula_parker.txt", "Paula Parker" & vbLf & "4 Mill Lane, Leeds, LS1 4AB" & vbLf & "Mobile: 07700 900321" & vbLf &
+                                   "paula.parker@example.com" & vbLf & "Skills" & vbLf & "Welding, Forklift")
+        Assert.Empty(made.Seen)
+        Dim window = Workspace.Active(Of Contact2)()
+        Assert.True(Workspace.CloseActive())
+        Dim contact = Workspace.Stored("Contacts", $"ContactId = '{window.Id}'").Single()
+        Assert.Equal("Paula Parker", contact("DisplayName"))
+        Assert.Equal("07700900321", contact("MobileTel"))
+        Assert.Equal("LS1 4AB", contact("Postcode"))
+        Assert.Contains("Forklift", contact("Comments").ToString)
+        ' the parsed candidate is inserted as a Contacts row alone; its window adds the Candidates row
+        Assert.Single(Workspace.Stored("Candidates", $"ContactId = '{window.Id}'"))
+        Assert.Equal($"CVDatabase\{Date.Today:MMyyyy}\paula_parker.txt", Workspace.Stored("Attachments", $"Id = '{window.Id}' And AttachmentType = 2").Single()("Ref"))
+        Assert.False(File.Exists(made.File))
+    End Sub
+
+    <Fact>
+    Public Sub AnExpiredParserLeavesTheCVToANewUnnamedCandidate()
+        Parser(Date.Today.AddDays(-1))
+        Dim made = CreateCandidate("quentin_quill.txt", "Quentin Quill" & vbLf & "quentin.quill@example.com")
+        Assert.Contains("Daxtra CV parsing service has expired", made.Seen)
+        Assert.Empty(Workspace.Stored("Contacts", "Email = 'quentin.quill@example.com'"))
+        Dim window = Workspace.Active(Of Contact2)()
+        Assert.Equal("", window.DataSource.ContactsTable.Rows.Find(window.Id)("DisplayName").ToString)
+        Assert.Contains("Quentin Quill", window.CVSummary.RichTextBox1.Text)
+        Workspace.Answering(Sub() Workspace.CloseActive(), DialogResult.Yes)
+    End Sub
+
+    <Fact>
+    Public Sub AFileAttachedToAContactOpensAgainFromItsAttachments()
+        Dim window = Workspace.NewContact(2, "Rita", "Reference")
+        Dim letter = Path.Combine(RRdata.sNewCVs, "rita_reference.txt")
+        File.WriteAllText(letter, "Reference for Rita")
+        Dim attachments = CType(window.TabControl1.TabPages.Item("Attachments").Control, C3Attachment)
+        ' Other File's click, once the file is picked in its dialog (a text file is attached as type 2)
+        Workspace.Answering(Sub() GetType(C3Attachment).GetMethod("SaveAttachment", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(attachments, {letter, 2}))
+        Assert.True(Workspace.CloseActive())
+        Dim ref = $"Vacancies\Files\{window.Id}\rita_reference.txt"
+        Assert.Single(Workspace.Stored("Attachments", $"Id = '{window.Id}' And Ref = '{ref}'"))
+
+        RRdata.DisplayForms.ShowForm(GetType(Contact2), "Rita Reference", window.Id, 2)
+        Dim again = Workspace.Active(Of Contact2)()
+        again.TabControl1.TabPages.Item("Attachments").Selected = True
+        Dim list = CType(again.TabControl1.TabPages.Item("Attachments").Control, C3Attachment)
+        list.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, DataRowView)("Ref").ToString = ref).Selected = True
+        Workspace.Raise(list, "ToolStripButton2_Click")
+        Dim shown = Workspace.Part(Of ComboBox)(again.TabControl1.TabPages.Item("Internet").Control, "ComboBox1").Text
+        Assert.Equal("Reference for Rita", File.ReadAllText(shown))
+        Assert.True(Workspace.CloseActive())
+    End Sub
+End Class
