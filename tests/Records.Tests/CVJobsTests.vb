@@ -83,4 +83,39 @@ Public Class CVJobsTests
         Assert.Equal("Reference for Rita", File.ReadAllText(shown))
         Assert.True(Workspace.CloseActive())
     End Sub
+    <Fact>
+    Public Sub MovingAssignedCVsTakesThemOutOfTheCVDatabaseFolder()
+        Parser(Date.Today.AddDays(30))
+        CreateCandidate("mia_mover.txt", "Mia Mover" & vbLf & "mia.mover@example.com")
+        Dim window = Workspace.Active(Of Contact2)()
+        Workspace.CloseActive()
+        Dim seen = Workspace.Answering(Sub() Workspace.Raise(Workspace.Main, "MoveAssignedCVsToolStripMenuItem_Click"))
+        Assert.Equal({"Are you sure you want to move the assigned CVs to an alternative folder ?", "ok"}, seen)
+        Dim moved = $"candidatescvs\{Date.Today:MMyyyy}\mia_mover.txt"
+        Assert.Equal(moved, Workspace.Stored("Attachments", $"Id = '{window.Id}' And AttachmentType = 2").Single()("Ref"))
+        Assert.True(RRdata.DataFiles.FileExists(moved))
+        Assert.False(RRdata.DataFiles.FileExists($"CVDatabase\{Date.Today:MMyyyy}\mia_mover.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub APendingCVIsListedUntilItIsRejected()
+        Dim candidate = Workspace.NewContact(2, "Pete", "Pending")
+        Workspace.CloseActive()
+        Dim job = Workspace.NewVacancy("Pending Plc", "Painter")
+        Workspace.Shortlist(Workspace.OpenVacancy("Pending Plc"), candidate.Id, "Pete Pending")
+        Workspace.CloseActive()
+        Dim pending As PendingCvs2 = Nothing
+        ' Mono's grid neither finds the column "Username" as "UserName" nor takes the Action column
+        ' added after binding, so SetColumns shows an error here; the list itself is complete
+        Workspace.Answering(Sub() pending = CType(RRdata.DisplayForms.ShowForm(GetType(PendingCvs2), "CVs Pending"), PendingCvs2))
+        Dim item = pending.BindingSource1.Cast(Of DataRowView).Single(Function(r) r("ContactId").ToString = candidate.Id)
+        Assert.Equal("Send CV", item("Action"))
+        Assert.Equal("Harry Pending Plc", item("ClientName"))
+        pending.DataGridView1.ClearSelection()
+        pending.DataGridView1.Rows(pending.BindingSource1.IndexOf(item)).Selected = True
+        Workspace.Raise(pending, "ToolStripButton3_Click")
+        Assert.True(CBool(Workspace.Stored("CandidatesList2", $"JobNumber = '{job}'").Single()("Rejected")))
+        Assert.Contains("Pete Pending Rejected for Painter at Pending Plc", Workspace.Stored("LogItems", $"ItemId = '{candidate.Id}'").Select(Function(r) r("Subject").ToString))
+        Assert.DoesNotContain(pending.BindingSource1.Cast(Of DataRowView), Function(r) r("ContactId").ToString = candidate.Id)
+    End Sub
 End Class
