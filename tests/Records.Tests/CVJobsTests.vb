@@ -6,8 +6,11 @@ Imports System.Reflection
 ' the data server.
 <Collection("Server")>
 Public Class CVJobsTests
+    Private ReadOnly folder As String
+
     Public Sub New(server As ServerFixture)
         Workspace.Ready()
+        folder = server.Folder
         RRdata.sNewCVs = Path.Combine(server.Folder, "NewCVs") & Path.DirectorySeparatorChar
         Directory.CreateDirectory(RRdata.sNewCVs)
     End Sub
@@ -64,7 +67,7 @@ Public Class CVJobsTests
     <Fact>
     Public Sub AFileAttachedToAContactOpensAgainFromItsAttachments()
         Dim window = Workspace.NewContact(2, "Rita", "Reference")
-        Dim letter = Path.Combine(RRdata.sNewCVs, "rita_reference.txt")
+        Dim letter = Path.Combine(folder, "rita_reference.txt")
         File.WriteAllText(letter, "Reference for Rita")
         Dim attachments = CType(window.TabControl1.TabPages.Item("Attachments").Control, C3Attachment)
         ' Other File's click, once the file is picked in its dialog (a text file is attached as type 2)
@@ -117,5 +120,15 @@ Public Class CVJobsTests
         Assert.True(CBool(Workspace.Stored("CandidatesList2", $"JobNumber = '{job}'").Single()("Rejected")))
         Assert.Contains("Pete Pending Rejected for Painter at Pending Plc", Workspace.Stored("LogItems", $"ItemId = '{candidate.Id}'").Select(Function(r) r("Subject").ToString))
         Assert.DoesNotContain(pending.BindingSource1.Cast(Of DataRowView), Function(r) r("ContactId").ToString = candidate.Id)
+    End Sub
+    <Fact>
+    Public Sub CVsSentToTheDatabaseLeaveTheNewCVsFolder()
+        File.WriteAllText(Path.Combine(RRdata.sNewCVs, "sid_sender.txt"), "Sid Sender")
+        Using screen As New AddCV2
+            screen.Show()
+            Assert.Equal({"CVs Added to Database"}, Workspace.Answering(Sub() Workspace.Raise(screen, "ToolStripButton2_Click")))
+        End Using
+        Assert.Empty(Directory.GetFiles(RRdata.sNewCVs))
+        Assert.Equal("Sid Sender", RRdata.DataFiles.GetFileAsString($"CVDatabase\{Date.Today:MMyyyy}\sid_sender.txt"))
     End Sub
 End Class
