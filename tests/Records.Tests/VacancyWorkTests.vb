@@ -1,0 +1,63 @@
+Imports System.IO
+
+' The vacancy work jobs from the program's start: the long list, the shortlist's summaries and exports.
+<Collection("Server")>
+Public Class VacancyWorkTests
+    Private ReadOnly server As ServerFixture
+
+    Public Sub New(server As ServerFixture)
+        Me.server = server
+        Workspace.Ready()
+    End Sub
+
+    Private Shared Function Drop(payload As String) As DragEventArgs
+        Return New DragEventArgs(New DataObject(DataFormats.CommaSeparatedValue, payload), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+    End Function
+
+    ' The lines of the sheet the Excel stand-in writes into a new EXCEL_OUTPUT folder while the action runs.
+    Private Function Sheet(name As String, action As Action) As String()
+        Dim folder = Path.Combine(server.Folder, "excel-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("EXCEL_OUTPUT", folder)
+        action()
+        Dim deadline = Date.Now.AddSeconds(10)
+        Do
+            Dim found = If(Directory.Exists(folder), Directory.GetFiles(folder, "*." & name & ".csv"), {})
+            If found.Length > 0 Then Return File.ReadAllLines(found(0))
+            If Date.Now > deadline Then Throw New FileNotFoundException(name)
+            Threading.Thread.Sleep(100)
+        Loop
+    End Function
+
+    <Fact>
+    Public Sub AVacancyDroppedOnACandidatesLongListShowsOnTheVacancysLongList()
+        Dim job = Workspace.NewVacancy("Long Haul", "Trucker")
+        Dim candidate = Workspace.NewContact(2, "Lena", "Longlist")
+        Dim page = candidate.TabControl1.TabPages.Item("LongList")
+        page.Selected = True
+        Dim mine = CType(page.Control, CandidateVacancies)
+        Workspace.Raise(mine, "DataGridView1_DragDrop", Drop($"1,{job}"), mine.DataGridView1)
+        Assert.Equal(1, mine.DataGridView1.Rows.Count)
+        Assert.True(Workspace.CloseActive())
+
+        page = Workspace.OpenVacancy("Long Haul").TabControl1.TabPages.Item("LongList")
+        page.Selected = True
+        Dim row = CType(CType(page.Control, LongList).DataGridView1.Rows(0).DataBoundItem, DataRowView)
+        Assert.Equal("Lena Longlist", row("DisplayName"))
+        Assert.Equal("Added", row("Status"))
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
+    <Fact>
+    Public Sub TheFullSummaryListsTheShortlistInASheet()
+        Dim candidate = Workspace.NewContact(2, "Fay", "Summary")
+        Workspace.CloseActive()
+        Workspace.NewVacancy("Summit Survey", "Surveyor")
+        Dim list = Workspace.Shortlist(Workspace.OpenVacancy("Summit Survey"), candidate.Id, "Fay Summary")
+        Dim lines = Sheet("Candidates Summary", Sub() Workspace.Raise(list, "ToolStripMenuItem4_Click"))
+        Assert.StartsWith(",Summit Survey  -  Surveyor,", lines(1))
+        Assert.StartsWith(",Candidate,Job Title,Employer", lines(3))
+        Assert.StartsWith(",Fay Summary,", lines(5))
+        Assert.EndsWith(",None,Fay,Summary,", lines(5))
+        Assert.True(Workspace.CloseActive())
+    End Sub
+End Class
