@@ -60,4 +60,27 @@ Public Class VacancyWorkTests
         Assert.EndsWith(",None,Fay,Summary,", lines(5))
         Assert.True(Workspace.CloseActive())
     End Sub
+    <Fact>
+    Public Sub AJobSpecOpenedFromAFileIsStoredAndItsEditsSaved()
+        Dim job = Workspace.NewVacancy("Spec Steel", "Welder")
+        Dim page = Workspace.OpenVacancy("Spec Steel").TabControl1.TabPages.Item("JobSpec")
+        page.Selected = True
+        Dim spec = CType(page.Control, JobSpec)
+        Dim file = Path.Combine(server.Folder, "welder.txt")
+        IO.File.WriteAllText(file, "Welder wanted for steel frames")
+        ' the Open dialog: the file's name typed, Open clicked
+        Workspace.Filling(Of Form)(Sub(f)
+                                       f.Controls.OfType(Of ComboBox).Single(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.Text = "").Text = file
+                                       f.Controls.OfType(Of Button).Single(Function(b) b.Text = "Open").PerformClick()
+                                   End Sub, Sub() Workspace.Raise(spec, "ToolStripButton1_Click"))
+        Assert.Equal("Welder wanted for steel frames", spec.RichTextBox1.Text.Trim())
+        spec.RichTextBox1.AppendText(" in Leeds")
+        spec.RichTextBox1.Modified = True ' as typing leaves it
+        Assert.True(Workspace.CloseActive())
+        Dim current = Workspace.Stored("Attachments", $"Id = '{job}' AND AttachmentType = 12").Single()
+        Assert.Equal($"Vacancies\JobSpecs\{job}\welder.rtf", current("Ref"))
+        Assert.Single(Workspace.Stored("Attachments", $"Id = '{job}' AND AttachmentType = 8 AND Filename = 'welder.txt'"))
+        Dim stored As New RichTextBox With {.Rtf = RRdata.DataFiles.GetFileAsString(current("Ref").ToString)}
+        Assert.Equal("Welder wanted for steel frames in Leeds", stored.Text.Trim())
+    End Sub
 End Class
