@@ -14,6 +14,11 @@ Public Class VacancyWorkTests
         Return New DragEventArgs(New DataObject(DataFormats.CommaSeparatedValue, payload), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
     End Function
 
+    ' The one control of type T inside a window.
+    Private Shared Function Shown(Of T As Control)(window As Control) As T
+        Return If(window.Controls.OfType(Of T).FirstOrDefault(), window.Controls.Cast(Of Control).Select(Function(c) Shown(Of T)(c)).FirstOrDefault(Function(c) c IsNot Nothing))
+    End Function
+
     ' The lines of the sheet the Excel stand-in writes into a new EXCEL_OUTPUT folder while the action runs.
     Private Function Sheet(name As String, action As Action) As String()
         Dim folder = Path.Combine(server.Folder, "excel-" & Guid.NewGuid().ToString("N"))
@@ -82,5 +87,19 @@ Public Class VacancyWorkTests
         Assert.Single(Workspace.Stored("Attachments", $"Id = '{job}' AND AttachmentType = 8 AND Filename = 'welder.txt'"))
         Dim stored As New RichTextBox With {.Rtf = RRdata.DataFiles.GetFileAsString(current("Ref").ToString)}
         Assert.Equal("Welder wanted for steel frames in Leeds", stored.Text.Trim())
+    End Sub
+    <Fact>
+    Public Sub MyListsShowTheUsersCandidatesAndVacancies()
+        Workspace.NewContact(2, "Mia", "Mine")
+        Workspace.CloseActive()
+        Workspace.NewVacancy("Mine Shafts", "Miner")
+        RRdata.DisplayForms.ShowForm(GetType(Listing2), "My Candidates", 2)
+        Dim candidates = Shown(Of ListContacts)(Workspace.Active(Of Listing2)())
+        Assert.Contains("Mia Mine", candidates.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DisplayName").Value.ToString))
+        Assert.True(Workspace.CloseActive())
+        RRdata.DisplayForms.ShowForm(GetType(Listing2), "My Vacancies", 3)
+        Dim vacancies = Shown(Of ListVacancies)(Workspace.Active(Of Listing2)())
+        Assert.Contains("Mine Shafts", vacancies.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Company").Value.ToString))
+        Assert.True(Workspace.CloseActive())
     End Sub
 End Class
