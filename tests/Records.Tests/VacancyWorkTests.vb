@@ -66,9 +66,12 @@ Public Class VacancyWorkTests
         Assert.True(Workspace.CloseActive())
     End Sub
     <Fact>
-    Public Sub AJobSpecOpenedFromAFileIsStoredAndItsEditsSaved()
+    Public Sub AJobSpecOpenedFromAFileIsStoredEditedAndEmailed()
+        Dim candidate = Workspace.NewContact(2, "Eve", "Emailed")
+        Workspace.CloseActive()
         Dim job = Workspace.NewVacancy("Spec Steel", "Welder")
-        Dim page = Workspace.OpenVacancy("Spec Steel").TabControl1.TabPages.Item("JobSpec")
+        Dim vacancy = Workspace.OpenVacancy("Spec Steel")
+        Dim page = vacancy.TabControl1.TabPages.Item("JobSpec")
         page.Selected = True
         Dim spec = CType(page.Control, JobSpec)
         Dim file = Path.Combine(server.Folder, "welder.txt")
@@ -81,6 +84,18 @@ Public Class VacancyWorkTests
         Assert.Equal("Welder wanted for steel frames", spec.RichTextBox1.Text.Trim())
         spec.RichTextBox1.AppendText(" in Leeds")
         spec.RichTextBox1.Modified = True ' as typing leaves it
+
+        ' E-Mail > Job Spec on the shortlist, the current spec picked from its menu
+        Dim list = Workspace.Shortlist(vacancy, candidate.Id, "Eve Emailed")
+        list.DataGridView1.Rows(0).Selected = True
+        Dim ref = vacancy.DataSource.AttachmentsTable.Select("AttachmentType = 12").Single()("Ref").ToString
+        Workspace.Raise(list, "SendJobSpec", sender:=New MenuItem With {.Tag = ref})
+        Dim mailer = Workspace.Active(Of Emailer2)()
+        Assert.Equal($"Job Spec for position of Welder  Our Ref: {job}", mailer.ComboBox1.Text)
+        Assert.Equal("welder.rtf", mailer.ListView1.Items.Cast(Of ListViewItem).Single().Text)
+        Workspace.Answering(Sub() Workspace.CloseActive())
+
+        Workspace.Activate(vacancy)
         Assert.True(Workspace.CloseActive())
         Dim current = Workspace.Stored("Attachments", $"Id = '{job}' AND AttachmentType = 12").Single()
         Assert.Equal($"Vacancies\JobSpecs\{job}\welder.rtf", current("Ref"))
@@ -88,6 +103,7 @@ Public Class VacancyWorkTests
         Dim stored As New RichTextBox With {.Rtf = RRdata.DataFiles.GetFileAsString(current("Ref").ToString)}
         Assert.Equal("Welder wanted for steel frames in Leeds", stored.Text.Trim())
     End Sub
+
     <Fact>
     Public Sub MyListsShowTheUsersCandidatesAndVacancies()
         Workspace.NewContact(2, "Mia", "Mine")
