@@ -66,6 +66,22 @@ Public Class VacancyWorkTests
         Assert.True(Workspace.CloseActive())
     End Sub
     <Fact>
+    Public Sub AShortlistTemplateDroppedOnTheShortlistIsFilledIn()
+        Dim candidate = Workspace.NewContact(2, "Tom", "Template")
+        Workspace.CloseActive()
+        Workspace.NewVacancy("Tile Trade", "Tiler")
+        Dim list = Workspace.Shortlist(Workspace.OpenVacancy("Tile Trade"), candidate.Id, "Tom Template")
+        Dim templates = Path.Combine(server.Folder, "files", "Templates", "Documents")
+        Directory.CreateDirectory(templates)
+        File.WriteAllText(Path.Combine(templates, "Shortlist27.xls"), "")
+        ' the template dragged in from the Documents explorer
+        Dim lines = Sheet("Sheet1", Sub() Workspace.Raise(list, "DataGridView1_DragDrop", Drop("23,Templates\Documents\Shortlist27.xls,Templates\Documents,Shortlist27.xls"), list.DataGridView1))
+        Assert.StartsWith(",,,,Tile Trade - Tiler,", lines(2))
+        Assert.StartsWith(",Tom,Template,", lines(5))
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
+    <Fact>
     Public Sub AJobSpecOpenedFromAFileIsStoredEditedAndEmailed()
         Dim candidate = Workspace.NewContact(2, "Eve", "Emailed")
         Workspace.CloseActive()
