@@ -1,6 +1,7 @@
 Imports System.IO
 
-' The vacancy work jobs from the program's start: the long list, the shortlist's summaries and exports.
+' The vacancy work jobs from the program's start: the long list, the shortlist's summaries and exports,
+' the job spec and the user's own lists.
 <Collection("Server")>
 Public Class VacancyWorkTests
     Private ReadOnly server As ServerFixture
@@ -27,7 +28,10 @@ Public Class VacancyWorkTests
         Dim deadline = Date.Now.AddSeconds(10)
         Do
             Dim found = If(Directory.Exists(folder), Directory.GetFiles(folder, "*." & name & ".csv"), {})
-            If found.Length > 0 Then Return File.ReadAllLines(found(0))
+            If found.Length > 0 Then
+                Threading.Thread.Sleep(1000) ' the stand-in writes again after a later change
+                Return File.ReadAllLines(found(0))
+            End If
             If Date.Now > deadline Then Throw New FileNotFoundException(name)
             Threading.Thread.Sleep(100)
         Loop
