@@ -20,6 +20,15 @@ Public Class VacancyWorkTests
         Return If(window.Controls.OfType(Of T).FirstOrDefault(), window.Controls.Cast(Of Control).Select(Function(c) Shown(Of T)(c)).FirstOrDefault(Function(c) c IsNot Nothing))
     End Function
 
+    ' A new candidate shortlisted on a new vacancy, whose window stays open on its Candidates tab.
+    Private Shared Function Shortlisted(first As String, last As String, company As String, position As String) As (Job As String, Vacancy As Vacancy3, List As ListCandidates3)
+        Dim candidate = Workspace.NewContact(2, first, last)
+        Workspace.CloseActive()
+        Dim job = Workspace.NewVacancy(company, position)
+        Dim vacancy = Workspace.OpenVacancy(company)
+        Return (job, vacancy, Workspace.Shortlist(vacancy, candidate.Id, first & " " & last))
+    End Function
+
     ' The lines of the sheet the Excel stand-in writes into a new EXCEL_OUTPUT folder while the action runs.
     Private Function Sheet(name As String, action As Action) As String()
         Dim folder = Path.Combine(server.Folder, "excel-" & Guid.NewGuid().ToString("N"))
@@ -58,10 +67,7 @@ Public Class VacancyWorkTests
 
     <Fact>
     Public Sub TheFullSummaryListsTheShortlistInASheet()
-        Dim candidate = Workspace.NewContact(2, "Fay", "Summary")
-        Workspace.CloseActive()
-        Workspace.NewVacancy("Summit Survey", "Surveyor")
-        Dim list = Workspace.Shortlist(Workspace.OpenVacancy("Summit Survey"), candidate.Id, "Fay Summary")
+        Dim list = Shortlisted("Fay", "Summary", "Summit Survey", "Surveyor").List
         Dim lines = Sheet("Candidates Summary", Sub() Workspace.Raise(list, "ToolStripMenuItem4_Click"))
         Assert.StartsWith(",Summit Survey  -  Surveyor,", lines(1))
         Assert.StartsWith(",Candidate,Job Title,Employer", lines(3))
@@ -69,12 +75,10 @@ Public Class VacancyWorkTests
         Assert.EndsWith(",None,Fay,Summary,", lines(5))
         Assert.True(Workspace.CloseActive())
     End Sub
+
     <Fact>
     Public Sub AShortlistTemplateDroppedOnTheShortlistIsFilledIn()
-        Dim candidate = Workspace.NewContact(2, "Tom", "Template")
-        Workspace.CloseActive()
-        Workspace.NewVacancy("Tile Trade", "Tiler")
-        Dim list = Workspace.Shortlist(Workspace.OpenVacancy("Tile Trade"), candidate.Id, "Tom Template")
+        Dim list = Shortlisted("Tom", "Template", "Tile Trade", "Tiler").List
         Dim templates = Path.Combine(server.Folder, "files", "Templates", "Documents")
         Directory.CreateDirectory(templates)
         File.WriteAllText(Path.Combine(templates, "Shortlist27.xls"), "")
@@ -87,11 +91,9 @@ Public Class VacancyWorkTests
 
     <Fact>
     Public Sub AJobSpecOpenedFromAFileIsStoredEditedAndEmailed()
-        Dim candidate = Workspace.NewContact(2, "Eve", "Emailed")
-        Workspace.CloseActive()
-        Dim job = Workspace.NewVacancy("Spec Steel", "Welder")
-        Dim vacancy = Workspace.OpenVacancy("Spec Steel")
-        Dim page = vacancy.TabControl1.TabPages.Item("JobSpec")
+        Dim made = Shortlisted("Eve", "Emailed", "Spec Steel", "Welder")
+        Dim job = made.Job
+        Dim page = made.Vacancy.TabControl1.TabPages.Item("JobSpec")
         page.Selected = True
         Dim spec = CType(page.Control, JobSpec)
         Dim file = Path.Combine(server.Folder, "welder.txt")
@@ -106,16 +108,16 @@ Public Class VacancyWorkTests
         spec.RichTextBox1.Modified = True ' as typing leaves it
 
         ' E-Mail > Job Spec on the shortlist, the current spec picked from its menu
-        Dim list = Workspace.Shortlist(vacancy, candidate.Id, "Eve Emailed")
+        Dim list = made.List
         list.DataGridView1.Rows(0).Selected = True
-        Dim ref = vacancy.DataSource.AttachmentsTable.Select("AttachmentType = 12").Single()("Ref").ToString
+        Dim ref = made.Vacancy.DataSource.AttachmentsTable.Select("AttachmentType = 12").Single()("Ref").ToString
         Workspace.Raise(list, "SendJobSpec", sender:=New MenuItem With {.Tag = ref})
         Dim mailer = Workspace.Active(Of Emailer2)()
         Assert.Equal($"Job Spec for position of Welder  Our Ref: {job}", mailer.ComboBox1.Text)
         Assert.Equal("welder.rtf", mailer.ListView1.Items.Cast(Of ListViewItem).Single().Text)
         Workspace.Answering(Sub() Workspace.CloseActive())
 
-        Workspace.Activate(vacancy)
+        Workspace.Activate(made.Vacancy)
         Assert.True(Workspace.CloseActive())
         Dim current = Workspace.Stored("Attachments", $"Id = '{job}' AND AttachmentType = 12").Single()
         Assert.Equal($"Vacancies\JobSpecs\{job}\welder.rtf", current("Ref"))
