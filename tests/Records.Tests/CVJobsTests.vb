@@ -131,4 +131,20 @@ Public Class CVJobsTests
         Assert.Empty(Directory.GetFiles(RRdata.sNewCVs))
         Assert.Equal("Sid Sender", RRdata.DataFiles.GetFileAsString($"CVDatabase\{Date.Today:MMyyyy}\sid_sender.txt"))
     End Sub
+    <Fact>
+    Public Sub ACVSentToTheClientIsMarkedOnTheShortlist()
+        Dim candidate = Workspace.NewContact(2, "Sue", "Sent")
+        Workspace.CloseActive()
+        Dim job = Workspace.NewVacancy("Sending Co", "Sorter")
+        Dim list = Workspace.Shortlist(Workspace.OpenVacancy("Sending Co"), candidate.Id, "Sue Sent")
+        list.DataGridView1.Rows(0).Selected = True
+        Dim day = Date.Today.AddDays(-2)
+        ' the CV Sent button asks for the day in its date dialog
+        Workspace.Filling(Of DateSelector)(Sub(f) Workspace.Raise(f, "MonthCalendar1_DateSelected", New DateRangeEventArgs(day, day)), Sub() Workspace.Raise(list, "Button2_Click"))
+        Assert.True(Workspace.CloseActive())
+        Dim row = Workspace.Stored("CandidatesList2", $"JobNumber = '{job}'").Single()
+        Assert.True(CBool(row("CVSent")))
+        Assert.Equal(day, CDate(row("DateCVSent")).Date)
+        Assert.Contains("CV Sent to Harry Sending Co at Sending Co", Workspace.Stored("LogItems", $"ItemId = '{candidate.Id}'").Select(Function(r) r("Subject").ToString))
+    End Sub
 End Class
