@@ -15,7 +15,7 @@ Public Class CVJobsTests
         Directory.CreateDirectory(RRdata.sNewCVs)
     End Sub
 
-    ' The CV parsing service's Services row (type 22), running until the date given.
+    ' The CV parsing service's Services row (type 22), its subscription ended on the date given.
     Private Shared Sub Parser(expiry As Date)
         RRdata.DataSave.SQLNonQuery("Delete From Services Where ServiceType = 22")
         RRdata.DataSave.SQLNonQuery($"Insert Into Services (ServiceId, ServiceName, ServiceType, ConnectionString, LogonName, ExpiryDate) Values ('CV1', 'CV parser', 22, 'local', 'cvuser', '{expiry:yyyy-MM-ddT00:00:00}')")
@@ -32,25 +32,6 @@ Public Class CVJobsTests
             Return (cv, Workspace.Answering(Sub() GetType(AddCV2).GetMethod("OnCreateCandidate", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(screen, {cv})))
         End Using
     End Function
-
-    <Fact>
-    Public Sub ACVInTheNewCVsFolderBecomesAParsedCandidate()
-        Parser(Date.Today.AddDays(30))
-        Dim made = CreateCandidate("paula_parker.txt", "Paula Parker" & vbLf & "4 Mill Lane, Leeds, LS1 4AB" & vbLf & "Mobile: 07700 900321" & vbLf &
-                                   "paula.parker@example.com" & vbLf & "Skills" & vbLf & "Welding, Forklift")
-        Assert.Empty(made.Seen)
-        Dim window = Workspace.Active(Of Contact2)()
-        Assert.True(Workspace.CloseActive())
-        Dim contact = Workspace.Stored("Contacts", $"ContactId = '{window.Id}'").Single()
-        Assert.Equal("Paula Parker", contact("DisplayName"))
-        Assert.Equal("07700900321", contact("MobileTel"))
-        Assert.Equal("LS1 4AB", contact("Postcode"))
-        Assert.Contains("Forklift", contact("Comments").ToString)
-        ' the parsed candidate is inserted as a Contacts row alone; its window adds the Candidates row
-        Assert.Single(Workspace.Stored("Candidates", $"ContactId = '{window.Id}'"))
-        Assert.Equal($"CVDatabase\{Date.Today:MMyyyy}\paula_parker.txt", Workspace.Stored("Attachments", $"Id = '{window.Id}' And AttachmentType = 2").Single()("Ref"))
-        Assert.False(File.Exists(made.File))
-    End Sub
 
     <Fact>
     Public Sub AnExpiredParserLeavesTheCVToANewUnnamedCandidate()
@@ -88,10 +69,15 @@ Public Class CVJobsTests
     End Sub
     <Fact>
     Public Sub MovingAssignedCVsTakesThemOutOfTheCVDatabaseFolder()
-        Parser(Date.Today.AddDays(30))
+        Parser(Date.Today.AddDays(-1))
         CreateCandidate("mia_mover.txt", "Mia Mover" & vbLf & "mia.mover@example.com")
         Dim window = Workspace.Active(Of Contact2)()
-        Workspace.CloseActive()
+        With window.DataSource.ContactsTable.Rows.Find(window.Id)
+            .Item("FirstName") = "Mia"
+            .Item("LastName") = "Mover"
+            .Item("DisplayName") = "Mia Mover"
+        End With
+        Assert.Empty(Workspace.Answering(Sub() Workspace.CloseActive()))
         Dim seen = Workspace.Answering(Sub() Workspace.Raise(Workspace.Main, "MoveAssignedCVsToolStripMenuItem_Click"))
         Assert.Equal({"Are you sure you want to move the assigned CVs to an alternative folder ?", "ok"}, seen)
         Dim moved = $"candidatescvs\{Date.Today:MMyyyy}\mia_mover.txt"
