@@ -1,4 +1,4 @@
-' The diary and call-back jobs: an entry made in the week view, a call-back set on a contact and listed.
+' The diary jobs: an entry made in the week view, a call-back set on a contact and listed, the Today page.
 <Collection("Server")>
 Public Class DiaryTests
     Public Sub New(server As ServerFixture)
@@ -49,4 +49,33 @@ Public Class DiaryTests
         Dim saved As DataRow = RRdata.DataServer.SQLQuery("Select Type, Time, Username, Subject From DiaryTable Where ContactId = 'CB1'").Rows(0)
         Assert.Equal({"3", "15:00", "Admin", "Cal Back Call Back on "}, saved.ItemArray.Select(Function(v) v.ToString))
     End Sub
+
+    ' Today on the tool strip: today's diary in the day view beside the clients added today.
+    <Fact>
+    Public Sub TheTodayPageShowsTodaysDiaryAndTheClientsAddedToday()
+        RRdata.userId = "U1"
+        RSObjectModel.Application.UIStyle = "Office 2003"
+        RRdata.DataSave.SQLNonQuery(String.Format("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName, LastUser, RegDate) Values ('TD1', 1, 'Tod Day', 'Day', 'U1', '{0:yyyy-MM-dd HH:mm:ss}')", Date.Now))
+        InDocumentArea(Sub()
+                           Dim note As DataRow = RRdata.DiaryData.GetNewEntry
+                           note("Type") = 0
+                           note("Username") = "Admin"
+                           note("ItemDate") = Date.Today
+                           note("Time") = "10:00"
+                           note("Subject") = "Team meeting"
+                           RRdata.DiaryData.DiaryTable.Rows.Add(note)
+                           Dim today = CType(RRdata.DisplayForms.ShowForm(GetType(StartForm), "Today Page"), StartForm)
+                           Dim day As DayForm = Inside(Of DayForm)(today)
+                           Assert.Equal("Team meeting", day.TextBox6.Text)
+                           Assert.Equal({"Tod Day"}, Inside(Of RecentContacts2)(today).ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+                       End Sub)
+    End Sub
+
+    Private Shared Function Inside(Of T As Control)(parent As Control) As T
+        For Each c As Control In parent.Controls
+            Dim found As T = If(TryCast(c, T), Inside(Of T)(c))
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
 End Class
