@@ -61,6 +61,10 @@ Public Class ServerFixture
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' Disposed here, the open windows are not left to Mono's finalizers as the test domain unloads.
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Dispose()
+        Next
         CleanUp({server}, Folder)
     End Sub
 
