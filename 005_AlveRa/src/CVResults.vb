@@ -170,6 +170,9 @@ Partial Public Class CVResults
             'Add search results to the grid data source
             dtResults.Merge(dtSearch)
             dtSearch.Dispose()
+            ' Rebound: Mono's grid adds no columns for those the merge brought to a bound table.
+            DataGridView1.DataSource = Nothing
+            DataGridView1.DataSource = dvResults
 
             If DataGridView1.Columns.Contains("System.Search.HitCount") Then
                 dvResults.Sort = "System.Search.HitCount DESC"

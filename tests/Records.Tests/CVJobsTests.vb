@@ -46,6 +46,22 @@ Public Class CVJobsTests
     End Sub
 
     <Fact>
+    Public Sub ACVInTheDatabaseIsFoundByItsText()
+        Parser(Date.Today.AddDays(-1))
+        CreateCandidate("sid_searcher.txt", "Sid Searcher" & vbLf & "Crane driver, Xylophonist")
+        Workspace.Answering(Sub() Workspace.CloseActive())
+        Dim search = CType(RRdata.DisplayForms.ShowForm(GetType(WDSSearch2), "CV Search"), WDSSearch2)
+        Dim control = CType(RSObjectModel.Application.ActiveDocument.DataObject, SearchControl)
+        control.SearchString = "xylophonist"
+        Assert.Empty(Workspace.Answering(AddressOf control.QuickSearch))
+        Dim results = CType(GetType(WDSSearch2).GetField("Results", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(search), CVResults)
+        Dim row = Assert.Single(results.DataGridView1.Rows.Cast(Of DataGridViewRow))
+        Assert.Equal("sid_searcher.txt", row.Cells("SYSTEM.FILENAME").Value)
+        Assert.True(results.DataGridView1.Columns("SYSTEM.FILENAME").Visible)
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
+    <Fact>
     Public Sub AFileAttachedToAContactOpensAgainFromItsAttachments()
         Dim window = Workspace.NewContact(2, "Rita", "Reference")
         Dim letter = Path.Combine(folder, "rita_reference.txt")
