@@ -115,6 +115,9 @@ Public Class PendingCvs2
                 .DataType = Type.GetType("System.String")
             }
             dtShortList.Columns.Add(myColumn)
+            ' Rebound: Mono's grid adds no column for one its bound table gains.
+            DataGridView1.DataSource = Nothing
+            DataGridView1.DataSource = BindingSource1
 
             For Each col As DataGridViewColumn In DataGridView1.Columns
                 col.Visible = False
@@ -136,8 +139,8 @@ Public Class PendingCvs2
                 .Columns("CandidateRef").DefaultCellStyle.Format = "d8"
                 .Columns("DateCVSent").Visible = True
                 .Columns("Position").Visible = True
-                .Columns("Username").Visible = True
-                .Columns("Username").HeaderText = "User"
+                .Columns("UserName").Visible = True
+                .Columns("UserName").HeaderText = "User"
                 .Columns("Action").Visible = True
 
 

@@ -110,9 +110,8 @@ Public Class CVJobsTests
         Workspace.Shortlist(Workspace.OpenVacancy("Pending Plc"), candidate.Id, "Pete Pending")
         Workspace.CloseActive()
         Dim pending As PendingCvs2 = Nothing
-        ' Mono's grid neither finds the column "Username" as "UserName" nor takes the Action column
-        ' added after binding, so SetColumns shows an error here; the list itself is complete
-        Workspace.Answering(Sub() pending = CType(RRdata.DisplayForms.ShowForm(GetType(PendingCvs2), "CVs Pending"), PendingCvs2))
+        Assert.Empty(Workspace.Answering(Sub() pending = CType(RRdata.DisplayForms.ShowForm(GetType(PendingCvs2), "CVs Pending"), PendingCvs2)))
+        Assert.True(pending.DataGridView1.Columns("Action").Visible)
         Dim item = pending.BindingSource1.Cast(Of DataRowView).Single(Function(r) r("ContactId").ToString = candidate.Id)
         Assert.Equal("Send CV", item("Action"))
         Assert.Equal("Harry Pending Plc", item("ClientName"))
