@@ -608,7 +608,7 @@ Public Class C3Attachment
       ' The new row's key from column 0 is looked up in the AttachmentId column of the freshly
       ' filtered view. It is found because its Id is contactId.
       Dim idx As Integer = BindingSource1.Find("AttachmentId", drRow(0).ToString)
-      DataGridView1.CurrentCell = DataGridView1.Rows(idx).Cells(DataGridView1.FirstDisplayedCell.ColumnIndex)
+      DataGridView1.CurrentCell = DataGridView1.Rows(idx).Cells(DataGridView1.FirstDisplayedScrollingColumnIndex) ' Mono leaves FirstDisplayedCell unset
       DataGridView1.Rows(idx).Selected = True
       If CType(RSObjectModel.Application.Settings, Settings).IsSupplyRoom Then
         ToolStripComboBox1.DroppedDown = True

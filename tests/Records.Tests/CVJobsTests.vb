@@ -68,7 +68,8 @@ Public Class CVJobsTests
         File.WriteAllText(letter, "Reference for Rita")
         Dim attachments = CType(window.TabControl1.TabPages.Item("Attachments").Control, C3Attachment)
         ' Other File's click, once the file is picked in its dialog (a text file is attached as type 2)
-        Workspace.Answering(Sub() GetType(C3Attachment).GetMethod("SaveAttachment", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(attachments, {letter, 2}))
+        window.TabControl1.TabPages.Item("Attachments").Selected = True
+        Assert.Empty(Workspace.Answering(Sub() GetType(C3Attachment).GetMethod("SaveAttachment", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(attachments, {letter, 2})))
         Assert.True(Workspace.CloseActive())
         Dim ref = $"Vacancies\Files\{window.Id}\rita_reference.txt"
         Assert.Single(Workspace.Stored("Attachments", $"Id = '{window.Id}' And Ref = '{ref}'"))
