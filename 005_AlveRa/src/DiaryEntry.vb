@@ -149,6 +149,8 @@ Public Class DiaryEntry
             Dim DateBinding As New Binding("Value", drRow, "ItemDate")
             AddHandler DateBinding.Format, AddressOf DateFormat
             AddHandler DateBinding.Parse, AddressOf DateParse
+            ' Mono's binding writes the picker's value back on every validation (closing included), undoing the time OK sets
+            DateBinding.DataSourceUpdateMode = DataSourceUpdateMode.OnPropertyChanged
             Me.DateTimePicker1.DataBindings.Add(DateBinding)
 
             ' Call backs show their descriptor in ComboBox5

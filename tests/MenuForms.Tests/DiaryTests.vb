@@ -28,7 +28,7 @@ Public Class DiaryTests
                            Assert.Empty(Dialogs.Answering(Sub() diary.Close()))
                        End Sub)
         Dim saved As DataRow = RRdata.DataServer.SQLQuery("Select ItemDate, Time, Username, Type From DiaryTable Where Subject = 'Interview prep'").Rows(0)
-        Assert.Equal({wednesday, "14:00", "Admin", "0"}, {CDate(saved(0)).Date, saved(1), saved(2), saved(3).ToString})
+        Assert.Equal({wednesday.AddHours(14), "14:00", "Admin", "0"}, {CDate(saved(0)), saved(1), saved(2), saved(3).ToString})
     End Sub
 
     ' Set Call Back on a candidate of the Contacts explorer, then Call Backs > Candidates lists it today.
