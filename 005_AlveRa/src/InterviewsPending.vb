@@ -186,6 +186,8 @@ Public Class InterviewsPending
     End Sub
 
     Private Sub DataGridView1_RowsRemoved(sender As Object, e As DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved
+        ' Mono's grid removes its rows while the closed tab disposes it, after EndEdit let go of DataSource.
+        If Disposing Then Return
         RSObjectModel.Application.ShowStatus(Me, BindingSource1.Count.ToString & " Interview Items")
         ' When the last row goes, the contact shown for it is cleared.
         If BindingSource1.Count = 0 Then
