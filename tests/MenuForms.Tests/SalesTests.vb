@@ -1,4 +1,4 @@
-' The sales calls job: the call list made from the clients, a call ticked, the list saved and read back.
+' The sales jobs: the sales calls list made, ticked, saved and read back; a candidate put into the organiser's stages.
 <Collection("Server")>
 Public Class SalesTests
     Public Sub New(server As ServerFixture)
@@ -27,6 +27,26 @@ Public Class SalesTests
                        End Sub)
         Assert.Equal("3", RRdata.DataServer.SQLQuery("Select Type From HotLists Where ObjectId = 'SC1' And Username = 'Admin'").Rows.Cast(Of DataRow).Single()(0).ToString)
     End Sub
+
+    ' Organiser, as its drop handlers call the board's model (OrganiserMain's Load reaches the main
+    ' window's default instance, so the form itself is not built here): a candidate dragged in joins
+    ' the board unassigned, and its tile dropped on the Available stage is saved there.
+    <Fact>
+    Public Sub ACandidateDraggedIntoTheOrganiserIsSavedInTheStageItIsMovedTo()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, FirstName, LastName) Values ('OR1', 2, 'Olga Org', 'Olga', 'Org')")
+        Dim board As New OrganiserModel
+        board.AddCandidate("OR1")
+        Assert.Equal("UnAssigned", Stage("OR1"))
+        Dim tiles = board.GetCandidates()
+        Assert.Equal({"OR1:UnAssigned", ":PlacedNotStarted", ":Finishing", ":Onboarding", ":Available"}, tiles.Select(Function(t) t.ContactId & ":" & t.ItemEvent.ToString))
+        board.UpdateCollectionsStatus(tiles.FindIndex(Function(t) t.ContactId = "OR1"), "Available")
+        Assert.Equal("Available", Stage("OR1"))
+        Assert.Equal(OrganiserModel.OrgEvent.Available, New OrganiserModel().GetCandidates().Single(Function(t) t.ContactId = "OR1").ItemEvent)
+    End Sub
+
+    Private Shared Function Stage(id As String) As String
+        Return RRdata.DataServer.SQLQuery($"Select Status From Collections Where ItemType = 5 And Username = 'Admin' And ObjectId = '{id}'").Rows.Cast(Of DataRow).Single()(0).ToString
+    End Function
 
     ' Clients (tool strip) > Sales Calls; the Clients page stays open as the desktop tab does.
     Private Shared Function SalesCalls() As CallList
