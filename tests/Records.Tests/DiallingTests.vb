@@ -1,0 +1,35 @@
+Imports System.IO
+
+' Click-to-dial (a record's telephone links, where the SPS setting and a ServiceType 48 row are on):
+' the link sends the contact's number, the user's own number and the caller id to the dialler's
+' stand-in (stubs/PhoneDialler).
+<Collection("Server")>
+Public Class DiallingTests
+    Private ReadOnly folder As String
+
+    Public Sub New(server As ServerFixture)
+        Workspace.Ready()
+        folder = server.Folder
+    End Sub
+
+    <Fact>
+    Public Sub TheWorkNumberLinkDialsTheTemplateNumberThroughTheDialler()
+        Dim port = ServerFixture.FreePort(), calls = Path.Combine(folder, "calls.txt")
+        Dim dialler = Process.Start(New ProcessStartInfo("mono", $"""{ServerFixture.StandIn("PhoneDialler")}"" -port {port} -out ""{calls}""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        dialler.StandardOutput.ReadLine()
+        Dim settings = CType(RSObjectModel.Application.Settings, Settings)
+        RRdata.dtServices.Select("ServiceType=48").Single()("ConnectionString") = $"http://127.0.0.1:{port}/dial"
+        RRdata.dtUsers.Rows.Find(RRdata.userId)("DonkyUserId") = "01632 960111"
+        settings.IsSPS = True
+        Try
+            Dim window = Workspace.NewContact(1, "Dan", "Dial")
+            window.DataSource.ContactsTable.Rows.Find(window.Id)("TelTemplate") = "+44 1632 960222"
+            Assert.Empty(Workspace.Answering(Sub() Workspace.Raise(window.PersonalPanel, "LinkLabel31_LinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))))
+            Assert.Matches("\tdialuser\tfrom 01632 960111\tto 00441632960222\tcaller id 441632960000\n$", File.ReadAllText(calls))
+            Workspace.CloseActive()
+        Finally
+            settings.IsSPS = False
+            dialler.Kill()
+        End Try
+    End Sub
+End Class
