@@ -13,9 +13,9 @@ Public Class CVAttachDetail
         TextBox1.Text = If(saveAs.StartsWith("Don't") OrElse Not IsPlainFileName(saveAs), row("AttachmentName").ToString, saveAs)
     End Sub
 
+    ' The import's own rule (OutLookInterface.IsPlainFileName), and not blank.
     Public Shared Function IsPlainFileName(ByVal fileName As String) As Boolean
-        If String.IsNullOrWhiteSpace(fileName) OrElse fileName = "." OrElse fileName = ".." Then Return False
-        Return fileName.IndexOfAny(IO.Path.GetInvalidFileNameChars()) < 0 AndAlso Not fileName.Contains("\")
+        Return Not String.IsNullOrWhiteSpace(fileName) AndAlso OutLookInterface.IsPlainFileName(fileName)
     End Function
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click

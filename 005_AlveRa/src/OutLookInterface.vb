@@ -465,7 +465,7 @@ Public Class OutLookInterface
     ''' Path.GetInvalidFileNameChars gives False, and so does a backslash, a separator where
     ''' MONO_IOMAP maps paths.
     ''' </summary>
-    Private Function IsPlainFileName(ByVal fileName As String) As Boolean
+    Friend Shared Function IsPlainFileName(ByVal fileName As String) As Boolean
         If String.IsNullOrEmpty(fileName) Then Return False
         If fileName = "." OrElse fileName = ".." Then Return False
         Return fileName.IndexOfAny(Path.GetInvalidFileNameChars()) < 0 AndAlso Not fileName.Contains("\")
