@@ -76,6 +76,15 @@ Public Class ServerFixture
         listener.Stop()
     End Function
 
+    ' Starts the built stand-in stubs/<name> on a free loopback port with the arguments given;
+    ' returns once it listens (it prints its first line then), with its address.
+    Public Shared Function StartStandIn(name As String, ParamArray args As String()) As (Process As Process, Address As String)
+        Dim port As Integer = FreePort()
+        Dim p As Process = Process.Start(New ProcessStartInfo("mono", String.Join(" ", {"""" & StandIn(name) & """", "-port", port.ToString}.Concat(args.Select(Function(a) """" & a & """")))) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        If p.StandardOutput.ReadLine() Is Nothing Then Throw New InvalidOperationException(name & " did not start")
+        Return (p, "http://127.0.0.1:" & port)
+    End Function
+
     ' The built program of the stand-in stubs/<name>.
     Public Shared Function StandIn(name As String) As String
         Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", name, "bin", "Debug", "net48", name & ".exe"))

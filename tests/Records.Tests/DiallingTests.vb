@@ -14,11 +14,10 @@ Public Class DiallingTests
 
     <Fact>
     Public Sub TheWorkNumberLinkDialsTheTemplateNumberThroughTheDialler()
-        Dim port = ServerFixture.FreePort(), calls = Path.Combine(folder, "calls.txt")
-        Dim dialler = Process.Start(New ProcessStartInfo("mono", $"""{ServerFixture.StandIn("PhoneDialler")}"" -port {port} -out ""{calls}""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        dialler.StandardOutput.ReadLine()
+        Dim calls = Path.Combine(folder, "calls.txt")
+        Dim dialler = ServerFixture.StartStandIn("PhoneDialler", "-out", calls)
         Dim settings = CType(RSObjectModel.Application.Settings, Settings)
-        RRdata.dtServices.Select("ServiceType=48").Single()("ConnectionString") = $"http://127.0.0.1:{port}/dial"
+        RRdata.dtServices.Select("ServiceType=48").Single()("ConnectionString") = dialler.Address & "/dial"
         RRdata.dtUsers.Rows.Find(RRdata.userId)("DonkyUserId") = "01632 960111"
         settings.IsSPS = True
         Try
@@ -29,7 +28,7 @@ Public Class DiallingTests
             Workspace.CloseActive()
         Finally
             settings.IsSPS = False
-            dialler.Kill()
+            dialler.Process.Kill()
         End Try
     End Sub
 End Class

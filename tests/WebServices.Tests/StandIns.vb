@@ -22,14 +22,11 @@ Public Class StandIns
         SetAppSetting("EShotHost", Start("EShotApi", "-token", "eshotkey", "-out", Path.Combine(Folder, "eshot.jsonl")))
     End Sub
 
-    ' The stand-in's address; it prints its first line once it listens.
+    ' The stand-in's address, once it listens.
     Private Function Start(name As String, ParamArray args As String()) As String
-        Dim port As Integer = ServerFixture.FreePort()
-        Dim exe As String = ServerFixture.StandIn(name)
-        Dim p As Process = Process.Start(New ProcessStartInfo("mono", String.Join(" ", {"""" & exe & """", "-port", port.ToString}.Concat(args.Select(Function(a) """" & a & """")))) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        processes.Add(p)
-        If p.StandardOutput.ReadLine() Is Nothing Then Throw New InvalidOperationException(name & " did not start")
-        Return "http://127.0.0.1:" & port
+        Dim started = ServerFixture.StartStandIn(name, args)
+        processes.Add(started.Process)
+        Return started.Address
     End Function
 
     Public Function Read(file As String) As String
