@@ -6,9 +6,11 @@ cd "$(dirname "$0")"
 export MONO_IOMAP=all DOTNET_CLI_TELEMETRY_OPTOUT=1 DOTNET_NOLOGO=1
 dotnet build AlveRa.sln -nologo -v:q || { echo "build failed"; exit 1; }
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
-passed=0; failed=0; status=0
+passed=0; failed=0; status=0; display=110
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
-  out=$(timeout 900 xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1)
+  # each project its own display number: an Xvfb still shutting down removes its display's socket
+  display=$((display + 1))
+  out=$(timeout 900 xvfb-run -n $display -a mono "$runner" "$dll" -noshadow 2>&1)
   echo "$out"
   line=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' <<<"$out" | tail -1)
   read -r t e f s < <(sed 's/[^0-9 ]//g' <<<"$line")
