@@ -1,16 +1,25 @@
 #!/usr/bin/env bash
-# Builds every part in AlveRa.sln, then runs each test project under Mono in Xvfb.
+# Builds every part in AlveRa.sln, then runs each test project under Mono in one Xvfb.
 # Usage: bash build.sh          (build and test)
 set -uo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all DOTNET_CLI_TELEMETRY_OPTOUT=1 DOTNET_NOLOGO=1
 dotnet build AlveRa.sln -nologo -v:q || { echo "build failed"; exit 1; }
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
-passed=0; failed=0; status=0; display=110
+# one X server for every test project, kept as it is between them (-noreset); ready once it has
+# written its display number
+xdisplay=$(mktemp)
+Xvfb -displayfd 3 -screen 0 1280x1024x24 -noreset -nolisten tcp 3>"$xdisplay" 2>/dev/null &
+xvfb=$!; trap 'kill $xvfb; rm -f "$xdisplay"' EXIT
+for _ in $(seq 100); do [[ -s $xdisplay ]] && break; sleep 0.1; done
+export DISPLAY=:$(cat "$xdisplay")
+passed=0; failed=0; status=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
-  # each project its own display number: an Xvfb still shutting down removes its display's socket
-  display=$((display + 1))
-  out=$(timeout 900 xvfb-run -n $display -a mono "$runner" "$dll" -noshadow 2>&1)
+  # now and then Mono's first connection to the display fails, and with it every test: run again once
+  for _ in 1 2; do
+    out=$(timeout 900 mono "$runner" "$dll" -noshadow 2>&1)
+    grep -q "Could not open display" <<<"$out" || break
+  done
   echo "$out"
   line=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' <<<"$out" | tail -1)
   read -r t e f s < <(sed 's/[^0-9 ]//g' <<<"$line")
