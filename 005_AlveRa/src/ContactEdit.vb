@@ -73,7 +73,12 @@ Public Class ContactEdit
             Dim opened As Boolean = DataSource.NewItem
             If Not Contact2.SaveData(DataSource.GetDataSet) Then Return False
             DataSource.NewItem = False
-            If opened AndAlso CInt(Row("Descriptor")) > 0 Then RRdata.DisplayForms.ShowForm(GetType(Contact2), Row("DisplayName").ToString, Row(0).ToString, Row("Descriptor"))
+            If opened AndAlso CInt(Row("Descriptor")) > 0 Then
+                ' the "Entered" log and journal entry of the contact window's first save (Contact2.SaveRecord)
+                DataSource.CreateLog(0, Row(0).ToString, "Entered", "", 1, Now, Row("CompanyId").ToString)
+                DataSource.InsertJournalEntry(13 + CInt(Row("Descriptor")), Row(0).ToString, Row("DisplayName").ToString, Row("Company").ToString)
+                RRdata.DisplayForms.ShowForm(GetType(Contact2), Row("DisplayName").ToString, Row(0).ToString, Row("Descriptor"))
+            End If
         End If
         If Row.Table Is DataSource.ContactsTable Then ContactObj = DataSource.GetContactObj(Row(0).ToString)
         Return True

@@ -29,8 +29,13 @@ Public Class QuickEntry
                 Row(box.Name) = entered(box.Name)
             Next
             Row("DisplayName") = entered("DisplayName")
-            Row.EndEdit()
         End If
+        ' The numbers as the contact window keeps them: as typed in their templates, digits only.
+        Row("TelTemplate") = TableLayoutPanel1.Controls("WorkTel").Text.Trim
+        Row("WorkTel") = EditTels.Digits(Row("TelTemplate").ToString)
+        Row("MobileTelTemplate") = TableLayoutPanel1.Controls("MobileTel").Text.Trim
+        Row("MobileTel") = EditTels.Digits(Row("MobileTelTemplate").ToString)
+        Row.EndEdit()
         Return MyBase.Accepted()
     End Function
 End Class
