@@ -1520,6 +1520,7 @@ System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
     End Sub
 
     Public Sub EndEdit()
+        companyForm.EndEdit()
         drCompany.EndEdit()
     End Sub
 

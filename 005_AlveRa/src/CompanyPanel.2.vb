@@ -231,6 +231,8 @@ Partial Public Class CompanyPanel
     Private Sub OnCompanyNameEntered(ByVal Name As String)
         BindingSource1.Current("CompanyName") = Name
         BindingSource1.EndEdit()
+        ' the box shows the name (Mono's binding does not follow the row), as EndEdit writes it back
+        TextBox1.DataBindings("Text").ReadValue()
         ' Raised after EndEdit, so listeners see the committed name with the company key from
         ' column 0.
         RaiseEvent CompanyNameEntered(Name, CStr(BindingSource1.Current(0)))
