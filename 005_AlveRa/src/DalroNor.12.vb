@@ -274,6 +274,8 @@ Partial Public Class DalroNor
     Private Sub Company_Select(ByVal sender As Object, ByVal e As EventArgs)
         BindingSource1.Current.item("Company") = sender.text
         BindingSource1.Current.item("CompanyId") = sender.tag.ToString()
+        ' a chosen name is no hand edit (EndEdit); Mono keeps the typed flag when the text is set
+        TextBox3.Modified = False
         RemoveHandlers()
         Try
             Cursor.Current = Cursors.WaitCursor
