@@ -19,7 +19,7 @@ namespace GarteLix
             : Db.Empty(t));
 
         internal static readonly string[] ContactLinks = { "ContactId", "ObjectId", "ItemId", "Id", "RefsId", "BankDetailsId", "CandidateId" };
-        internal static readonly string[] CompanyLinks = { "CompanyId", "ObjectId", "ItemId", "Id" };
+        internal static readonly string[] CompanyLinks = { "CompanyId", "ContactId", "ObjectId", "ItemId", "Id" };
         internal static readonly string[] VacancyLinks = { "JobNumber", "VacancyId", "ObjectId", "ItemId", "Id" };
 
         static readonly string[] Lookups = { "Users", "Teams", "Settings", "Services", "Sectors", "Segments", "JobTitles", "Skills", "SkillAliases", "Status",
@@ -86,7 +86,7 @@ namespace GarteLix
 
         public DataTable GetContactsIndex(string SearchString) => Db.Run(ContactsIndex + SearchString, "Contacts");
 
-        public DataTable GetCompaniesIndex(string SearchString) => Db.Run(CompaniesIndex + SearchString, "Companies");
+        public DataTable GetCompaniesIndex(string SearchString) => Db.Run(CompaniesIndex + SearchString, "CompaniesIndex");
 
         public DataTable GetVacanciesIndex(string SearchString) =>
             Db.Run("SELECT JobNumber, VacancyId, Company, CompanyId, JobTitle, Username, AccessList, Status, RegDate FROM Vacancies WHERE " + SearchString, "Vacancies");
