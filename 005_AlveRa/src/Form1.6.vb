@@ -407,6 +407,7 @@ Partial Public Class Form1
     Private Sub LogInAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogInAsToolStripMenuItem.Click
         ' The previous user is kept so it can be restored when the login dialog is not confirmed.
         Dim prevUser As String = RRdata.sLogInName
+        Dim prevUserId As String = RRdata.userId
         Dim loginform As New LoginForm1(altBranding)
         Try
             If loginform.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -431,6 +432,7 @@ Partial Public Class Form1
                 If RRdata.TeamAccessRules IsNot Nothing Then RRdata.TeamAccessRules.InitialiseUser()
             Else
                 RRdata.sLogInName = prevUser
+                RRdata.userId = prevUserId
             End If
 
             ' Team sectors and the desktop are reset whether or not the login succeeded.
