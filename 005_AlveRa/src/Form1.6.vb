@@ -294,7 +294,7 @@ Partial Public Class Form1
     ''' Every hover queries the data service for counts. Socket and web errors only change the
     ''' status label, any other error is ignored, and the cursor is always reset.
     ''' </summary>
-    Private Sub ToolStripStatusLabel2_MouseHover(sender As Object, e As EventArgs) Handles ToolStripStatusLabel2.MouseHover
+    Private Sub ToolStripStatusLabel2_MouseHover(sender As Object, e As EventArgs) Handles ToolStripStatusLabel2.MouseEnter
         Try
             Cursor.Current = Cursors.WaitCursor
             Dim DataCounts = RRdata.DataProperties.DataCounts()
