@@ -425,8 +425,8 @@ Partial Public Class Form1
 
         Dim sFile As String
 
-        ' The file is expected under the Program Files folder. LoadFile reads it as RTF.
-        sFile = My.Computer.FileSystem.SpecialDirectories.ProgramFiles & "\EVRORO\RSClient\Docs\WhatsNew.rtf"
+        ' The file ships in the program's own folder. LoadFile reads it as RTF.
+        sFile = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Docs\WhatsNew.rtf")
         Dim rtf As New RTFPanel
         rtf.RichTextBox1.LoadFile(sFile)
         rtf.ShowDialog()
