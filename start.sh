@@ -26,6 +26,8 @@ svc DotDigitalApi -port 5106 -out "$out/dotdigital"
 svc PhoneDialler -port 5107 -out "$out/calls.txt"
 svc TimeSheetPortal -port 5108 -out "$out/tsp.jsonl"
 svc EShotApi -port 5109 -token eshotkey -out "$out/eshot.jsonl"
+# the web browser's stand-in, started as msedge.exe: records each URL it is asked to open
+export PATH=$PWD/stubs/msedge:$PATH BROWSER_OUTPUT=$out/browser.txt
 # the SMTP server the first data's Services row names (127.0.0.1, port 25, so root only): Debian's
 # python3-aiosmtpd keeps each mail in the Maildir $out/mail
 /usr/bin/python3 -m aiosmtpd -n -l 127.0.0.1:25 -c aiosmtpd.handlers.Mailbox "$out/mail" &
