@@ -294,7 +294,7 @@ Partial Public Class Form1
     ''' Every hover queries the data service for counts. Socket and web errors only change the
     ''' status label, any other error is ignored, and the cursor is always reset.
     ''' </summary>
-    Private Sub ToolStripStatusLabel2_MouseHover(sender As Object, e As EventArgs) Handles ToolStripStatusLabel2.MouseHover
+    Private Sub ToolStripStatusLabel2_MouseHover(sender As Object, e As EventArgs) Handles ToolStripStatusLabel2.MouseEnter
         Try
             Cursor.Current = Cursors.WaitCursor
             Dim DataCounts = RRdata.DataProperties.DataCounts()
@@ -407,6 +407,7 @@ Partial Public Class Form1
     Private Sub LogInAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogInAsToolStripMenuItem.Click
         ' The previous user is kept so it can be restored when the login dialog is not confirmed.
         Dim prevUser As String = RRdata.sLogInName
+        Dim prevUserId As String = RRdata.userId
         Dim loginform As New LoginForm1(altBranding)
         Try
             If loginform.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -431,6 +432,7 @@ Partial Public Class Form1
                 If RRdata.TeamAccessRules IsNot Nothing Then RRdata.TeamAccessRules.InitialiseUser()
             Else
                 RRdata.sLogInName = prevUser
+                RRdata.userId = prevUserId
             End If
 
             ' Team sectors and the desktop are reset whether or not the login succeeded.
