@@ -11,7 +11,6 @@ Partial Public Class SearchGUI
         doc = RSObjectModel.Application.ActiveDocument
         DataSource = New BusinessComponent
         Controller = New SearchController
-        AddHandler Me.Load, AddressOf SearchGUI_Load
     End Sub
 
 End Class

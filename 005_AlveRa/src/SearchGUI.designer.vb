@@ -217,6 +217,8 @@ Partial Class SearchGUI
         Me.RibbonControl1.RepositoryItems.AddRange(New DevExpress.XtraEditors.Repository.RepositoryItem() {Me.RepositoryItemTextEdit1, Me.RepositoryItemTextEdit2, Me.RepositoryItemTextEdit3, Me.RepositoryItemTextEdit4, Me.RepositoryItemTextEdit5, Me.RepositoryItemComboBox1, Me.RepositoryItemComboBox2, Me.RepositoryItemComboBox3, Me.RepositoryItemComboBox4})
         AddHandler Me.Load, AddressOf SearchGUI_Load
         Me.ClientSize = New Size(1100, 700)
+        ' Set before the form has a window: under Mono a change once it has one makes the window again and runs SearchGUI_Load a second time.
+        Me.ShowInTaskbar = False
         Me.Name = "SearchGUI"
         Me.Text = "Search"
     End Sub

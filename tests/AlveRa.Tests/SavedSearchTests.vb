@@ -1,0 +1,20 @@
+' Search & Mailings: a search saved before is loaded once when the search window opens, and
+' Perform Search runs it again.
+<Collection("Server")>
+Public Class SavedSearchTests
+    Public Sub New(server As ServerFixture)
+    End Sub
+
+    <Fact>
+    Public Sub ASavedSearchIsListedOnceAndRunsAgain()
+        Dialogs.LogIn("Admin", "admin")
+        Workspace.Open()
+        RRdata.DataSave.SQLNonQuery("Insert Into Searches (SearchId, Name, SearchTable, SearchFor, SearchString, IncludePlaced, Access, Originator, TeamCode) Values ('SAVED1', 'Londoners', 'Contacts', 'Candidates', 'City1', 0, 'Private', 'Admin', '')")
+        RRdata.DataSave.SQLNonQuery("Insert Into SearchItems (SearchItemId, SearchId, Name, SearchType, SearchField, ItemIndex, SearchString, StringValue, Operator, HitsCount, IsNumeric, CertificateId) Values ('SAVED1I', 'SAVED1', 'City1', 'Properties', 'City', 1, 'City StartsWith Lon', 'Lon', 'StartsWith', '', 0, '')")
+        Dim gui As SearchGUI = Nothing
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() gui = CType(RRdata.DisplayForms.ShowForm(GetType(SearchGUI), "Search"), SearchGUI))))
+        Dim saved As Search = Assert.Single(gui.Controller.Searches.Cast(Of Search).Where(Function(s) s.SearchId = "SAVED1"))
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() gui.Controller.RunSearch(saved))))
+        Assert.Equal("Search Results - Londoners", gui.Controller.ResultsTab.Title)
+    End Sub
+End Class
