@@ -155,7 +155,7 @@ Partial Class ListCandidates3
         Me.Label2 = New Label With {.Name = "Label2", .Text = "Notes", .AutoSize = True, .Location = New Point(8, 115)}
         Me.LinkLabel1 = New LinkLabel With {.Name = "LinkLabel1", .Text = "Delete Interview", .AutoSize = True, .Location = New Point(515, 115)}
         Me.RichTextBox1 = New RichTextBox With {.Name = "RichTextBox1", .Location = New Point(8, 131), .Size = New Size(500, 100), .ContextMenuStrip = Me.ContextMenuStrip2}
-        Me.DataGridView2 = New DataGridView With {.Name = "DataGridView2", .AllowUserToAddRows = False, .Location = New Point(514, 131), .Size = New Size(440, 100)}
+        Me.DataGridView2 = New DataGridView With {.Name = "DataGridView2", .AllowUserToAddRows = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .Location = New Point(514, 131), .Size = New Size(440, 100)}
         Me.DataGridView1 = New DataGridView With {.Name = "DataGridView1", .ContextMenuStrip = Me.ContextMenuStrip1, .AllowDrop = True, .Dock = DockStyle.Fill}
         Me.Panel1.Controls.AddRange(New Control() {Me.CheckBox2, Me.CheckBox3, Me.CheckBox10, Me.CheckBox6, Me.CheckBox8, Me.CheckBox7, Me.CheckBox9, Me.CheckBox5, Me.CheckBox1, Me.CheckBox11, Me.CheckBox12, Me.CheckBox4, Me.TextBox1, Me.Button2, Me.Button5, Me.LinkLabel2, Me.TextBox2, Me.Button3, Me.Button1, Me.Button4, Me.Label2, Me.LinkLabel1, Me.RichTextBox1, Me.DataGridView2})
         Me.Controls.AddRange(New Control() {Me.DataGridView1, Me.Panel1, Me.ToolStrip1})
