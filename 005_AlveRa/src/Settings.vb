@@ -22,7 +22,6 @@ Public Class Settings
     <RowId(310)> Public Property CVsToAssignedFolder As Boolean
     <RowId(311)> Public Property CallBacksToUserCalendar As Boolean
     <RowId(312)> Public Property CanChangeUsername As Boolean
-    <RowId(313)> Public Property CanDeleteAttachments As Boolean
     <RowId(314)> Public Property CanGuestSaveChanges As Boolean
     <RowId(315)> Public Property CandidateAltContact As Boolean
     <RowId(316)> Public Property CandidateCustomData As Boolean
@@ -162,6 +161,13 @@ Public Class Settings
     Public ReadOnly Property SettingsTable As DataTable
         Get
             Return RRdata.dtSettings
+        End Get
+    End Property
+
+    ' the attachment screens' rule: only a manager or administrator removes an attachment
+    Public ReadOnly Property CanDeleteAttachments As Boolean
+        Get
+            Return IsManager()
         End Get
     End Property
 
