@@ -778,7 +778,7 @@ Public Class SQLIssuer
         dt = New DataTable
         RecipientsTable()
         For Each recipient As Recipient In recipients
-            If Not String.Equals(recipient.SentStatus.ToLower, "sent") Then
+            If Not String.Equals(recipient.SentStatus, "sent", StringComparison.OrdinalIgnoreCase) Then
                 Dim row As DataRow = dt.NewRow
                 row.Item(0) = recipient.ItemName
                 row.Item(1) = recipient.EmailAddr
