@@ -169,7 +169,9 @@ namespace Crownwood.DotNetMagic.Controls
             s.Items.SelectMany(g => g is TabGroupSequence q ? Leaves(q) : new[] { (TabGroupLeaf)g });
         public TabGroupLeaf FirstLeaf() => Leaves(root).FirstOrDefault();
         public TabGroupLeaf LastLeaf() => Leaves(root).LastOrDefault();
-        public TabGroupLeaf NextLeaf(TabGroupLeaf leaf) => Leaves(root).SkipWhile(l => l != leaf).Skip(1).FirstOrDefault();
+        // Past the last leaf: null, which ends a walk; once every leaf is emptied (a form closing down clears a fixed count of leaves) the first again.
+        public TabGroupLeaf NextLeaf(TabGroupLeaf leaf) => Leaves(root).SkipWhile(l => l != leaf).Skip(1).FirstOrDefault()
+            ?? (Leaves(root).All(l => l.TabPages.Count == 0) ? FirstLeaf() : null);
 
         internal void OnPageChanged(TabGroupLeaf leaf, TabPage page)
         {
