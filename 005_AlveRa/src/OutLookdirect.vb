@@ -330,12 +330,12 @@ Public Class OutlookDirect
                 For Each acc In accounts
                     If (SelectedEmailAddress = acc.DisplayName.ToString().ToLower()) Then
                         objItem.SendUsingAccount = acc
-                        System.Runtime.InteropServices.Marshal.ReleaseComObject(acc)
+                        If System.Runtime.InteropServices.Marshal.IsComObject(acc) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(acc)
                         Exit For
                     End If
                 Next
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(ns)
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(accounts)
+                If System.Runtime.InteropServices.Marshal.IsComObject(ns) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(ns)
+                If System.Runtime.InteropServices.Marshal.IsComObject(accounts) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(accounts)
             Catch ex As Exception
                 MessageBox.Show(ex.ToString)
             End Try
