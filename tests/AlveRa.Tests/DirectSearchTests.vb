@@ -13,18 +13,11 @@ Public Class DirectSearchTests
         Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() emailer = CType(RRdata.DisplayForms.ShowForm(GetType(Emailer2), "E-Mailer"), Emailer2))))
         ' Add Address, the address typed in its box and OK pressed
         Dialogs.Handling(Sub(f)
-                             Dim box = AllControls(f).OfType(Of TextBox).First()
-                             box.Text = "walk.in@example.com"
+                             f.Controls.OfType(Of TextBox).First().Text = "walk.in@example.com"
                              f.AcceptButton.PerformClick()
                          End Sub, Sub() emailer.BarButtonItem11.PerformClick())
-        Dim seen = Dialogs.Answering(Sub() Workspace.InLoop(Sub() emailer.BarButtonItem13.PerformClick()))
-        Assert.Empty(seen)
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() emailer.BarButtonItem13.PerformClick())))
         Dim grid = CType(GetType(SQLIssuer).GetProperty("DataGridView1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(RSObjectModel.Application.ActiveDocument.Inspector), DataGridView)
-        Dim listed = grid.Rows.Cast(Of DataGridViewRow)
-        Assert.Equal({"walk.in@example.com"}, listed.Select(Function(r) r.Cells(1).Value.ToString))
+        Assert.Equal({"walk.in@example.com"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Email").Value.ToString))
     End Sub
-
-    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
-    End Function
 End Class
