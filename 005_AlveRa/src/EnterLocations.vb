@@ -35,13 +35,8 @@ Public Class EnterLocations
 
     Private Sub ShowHelp()
         Dim hfl As String
-        ' A network-deployed install keeps its docs in its data directory, other installs under
-        ' the program folder. If the file is missing the help box stays empty.
-        If ApplicationDeployment.IsNetworkDeployed Then
-            hfl = ApplicationDeployment.CurrentDeployment.DataDirectory
-        Else
-            hfl = RRdata.programFolder & "EVRORO\RSClient"
-        End If
+        ' The docs are kept under the program folder. If the file is missing the help box stays empty.
+        hfl = RRdata.programFolder & "EVRORO\RSClient"
         hfl = hfl & "\Docs\LocationsHelp.rtf"
         If File.Exists(hfl) Then RichTextBox1.LoadFile(hfl)
     End Sub

@@ -312,13 +312,8 @@ Partial Public Class ListCandidates3
     Private Sub ShowHelpDocumentToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ShowHelpDocumentToolStripMenuItem.Click
 
         Dim path As String
-        ' A network-deployed install reads the help document from its deployment data directory.
-        ' Otherwise it reads from the program folder.
-        If System.Deployment.Application.ApplicationDeployment.IsNetworkDeployed Then
-            path = System.Deployment.Application.ApplicationDeployment.CurrentDeployment.DataDirectory
-        Else
-            path = RRdata.programFolder + "EVRORO\RSClient"
-        End If
+        ' The help document is read from the program folder.
+        path = RRdata.programFolder + "EVRORO\RSClient"
 
         Dim wordApp As Microsoft.Office.Interop.Word.Application = Nothing
         Dim wordDoc As Microsoft.Office.Interop.Word.Document = Nothing
