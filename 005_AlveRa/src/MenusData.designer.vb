@@ -165,6 +165,7 @@ Partial Class MenusData
         '
         Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
         Me.ToolStripTextBox1.Size = New System.Drawing.Size(100, 25)
+        Me.ToolStripTextBox1.TextBox.MinimumSize = New System.Drawing.Size(100, 0) ' Mono sizes an empty tool-strip text box to its text
         '
         'DataGridView1
         '
