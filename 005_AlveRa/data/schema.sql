@@ -1,6 +1,6 @@
 -- Schema of the data the program keeps (SQLite), read by the data server's stand-in when it makes a new database.
 CREATE TABLE Users (UserId TEXT PRIMARY KEY, UserName TEXT, Password TEXT, ShortUser TEXT, Email TEXT, TeamId TEXT, UserStatus INT, Suspended BIT, RSClientVersion TEXT, AllowMenuAccess BIT, AllowExport BIT, AllowDelete BIT, AllowBulkEmail BIT, SignaturesOnServer BIT, DonkyUserId TEXT, Notes TEXT);
-CREATE TABLE Teams (TeamId TEXT PRIMARY KEY, TeamName TEXT, TeamCode TEXT, TeamManager TEXT);
+CREATE TABLE Teams (TeamId TEXT PRIMARY KEY, TeamName TEXT, Description TEXT, TeamCode TEXT, TeamManager TEXT);
 CREATE TABLE Settings (SettingsId TEXT PRIMARY KEY, Id INT, Username TEXT, UserId TEXT, StrValue1 TEXT, StrValue2 TEXT, IntValue1 INT, BoolValue1 BIT, SettingDate DATETIME);
 CREATE TABLE Services (ServiceId TEXT PRIMARY KEY, ServiceName TEXT, ServiceType INT, SiteCode TEXT, ServiceProvider TEXT, ConnectionString TEXT, LogonName TEXT, Password TEXT, Description TEXT, ExpiryDate DATETIME, UsersLicenced INT, AuthorisationCode TEXT, ItemValue1 TEXT);
 CREATE TABLE Sectors (SectorId TEXT PRIMARY KEY, Sector TEXT);

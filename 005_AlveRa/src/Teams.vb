@@ -22,8 +22,8 @@ Public Class Teams
       End With
 
       'Setup data
+      BindingSource1.DataMember = "Teams" ' before the source, as Mono lists the DataSet itself in between
       BindingSource1.DataSource = CType(RSObjectModel.Application.CustomTables, DataSet)
-      BindingSource1.DataMember = "Teams"
       BindingSource1.Sort = "TeamName ASC"
 
       'Formatting the DataGridView  
@@ -198,7 +198,7 @@ Public Class Teams
     Dim drvUser As DataRowView
     '  Get user for Team
     ListBox1.Items.Clear()
-    If BindingSource1.Current Is Nothing Then
+    If BindingSource1.Position < 0 Then ' Mono raises this at position -1 while binding a list that has rows, where Current throws
       ListBox2.Items.Clear()
       Exit Sub
     End If
