@@ -671,4 +671,16 @@ Public Class WebManager
 
 #End Region
 
+    ' Mono's DataGrid edits its current cell on entering and ends the edit on leaving, both of which
+    ' throw while the grid has no rows (a click away from the empty grid ended the program).
+    Private Class VacanciesGrid
+        Inherits DataGrid
+        Protected Overrides Sub OnEnter(e As EventArgs)
+            If ListManager IsNot Nothing AndAlso ListManager.Count > 0 Then MyBase.OnEnter(e)
+        End Sub
+        Protected Overrides Sub OnLeave(e As EventArgs)
+            If ListManager IsNot Nothing AndAlso ListManager.Count > 0 Then MyBase.OnLeave(e)
+        End Sub
+    End Class
+
 End Class
