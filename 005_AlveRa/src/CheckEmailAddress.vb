@@ -8,6 +8,7 @@ Public Module CheckEmailAddress
 
     Public Function IsValidEmail(address As String) As Boolean
         If String.IsNullOrEmpty(address) Then Return False
+        If Not RRdata.EmailAddressValidation Then Return True ' validation set Off (Admin menu): any address is taken
         Return Regex.IsMatch(address, "^[^@\s]+@[^@\s]+\.[^@\s.]+$")
     End Function
 
