@@ -292,7 +292,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub ImportLotusAttachmentsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ImportLotusAttachmentsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ImportLotusAttachmentsToolStripMenuItem.Click
         DisplayForms.ShowForm(GetType(LeadsForm2), "Leads Tracker")
     End Sub
 

@@ -22,6 +22,7 @@ Partial Class Form1
     Friend WithEvents ToolStripMenuItem4 As ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem5 As ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem6 As ToolStripMenuItem
+    Friend WithEvents ImportLotusAttachmentsToolStripMenuItem As ToolStripMenuItem
 
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
@@ -85,6 +86,7 @@ Partial Class Form1
         Me.EmailerExtraLitenewToolStripMenuItem = New ToolStripMenuItem("E-Mailer Extra Lite")
         Me.ToolStripMenuItem12 = New ToolStripMenuItem("LinkedIn Profiles")
         Me.ToolStripMenuItem13 = New ToolStripMenuItem("Sales QL")
+        Me.ImportLotusAttachmentsToolStripMenuItem = New ToolStripMenuItem("Leads Tracker")
         Me.OptionsToolStripMenuItem = New ToolStripMenuItem("Options")
         Me.ToolStripMenuItem2 = New ToolStripMenuItem("Configure Connection")
         Me.HelpToolStripMenuItem1 = New ToolStripMenuItem("Help")
@@ -188,7 +190,7 @@ Partial Class Form1
         Me.EmailAddressValidationToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.OnToolStripMenuItem, Me.OffToolStripMenuItem})
         Me.ViewToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.VisualStylesToolStripMenuItem, Me.ShowDocumentsToolStripMenuItem, Me.ToolStripSeparator19, Me.MenuToLeftEdgeToolStripMenuItem, Me.MenuToRightEdgeToolStripMenuItem})
         Me.VisualStylesToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.Office2003ToolStripMenuItem, Me.IDE2005ToolStripMenuItem, Me.SilverToolStripMenuItem})
-        Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.ImportFromOutlookToolStripMenuItem, Me.VacanciesToWebsiteToolStripMenuItem, Me.StartSMSServiceToolStripMenuItem, Me.ShowEmailerFormToolStripMenuItem, Me.EmailerLiteNewToolStripMenuItem, Me.EmailerExtraLitenewToolStripMenuItem, Me.ToolStripMenuItem12, Me.ToolStripMenuItem13, Me.OptionsToolStripMenuItem, Me.ToolStripMenuItem2})
+        Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.ImportFromOutlookToolStripMenuItem, Me.VacanciesToWebsiteToolStripMenuItem, Me.StartSMSServiceToolStripMenuItem, Me.ShowEmailerFormToolStripMenuItem, Me.EmailerLiteNewToolStripMenuItem, Me.EmailerExtraLitenewToolStripMenuItem, Me.ToolStripMenuItem12, Me.ToolStripMenuItem13, Me.ImportLotusAttachmentsToolStripMenuItem, Me.OptionsToolStripMenuItem, Me.ToolStripMenuItem2})
         Me.HelpToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.HelpToolStripMenuItem1, Me.TutorialVideosToolStripMenuItem, Me.WhatsNewInThisVersionToolStripMenuItem, Me.SupportToolStripMenuItem, Me.ShowUserCultureToolStripMenuItem, Me.AboutToolStripMenuItem})
         Me.ToolStrip1.Items.AddRange(New ToolStripItem() {Me.ToolStripButton1, Me.ToolStripDropDownButton1, Me.ToolStripButton4, Me.ToolStripButton5, Me.ToolStripButton6, Me.ToolStripButton7, Me.ToolStripButton8, Me.ToolStripButton9, Me.ToolStripButton11, Me.ToolStripDropDownButton2, Me.ToolStripTextBox1, Me.ToolStripDropDownButton3, Me.ToolStripButton12})
         Me.ToolStripDropDownButton2.DropDownItems.AddRange(New ToolStripItem() {Me.ToolStripMenuItem3, Me.ToolStripMenuItem4, Me.ToolStripMenuItem5, Me.ToolStripMenuItem6, Me.ToolStripMenuItem10})
