@@ -1,6 +1,7 @@
 ''' <summary>
 ''' The desktop tab: the user's DeskTop rows (RRdata.dtDeskTop) as labels at their XCoord/YCoord
-''' places. A double-click opens a saved web page (types 9 and 11, Browser.vb) in the Browser tab.
+''' places. A double-click opens a saved web page (types 9 and 11, Browser.vb) in the Browser tab,
+''' or a saved search list (type 14) in the Search tab.
 ''' </summary>
 Public Class Desktop2
 
@@ -59,7 +60,7 @@ Public Class Desktop2
         Dim caption As String = row("Text").ToString
         If caption = "" Then caption = If(row("Filename").ToString <> "", IO.Path.GetFileName(row("Filename").ToString), row("Ref").ToString)
         Dim link As New LinkLabel With {.Text = caption, .Tag = row, .AutoSize = False, .Size = New Size(SlotWidth - 10, SlotHeight - 10),
-                                         .TextAlign = ContentAlignment.MiddleCenter, .BorderStyle = BorderStyle.FixedSingle}
+                                         .BorderStyle = BorderStyle.FixedSingle}
         If Not row.IsNull("XCoord") AndAlso Not row.IsNull("YCoord") Then link.Location = New Point(CInt(row("XCoord")), CInt(row("YCoord")))
         AddHandler link.DoubleClick, AddressOf Icon_DoubleClick
         Panel1.Controls.Add(link)
@@ -70,6 +71,12 @@ Public Class Desktop2
         Select Case CInt(row("DeskTopType"))
             Case 9, 11
                 CType(RRdata.DisplayForms.ShowForm(GetType(Browser), "Browser"), Browser).Page(row("Ref").ToString)
+            Case SearchListType
+                ' The results tab is shown first: under Mono a grid that is hidden while ListResults
+                ' sets its columns shows them all once it appears.
+                Dim search As SearchGUI = CType(RRdata.DisplayForms.ShowForm(GetType(SearchGUI), "Search"), SearchGUI)
+                search.Controller.ShowTab("Search Results")
+                search.SearchResults1.ListResults("", row("Filename").ToString)
         End Select
     End Sub
 End Class

@@ -686,9 +686,10 @@ Partial Public Class SearchResults2
 
         'display
         BindingSource1.DataSource = dsData
-        DataGridView1.DataSource = BindingSource1
+        ' Mono's grid makes columns only for the data member it is bound with.
         If contactsAreSelected Then
             BindingSource1.DataMember = "Contacts"
+            DataGridView1.DataSource = BindingSource1
             For Each row As DataRowView In BindingSource1
                 candidateStatus.Add(row(0), row.Item("Check1"))
                 row.EndEdit()
@@ -696,6 +697,7 @@ Partial Public Class SearchResults2
             Next
         Else
             BindingSource1.DataMember = "Companies"
+            DataGridView1.DataSource = BindingSource1
             CompaniesCols()
         End If
 
