@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The sales calls tab: the call list, periodic calls, CVs sent, interviews and meetings panels,
-''' which all follow the SalesController that the tool strip drives. Each panel takes the controller
+''' which all follow the SalesController that the tool strips drive. Each panel takes the controller
 ''' and the document's BusinessComponent from the active document when it is made, so the panels
 ''' are made on Load, once this form is the document's inspector.
 ''' </summary>
@@ -29,7 +29,13 @@ Public Class CallList
         Next
         Dim actions As New Dictionary(Of String, Action) From {
             {"Clients", Sub() Controller.CallListContactsType(1)}, {"Candidates", Sub() Controller.CallListContactsType(2)},
-            {"Show List", Sub() Controller.ShowClients()}, {"Hot List", Sub() Controller.GetHotList()},
+            {"Show List", Sub()
+                              Controller.Sector = ToolStripComboBox2.Text
+                              Controller.Segment = ToolStripComboBox3.Text
+                              Controller.JobTitle = ToolStripTextBox1.Text
+                              Controller.JobTitleStartsWith = ToolStripButton1.Checked
+                              Controller.ShowClients()
+                          End Sub}, {"Clear", Sub() Controller.ClearCallList()}, {"Hot List", Sub() Controller.GetHotList()},
             {"Today", Sub() Controller.CallsToday()}, {"Weekly", Sub() Controller.WeeklyCalls()}, {"Monthly", Sub() Controller.MonthlyCalls()},
             {"Quarterly", Sub() Controller.QuarterlyCalls()}, {"Half-yearly", Sub() Controller.HalfYearlyCalls()}, {"Yearly", Sub() Controller.YearlyCalls()},
             {"Not Scheduled", Sub() Controller.NotScheduled()}, {"E-mail Selected", Sub() Controller.EMailSelected()},
@@ -45,6 +51,8 @@ Public Class CallList
             ToolStripComboBox1.Items.Add(user("UserName").ToString)
         Next
         ToolStripComboBox1.SelectedItem = RSObjectModel.Application.LoginName
+        ToolStripComboBox2.Items.AddRange((From r As DataRowView In RRdata.menuSource.Sectors Select r("Sector")).ToArray)
+        ToolStripComboBox3.Items.AddRange((From r As DataRowView In RRdata.menuSource.Segments("") Select r("Segment")).ToArray)
         AddHandler ToolStripComboBox1.SelectedIndexChanged, AddressOf UserSelected
     End Sub
 
