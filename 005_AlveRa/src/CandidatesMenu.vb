@@ -15,6 +15,7 @@ Public Class CandidatesMenu
                              End Sub},
             {"Add CVs", Sub() RRdata.DisplayForms.ShowForm(GetType(AddCV2), "Add CVs")},
             {"CVs Pending", Sub() RRdata.DisplayForms.ShowForm(GetType(PendingCvs2), "CVs Pending")},
+            {"Applicants", Sub() RRdata.DisplayForms.ShowForm(GetType(AppTracker1), "Applicants")},
             {"Import Data", Sub() RRdata.DisplayForms.ShowForm(GetType(ImportExcel), "Import Data")}}
     End Function
 End Class
