@@ -20,6 +20,7 @@ Partial Class LongList
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.DataGridView1 = New System.Windows.Forms.DataGridView()
+        Me.Button1 = New System.Windows.Forms.Button With {.Name = "Button1", .Dock = System.Windows.Forms.DockStyle.Top, .Text = "Kanban", .TabIndex = 1}
         Me.NameColumn = New System.Windows.Forms.DataGridViewTextBoxColumn With {.DataPropertyName = "DisplayName", .FillWeight = 22.0!, .HeaderText = "Name", .Name = "NameColumn", .ReadOnly = True}
         Me.JobTitleColumn = New System.Windows.Forms.DataGridViewTextBoxColumn With {.DataPropertyName = "JobTitle", .FillWeight = 20.0!, .HeaderText = "Job Title", .Name = "JobTitleColumn", .ReadOnly = True}
         Me.CompanyColumn = New System.Windows.Forms.DataGridViewTextBoxColumn With {.DataPropertyName = "Company", .FillWeight = 20.0!, .HeaderText = "Company", .Name = "CompanyColumn", .ReadOnly = True}
@@ -52,6 +53,7 @@ Partial Class LongList
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(600, 300)
         Me.Controls.Add(Me.DataGridView1)
+        Me.Controls.Add(Me.Button1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Name = "LongList"
         Me.Text = "Long List"
@@ -61,6 +63,7 @@ Partial Class LongList
     End Sub
 
     Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents NameColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents JobTitleColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents CompanyColumn As System.Windows.Forms.DataGridViewTextBoxColumn

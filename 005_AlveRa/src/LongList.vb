@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The open vacancy's long list ("LongList") or target list ("Target"): the contacts linked to it in
 ''' Collections (ItemType 3 or 4) with the stage each has reached. GetData reloads the list; a
-''' double-click opens the contact.
+''' double-click opens the contact, Kanban the long list's board.
 ''' </summary>
 Public Class LongList
     Private Datasource As BusinessComponent
@@ -11,6 +11,7 @@ Public Class LongList
         InitializeComponent()
         Datasource = CType(RSObjectModel.Application.ActiveDocument.DataObject, BusinessComponent)
         If listType.ToLower = "target" Then itemType = 4
+        Button1.Visible = itemType = 3
         DataGridView1.AutoGenerateColumns = False
     End Sub
 
@@ -29,6 +30,14 @@ Public Class LongList
         Finally
             Cursor.Current = Cursors.Default
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Kanban opens the long list's board (LonglistKanban) on this vacancy.
+    ''' </summary>
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Dim vacancy As DataRow = Datasource.VacanciesTable.Rows.Find(Datasource.ActiveVacancy)
+        CType(RRdata.DisplayForms.ShowForm(GetType(LonglistKanban), "Longlist"), LonglistKanban).Kanban2.FromLonglistForm(Datasource.ActiveVacancy, vacancy("Company").ToString, vacancy("JobTitle").ToString)
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
