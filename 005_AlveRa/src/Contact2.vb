@@ -20,6 +20,8 @@ Public Class Contact2
     Private gdpr As GDPRTab
     Private web As Browser
     Private mandatoryTree As MandatoryFields
+    Private refs As References
+    Private refsBoard As String
     Private Shared ReadOnly kinds() As String = {"Contact", "Client", "Candidate"}
 
     Public Sub New()
@@ -100,6 +102,10 @@ Public Class Contact2
         AddTab("Interviews", New InterviewsTab(2))
         If descriptor = 2 Then
             AddTab("LongList", New CandidateVacancies("LongList"))
+            AddTab("Employments", New Employments())
+            refs = New References(New DataModel(Id))
+            AddTab("References", refs)
+            StoreReferences()
             If CType(RSObjectModel.Application.Settings, Settings).ShowComplianceTab Then
                 AddTab(CType(RSObjectModel.Application.Settings, Settings).ComplianceTabName, New ComplianceTab())
             End If
@@ -206,6 +212,7 @@ Public Class Contact2
     ''' when nothing was saved.
     ''' </summary>
     Private Function SaveRecord() As Boolean
+        If refs IsNot Nothing Then StoreReferences()
         DataSource.EndEdits()
         If Not dsData.HasChanges Then Return True
         If mandatoryTree Is Nothing Then mandatoryTree = New MandatoryFields(DataSource)
@@ -256,6 +263,17 @@ Public Class Contact2
             Return False
         End Try
     End Function
+
+    ''' <summary>
+    ''' Puts the references board (References.CloseDown) into the candidate's "Ref2-" note when the
+    ''' user changed it: the board as stored, or as first shown to a candidate without one, is no change.
+    ''' </summary>
+    Private Sub StoreReferences()
+        refs.CloseDown()
+        Dim note As DataRow = dsData.Tables("Notes").Rows.Find("Ref2-" & Id)
+        If refsBoard Is Nothing Then refsBoard = note("Text").ToString
+        If note("Text").ToString = If(note.HasVersion(DataRowVersion.Original), note("Text", DataRowVersion.Original).ToString, refsBoard) Then note.RejectChanges()
+    End Sub
 
     Private Sub AddAttachment(ByVal type As Integer, ByVal fileRef As String)
         Dim attach As DataRow = DataSource.GetNewAttachment
@@ -403,6 +421,7 @@ Public Class Contact2
         ' A window whose contact could not be opened has nothing to save.
         If drContact Is Nothing Then Return True
         Try
+            If refs IsNot Nothing Then StoreReferences()
             DataSource.EndEdits()
             If Not dsData.HasChanges Then
                 CloseDown()
