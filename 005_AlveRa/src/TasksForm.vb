@@ -1,7 +1,8 @@
 ''' <summary>
 ''' The diary's task list (DiaryTable rows of Type 2) for the diary shown: the tasks of the day and
-''' the earlier ones not yet done. Ticking Done marks a task completed (or not) in the diary data,
-''' which the diary saves; a double-click opens the task.
+''' the earlier ones not yet done. A task typed into the box at the top is added on Enter, and
+''' ticking Done marks a task completed (or not); the diary data saves each at once. A double-click
+''' opens the task.
 ''' </summary>
 Public Class TasksForm
     Private ReadOnly tasks As New DataView(RRdata.DiaryData.DiaryTable)
@@ -39,13 +40,29 @@ Public Class TasksForm
         ShowTasks(shownDate)
     End Sub
 
-    ' Done is read-only in the grid and toggled here, so the row's edit ends at once and the diary's
-    ' next save carries it (a grid edit would stay open until the cell is left).
+    ' Done is read-only in the grid and toggled here, so the row's edit ends at once and the save
+    ' carries it (a grid edit would stay open until the cell is left).
     Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
         If e.RowIndex < 0 OrElse e.ColumnIndex <> Column1.Index Then Exit Sub
         Dim task As DataRowView = CType(DataGridView1.Rows(e.RowIndex).DataBoundItem, DataRowView)
         task("TaskCompleted") = Not (TypeOf task("TaskCompleted") Is Boolean AndAlso CBool(task("TaskCompleted")))
         task.EndEdit()
+        RRdata.DiaryData.Save()
+    End Sub
+
+    Private Sub TextBox1_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox1.KeyDown
+        If e.KeyCode <> Keys.Enter OrElse TextBox1.Text.Trim = "" Then Exit Sub
+        Dim task As DataRow = RRdata.DiaryData.GetNewEntry
+        task("Type") = 2
+        task("Username") = diaryUser
+        task("ItemDate") = shownDate
+        task("Time") = ""
+        task("Subject") = TextBox1.Text.Trim
+        task("TaskCompleted") = False
+        RRdata.DiaryData.DiaryTable.Rows.Add(task)
+        RRdata.DiaryData.Save()
+        TextBox1.Clear()
+        e.SuppressKeyPress = True
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
