@@ -16,7 +16,8 @@ Public Class ScreensJoinedTests
     Public Sub ACandidateDraggedOntoApplicantsShowsItsBoard()
         Dim candidate = Workspace.NewContact(2, "Abe", "Applicant")
         Workspace.CloseActive()
-        ' the main window's side menu (Form1.SetupPanel), where Applicants shows the candidates to drag
+        ' AppTracker1's Load shows the candidates explorer through Form1's default instance (the main
+        ' window when the program runs), which gets here the side menu Form1.SetupPanel makes
         Dim main = AlveRa.My.MyProject.Forms.Form1
         main.TabbedGroups1.RootSequence.Clear()
         GetType(Form1).GetField("leaf1", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(main, main.TabbedGroups1.RootSequence.Item(0))
