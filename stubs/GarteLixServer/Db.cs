@@ -67,6 +67,10 @@ namespace GarteLix
         public static DataTable Run(string clientSql, string name = null)
         {
             var dt = Query(SqlTranslator.Translate(clientSql));
+            // SQLite names a selected column as the table declares it, SQL Server as the query writes it.
+            var list = Regex.Match(clientSql, @"^\s*SELECT\s+(.*?)\s+FROM\b", RegexOptions.IgnoreCase | RegexOptions.Singleline).Groups[1].Value;
+            foreach (DataColumn c in dt.Columns)
+                if (Regex.Match(list, $@"(?<![\w$])\[?({Regex.Escape(c.ColumnName)})\]?\s*(?=,|$)", RegexOptions.IgnoreCase) is var w && w.Success) c.ColumnName = w.Groups[1].Value;
             var star = Regex.Match(clientSql, @"^\s*SELECT\s+(?:DISTINCT\s+)?(?:TOP\s+\d+\s+)?\[?(\w+)\]?\.\*", RegexOptions.IgnoreCase).Groups[1].Value;
             var from = Regex.Match(clientSql, @"\bFROM\s+(?:\w+\.)?\[?(\w+)", RegexOptions.IgnoreCase).Groups[1].Value;
             name = name ?? Table(star) ?? Table(from) ?? (from == "" ? "Table" : from);
