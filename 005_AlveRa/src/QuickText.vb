@@ -16,7 +16,7 @@ Public Class QuickText
     End Sub
 
     Public Function GetText() As String
-        Return TextBox2.Text
+        Return If(DialogResult = DialogResult.OK, TextBox2.Text, "")
     End Function
 
     Public Sub SetText(text As String)
