@@ -36,6 +36,7 @@ Public Class NewBookingForm
             .PendingId = RSObjectModel.Application.Factory.GetStringKey, .Position = TextBox1.Text.Trim,
             .StartDate = DateTimePicker1.Value.Date, .EndDate = DateTimePicker2.Value.Date, .PositionsCount = 1,
             .Company = client("Company").ToString, .CompanyId = client("CompanyId").ToString, .ClientId = client("ContactId").ToString,
+            .ApproverId = client("ContactId").ToString, .FinanceManagerId = client("ContactId").ToString,
             .Mon = True, .Tue = True, .Wed = True, .Thu = True, .Fri = True}
         If Controller1.Shifts.Rows.Count > 0 Then
             request.Shift = Controller1.Shifts.Rows(0)("Text").ToString
@@ -54,8 +55,11 @@ Public Class NewBookingForm
             Return
         End If
         data.SetSelected(tile)
+        ' The booking is made for the operative chosen here; the left panel's selection is kept.
+        Dim shown As String = Controller1.OperativesModel.SelectedOperativeId
         Controller1.OperativesModel.SelectedOperativeId = CType(ComboBox2.SelectedItem, DataRowView)("ContactId").ToString
         data.BookSelectedDays()
+        Controller1.OperativesModel.SelectedOperativeId = shown
     End Sub
 
     Public Sub CloseForm()
