@@ -1673,6 +1673,8 @@ Public Class Controller
             app.PendingContract1.Company = ClientContracts1.CompanyName
             app.PendingContract1.CompanyId = ClientContracts1.CompanyId
             app.PendingContract1.ClientId = ClientContracts1.ClientId
+            app.PendingContract1.ApproverId = ClientContracts1.ClientId
+            app.PendingContract1.FinanceManagerId = ClientContracts1.ClientId
 
             ' Cancel leaves the client view as it was, and the Finally still disposes the dialog.
             If app.ShowDialog() = DialogResult.Cancel Then Return

@@ -103,7 +103,7 @@ Public Class PendingContract
     ''' </summary>
     Public Function Save() As Boolean
         Return InsertRow("PendingContracts", New Dictionary(Of String, Object) From {
-            {"PendingId", PendingId}, {"StartDate", StartDate}, {"EndDate", EndDate}, {"Position", Position},
+            {"PendingId", PendingId}, {"ApproverId", ApproverId}, {"FinanceManagerId", FinanceManagerId}, {"StartDate", StartDate}, {"EndDate", EndDate}, {"Position", Position},
             {"CompanyName", CompanyName}, {"CompanyId", CompanyId}, {"ContactId", ContactId}, {"Notes", Notes},
             {"RequestedBy", RequestedBy}, {"Shift", Shift}, {"ShiftHours", ShiftHours}, {"KeySkill1", KeySkill1},
             {"KeySkill2", KeySkill2}, {"Sitename", Sitename}, {"Postcode", Postcode}, {"PositionsCount", PositionsCount},

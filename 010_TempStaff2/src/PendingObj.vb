@@ -22,6 +22,11 @@ Public Class PendingObj
     Public Property Sitename As String
     Public Property Postcode As String
     Public Property ShiftHours As String
+    ''' <summary>
+    ''' The client contacts who approve the time sheets and receive the invoices on the Time Sheet Portal.
+    ''' </summary>
+    Public Property ApproverId As String
+    Public Property FinanceManagerId As String
 
     ''' <summary>
     ''' Each weekday flag is set independently and starts False.
