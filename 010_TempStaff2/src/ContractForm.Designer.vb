@@ -21,6 +21,10 @@ Partial Class ContractForm
         Me.RateButton = New System.Windows.Forms.ToolStripButton()
         Me.DeleteRateButton = New System.Windows.Forms.ToolStripButton()
         Me.TSPButton = New System.Windows.Forms.ToolStripButton()
+        Me.EmailButton = New System.Windows.Forms.ToolStripDropDownButton()
+        Me.EditDaysButton = New System.Windows.Forms.ToolStripButton()
+        Me.AddRatesButton = New System.Windows.Forms.ToolStripButton()
+        Me.NewRateButton = New System.Windows.Forms.ToolStripButton()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.PropertyGrid1 = New System.Windows.Forms.PropertyGrid()
         Me.TabControl1 = New System.Windows.Forms.TabControl()
@@ -42,7 +46,7 @@ Partial Class ContractForm
         '
         'ToolStrip1
         '
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SaveButton, Me.RateButton, Me.DeleteRateButton, Me.TSPButton})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SaveButton, Me.RateButton, Me.NewRateButton, Me.AddRatesButton, Me.DeleteRateButton, Me.EditDaysButton, Me.EmailButton, Me.TSPButton})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.Size = New System.Drawing.Size(900, 25)
@@ -69,6 +73,26 @@ Partial Class ContractForm
         '
         Me.TSPButton.Name = "TSPButton"
         Me.TSPButton.Text = "Send to Time Sheet Portal"
+        '
+        'EmailButton
+        '
+        Me.EmailButton.Name = "EmailButton"
+        Me.EmailButton.Text = "Confirmation E-Mail"
+        '
+        'EditDaysButton
+        '
+        Me.EditDaysButton.Name = "EditDaysButton"
+        Me.EditDaysButton.Text = "Edit Days"
+        '
+        'AddRatesButton
+        '
+        Me.AddRatesButton.Name = "AddRatesButton"
+        Me.AddRatesButton.Text = "Additional Rates"
+        '
+        'NewRateButton
+        '
+        Me.NewRateButton.Name = "NewRateButton"
+        Me.NewRateButton.Text = "New Rate"
         '
         'SplitContainer1
         '
@@ -154,6 +178,10 @@ Partial Class ContractForm
     Friend WithEvents RateButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents DeleteRateButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents TSPButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents EmailButton As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents EditDaysButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents AddRatesButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents NewRateButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
     Friend WithEvents PropertyGrid1 As System.Windows.Forms.PropertyGrid
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl

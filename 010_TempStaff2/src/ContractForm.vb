@@ -33,6 +33,9 @@ Public Class ContractForm
         ShowBooking()
         Model.GetClearances()
         DataGridView2.DataSource = Model.Clearances
+        For Each name As String In RSObjectModel.Application.DataService.DataFiles.GetFilesInFolder(TemplatesFolder)
+            EmailButton.DropDownItems.Add(name, Nothing, Sub(s, a) Model.SendConfirmationEMail(TemplatesFolder & name, ""))
+        Next
     End Sub
 
     Private Sub ShowBooking()
@@ -85,6 +88,67 @@ Public Class ContractForm
         If DataGridView1.CurrentRow Is Nothing Then Return
         If MessageBox.Show("Delete the selected rate?", "Delete Rate", MessageBoxButtons.YesNo) = DialogResult.No Then Return
         Model.DeleteRateInstance(DataGridView1.CurrentRow.Index)
+        ShowRates()
+    End Sub
+
+    ''' <summary>
+    ''' The templates the confirmation e-mail can be sent with: one whose name holds "client" goes to
+    ''' the client, any other to the operative.
+    ''' </summary>
+    Private Const TemplatesFolder As String = "Templates\Documents\"
+
+    ''' <summary>
+    ''' The booked days are picked on a calendar and saved as the booking's Availability.
+    ''' </summary>
+    Private Sub EditDaysButton_Click(sender As Object, e As EventArgs) Handles EditDaysButton.Click
+        Using days As New EditBooking(Booking)
+            If days.ShowDialog() = DialogResult.OK Then Controller1.RefreshAvailability()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Rates for other shifts (overtime, weekends) are saved as bookings under this one.
+    ''' </summary>
+    Private Sub AddRatesButton_Click(sender As Object, e As EventArgs) Handles AddRatesButton.Click
+        Dim shifts As New Dictionary(Of String, String)
+        For Each row As DataRow In Controller1.Shifts.Rows
+            shifts(row("Text").ToString) = row("ShiftId").ToString
+        Next
+        Using rates As New AdditionalRates(Booking, shifts)
+            If rates.ShowDialog() = DialogResult.OK Then Controller1.RefreshAvailability()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The rate entered is saved as a rate of the booking's company with an instance for the
+    ''' booking's dates, and joins the booking's rates.
+    ''' </summary>
+    Private Sub NewRateButton_Click(sender As Object, e As EventArgs) Handles NewRateButton.Click
+        Using box As New RateBox(Booking)
+            If box.ShowDialog() <> DialogResult.OK Then Return
+            Dim rate As New RateInstance With {.RateId = RSObjectModel.Application.Factory.GetStringKey, .RateInstanceId = RSObjectModel.Application.Factory.GetStringKey,
+                .RateName = box.rateName, .ShiftId = box.shiftId, .Role = box.role, .PayRate = box.payRate, .ChargeRate = box.chargeRate, .StartDate = Booking.StartDate, .EndDate = Booking.EndDate}
+            If Not InsertRow("Rates", New Dictionary(Of String, Object) From {{"RateId", rate.RateId}, {"RateName", rate.RateName}, {"Description", box.description},
+                    {"ShiftId", rate.ShiftId}, {"Role", rate.Role}, {"PayRate", rate.PayRate}, {"ChargeRate", rate.ChargeRate}, {"PayPlan", 0}, {"CompanyId", Booking.CompanyId},
+                    {"CompanyName", Booking.CompanyName}, {"PublicRate", False}, {"Username", RSObjectModel.Application.LoginName}, {"RegDate", Date.Now}}) OrElse
+               Not InsertRow("RateInstances", New Dictionary(Of String, Object) From {{"RateInstanceId", rate.RateInstanceId}, {"ContractId", Booking.ContractId},
+                    {"RateId", rate.RateId}, {"StartDate", rate.StartDate}, {"ExpiryDate", rate.EndDate}, {"PayRate", rate.PayRate}, {"ChargeRate", rate.ChargeRate}}) Then
+                MessageBox.Show("The rate could not be saved")
+                Return
+            End If
+            Booking.Rates.Add(rate)
+        End Using
+        ShowRates()
+    End Sub
+
+    ''' <summary>
+    ''' A saved rate instance's start and expiry dates are edited from its row.
+    ''' </summary>
+    Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Return
+        Using edit As New EditRateInstance(Booking, Booking.Rates(e.RowIndex).RateInstanceId)
+            edit.ShowDialog()
+        End Using
         ShowRates()
     End Sub
 

@@ -54,13 +54,14 @@ namespace GarteLix
 
         static string Where(Group g) => g.Success ? " WHERE " + g.Value : "";
 
-        // 'True'/'False' become 1/0 for bit columns; ISO dates become the stored form 'yyyy-MM-dd HH:mm:ss'.
+        // 'True'/'False' become 1/0 for bit columns; ISO dates and dates such as '5 Jan 2026' become the stored form 'yyyy-MM-dd HH:mm:ss'.
         static string Literal(string quoted)
         {
             string v = quoted.Substring(1, quoted.Length - 2);
             if (v.Equals("true", StringComparison.OrdinalIgnoreCase)) return "1";
             if (v.Equals("false", StringComparison.OrdinalIgnoreCase)) return "0";
             var d = Regex.Match(v, @"^(\d{4}-\d\d-\d\d)(?:[T ](\d\d:\d\d)(:\d\d(?:\.\d+)?)?)?$");
+            if (DateTime.TryParseExact(v, "d MMM yyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, out var named)) return $"'{named:yyyy-MM-dd} 00:00:00'";
             if (d.Success)
                 return $"'{d.Groups[1].Value} {(d.Groups[2].Success ? d.Groups[2].Value : "00:00")}{(d.Groups[3].Success ? d.Groups[3].Value : ":00")}'";
             return quoted;
