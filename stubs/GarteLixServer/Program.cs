@@ -12,7 +12,7 @@ using System.Threading;
 
 namespace GarteLix
 {
-    // Arguments: -port 19999 -db <file> -files <folder> -data <folder with schema.sql, firstdata.sql> -parent <pid>
+    // Arguments: -port 19999 -db <file> -files <folder> -data <folder with schema.sql, firstdata.sql, files> -parent <pid>
     static class Program
     {
         static readonly ManualResetEvent stop = new ManualResetEvent(false);
@@ -30,7 +30,12 @@ namespace GarteLix
             DbFile = Path.GetFullPath(Arg("db", Path.Combine(home, "gartelix.db")));
             Files = Path.GetFullPath(Arg("files", Path.Combine(Path.GetDirectoryName(DbFile), "files")));
             Directory.CreateDirectory(Files);
-            Db.Open(DbFile, Path.GetFullPath(Arg("data", Path.Combine(home, "data"))));
+            string data = Path.GetFullPath(Arg("data", Path.Combine(home, "data")));
+            // a new database's first data includes the files under data/files (templates)
+            if (!File.Exists(DbFile) && Directory.Exists(Path.Combine(data, "files")))
+                foreach (var f in Directory.GetFiles(Path.Combine(data, "files"), "*", SearchOption.AllDirectories))
+                    File.Copy(f, TalraTo.Written(f.Substring(Path.Combine(data, "files").Length + 1).Replace('/', '\\')), true);
+            Db.Open(DbFile, data);
 
             var props = new Hashtable { ["port"] = int.Parse(Arg("port", "19999")), ["bindTo"] = "127.0.0.1" };
             var serverSink = new BinaryServerFormatterSinkProvider { TypeFilterLevel = TypeFilterLevel.Full };

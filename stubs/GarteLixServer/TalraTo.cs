@@ -17,7 +17,7 @@ namespace GarteLix
             return full.StartsWith(root) || full + Path.DirectorySeparatorChar == root ? full : throw new UnauthorizedAccessException(fileRef);
         }
 
-        static string Written(string fileRef)
+        internal static string Written(string fileRef)
         {
             string full = Full(fileRef);
             Directory.CreateDirectory(Path.GetDirectoryName(full));
