@@ -1,0 +1,98 @@
+Imports System.IO
+Imports TempStaff2
+
+' The week's summary, and what the booking form sends and opens: the Time Sheet Portal, the
+' confirmation text, a new rate and its instance.
+<Collection("Server")>
+Public Class BookingFormTests
+    Public Sub New(server As ServerFixture)
+    End Sub
+
+    ' A booking of the temp at the client from Monday to Wednesday, made on New Booking; its form, not yet saved.
+    Private Function NewBooking(operativeId As String, position As String, monday As Date) As ContractForm
+        ControllerObj.ShowBookingForm()
+        Dim form As NewBookingForm = Opened(Of NewBookingForm)()
+        Ctl(Of ComboBox)(form, "ComboBox2").SelectedValue = operativeId
+        Ctl(Of TextBox)(form, "TextBox1").Text = position
+        Ctl(Of DateTimePicker)(form, "DateTimePicker1").Value = monday
+        Ctl(Of DateTimePicker)(form, "DateTimePicker2").Value = monday.AddDays(2)
+        Assert.Empty(Dialogs.Answering(Sub() Ctl(Of Button)(form, "Button1").PerformClick()))
+        Return Opened(Of ContractForm)()
+    End Function
+
+    <Fact>
+    Public Sub TheSummaryListsTheOperativesOfTheWeek()
+        SeedBooking("OS1", "T3", 10D)
+        Using Start()
+            Assert.Empty(Dialogs.Answering(Sub() ControllerObj.ShowSummary()))
+            Dim grid As DataGridView = Ctl(Of DataGridView)(Opened(Of OpSummary)(), "DataGridView1")
+            Assert.Contains(grid.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells("DisplayName").Value.ToString = "Terry Hand" AndAlso r.Cells("startdate").Value IsNot Nothing)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ABookingIsSentToTheTimeSheetPortal()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "tsp." & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        File.WriteAllText(Path.Combine(folder, "users.json"), "[{""userCode"": ""U1""}, {""userCode"": ""T1""}]")
+        Dim portal = ServerFixture.StartStandIn("TimeSheetPortal", "-out", Path.Combine(folder, "tsp.jsonl"), "-users", Path.Combine(folder, "users.json"))
+        Try
+            CType(RSObjectModel.Application.CustomTables, DataSet).Tables("Services").Select("ServiceType = 50")(0)("ConnectionString") = portal.Address
+            Seed("Addresses", "AddressId", "AD-CO1", "ContactId", "CO1", "Department", "Main", "Address1", "1 High Street", "Postcode", "SW1A 1AA")
+            Using Start()
+                RSObjectModel.Application.DataService.Datasave.SQLNonQuery("Update Contacts Set UserName='Admin' Where ContactId='T1'")
+                Dim form As ContractForm = NewBooking("T1", "Portal Porter", Monday)
+                Assert.Contains("Booking saved", Dialogs.Answering(Sub() Ctl(Of ToolStripButton)(form, "SaveButton").PerformClick()))
+                Assert.Contains("Job successfully sent to Time Sheet Portal", Dialogs.Answering(Sub() Ctl(Of ToolStripButton)(form, "TSPButton").PerformClick()))
+            End Using
+            Dim posted As String = File.ReadAllLines(Path.Combine(folder, "tsp.jsonl")).Last()
+            Assert.Contains("""what"":""jobs""", posted)
+            Assert.Contains("""assignedapprovercodes"":[""C1""]", posted)
+        Finally
+            ServerFixture.CleanUp({portal.Process}, folder)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ACancelledConfirmationTextLogsNothing()
+        Using Start()
+            Dim form As ContractForm = NewBooking("T1", "Texted Porter", Monday.AddDays(7))
+            Dim booking As Contract = CType(Ctl(Of PropertyGrid)(form, "PropertyGrid1").SelectedObject, Contract)
+            booking.TextOperative = True
+            booking.Shift = "Day"
+            Dim asked As Boolean
+            Dialogs.Handling(Sub(f)
+                                 asked = asked OrElse TypeOf f Is QuickText
+                                 f.Close()
+                             End Sub, Sub() Ctl(Of ToolStripButton)(form, "SaveButton").PerformClick())
+            Assert.True(asked)
+            Assert.Empty(Query("Select * From LogItems Where ItemId='T1' AND Subject LIKE '%sent by SMS'").Rows)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ARateMadeOnTheBookingFormIsSavedAndItsInstanceEdited()
+        SeedBooking("RB1", "T2", 12D)
+        Using Start()
+            ControllerObj.OpenContractForm("RB1")
+            Dim form As ContractForm = Opened(Of ContractForm)()
+            Dialogs.Handling(Sub(f)
+                                 If Not TypeOf f Is RateBox Then Return
+                                 Ctl(Of TextBox)(f, "TextBox1").Text = "Weekend Rate"
+                                 Ctl(Of TextBox)(f, "TextBox2").Text = "14"
+                                 Ctl(Of TextBox)(f, "TextBox4").Text = "24"
+                                 Ctl(Of Button)(f, "Button1").PerformClick()
+                             End Sub, Sub() Ctl(Of ToolStripButton)(form, "NewRateButton").PerformClick())
+            Dim rate As DataRow = Query("Select * From Rates INNER JOIN RateInstances ON Rates.RateId = RateInstances.RateId Where ContractId='RB1'").Rows(0)
+            Assert.Equal(("Weekend Rate", 14D, 24D), (rate("RateName").ToString, CDec(rate("PayRate")), CDec(rate("ChargeRate"))))
+
+            Dim grid As DataGridView = Ctl(Of DataGridView)(form, "DataGridView1")
+            Dialogs.Handling(Sub(f)
+                                 If Not TypeOf f Is EditRateInstance Then Return
+                                 Ctl(Of DateTimePicker)(f, "DateTimePicker2").Value = Monday.AddDays(3)
+                                 Ctl(Of Button)(f, "Button3").PerformClick()
+                             End Sub, Sub() GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(0, 0)}))
+            Assert.Equal(Monday.AddDays(3), CDate(Query("Select ExpiryDate From RateInstances Where ContractId='RB1'").Rows(0)(0)))
+        End Using
+    End Sub
+End Class
