@@ -118,6 +118,7 @@ Partial Class CustomerList
         '
         Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
         Me.ToolStripTextBox1.Size = New System.Drawing.Size(100, 25)
+        Me.ToolStripTextBox1.TextBox.MinimumSize = New System.Drawing.Size(100, 0) ' Mono sizes the box to its text and never widens it again
         '
         'DataGridView1
         '

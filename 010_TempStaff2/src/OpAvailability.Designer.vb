@@ -60,6 +60,7 @@ Partial Class OpAvailability
         Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
         Me.ToolStripTextBox1.ReadOnly = True
         Me.ToolStripTextBox1.Size = New System.Drawing.Size(200, 29)
+        Me.ToolStripTextBox1.TextBox.MinimumSize = New System.Drawing.Size(200, 0) ' Mono sizes the box to its text and never widens it again
         '
         'ToolStripSeparator1
         '
@@ -77,6 +78,7 @@ Partial Class OpAvailability
         Me.ToolStripTextBox2.BackColor = System.Drawing.Color.White
         Me.ToolStripTextBox2.Name = "ToolStripTextBox2"
         Me.ToolStripTextBox2.Size = New System.Drawing.Size(120, 29)
+        Me.ToolStripTextBox2.TextBox.MinimumSize = New System.Drawing.Size(120, 0)
         '
         'ToolStripSeparator2
         '
@@ -93,6 +95,7 @@ Partial Class OpAvailability
         '
         Me.ToolStripTextBox3.Name = "ToolStripTextBox3"
         Me.ToolStripTextBox3.Size = New System.Drawing.Size(120, 29)
+        Me.ToolStripTextBox3.TextBox.MinimumSize = New System.Drawing.Size(120, 0)
         '
         'DataGridView1
         '

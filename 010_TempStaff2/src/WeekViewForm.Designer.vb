@@ -67,6 +67,7 @@ Partial Class WeekViewForm
         Me.ToolStripTextBox1.ForeColor = System.Drawing.Color.Red
         Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
         Me.ToolStripTextBox1.Size = New System.Drawing.Size(150, 25)
+        Me.ToolStripTextBox1.TextBox.MinimumSize = New System.Drawing.Size(150, 0) ' Mono sizes the box to its text and never widens it again
         '
         'ToolStripLabel3
         '
@@ -80,6 +81,7 @@ Partial Class WeekViewForm
         Me.ToolStripTextBox2.BackColor = System.Drawing.Color.AliceBlue
         Me.ToolStripTextBox2.Name = "ToolStripTextBox2"
         Me.ToolStripTextBox2.Size = New System.Drawing.Size(85, 25)
+        Me.ToolStripTextBox2.TextBox.MinimumSize = New System.Drawing.Size(85, 0)
         '
         'ToolStripLabel4
         '
@@ -98,6 +100,7 @@ Partial Class WeekViewForm
         Me.ToolStripTextBox3.BackColor = System.Drawing.Color.AliceBlue
         Me.ToolStripTextBox3.Name = "ToolStripTextBox3"
         Me.ToolStripTextBox3.Size = New System.Drawing.Size(85, 25)
+        Me.ToolStripTextBox3.TextBox.MinimumSize = New System.Drawing.Size(85, 0)
         '
         'ToolStripSeparator1
         '
@@ -125,6 +128,7 @@ Partial Class WeekViewForm
         '
         Me.ToolStripTextBox4.Name = "ToolStripTextBox4"
         Me.ToolStripTextBox4.Size = New System.Drawing.Size(75, 25)
+        Me.ToolStripTextBox4.TextBox.MinimumSize = New System.Drawing.Size(75, 0)
         '
         'ToolStripSeparator2
         '
