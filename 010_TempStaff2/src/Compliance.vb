@@ -85,6 +85,7 @@ Public Class Compliance
         End Try
         ' The column names used below must match the aliases selected by the chosen query.
         With DataGridView1
+            .DataSource = Nothing ' Mono's grid keeps the columns of the last check's table otherwise
             .DataSource = BindingSource1
             .Columns("ContactId").Visible = False
             .Columns("DisplayName").HeaderText = "Name"

@@ -70,9 +70,6 @@ Public Class ScreensTests
             Seed("TimeRegister", "RegisterId", t.Item1, "OperativeId", "T2", "ContractId", "AC1", "StartTime", Monday.AddDays(t.Item2),
                  "UnitsWorked", t.Item3, "PayRate", 11D, "ChargeRate", 21D, "AllocateTimeTo", 0)
         Next
-        Dim template As String = Path.Combine(server.Folder, "files", "Templates", "Documents")
-        Directory.CreateDirectory(template)
-        File.WriteAllText(Path.Combine(template, "CYVEVIA Tempest.xlsx"), "")
         Dim output As String = Path.Combine(server.Folder, "excel")
         Environment.SetEnvironmentVariable("EXCEL_OUTPUT", output)
         RSObjectModel.Application.FileServer = New DBFiles
