@@ -8,7 +8,7 @@ Public Class BookingFormTests
     Public Sub New(server As ServerFixture)
     End Sub
 
-    ' A booking of the temp at the client from Monday to Wednesday, made on New Booking; its form, not yet saved.
+    ' A booking of the temp at the client from the Monday given to the Wednesday, made on New Booking; its form, not yet saved.
     Private Function NewBooking(operativeId As String, position As String, monday As Date) As ContractForm
         ControllerObj.ShowBookingForm()
         Dim form As NewBookingForm = Opened(Of NewBookingForm)()
@@ -41,7 +41,7 @@ Public Class BookingFormTests
             Seed("Addresses", "AddressId", "AD-CO1", "ContactId", "CO1", "Department", "Main", "Address1", "1 High Street", "Postcode", "SW1A 1AA")
             Using Start()
                 RSObjectModel.Application.DataService.Datasave.SQLNonQuery("Update Contacts Set UserName='Admin' Where ContactId='T1'")
-                Dim form As ContractForm = NewBooking("T1", "Portal Porter", Monday)
+                Dim form As ContractForm = NewBooking("T1", "Portal Porter", Monday.AddDays(14))
                 Assert.Contains("Booking saved", Dialogs.Answering(Sub() Ctl(Of ToolStripButton)(form, "SaveButton").PerformClick()))
                 Assert.Contains("Job successfully sent to Time Sheet Portal", Dialogs.Answering(Sub() Ctl(Of ToolStripButton)(form, "TSPButton").PerformClick()))
             End Using
