@@ -24,7 +24,9 @@ svc WebsiteVacancies -port 5104 -data "$out/vacancies.xml" -password webpass
 svc JobBoard -port 5105 -token exectoken -out "$out/jobs.jsonl"
 svc DotDigitalApi -port 5106 -out "$out/dotdigital"
 svc PhoneDialler -port 5107 -out "$out/calls.txt"
-svc TimeSheetPortal -port 5108 -out "$out/tsp.jsonl"
+# the portal's users (add an operative's contact id there to send their bookings)
+[[ -f $out/tsp-users.json ]] || cp stubs/TimeSheetPortal/bin/Debug/net48/users.json "$out/tsp-users.json"
+svc TimeSheetPortal -port 5108 -out "$out/tsp.jsonl" -users "$out/tsp-users.json"
 svc EShotApi -port 5109 -token eshotkey -out "$out/eshot.jsonl"
 # the web browser's stand-in, started as msedge.exe: records each URL it is asked to open
 export PATH=$PWD/stubs/msedge:$PATH BROWSER_OUTPUT=$out/browser.txt

@@ -20,13 +20,14 @@ static class Program
         ["users"] = "userCode", ["approvers"] = "usercode", ["clients"] = "clientcode", ["rates"] = "ratecode", ["jobs"] = "jobcode"
     };
 
-    // Arguments: -port 5108 -out tsp.jsonl [-users users.json]; the base URL (Services row, ServiceType 50) is http://127.0.0.1:5108
+    // Arguments: -port 5108 -out tsp.jsonl [-users users.json, read again at each look-up]; the base URL (Services row, ServiceType 50) is http://127.0.0.1:5108
     static void Main(string[] args)
     {
         var a = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
         for (int i = 0; i + 1 < args.Length; i += 2) a[args[i].TrimStart('-')] = args[i + 1];
         string outFile = Path.GetFullPath(a["out"]);
-        held["users"] = JArray.Parse(File.ReadAllText(a.TryGetValue("users", out var u) ? u : Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "users.json")));
+        string usersFile = a.TryGetValue("users", out var u) ? u : Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "users.json");
+        held["users"] = JArray.Parse(File.ReadAllText(usersFile));
         var listener = new HttpListener();
         listener.Prefixes.Add($"http://127.0.0.1:{a["port"]}/");
         listener.Start();
@@ -58,6 +59,7 @@ static class Program
                 else if (!post && name == "users")
                 {
                     var codes = (q["codes"] ?? "").Split(',');
+                    held["users"] = JArray.Parse(File.ReadAllText(usersFile)); // users added to the file since
                     (status, reply) = (200, new JArray(held["users"].Where(x => codes.Contains((string)x["userCode"], StringComparer.OrdinalIgnoreCase))));
                 }
                 else if (!post && (name == "approvers" || name == "clients") && q["id"] != null)
