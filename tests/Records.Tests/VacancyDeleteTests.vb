@@ -1,0 +1,39 @@
+' The vacancy jobs on its own window from the program's start: Delete on its actions menu and the
+' notes on its details.
+<Collection("Server")>
+Public Class VacancyDeleteTests
+    Public Sub New(server As ServerFixture)
+        Workspace.Ready()
+    End Sub
+
+    <Fact>
+    Public Sub ADeletedVacancyStaysDeletedAndItsWindowCloses()
+        Dim job = Workspace.NewVacancy("Demolition Ltd", "Wrecker")
+        Dim vacancy = Workspace.OpenVacancy("Demolition Ltd")
+        Dim actions = vacancy.OutlookPanelEx3.Controls.OfType(Of ContactsMenu2).Single()
+        Dim seen = Workspace.Answering(Sub() Workspace.Raise(actions, "ToolStripButton2_Click"))
+        Assert.Equal({"Are you sure you want to delete this vacancy ?"}, seen)
+        Assert.Equal(99, CInt(Workspace.Stored("Vacancies", $"JobNumber = '{job}'").Single()("Status")))
+        Assert.DoesNotContain(RSObjectModel.Application.Tabs.Cast(Of RSObjectModel.Tab), Function(t) t.Document.Inspector Is vacancy)
+    End Sub
+
+    <Fact>
+    Public Sub NotesTypedOnAVacancysDetailsAreSaved()
+        Dim job = Workspace.NewVacancy("Notary Hall", "Notary")
+        Workspace.Companies.TextBox1.Text = "Notary Hall"
+        Workspace.Raise(Workspace.Companies, "TextBox1_KeyUp", Workspace.Enter())
+        Workspace.Raise(Workspace.Companies, "DataGridView1_KeyDown", Workspace.Enter())
+        Dim window = Workspace.Active(Of Company2)()
+        ' the vacancy clicked on the Vacancies tab, its notes typed, Save pressed
+        Dim vacancies = Workspace.Part(Of Control)(window, "CompanyVacancies")
+        Workspace.Part(Of DataGridView)(vacancies, "DataGridView1").Rows(0).Selected = True
+        Workspace.Raise(vacancies, "DataGridView1_Click")
+        Dim notes = Workspace.Part(Of RichTextBox)(window.OutlookPanelEx2.Controls.OfType(Of VacancySummary).Single(), "RichTextBox1")
+        notes.Focus()
+        notes.Text = "Night shifts only"
+        Dim explorer = window.OutlookPanelEx1.Controls.OfType(Of BranchExplorer).Single()
+        Workspace.Answering(Sub() Workspace.Raise(explorer, "ToolStripButton1_Click"))
+        Assert.Equal("Night shifts only", Workspace.Stored("Vacancies", $"JobNumber = '{job}'").Single()("VacancyDetails").ToString)
+        Assert.True(Workspace.CloseActive())
+    End Sub
+End Class
