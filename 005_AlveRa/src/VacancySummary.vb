@@ -326,12 +326,13 @@ Public Class VacancySummary
         End Try
     End Sub
     ''' <summary>
-    ''' Selecting LinkLabel1 moves the focus off the control being edited. That control then
-    ''' validates and pushes its text into the row before the pending edit is committed.
+    ''' Focusing LinkLabel1 moves the focus off the control being edited (under Mono a LinkLabel's
+    ''' Select() moves nothing). That control then validates and pushes its text into the row
+    ''' before the pending edit is committed.
     ''' </summary>
     Public Sub EndEdit()
         Try
-            Me.LinkLabel1.Select()
+            Me.LinkLabel1.Focus()
             Me.BindingSource1.EndEdit()
         Catch
 
