@@ -427,13 +427,16 @@ System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
         Dim dr As DataRow
         Dim drRows() As DataRow
         Try
-            ' The tab title and cached name change only for this form's own company. Vacancies,
-            ' contacts and their interviews are updated for any Id.
+            ' The tab title, cached name and Recent list entry change only for this form's own
+            ' company. Vacancies, contacts and their interviews are updated for any Id.
             If sCompanyId = Id Then
                 Dim objInstance As Tab = Application.ActiveTab
                 objInstance.Name = name
                 objInstance.TabPage.Title = name
                 sCompanyName = objInstance.Name
+                For Each ic As ViewedItem In alContacts
+                    If ic.ItemRef = Id Then ic.Name = name
+                Next
             End If
             For Each dr In dsData.Tables("Vacancies").Rows
                 If dr("CompanyId").ToString = Id Then
