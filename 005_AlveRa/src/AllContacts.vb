@@ -14,8 +14,9 @@ Public Class AllContacts
     Private Sub AllContacts_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         dragsize = SystemInformation.DragSize
         '------------------------------
+        ' 20 pixels: under Mono the first row's text does not fit in 19 and is not drawn.
         With DataGridView1.RowTemplate
-            .Height = 19
+            .Height = 20
             .MinimumHeight = 19
         End With
         '------------------------------

@@ -26,8 +26,9 @@ Public Class CompaniesExplorer
         ' sees the same rows.
         dvCompanies = New DataView(RRdata.dtCompaniesIndex)
         With DataGridView1
+            ' 20 pixels: under Mono the first row's text does not fit in 19 and is not drawn.
             With .RowTemplate
-                .Height = 19
+                .Height = 20
                 .MinimumHeight = 19
             End With
             With .RowsDefaultCellStyle
@@ -39,10 +40,11 @@ Public Class CompaniesExplorer
             .RowHeadersVisible = False
             .ColumnHeadersVisible = False
             .AutoGenerateColumns = True
+            ' Attached before the binding: Mono binds, and raises DataBindingComplete, at once.
+            AddHandler DataGridView1.DataBindingComplete, AddressOf OnBindingComplete
             .DataSource = dvCompanies
             .Show()
         End With
-        AddHandler DataGridView1.DataBindingComplete, AddressOf OnBindingComplete
         AddHandler RSObjectModel.Application.OnDelete, AddressOf OnDelete
         TextBox1.Focus()
     End Sub
