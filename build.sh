@@ -15,10 +15,11 @@ for _ in $(seq 100); do [[ -s $xdisplay ]] && break; sleep 0.1; done
 export DISPLAY=:$(cat "$xdisplay")
 passed=0; failed=0; status=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
-  # now and then Mono's first connection to the display fails, and with it every test: run again once
+  # now and then Mono's first connection to the display fails, and with it every test, or Mono
+  # crashes (in its font code) before it has failed a test or finished: run again once
   for _ in 1 2; do
     out=$(timeout 900 mono "$runner" "$dll" -noshadow 2>&1)
-    grep -q "Could not open display" <<<"$out" || break
+    if ! grep -q "Could not open display" <<<"$out" && grep -qE "\[FAIL\]|Finished:" <<<"$out"; then break; fi
   done
   echo "$out"
   line=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' <<<"$out" | tail -1)
