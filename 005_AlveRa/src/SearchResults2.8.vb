@@ -281,8 +281,9 @@ Partial Public Class SearchResults2
 
             'display
             BindingSource1.DataSource = dsData
-            DataGridView1.DataSource = BindingSource1
             BindingSource1.DataMember = "Contacts"
+            DataGridView1.DataSource = Nothing
+            DataGridView1.DataSource = BindingSource1
 
             For Each row As DataRowView In BindingSource1
                 ' Hashtable.Add throws on a key already present, so an id already held in

@@ -1,10 +1,14 @@
 Imports System.Reflection
 
 ' Screens joined to the program's entries: a results list saved to the desktop and opened from its
-' icon, Sales Calls' list filters and Clear, and the Leads Tracker from the Tools menu.
+' icon, or saved to a file and opened from the ribbon, Sales Calls' list filters and Clear, and the
+' Leads Tracker from the Tools menu.
 <Collection("Server")>
 Public Class DesktopSalesLeadsTests
+    Private ReadOnly server As ServerFixture
+
     Public Sub New(server As ServerFixture)
+        Me.server = server
         RRdata.sLogInName = "Admin"
         RRdata.userId = "U1"
         RSObjectModel.Application.LoginName = "Admin"
@@ -33,6 +37,25 @@ Public Class DesktopSalesLeadsTests
                            Dim opened = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI)
                            Assert.NotSame(saved, opened)
                            Assert.Equal({"DT1"}, opened.SearchResults1.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ContactId").Value.ToString))
+                       End Sub)
+    End Sub
+
+    ' Search results' Save To File writes the list to the file named, and Open Search File on a new
+    ' search screen lists it again.
+    <Fact>
+    Public Sub AResultsListSavedToAFileOpensAgainOnANewSearchScreen()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, FirstName, LastName, Location) Values ('LF1', 1, 'Lou File', 'Lou', 'File', 'Fileton')")
+        Dim file = IO.Path.Combine(server.Folder, "results.json")
+        InDocumentArea(Sub()
+                           Dim search As New MiniController
+                           search.SetSearch(1, True)
+                           search.SearchItem("Location", "Equals", "Fileton", "Properties")
+                           search.DoSearch(False)
+                           Dim saved = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI)
+                           Assert.Empty(Choosing(file, Sub() saved.BarButtonItem43.PerformClick()))
+                           Dim opened = CType(RRdata.DisplayForms.ShowForm(GetType(SearchGUI), "Search"), SearchGUI)
+                           Assert.Empty(Choosing(file, Sub() opened.BarButtonItem44.PerformClick()))
+                           Assert.Equal({"Lou File"}, opened.SearchResults1.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DisplayName").Value.ToString))
                        End Sub)
     End Sub
 

@@ -1,5 +1,5 @@
 ' Test helpers: a form shown as the menu handler shows it, the document area the main window
-' gives tabbed forms, and the answer typed into an input box.
+' gives tabbed forms, the answer typed into an input box and the file chosen in a file dialog.
 Public Module Screens
     Public Function Shown(Of T As Form)(form As T) As T
         form.Show()
@@ -29,4 +29,23 @@ Public Module Screens
                              box.AcceptButton.PerformClick()
                          End Sub, action)
     End Sub
+
+    ' Runs the action, choosing the file in the file dialog it shows as typing its name and
+    ' clicking Save or Open does; closes its message boxes and returns their texts.
+    Public Function Choosing(file As String, action As Action) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim field = Function(target As Object, name As String) GetType(FileDialog).GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(target)
+        Dialogs.Handling(Sub(box)
+                             If Dialogs.MessageText(box) IsNot Nothing Then
+                                 seen.Add(Dialogs.MessageText(box))
+                                 box.Close()
+                                 Return
+                             End If
+                             Dim owner = TryCast(box.GetType().GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(box), FileDialog)
+                             If owner Is Nothing Then Return
+                             CType(field(owner, "fileNameComboBox"), ComboBox).Text = file
+                             CType(field(owner, "openSaveButton"), Button).PerformClick()
+                         End Sub, action)
+        Return seen
+    End Function
 End Module
