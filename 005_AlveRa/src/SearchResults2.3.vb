@@ -254,7 +254,9 @@ Partial Public Class SearchResults2
             If BindingSource1.DataMember <> table Then
                 BindingSource1.DataMember = table
             End If
-            ' Mono's grid makes no columns for a new data member until it is bound again.
+            ' Mono's grid makes no columns for a new data member until it is bound again, and makes
+            ' them all again when its window is made, so the window is made first.
+            Dim gridWindow As IntPtr = DataGridView1.Handle
             DataGridView1.DataSource = Nothing
             DataGridView1.DataSource = BindingSource1
             ' Reset so the column setup below rebuilds it. Table names other than these three get

@@ -1,8 +1,8 @@
 Imports System.Reflection
 
 ' Screens joined to the program's entries: a results list saved to the desktop and opened from its
-' icon, or saved to a file and opened from the ribbon, Sales Calls' list filters and Clear, and the
-' Leads Tracker from the Tools menu.
+' icon, or saved to a file and opened from the ribbon, a clients search's columns, Sales Calls' list
+' filters and Clear, and the Leads Tracker from the Tools menu.
 <Collection("Server")>
 Public Class DesktopSalesLeadsTests
     Private ReadOnly server As ServerFixture
@@ -56,6 +56,21 @@ Public Class DesktopSalesLeadsTests
                            Dim opened = CType(RRdata.DisplayForms.ShowForm(GetType(SearchGUI), "Search"), SearchGUI)
                            Assert.Empty(Choosing(file, Sub() opened.BarButtonItem44.PerformClick()))
                            Assert.Equal({"Lou File"}, opened.SearchResults1.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DisplayName").Value.ToString))
+                       End Sub)
+    End Sub
+
+    ' A clients search on a new search screen shows only the default columns of its results.
+    <Fact>
+    Public Sub AClientsSearchShowsOnlyTheDefaultColumnsOfItsResults()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, FirstName, LastName, Location) Values ('CS1', 1, 'Col Stone', 'Col', 'Stone', 'Colston')")
+        InDocumentArea(Sub()
+                           Dim search As New MiniController
+                           search.SetSearch(1, True)
+                           search.SearchItem("Location", "Equals", "Colston", "Properties")
+                           search.DoSearch(False)
+                           Dim grid = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1.DataGridView1
+                           Assert.Equal({"Company", "DisplayName", "JobTitle", "LastUpdate", "Location", "MobileTel", "Username", "WorkTel"},
+                                        grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.Name).OrderBy(Function(n) n))
                        End Sub)
     End Sub
 
