@@ -271,6 +271,8 @@ Partial Public Class SearchResults2
                 Case "Vacancies"
                     VacanciesCols()
             End Select
+            ' Mono's grid fills its width again only on a layout, not when columns are hidden.
+            DataGridView1.PerformLayout()
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try

@@ -1,8 +1,8 @@
 Imports System.Reflection
 
 ' Screens joined to the program's entries: a results list saved to the desktop and opened from its
-' icon, or saved to a file and opened from the ribbon, a clients search's columns, Sales Calls' list
-' filters and Clear, and the Leads Tracker from the Tools menu.
+' icon, or saved to a file and opened from the ribbon, a clients search's columns (and run again),
+' Sales Calls' list filters and Clear, and the Leads Tracker from the Tools menu.
 <Collection("Server")>
 Public Class DesktopSalesLeadsTests
     Private ReadOnly server As ServerFixture
@@ -71,6 +71,29 @@ Public Class DesktopSalesLeadsTests
                            Dim grid = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1.DataGridView1
                            Assert.Equal({"Company", "DisplayName", "JobTitle", "LastUpdate", "Location", "MobileTel", "Username", "WorkTel"},
                                         grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.Name).OrderBy(Function(n) n))
+                       End Sub)
+    End Sub
+
+    ' Run Search again on the same search screen, its criterion changed, lists the new results in
+    ' columns as wide as the first run's.
+    <Fact>
+    Public Sub ASearchRunAgainOnItsScreenShowsItsNewResultsInColumnsAsWideAsBefore()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, FirstName, LastName, Location) Values ('RS1', 1, 'Ron One', 'Ron', 'One', 'Rerun1'), ('RS2', 1, 'Ria Two', 'Ria', 'Two', 'Rerun2')")
+        InDocumentArea(Sub()
+                           Dim search As New MiniController
+                           search.SetSearch(1, True)
+                           search.SearchItem("Location", "Equals", "Rerun1", "Properties")
+                           search.DoSearch(False)
+                           Dim gui = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI)
+                           Dim grid = gui.SearchResults1.DataGridView1
+                           Dim widths = Function() grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.Width).ToArray
+                           Dim first = widths()
+                           Dim again = gui.Controller.ActiveSearch
+                           gui.Controller.SearchItems.Cast(Of SearchItem2).Single(Function(i) i.SearchId = again.SearchId).StringValue = "Rerun2"
+                           again.ClearResults = True
+                           gui.Controller.RunSearch(again)
+                           Assert.Equal({"Ria Two"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DisplayName").Value.ToString))
+                           Assert.Equal(first, widths())
                        End Sub)
     End Sub
 
