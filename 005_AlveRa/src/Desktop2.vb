@@ -72,11 +72,7 @@ Public Class Desktop2
             Case 9, 11
                 CType(RRdata.DisplayForms.ShowForm(GetType(Browser), "Browser"), Browser).Page(row("Ref").ToString)
             Case SearchListType
-                ' The results tab is shown first: under Mono a grid that is hidden while ListResults
-                ' sets its columns shows them all once it appears.
-                Dim search As SearchGUI = CType(RRdata.DisplayForms.ShowForm(GetType(SearchGUI), "Search"), SearchGUI)
-                search.Controller.ShowTab("Search Results")
-                search.SearchResults1.ListResults("", row("Filename").ToString)
+                CType(RRdata.DisplayForms.ShowForm(GetType(SearchGUI), "Search"), SearchGUI).SearchResults1.ListResults("", row("Filename").ToString)
         End Select
     End Sub
 End Class

@@ -254,11 +254,7 @@ Partial Public Class SearchResults2
             If BindingSource1.DataMember <> table Then
                 BindingSource1.DataMember = table
             End If
-            ' Mono's grid makes no columns for a new data member until it is bound again, and makes
-            ' them all again when its window is made, so the window is made first.
-            Dim gridWindow As IntPtr = DataGridView1.Handle
-            DataGridView1.DataSource = Nothing
-            DataGridView1.DataSource = BindingSource1
+            BindGrid()
             ' Reset so the column setup below rebuilds it. Table names other than these three get
             ' no column setup.
             listOfColumns = Nothing
@@ -278,6 +274,17 @@ Partial Public Class SearchResults2
         End Try
     End Sub
 
+
+    ''' <summary>
+    ''' Binds the grid to BindingSource1 again. Mono's grid makes no columns for a new data member
+    ''' until it is bound again, and makes them all again when its window is made, so the window
+    ''' is made first.
+    ''' </summary>
+    Private Sub BindGrid()
+        Dim gridWindow As IntPtr = DataGridView1.Handle
+        DataGridView1.DataSource = Nothing
+        DataGridView1.DataSource = BindingSource1
+    End Sub
 
     Public ReadOnly Property ResultsCount As Integer
         Get

@@ -282,8 +282,7 @@ Partial Public Class SearchResults2
             'display
             BindingSource1.DataSource = dsData
             BindingSource1.DataMember = "Contacts"
-            DataGridView1.DataSource = Nothing
-            DataGridView1.DataSource = BindingSource1
+            BindGrid()
 
             For Each row As DataRowView In BindingSource1
                 ' Hashtable.Add throws on a key already present, so an id already held in
@@ -687,10 +686,9 @@ Partial Public Class SearchResults2
 
         'display
         BindingSource1.DataSource = dsData
-        ' Mono's grid makes columns only for the data member it is bound with.
         If contactsAreSelected Then
             BindingSource1.DataMember = "Contacts"
-            DataGridView1.DataSource = BindingSource1
+            BindGrid()
             For Each row As DataRowView In BindingSource1
                 candidateStatus.Add(row(0), row.Item("Check1"))
                 row.EndEdit()
@@ -698,7 +696,7 @@ Partial Public Class SearchResults2
             Next
         Else
             BindingSource1.DataMember = "Companies"
-            DataGridView1.DataSource = BindingSource1
+            BindGrid()
             CompaniesCols()
         End If
 
