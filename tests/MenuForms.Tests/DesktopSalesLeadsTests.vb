@@ -59,23 +59,9 @@ Public Class DesktopSalesLeadsTests
                        End Sub)
     End Sub
 
-    ' A clients search on a new search screen shows only the default columns of its results.
-    <Fact>
-    Public Sub AClientsSearchShowsOnlyTheDefaultColumnsOfItsResults()
-        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, FirstName, LastName, Location) Values ('CS1', 1, 'Col Stone', 'Col', 'Stone', 'Colston')")
-        InDocumentArea(Sub()
-                           Dim search As New MiniController
-                           search.SetSearch(1, True)
-                           search.SearchItem("Location", "Equals", "Colston", "Properties")
-                           search.DoSearch(False)
-                           Dim grid = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1.DataGridView1
-                           Assert.Equal({"Company", "DisplayName", "JobTitle", "LastUpdate", "Location", "MobileTel", "Username", "WorkTel"},
-                                        grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.Name).OrderBy(Function(n) n))
-                       End Sub)
-    End Sub
-
-    ' Run Search again on the same search screen, its criterion changed, lists the new results in
-    ' columns as wide as the first run's.
+    ' A clients search on a new search screen shows only the default columns of its results; Run
+    ' Search again on the same screen, its criterion changed, lists the new results in columns as
+    ' wide as the first run's.
     <Fact>
     Public Sub ASearchRunAgainOnItsScreenShowsItsNewResultsInColumnsAsWideAsBefore()
         RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, FirstName, LastName, Location) Values ('RS1', 1, 'Ron One', 'Ron', 'One', 'Rerun1'), ('RS2', 1, 'Ria Two', 'Ria', 'Two', 'Rerun2')")
@@ -86,6 +72,8 @@ Public Class DesktopSalesLeadsTests
                            search.DoSearch(False)
                            Dim gui = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI)
                            Dim grid = gui.SearchResults1.DataGridView1
+                           Assert.Equal({"Company", "DisplayName", "JobTitle", "LastUpdate", "Location", "MobileTel", "Username", "WorkTel"},
+                                        grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.Name).OrderBy(Function(n) n))
                            Dim widths = Function() grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.Width).ToArray
                            Dim first = widths()
                            Dim again = gui.Controller.ActiveSearch
