@@ -79,12 +79,12 @@ Public Class EditBooking
                     Case 1 'half-day AM
                         dateRange = New DateRange
                         dateRange.StartDate = CDate(dr("StartDate"))
-                        dateRange.EndDate = CDate(dr("StartDate"))
+                        dateRange.EndDate = CDate(dr("StartDate")).AddDays(1)
                         DateNavigator1.SelectedRanges.Add(dateRange)
                     Case 2 'half-day PM , day and multiday
                         dateRange = New DateRange
                         dateRange.StartDate = CDate(dr("StartDate"))
-                        dateRange.EndDate = CDate(dr("EndDate"))
+                        dateRange.EndDate = CDate(dr("EndDate")).AddDays(1)
                         DateNavigator1.SelectedRanges.Add(dateRange)
                 End Select
             Next
