@@ -34,7 +34,7 @@ Public Class ContractForm
         Model.GetClearances()
         DataGridView2.DataSource = Model.Clearances
         For Each name As String In RSObjectModel.Application.DataService.DataFiles.GetFilesInFolder(TemplatesFolder)
-            EmailButton.DropDownItems.Add(name, Nothing, Sub(s, a) Model.SendConfirmationEMail(TemplatesFolder & name, ""))
+            If {".doc", ".docx", ".dot", ".dotx"}.Contains(IO.Path.GetExtension(name).ToLower) Then EmailButton.DropDownItems.Add(name, Nothing, Sub(s, a) Model.SendConfirmationEMail(TemplatesFolder & name, ""))
         Next
     End Sub
 
