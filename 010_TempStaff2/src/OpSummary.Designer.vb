@@ -51,8 +51,8 @@ Partial Class OpSummary
         Me.ToolStripTextBox1.ForeColor = System.Drawing.Color.Blue
         Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
         Me.ToolStripTextBox1.ReadOnly = True
-        Me.ToolStripTextBox1.Size = New System.Drawing.Size(150, 25)
-        Me.ToolStripTextBox1.TextBox.MinimumSize = New System.Drawing.Size(150, 0) ' Mono sizes the box to its text and never widens it again
+        Me.ToolStripTextBox1.Size = New System.Drawing.Size(230, 25)
+        Me.ToolStripTextBox1.TextBox.MinimumSize = New System.Drawing.Size(230, 0) ' Mono sizes the box to its text and never widens it again
         '
         'DataGridView1
         '

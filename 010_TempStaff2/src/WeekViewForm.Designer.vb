@@ -66,8 +66,8 @@ Partial Class WeekViewForm
         Me.ToolStripTextBox1.Font = New System.Drawing.Font("Segoe UI", 10.0!)
         Me.ToolStripTextBox1.ForeColor = System.Drawing.Color.Red
         Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
-        Me.ToolStripTextBox1.Size = New System.Drawing.Size(150, 25)
-        Me.ToolStripTextBox1.TextBox.MinimumSize = New System.Drawing.Size(150, 0) ' Mono sizes the box to its text and never widens it again
+        Me.ToolStripTextBox1.Size = New System.Drawing.Size(210, 25)
+        Me.ToolStripTextBox1.TextBox.MinimumSize = New System.Drawing.Size(210, 0) ' Mono sizes the box to its text and never widens it again
         '
         'ToolStripLabel3
         '
