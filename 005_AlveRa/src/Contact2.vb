@@ -102,6 +102,7 @@ Public Class Contact2
         AddTab("Interviews", New InterviewsTab(2))
         If descriptor = 2 Then
             AddTab("LongList", New CandidateVacancies("LongList"))
+            If CType(RSObjectModel.Application.Settings, Settings).ShowTargetList Then AddTab("TargetList", New CandidateVacancies("Target"))
             AddTab("Employments", New Employments())
             refs = New References(New DataModel(Id))
             AddTab("References", refs)

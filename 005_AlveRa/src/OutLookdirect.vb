@@ -391,11 +391,11 @@ Public Class OutlookDirect
         If objItem IsNot Nothing Then
 
             objItem.Close(Outlook.OlInspectorClose.olSave)
-            Marshal.ReleaseComObject(objItem)
+            If Marshal.IsComObject(objItem) Then Marshal.ReleaseComObject(objItem)
             objItem = Nothing
 
         End If
-        Marshal.ReleaseComObject(objOutlook)
+        If Marshal.IsComObject(objOutlook) Then Marshal.ReleaseComObject(objOutlook)
         objOutlook = Nothing
 
         GC.Collect()
@@ -471,6 +471,7 @@ Public Class OutlookDirect
             If Datasource Is Nothing Then
                 dsData.Dispose()
             End If
+            RaiseEvent EmailSent(Me, ContactId, True)
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try

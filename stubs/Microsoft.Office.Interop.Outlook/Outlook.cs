@@ -1,7 +1,9 @@
 // Stand-in for Microsoft.Office.Interop.Outlook, not Microsoft's library. Nothing leaves the machine:
 // a sent mail item is written as an .eml file to the folder OUTLOOK_OUTBOX names (default:
-// <temp>/Outlook), a displayed or saved draft to its Drafts subfolder, and a saved appointment as an
-// .ics file to Calendar (Calendar/<name> for another user's calendar). The folders list this run's items;
+// <temp>/Outlook), a saved draft to its Drafts subfolder, and a saved appointment as an .ics file to
+// Calendar (Calendar/<name> for another user's calendar). A displayed mail stands for the user's mail
+// window, where the user sends it: it is sent (the Application's ItemSend first) and its window closes
+// (the item's Close event). The folders list this run's items;
 // Inbox instead lists the .eml files in its subfolder Inbox, received mails a user drops there (read with MimeKit).
 using System;
 using System.Collections;
@@ -23,6 +25,9 @@ namespace Microsoft.Office.Interop.Outlook
     public enum OlInspectorClose { olSave = 0, olDiscard = 1 }
     public enum OlMailRecipientType { olTo = 1, olCC = 2, olBCC = 3 }
     public enum OlDefaultFolders { olFolderCalendar = 9 }
+    public delegate void ApplicationEvents_11_ItemSendEventHandler(object Item, ref bool Cancel);
+    public delegate void ItemEvents_10_CloseEventHandler(ref bool Cancel);
+    public interface ItemEvents_10_Event { event ItemEvents_10_CloseEventHandler Close; }
 
     [ProgId("Outlook.Application")]
     public class Application
@@ -30,8 +35,10 @@ namespace Microsoft.Office.Interop.Outlook
         public string Version => "16.0.0.0";
         public ArrayList COMAddIns { get; } = new ArrayList();
         public object CreateItem(OlItemType ItemType) =>
-            ItemType == OlItemType.olAppointmentItem ? new AppointmentItem(Store.Calendar) : (object)new MailItem();
+            ItemType == OlItemType.olAppointmentItem ? new AppointmentItem(Store.Calendar) : (object)new MailItem { application = this };
         public NameSpace GetNamespace(string Type) => new NameSpace();
+        public event ApplicationEvents_11_ItemSendEventHandler ItemSend;
+        internal void Sending(object item, ref bool cancel) => ItemSend?.Invoke(item, ref cancel);
     }
 
     static class Store
@@ -118,11 +125,14 @@ namespace Microsoft.Office.Interop.Outlook
 
     public interface _MailItem { void Close(OlInspectorClose SaveMode); }
 
-    public class MailItem : _MailItem
+    public class MailItem : _MailItem, ItemEvents_10_Event
     {
         readonly Word.Document body = new Word.Application().Documents.Add();
         MAPIFolder savedIn;
         string file;
+        internal Application application;
+        ItemEvents_10_CloseEventHandler closing;
+        event ItemEvents_10_CloseEventHandler ItemEvents_10_Event.Close { add => closing += value; remove => closing -= value; }
 
         public MailItem() { }
 
@@ -157,8 +167,23 @@ namespace Microsoft.Office.Interop.Outlook
         public string SenderName { get; } = Environment.UserName;
         public Inspector GetInspector => new Inspector(body);
 
-        public void Display(object Modal = null) => Write(Store.Drafts);
-        public void Send() => Write(Store.Outbox);
+        public void Display(object Modal = null)
+        {
+            Write(Store.Drafts);
+            if (!Sent()) return;
+            var cancel = false;
+            closing?.Invoke(ref cancel);
+        }
+        public void Send() => Sent();
+
+        // Sends the item unless an ItemSend handler cancels it.
+        bool Sent()
+        {
+            var cancel = false;
+            application?.Sending(this, ref cancel);
+            if (!cancel) Write(Store.Outbox);
+            return !cancel;
+        }
         public void Close(OlInspectorClose SaveMode) { if (SaveMode == OlInspectorClose.olSave && savedIn != Store.Outbox) Write(Store.Drafts); }
 
         void Write(MAPIFolder to)
