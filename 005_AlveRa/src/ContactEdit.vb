@@ -55,7 +55,11 @@ Public Class ContactEdit
             Exit Sub
         End If
         For Each box As TextBox In TableLayoutPanel1.Controls.OfType(Of TextBox)()
-            If Row(box.Name).ToString <> box.Text.Trim Then Row(box.Name) = box.Text.Trim
+            If Row(box.Name).ToString = box.Text.Trim Then Continue For
+            ' a number as the contact window keeps it: as typed in its template column, digits only
+            Dim template As String = EditTels.Template(box.Name)
+            If template IsNot Nothing Then Row(template) = box.Text.Trim
+            Row(box.Name) = If(template Is Nothing, box.Text.Trim, EditTels.Digits(box.Text))
         Next
         If TableLayoutPanel1.Controls.ContainsKey("LastName") Then
             Row("DisplayName") = (Row("FirstName").ToString & " " & Row("LastName").ToString).Trim

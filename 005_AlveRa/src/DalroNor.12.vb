@@ -301,9 +301,11 @@ Partial Public Class DalroNor
                 End If
             End If
             Button2.BackColor = SystemColors.Window
-            ' The work phone is always replaced by the company's TelNo, whatever the Descriptor.
-            BindingSource1.Current("WorkTel") = Application.DataService.DataServer.GetItem("Companies", CType(sender, System.Windows.Forms.MenuItem).Tag, "TelNo")
-            TextBox4.Text = BindingSource1.Current("WorkTel")
+            ' The work phone is always replaced by the company's TelNo, whatever the Descriptor:
+            ' as typed in TelTemplate (TextBox4's column, shown at once), digits only in WorkTel.
+            BindingSource1.Current("TelTemplate") = Application.DataService.DataServer.GetItem("Companies", CType(sender, System.Windows.Forms.MenuItem).Tag, "TelNo")
+            BindingSource1.Current("WorkTel") = RemoveSpaces(BindingSource1.Current("TelTemplate"))
+            TextBox4.Text = BindingSource1.Current("TelTemplate")
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)

@@ -25,6 +25,16 @@ Public Class EditTels
         Return New String(number.Where(Function(c) Char.IsDigit(c)).ToArray())
     End Function
 
+    ''' <summary>
+    ''' The template column that keeps the typed form of a number column; Nothing for another column.
+    ''' </summary>
+    Public Shared Function Template(ByVal column As String) As String
+        For i As Integer = 0 To TelColumns.GetUpperBound(0)
+            If TelColumns(i, 1) = column Then Return TelColumns(i, 0)
+        Next
+        Return Nothing
+    End Function
+
     Private Function Numbers() As TextBox()
         Return {TextBox1, TextBox2, TextBox3, TextBox4}
     End Function

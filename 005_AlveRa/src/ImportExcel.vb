@@ -45,6 +45,11 @@ Public Class ImportExcel
     ''' </summary>
     Friend Shared Function InsertSql(contactId As String, descriptor As Integer, values As Dictionary(Of String, String), user As String, userId As String, regDate As Date) As String
         Dim row As New Dictionary(Of String, String)(values)
+        ' numbers as the contact window keeps them: as typed in their template columns, digits only
+        For Each field As String In values.Keys.Where(Function(f) EditTels.Template(f) IsNot Nothing)
+            row(EditTels.Template(field)) = values(field)
+            row(field) = EditTels.Digits(values(field))
+        Next
         row("DisplayName") = (If(values.ContainsKey("FirstName"), values("FirstName"), "") & " " & If(values.ContainsKey("LastName"), values("LastName"), "")).Trim
         row("Type") = If(descriptor = 2, "Candidate", "Client")
         row("Username") = user

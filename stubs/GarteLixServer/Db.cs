@@ -24,9 +24,10 @@ namespace GarteLix
             SqlTranslator.RegisterFunctions();
             conn = new SqliteConnection("Data Source=" + file);
             conn.Open();
+            // The schema's text columns compare without case (COLLATE NOCASE), as the data server's do: 'main' finds "Main".
             if (isNew)
-                foreach (var script in new[] { "schema.sql", "firstdata.sql" })
-                    Exec(File.ReadAllText(Path.Combine(dataFolder, script)));
+                Exec(Regex.Replace(File.ReadAllText(Path.Combine(dataFolder, "schema.sql")), @"\b(TEXT|N?VARCHAR\(\d+\))(?=[ ,);])", "$1 COLLATE NOCASE") +
+                    File.ReadAllText(Path.Combine(dataFolder, "firstdata.sql")));
             SqlTranslator.AttachInformationSchema(conn);
             foreach (DataRow t in Query("SELECT name FROM sqlite_master WHERE type = 'table'").Rows)
             {
