@@ -1,0 +1,27 @@
+' A client's company picked with the Company lookup: its number kept as the contact window keeps a
+' typed one, so Find > Tel No finds the client by it, and its Main address copied.
+<Collection("Server")>
+Public Class CompanyTelTests
+    Public Sub New(server As ServerFixture)
+        Workspace.Ready()
+    End Sub
+
+    <Fact>
+    Public Sub AClientPickedIntoACompanyIsFoundByTheCompanysNumber()
+        Dim company = Workspace.NewCompany("Harbour Fish")
+        Workspace.CloseActive()
+        RRdata.DataSave.SQLNonQuery($"Update Companies Set TelNo = '01947 600123' Where CompanyId = '{company.Id}'")
+        RRdata.DataSave.SQLNonQuery($"Insert Into Addresses (AddressId, ContactId, Department, Address1, City) Values ('HF-1', '{company.Id}', 'Main', '1 Harbour Road', 'Whitby')")
+        Dim client = Workspace.NewContact(1, "Wendy", "Walsh")
+        Workspace.Raise(client.PersonalPanel, "Company_Select", sender:=New MenuItem("Harbour Fish") With {.Tag = company.Id})
+        Assert.Equal("01947 600123", Workspace.Part(Of TextBox)(client.PersonalPanel, "TextBox4").Text)
+        Assert.True(Workspace.CloseActive())
+        Workspace.Main.ToolStripMenuItem10.PerformClick()
+        Workspace.Main.ToolStripTextBox1.Text = "01947 600123"
+        Workspace.Raise(Workspace.Main, "ToolStripTextBox1_KeyUp", Workspace.Enter())
+        Assert.Equal(client.Id, CStr(RSObjectModel.Application.ActiveDocument.Id))
+        Dim found = Workspace.Active(Of Contact2)()
+        Assert.Equal("Whitby", found.DataSource.ContactsTable.Rows.Find(found.Id)("City"))
+        Workspace.CloseActive()
+    End Sub
+End Class
