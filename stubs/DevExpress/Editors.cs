@@ -138,6 +138,9 @@ namespace DevExpress.XtraScheduler
         public DateNavigator()
         {
             MaxSelectionCount = 366;
+            // Mono draws each day in a cell Font.Height high and leaves out text whose line is taller,
+            // as the default face's is (no day numbers shown); the Arial face's line fits its cell.
+            Font = new Font("Arial", 8.25f);
             SelectedRanges.CollectionChanged += (s, e) => ShowRanges();
         }
 
