@@ -1088,6 +1088,7 @@ Public Class BusinessComponent
         dr("RegDate") = Date.Today.AddHours(12)
         dr("UserName") = sLogInName
         dr("UserId") = userId
+        dr("LastUser") = userId
 
         dr.EndEdit()
         ContactsTable.Rows.Add(dr)
