@@ -306,6 +306,9 @@ Partial Public Class DalroNor
 
     Private Sub Panel1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles TextBox3.DragDrop, Panel1.DragDrop
         Dim d As DataObject = e.Data
+        ' A click on the panel starts a drag that Mono drops back at once without its data; like
+        ' the contact's own id that the drag carries elsewhere, it changes nothing.
+        If d Is Nothing Then Exit Sub
         Dim se() As String
         ' The loop below copies only the first seven names, Address1 to Country. WorkTel is taken
         ' from the company instead.

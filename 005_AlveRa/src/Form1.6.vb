@@ -291,8 +291,8 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Every hover queries the data service for counts. Socket and web errors only change the
-    ''' status label, any other error is ignored, and the cursor is always reset.
+    ''' Every hover queries the data service for counts. Socket, web and remoting errors only change
+    ''' the status label, any other error is ignored, and the cursor is always reset.
     ''' </summary>
     Private Sub ToolStripStatusLabel2_MouseHover(sender As Object, e As EventArgs) Handles ToolStripStatusLabel2.MouseEnter
         Try
@@ -315,6 +315,8 @@ Partial Public Class Form1
         Catch ex As Net.Sockets.SocketException
             ToolStripStatusLabel2.Text = "No Data Service"
         Catch ex As Net.WebException
+            ToolStripStatusLabel2.Text = "No Data Service"
+        Catch ex As Runtime.Remoting.RemotingException
             ToolStripStatusLabel2.Text = "No Data Service"
         Catch
         Finally
