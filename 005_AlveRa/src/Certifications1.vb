@@ -118,9 +118,9 @@ Public Class Certifications1
     End Sub
     Private Sub DateParse(ByVal sender As Object, ByVal e As System.Windows.Forms.ConvertEventArgs)
         If Not e.Value Is System.DBNull.Value Then
-            ' Only a parsed value equal to nullDate is swapped for DBNull; every other value
-            ' passes through unchanged.
-            If e.Value = nullDate Then
+            ' Empty text (a box left blank, which can then be left) and a value equal to nullDate
+            ' are swapped for DBNull; every other value passes through unchanged.
+            If e.Value.ToString = "" OrElse e.Value = nullDate Then
                 e.Value = System.DBNull.Value
             End If
         End If
@@ -136,6 +136,10 @@ Public Class Certifications1
     End Sub
 
     Private Sub OnAddClearance(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' The date typed in the focused box goes to the clearance shown before another is added:
+        ' the menu takes no focus, and Mono does not take the box's text when the row changes
+        ' (nor has it Validate, so every bound box is validated).
+        ValidateChildren()
         Try
             Dim dr As DataRow = dtCertificates.Rows.Find(sender.Tag)
             If dr Is Nothing Then
@@ -201,7 +205,6 @@ Public Class Certifications1
         Else
             drContact("HasCertifications") = False
         End If
-        RemoveHandlers()
 
         ' Only rows in the Modified state get a journal entry. Rows still Added or Deleted get
         ' none.
@@ -209,8 +212,11 @@ Public Class Certifications1
         BindingSource1.Dispose()
         Datasource = Nothing
         Close()
+        ' Removed only after Close, whose validation under Mono parses every bound box again: an
+        ' empty date box must still become DBNull there, not 01 Jan 0001.
+        RemoveHandlers()
     End Sub
-    ' Mono validates every bound box on Close, and an empty date box never parses: the dialog closes as on Windows.
+    ' Mono validates every bound box on Close, and a date box whose text is no date never parses: the dialog closes as on Windows.
     Private Sub Certifications1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         e.Cancel = False
     End Sub
