@@ -60,9 +60,10 @@ namespace Crownwood.DotNetMagic.Controls
         public bool Contains(TabPage page) => page != null && Inner.Contains(page);
         // Sized first: a first page shows at once, and Mono recurses without end showing a form hosted at no size.
         public TabPage Add(TabPage page) { page.Bounds = owner.DisplayRectangle; Inner.Add(page); owner.CheckSelection(); return page; }
-        // The selected last page gives up the selection first: Mono keeps its index while the page goes, and
-        // the focus leaving the page makes the control read its selected page past the end (and so end the program).
-        public void Remove(TabPage page) { if (Contains(page)) { if (page.Selected && Inner.IndexOf(page) == Count - 1) owner.SelectedIndex = Count - 2; Inner.Remove(page); } owner.CheckSelection(); }
+        // The selected page gives up the selection first, to the next page (the one before when it is last): Mono
+        // keeps its index while the page goes, so the next page would be selected without its body shown, and the
+        // focus leaving a last page makes the control read its selected page past the end (and so end the program).
+        public void Remove(TabPage page) { if (Contains(page)) { if (page.Selected) owner.SelectedIndex = Inner.IndexOf(page) == Count - 1 ? Count - 2 : Inner.IndexOf(page) + 1; Inner.Remove(page); } owner.CheckSelection(); }
         public void Clear() { Inner.Clear(); owner.CheckSelection(); }
         // A copy, so pages may be removed or disposed while callers walk the collection.
         public IEnumerator GetEnumerator() => Inner.OfType<TabPage>().ToList().GetEnumerator();
