@@ -359,7 +359,8 @@ Partial Public Class DalroNor
             Dim obj As DataObject = e.Data
             Dim drContact As DataRow = Nothing
 
-            If BindingSource1.Current Is Nothing Then Exit Sub
+            ' a click on the box starts a drag that Mono drops back at once without its data
+            If BindingSource1.Current Is Nothing OrElse obj Is Nothing Then Exit Sub
 
             If obj.GetDataPresent(DataFormats.CommaSeparatedValue, False) Then
                 ' The CSV payload is a type code followed by an id. A missing id throws out of
