@@ -97,6 +97,8 @@ Public Class AllContacts
             DataGridView1.Columns("ContactId").Visible = False
             DataGridView1.Columns("LastName").Visible = False
             DataGridView1.Columns("Descriptor").Visible = False
+            ' Mono's grid fills its width again only on a layout, not when columns are hidden.
+            DataGridView1.PerformLayout()
             ' A new result set drops any type filter left from the previous list.
             BindingSource1.RemoveFilter()
             DataGridView1.ClearSelection()
@@ -115,6 +117,7 @@ Public Class AllContacts
             DataGridView1.Columns("ContactId").Visible = False
             DataGridView1.Columns("LastName").Visible = False
             DataGridView1.Columns("Descriptor").Visible = False
+            DataGridView1.PerformLayout()
             BindingSource1.RemoveFilter()
             DataGridView1.ClearSelection()
         Catch ex As Exception

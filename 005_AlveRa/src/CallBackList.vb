@@ -723,6 +723,8 @@ Public Class CallBackList
         ' SetCols runs on every reload. Adding a second binding to TextBox1.Text would throw,
         ' hence the count check.
         If TextBox1.DataBindings.Count = 0 Then TextBox1.DataBindings.Add(New Binding("Text", BindingSource1, "Text"))
+        ' Mono's grid fills its width again only on a layout, not when columns are hidden.
+        DataGridView1.PerformLayout()
     End Sub
 
 

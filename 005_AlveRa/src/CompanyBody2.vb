@@ -99,6 +99,9 @@ Public Class CompanyBody2
             BindingSource1.DataSource = dsData
             BindingSource1.DataMember = "Contacts"
 
+            ' Mono's grid makes all its columns again when its window is made, so the window is
+            ' made first.
+            Dim gridWindow As IntPtr = DataGridView1.Handle
             DataGridView1.DataSource = BindingSource1
             ' Rows whose Restricted is false or null stay visible; restricted contacts are hidden
             ' from the grid.

@@ -262,6 +262,8 @@ Partial Public Class Emailer2
 
             .Columns("ItemName").ReadOnly = True
             .Columns("ItemType").ReadOnly = True
+            ' Mono's grid fills its width again only on a layout, not when columns are hidden.
+            .PerformLayout()
 
             .ClearSelection()
             .Show()

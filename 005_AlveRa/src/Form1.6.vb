@@ -116,12 +116,8 @@ Partial Public Class Form1
                 TabbedGroups1.RootSequence.Reposition()
             Loop
 
-            ' The 200 by 300 minimum only holds while the widths are settled. It is cleared
-            ' afterwards so the user can shrink the menu area again.
-            leaf2.MinimumSize = New System.Drawing.Size(0, 0)
-            ' The menu area keeps the share the loop gave it, and leaf1 goes back to 100. For
-            ' example, if the loop stopped at 20, the shares become 20 against 100.
-            leaf1.Space = 100
+            ' The 200 by 300 minimum and the shares stay as ShowMenu sets them, so the menu area
+            ' starts as wide as it is once an explorer has been shown.
             TabbedGroups1.RootSequence.Reposition()
             ' The menu click handler is attached last. If any earlier step throws, the menu never
             ' reaches ShowForm.

@@ -41,6 +41,8 @@ Public Class CustomerList
             .Columns("ContactId").Visible = False
             .Columns("CompanyId").Visible = False
             .Columns("Email").Visible = False
+            ' Mono's grid fills its width again only on a layout, not when columns are hidden.
+            .PerformLayout()
         End With
         ' Subscribed after the first binding, so an update can't arrive before the grid is set up.
         AddHandler Controller.CustomersListUpdated, AddressOf OnListUpdated

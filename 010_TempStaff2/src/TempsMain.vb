@@ -32,6 +32,8 @@ Public Class TempsMain
         For Each col As DataGridViewColumn In DataGridView1.Columns
             col.Visible = col.Name = "DisplayName" OrElse col.Name = "MobileTel"
         Next
+        ' Mono's grid fills its width again only on a layout, not when columns are hidden.
+        DataGridView1.PerformLayout()
         ShowWeek()
     End Sub
 

@@ -186,7 +186,6 @@ Public Class WeekViewForm
         cellStyle.Format = "C2"
         Dim decimalPlaces2 As DataGridViewCellStyle = New DataGridViewCellStyle
         decimalPlaces2.Format = "F2"
-        Dim atWork As WorkWeek = Controller1.WorkWeek
 
         With DataGridView1
             ' Every name here must match a bound column; a missing name makes Columns(name) return
@@ -251,21 +250,14 @@ Public Class WeekViewForm
             .Columns("Company").DisplayIndex = 0
             .Columns("Operative").DisplayIndex = 1
             .Columns("Role").DisplayIndex = 2
-            .Columns("Total").DisplayIndex = 3
-            .Columns("PayRate").DisplayIndex = 4
-            .Columns("ChargeRate").DisplayIndex = 5
-            .Columns("Shift").DisplayIndex = 6
-            .Columns("Site").DisplayIndex = 13
-            .Columns("StartDate").DisplayIndex = 14
-            .Columns("UserName").DisplayIndex = 15
-            Dim count As Integer = 0
-            While count <= 6
-                ' Runs after the fixed DisplayIndex assignments above, so the seven day columns
-                ' take positions 3 to 9 in the order the work week returns them. Columns already
-                ' placed at those positions move along.
-                .Columns(atWork.GetColumHeaders(count)).DisplayIndex = 3 + count
-                count = count + 1
-            End While
+            ' Each column goes just after the one before it, so the days run Monday to Sunday after
+            ' Job. Mono gives a column the index asked and sorts all by index, so one set to an
+            ' index another holds lands either side of that one; the column before stays before.
+            Dim previous As String = "Role"
+            For Each name As String In {"Mon", "Tue", "Wed", "Thu", "Fri", "Sat", "Sun", "Total", "PayRate", "ChargeRate", "Shift", "Site", "StartDate", "UserName"}
+                .Columns(name).DisplayIndex = .Columns(previous).DisplayIndex + 1
+                previous = name
+            Next
 
             .Columns("UserName").Width = 80
             .Columns("UserName").HeaderText = "Consultant"
