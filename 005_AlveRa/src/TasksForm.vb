@@ -56,7 +56,7 @@ Public Class TasksForm
         task("Type") = 2
         task("Username") = diaryUser
         task("ItemDate") = shownDate
-        task("Time") = ""
+        task("Time") = "00:00"
         task("Subject") = TextBox1.Text.Trim
         task("TaskCompleted") = False
         RRdata.DiaryData.DiaryTable.Rows.Add(task)

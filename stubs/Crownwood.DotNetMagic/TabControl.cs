@@ -18,12 +18,14 @@ namespace Crownwood.DotNetMagic.Controls
 
         public string Title { get => Text; set => Text = value; }
 
-        // The hosted control fills the page; a form is shown as a child window.
+        // The hosted control fills the page; a form is shown as a child window. The page's own control
+        // set again stays in place: a form taken out and put back is loaded again under Mono.
         public Control Control
         {
             get => control;
             set
             {
+                if (value == control) return;
                 if (control != null) Controls.Remove(control);
                 control = value;
                 if (value == null) return;
