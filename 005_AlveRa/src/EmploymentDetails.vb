@@ -32,6 +32,7 @@ Public Class EmploymentDetails
 
     Private Sub EmploymentDetails_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ComboBox1.DisplayMember = "TypeValue"
+        ComboBox1.ValueMember = "TypeValue"
         ComboBox1.DataSource = RRdata.menuSource.Currencies
         If employment Is Nothing Then
             Button1.Enabled = False
@@ -43,7 +44,7 @@ Public Class EmploymentDetails
         DateTimePicker1.DataBindings.Add("Value", employment, "StartDate")
         DateTimePicker2.DataBindings.Add("Value", employment, "EndDate")
         TextBox3.DataBindings.Add("Text", employment, "Salary")
-        ComboBox1.DataBindings.Add("Text", employment, "Currency")
+        ComboBox1.DataBindings.Add("SelectedValue", employment, "Currency")
         TextBox4.DataBindings.Add("Text", employment, "Details")
     End Sub
 
