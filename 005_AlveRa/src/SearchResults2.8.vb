@@ -205,6 +205,7 @@ Partial Public Class SearchResults2
             OpenFileDialog1.Filter = "json files(*.json)|*.json"
             OpenFileDialog1.RestoreDirectory = True
             OpenFileDialog1.Title = "Select a search file (json)"
+            OpenFileDialog1.FileName = ""
             If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
                 filename = OpenFileDialog1.FileName()
             Else

@@ -237,6 +237,8 @@ Public Class TabController
 
                 Case "LonglistKanban"
                     doc.Inspector.CloseQuery()
+                Case "WebManager"
+                    doc.Inspector.SaveOnClose()
 
             End Select
         Catch ex As ObjectDisposedException
@@ -368,7 +370,7 @@ Public Class TabController
                         ' The diary is flushed rather than queried.
                         DiaryData.UpdateTables(True)
                     Case "WebManager"
-
+                        doc.Inspector.SaveOnClose()
                 End Select
             Next
         Catch ex As Exception

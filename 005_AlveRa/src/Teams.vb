@@ -272,6 +272,10 @@ Public Class Teams
       ' having no manager.
       CustomTablesRow.Item("TeamManager") = ""
       CustomTablesRow.EndEdit()
+      ' Mono's grid takes a row at AddNew and another at EndEdit, and the position stays where it
+      ' was; the grid is filled again and the new team made current.
+      BindingSource1.ResetBindings(False)
+      BindingSource1.Position = BindingSource1.Find("TeamId", CustomTablesRow(0))
 
       TextBox2.Enabled = True
       TextBox3.Enabled = True

@@ -145,12 +145,16 @@ Public Class WebManager
             If WebService.CountAll() = 0 Then
                 MessageBox.Show("There are no vacancies on web site")
             Else
+                ' Unbound while rows come, as Mono's grid moves to a first row before it has it and
+                ' is then stuck on its first row (the entry dialog opened only on that row).
+                DataGrid1.DataSource = Nothing
                 dsWebDataSet.Merge(WebService.GetAllVacancies)
                 DataGrid1.CaptionText = (dvWebList.Count.ToString + " Entries")
             End If
         Catch ex As Exception
             MessageBox.Show("Web Service for Vacancies not available " + ex.ToString)
         Finally
+            DataGrid1.DataSource = dvWebList
             Cursor.Current = Cursors.Default
         End Try
     End Sub
@@ -546,6 +550,7 @@ Public Class WebManager
                     End If
 
 
+                    DataGrid1.DataSource = Nothing ' bound again below: see GetFromSite
                     Dim Drvw As DataRowView = dvWebList.AddNew
                     Drvw(0) = drVacancy(0)
                     Randomize()
@@ -576,6 +581,7 @@ Public Class WebManager
                     ' Commits the AddNew row into the table. Until then the row is not in
                     ' dtWebVacancies and the key is not checked.
                     Drvw.EndEdit()
+                    DataGrid1.DataSource = dvWebList
                     DataGrid1.CaptionText = (dvWebList.Count.ToString + " Entries")
                 End If
                 iCurrentClick = -1 ' reset from key ToolStripButton3
