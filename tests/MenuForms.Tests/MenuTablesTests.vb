@@ -1,0 +1,32 @@
+' Menu Tables > Skills and Clearances: rows typed into their grids, saved with the menu tables.
+<Collection("Server")>
+Public Class MenuTablesTests
+    Public Sub New(server As ServerFixture)
+    End Sub
+
+    <Fact>
+    Public Sub TypedSkillsAndCertificatesAreSaved()
+        Using form = Shown(New EnterSkills(0))
+            TypeRows(form.DataGridView1, 0, "Kotlin", "Rust")
+            form.Close()
+        End Using
+        Using form = Shown(New Certifications)
+            TypeRows(form.DataGridView1, 1, "First Aid", "Forklift")
+            form.Close()
+        End Using
+        NewDiary()
+        RRdata.DiaryData.UpdateTables(True) ' as Menu Tables' close answered Yes
+        Assert.Equal({"Kotlin 0", "Rust 0"}, RRdata.DataServer.SQLQuery("Select Skill, SkillType From Skills Order By Skill").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
+        Assert.Equal({"Barred List", "DBS", "DBS Check", "First Aid", "Forklift", "Right to Work", "Visa"}, RRdata.DataServer.SQLQuery("Select Certificate From Certificates Order By Certificate").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+    End Sub
+
+    ' Types each name into the grid's last row, as a user clicks it, types and presses Enter.
+    Private Sub TypeRows(grid As DataGridView, column As Integer, ParamArray names As String())
+        For Each name In names
+            grid.CurrentCell = grid.Rows(grid.Rows.Count - 1).Cells(column)
+            grid.BeginEdit(True)
+            grid.EditingControl.Text = name
+            grid.EndEdit()
+        Next
+    End Sub
+End Class
