@@ -199,6 +199,8 @@ Public Class LeadsList
         DataGridView1.DataSource = BindingSource1
 
         BindingSource1.Sort = "NextContactDate ASC"
+        ' Mono's grid fills its width again only on a layout, not when the list is bound again.
+        DataGridView1.PerformLayout()
         KeyPreview = True
         ' Replays the last header click to restore the user's sort after a reload. Column 0 is
         ' never replayed because the test is > 0.
@@ -246,6 +248,7 @@ Public Class LeadsList
         BindingSource1.DataSource = ToDataTable(LeadsListing)
         DataGridView1.DataSource = BindingSource1
         DataGridView1.Refresh()
+        DataGridView1.PerformLayout()
     End Sub
 
     ''' <summary>
