@@ -51,12 +51,14 @@ Public Class OpAvailability
             .Columns("DisplayName").HeaderText = "Operative"
             .Columns("Username").Width = 85
 
+            ' Each column goes just after the one before it: Mono gives a column the index asked and
+            ' sorts all by index, so one set to an index another holds lands either side of that one.
             .Columns("DisplayName").DisplayIndex = 0
-            .Columns("JobTitle").DisplayIndex = 1
-            .Columns("Location").DisplayIndex = 2
-            .Columns("ContactStatus").DisplayIndex = 3
-            .Columns("MobileTel").DisplayIndex = 4
-            .Columns("Username").DisplayIndex = 5
+            .Columns("JobTitle").DisplayIndex = .Columns("DisplayName").DisplayIndex + 1
+            .Columns("Location").DisplayIndex = .Columns("JobTitle").DisplayIndex + 1
+            .Columns("ContactStatus").DisplayIndex = .Columns("Location").DisplayIndex + 1
+            .Columns("MobileTel").DisplayIndex = .Columns("ContactStatus").DisplayIndex + 1
+            .Columns("Username").DisplayIndex = .Columns("MobileTel").DisplayIndex + 1
 
             With controller.WorkWeek
                 Dim j As Integer
@@ -64,9 +66,9 @@ Public Class OpAvailability
                     j = -6 + i
                     ' The offset runs from -6 to 0, so column i shows the day WeekEnding minus (6
                     ' - i). With a week ending on the 14th, i = 0 gives "/08" and i = 6 gives
-                    ' "/14". Day columns take display positions 6 to 12, after the six detail
-                    ' columns at 0 to 5.
-                    DataGridView1.Columns(.GetColumHeaders(i)).DisplayIndex = i + 6
+                    ' "/14". Each day column goes just after the one before it, the first after
+                    ' the six detail columns.
+                    DataGridView1.Columns(.GetColumHeaders(i)).DisplayIndex = DataGridView1.Columns(If(i = 0, "Username", .GetColumHeaders(i - 1))).DisplayIndex + 1
                     DataGridView1.Columns(.GetColumHeaders(i)).HeaderText = .GetColumHeaders(i) & "/" & controller.WeekEnding.AddDays(j).ToString("dd")
                 Next
             End With
@@ -194,7 +196,7 @@ Public Class OpAvailability
                 With controller.WorkWeek
                     For i As Integer = 0 To 6
                         j = -6 + i
-                        DataGridView1.Columns(.GetColumHeaders(i)).DisplayIndex = i + 6
+                        DataGridView1.Columns(.GetColumHeaders(i)).DisplayIndex = DataGridView1.Columns(If(i = 0, "Username", .GetColumHeaders(i - 1))).DisplayIndex + 1
                         DataGridView1.Columns(.GetColumHeaders(i)).HeaderText = .GetColumHeaders(i) & "/" & controller.WeekEnding.AddDays(j).ToString("dd")
                     Next
                 End With

@@ -121,12 +121,16 @@ Public Class RateSelection
             .Columns("PayPlan").Visible = False
 
             .Columns("CompanyName").MinimumWidth = 150
+            ' Each column goes just after the one before it, and ShiftId, the other column shown, last
+            ' (as .NET leaves it): Mono gives a column the index asked and sorts all by index, so one
+            ' set to an index another holds lands either side of that one.
             .Columns("CompanyName").DisplayIndex() = 0
-            .Columns("Department").DisplayIndex() = 1
-            .Columns("Role").DisplayIndex() = 2
-            .Columns("RateName").DisplayIndex() = 3
-            .Columns("PayRate").DisplayIndex() = 4
-            .Columns("ChargeRate").DisplayIndex() = 5
+            .Columns("Department").DisplayIndex() = .Columns("CompanyName").DisplayIndex + 1
+            .Columns("Role").DisplayIndex() = .Columns("Department").DisplayIndex + 1
+            .Columns("RateName").DisplayIndex() = .Columns("Role").DisplayIndex + 1
+            .Columns("PayRate").DisplayIndex() = .Columns("RateName").DisplayIndex + 1
+            .Columns("ChargeRate").DisplayIndex() = .Columns("PayRate").DisplayIndex + 1
+            .Columns("ShiftId").DisplayIndex() = .Columns("ChargeRate").DisplayIndex + 1
             .Columns("PayRate").DefaultCellStyle = myStyle
 
             .Columns("PayRate").Width = 65
@@ -134,6 +138,8 @@ Public Class RateSelection
             .Columns("ChargeRate").Width = 65
             .Columns("RateName").Width = 90
             .Columns("ChargeRate").HeaderText = "Charge"
+            ' Mono's grid fills its width again only on a layout, not when columns are hidden.
+            .PerformLayout()
         End With
 
         BindingSource1.Sort = "CompanyName ASC"
