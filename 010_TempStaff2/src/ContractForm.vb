@@ -71,7 +71,7 @@ Public Class ContractForm
     End Sub
 
     ''' <summary>
-    ''' The rate picked is added to the booking's rates and saved with the booking.
+    ''' The rate picked gives the booking its pay, charge and rate id, saved with the booking.
     ''' </summary>
     Private Sub RateButton_Click(sender As Object, e As EventArgs) Handles RateButton.Click
         Using rates As New RateSelection(Booking)
