@@ -77,6 +77,7 @@ Partial Class CVsGrid
         Me.MonthCalendar1.MaxSelectionCount = 31
         Me.MonthCalendar1.MinDate = New Date(2002, 1, 1, 0, 0, 0, 0)
         Me.MonthCalendar1.Name = "MonthCalendar1"
+        Me.MonthCalendar1.Font = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.MonthCalendar1.TabIndex = 20
         Me.MonthCalendar1.TitleBackColor = System.Drawing.SystemColors.InactiveCaption
         Me.MonthCalendar1.TitleForeColor = System.Drawing.SystemColors.HighlightText

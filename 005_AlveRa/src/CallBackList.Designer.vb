@@ -168,6 +168,7 @@ Partial Class CallBackList
         Me.MonthCalendar1.MaximumSize = New System.Drawing.Size(178, 0)
         Me.MonthCalendar1.MinimumSize = New System.Drawing.Size(178, 0)
         Me.MonthCalendar1.Name = "MonthCalendar1"
+        Me.MonthCalendar1.Font = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.MonthCalendar1.TabIndex = 0
         Me.MonthCalendar1.TitleBackColor = System.Drawing.Color.Silver
         Me.MonthCalendar1.TitleForeColor = System.Drawing.Color.DimGray

@@ -502,6 +502,7 @@ Partial Class DayForm
         Me.MonthCalendar1.Location = New System.Drawing.Point(38, 615)
         Me.MonthCalendar1.MaxSelectionCount = 31
         Me.MonthCalendar1.Name = "MonthCalendar1"
+        Me.MonthCalendar1.Font = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.MonthCalendar1.TabIndex = 43
         Me.MonthCalendar1.TitleBackColor = System.Drawing.Color.DarkGray
         Me.ToolTip2.SetToolTip(Me.MonthCalendar1, "Right click for calendar options")

@@ -198,6 +198,7 @@ Partial Public Class IDEDiary
         Monthcalendar1.TitleBackColor = Color.FromArgb(193, 216, 240)
         Monthcalendar1.TitleForeColor = SystemColors.ControlText
         Monthcalendar1.AllowDrop = True
+        Monthcalendar1.Font = New Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
 
         ' Add content for calendar at Maximized zone
         calendar = manager.Contents.Add(Monthcalendar1, "Calendar", internalImages, 1)

@@ -58,6 +58,7 @@ Partial Class MoveCallBacks
         Me.MonthCalendar1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MonthCalendar1.Location = New System.Drawing.Point(3, 37)
         Me.MonthCalendar1.Name = "MonthCalendar1"
+        Me.MonthCalendar1.Font = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.MonthCalendar1.TabIndex = 2
         '
         'GroupBox1

@@ -35,6 +35,7 @@ Partial Class DateSelector
         Me.MonthCalendar1.MaxSelectionCount = 1
         Me.MonthCalendar1.MinDate = New Date(2004, 1, 1, 0, 0, 0, 0)
         Me.MonthCalendar1.Name = "MonthCalendar1"
+        Me.MonthCalendar1.Font = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.MonthCalendar1.TabIndex = 0
         Me.MonthCalendar1.TitleBackColor = System.Drawing.Color.LightSlateGray
         '

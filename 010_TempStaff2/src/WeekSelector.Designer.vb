@@ -43,6 +43,7 @@ Partial Class WeekSelector
         Me.MonthCalendar1.CalendarDimensions = New System.Drawing.Size(2, 1)
         Me.MonthCalendar1.Location = New System.Drawing.Point(12, 15)
         Me.MonthCalendar1.Name = "MonthCalendar1"
+        Me.MonthCalendar1.Font = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.MonthCalendar1.TabIndex = 1
         '
         'Button1
