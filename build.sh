@@ -14,11 +14,21 @@ xvfb=$!; trap 'kill $xvfb; rm -f "$xdisplay"' EXIT
 for _ in $(seq 100); do [[ -s $xdisplay ]] && break; sleep 0.1; done
 export DISPLAY=:$(cat "$xdisplay")
 passed=0; failed=0; status=0
+# Runs one test project. Mono can hang unloading the test domain after every test has run and
+# "Finished:" is written (its timer thread aborted mid-sort): a minute after that, it is stopped.
+# Stopped as well after 15 minutes.
+run_tests() {
+  local log pid t=0; log=$(mktemp)
+  mono "$runner" "$1" -noshadow >"$log" 2>&1 & pid=$!
+  while kill -0 $pid 2>/dev/null && ! grep -q "Finished:" "$log" && ((t++ < 900)); do sleep 1; done
+  for _ in $(seq 60); do kill -0 $pid 2>/dev/null || break; sleep 1; done
+  kill -9 $pid 2>/dev/null; wait $pid; cat "$log"; rm -f "$log"
+}
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
   # now and then Mono's first connection to the display fails, and with it every test, or Mono
   # crashes (in its font code) before it has failed a test or finished: run again once
   for _ in 1 2; do
-    out=$(timeout 900 mono "$runner" "$dll" -noshadow 2>&1)
+    out=$(run_tests "$dll")
     if ! grep -q "Could not open display" <<<"$out" && grep -qE "\[FAIL\]|Finished:" <<<"$out"; then break; fi
   done
   echo "$out"
