@@ -11,27 +11,33 @@ namespace Crownwood.DotNetMagic.Controls
 {
     public class TabPage : System.Windows.Forms.TabPage
     {
-        Control control;
+        Control control, parked;
         public TabPage() { }
         public TabPage(string title) : base(title) { }
         public TabPage(string title, Control control) : base(title) { Control = control; }
 
         public string Title { get => Text; set => Text = value; }
 
-        // The hosted control fills the page; a form is shown as a child window. The page's own control
-        // set again stays in place: a form taken out and put back is loaded again under Mono.
+        // The hosted control fills the page; a form is shown as a child window. A control swapped for another
+        // stays in the page hidden until the next swap, and is shown again if put back: a form or user control
+        // taken out and put back is loaded again under Mono. Set to none, the page gives up its controls.
         public Control Control
         {
             get => control;
             set
             {
                 if (value == control) return;
-                if (control != null) Controls.Remove(control);
+                if (parked != null && parked != value) Controls.Remove(parked);
+                if (control != null) { if (value == null) Controls.Remove(control); else control.Visible = false; }
+                parked = value == null ? null : control;
                 control = value;
                 if (value == null) return;
-                if (value is Form f) { f.TopLevel = false; f.FormBorderStyle = FormBorderStyle.None; }
-                value.Dock = DockStyle.Fill;
-                Controls.Add(value);
+                if (value.Parent != this)
+                {
+                    if (value is Form f) { f.TopLevel = false; f.FormBorderStyle = FormBorderStyle.None; }
+                    value.Dock = DockStyle.Fill;
+                    Controls.Add(value);
+                }
                 if (IsHandleCreated) value.Visible = true;
             }
         }
