@@ -239,10 +239,12 @@ Public Class Certifications1
         Else
             drContact("HasCertifications") = False
         End If
-        RemoveHandlers()
         BindingSource1.Dispose()
         Datasource = Nothing
         Close()
+        ' Removed only after Close, whose validation under Mono parses every bound box again: an
+        ' empty date box must still become DBNull there, not 01 Jan 0001.
+        RemoveHandlers()
     End Sub
     Private Sub RemoveHandlers()
         RemoveHandler DateTimeBinding1.Format, AddressOf DateFormat
