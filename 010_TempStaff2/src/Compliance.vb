@@ -101,16 +101,9 @@ Public Class Compliance
                     .Columns("CertificateReference").HeaderText = "Type"
                     .Columns("ValidFromDate").DefaultCellStyle = dateStyle
                     .Columns("CheckedDate").DefaultCellStyle = dateStyle
-                    ' Display order: each column just after the one before it (Mono gives a column
-                    ' the index asked and sorts all by index, so one set to an index another holds
-                    ' lands either side of that one)
+                    ' Display order
                     .Columns("DisplayName").DisplayIndex = 0
-                    .Columns("ContactStatus").DisplayIndex = .Columns("DisplayName").DisplayIndex + 1
-                    .Columns("Certificate").DisplayIndex = .Columns("ContactStatus").DisplayIndex + 1
-                    .Columns("CertificateReference").DisplayIndex = .Columns("Certificate").DisplayIndex + 1
-                    .Columns("ValidFromDate").DisplayIndex = .Columns("CertificateReference").DisplayIndex + 1
-                    .Columns("CheckedDate").DisplayIndex = .Columns("ValidFromDate").DisplayIndex + 1
-                    .Columns("ExpiryDate").DisplayIndex = .Columns("CheckedDate").DisplayIndex + 1
+                    PlaceAfter(DataGridView1, "DisplayName", "ContactStatus", "Certificate", "CertificateReference", "ValidFromDate", "CheckedDate", "ExpiryDate")
                 Case Else
                     MessageBox.Show("Error in compliance item")
                     Return

@@ -51,14 +51,8 @@ Public Class OpAvailability
             .Columns("DisplayName").HeaderText = "Operative"
             .Columns("Username").Width = 85
 
-            ' Each column goes just after the one before it: Mono gives a column the index asked and
-            ' sorts all by index, so one set to an index another holds lands either side of that one.
             .Columns("DisplayName").DisplayIndex = 0
-            .Columns("JobTitle").DisplayIndex = .Columns("DisplayName").DisplayIndex + 1
-            .Columns("Location").DisplayIndex = .Columns("JobTitle").DisplayIndex + 1
-            .Columns("ContactStatus").DisplayIndex = .Columns("Location").DisplayIndex + 1
-            .Columns("MobileTel").DisplayIndex = .Columns("ContactStatus").DisplayIndex + 1
-            .Columns("Username").DisplayIndex = .Columns("MobileTel").DisplayIndex + 1
+            PlaceAfter(DataGridView1, "DisplayName", "JobTitle", "Location", "ContactStatus", "MobileTel", "Username")
 
             With controller.WorkWeek
                 Dim j As Integer
@@ -68,7 +62,7 @@ Public Class OpAvailability
                     ' - i). With a week ending on the 14th, i = 0 gives "/08" and i = 6 gives
                     ' "/14". Each day column goes just after the one before it, the first after
                     ' the six detail columns.
-                    DataGridView1.Columns(.GetColumHeaders(i)).DisplayIndex = DataGridView1.Columns(If(i = 0, "Username", .GetColumHeaders(i - 1))).DisplayIndex + 1
+                    PlaceAfter(DataGridView1, If(i = 0, "Username", .GetColumHeaders(i - 1)), .GetColumHeaders(i))
                     DataGridView1.Columns(.GetColumHeaders(i)).HeaderText = .GetColumHeaders(i) & "/" & controller.WeekEnding.AddDays(j).ToString("dd")
                 Next
             End With
@@ -196,7 +190,7 @@ Public Class OpAvailability
                 With controller.WorkWeek
                     For i As Integer = 0 To 6
                         j = -6 + i
-                        DataGridView1.Columns(.GetColumHeaders(i)).DisplayIndex = DataGridView1.Columns(If(i = 0, "Username", .GetColumHeaders(i - 1))).DisplayIndex + 1
+                        PlaceAfter(DataGridView1, If(i = 0, "Username", .GetColumHeaders(i - 1)), .GetColumHeaders(i))
                         DataGridView1.Columns(.GetColumHeaders(i)).HeaderText = .GetColumHeaders(i) & "/" & controller.WeekEnding.AddDays(j).ToString("dd")
                     Next
                 End With

@@ -121,16 +121,9 @@ Public Class RateSelection
             .Columns("PayPlan").Visible = False
 
             .Columns("CompanyName").MinimumWidth = 150
-            ' Each column goes just after the one before it, and ShiftId, the other column shown, last
-            ' (as .NET leaves it): Mono gives a column the index asked and sorts all by index, so one
-            ' set to an index another holds lands either side of that one.
+            ' ShiftId, the other column shown, last, as .NET leaves it.
             .Columns("CompanyName").DisplayIndex() = 0
-            .Columns("Department").DisplayIndex() = .Columns("CompanyName").DisplayIndex + 1
-            .Columns("Role").DisplayIndex() = .Columns("Department").DisplayIndex + 1
-            .Columns("RateName").DisplayIndex() = .Columns("Role").DisplayIndex + 1
-            .Columns("PayRate").DisplayIndex() = .Columns("RateName").DisplayIndex + 1
-            .Columns("ChargeRate").DisplayIndex() = .Columns("PayRate").DisplayIndex + 1
-            .Columns("ShiftId").DisplayIndex() = .Columns("ChargeRate").DisplayIndex + 1
+            PlaceAfter(DataGridView1, "CompanyName", "Department", "Role", "RateName", "PayRate", "ChargeRate", "ShiftId")
             .Columns("PayRate").DefaultCellStyle = myStyle
 
             .Columns("PayRate").Width = 65

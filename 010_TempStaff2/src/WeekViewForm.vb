@@ -250,14 +250,8 @@ Public Class WeekViewForm
             .Columns("Company").DisplayIndex = 0
             .Columns("Operative").DisplayIndex = 1
             .Columns("Role").DisplayIndex = 2
-            ' Each column goes just after the one before it, so the days run Monday to Sunday after
-            ' Job. Mono gives a column the index asked and sorts all by index, so one set to an
-            ' index another holds lands either side of that one; the column before stays before.
-            Dim previous As String = "Role"
-            For Each name As String In {"Mon", "Tue", "Wed", "Thu", "Fri", "Sat", "Sun", "Total", "PayRate", "ChargeRate", "Shift", "Site", "StartDate", "UserName"}
-                .Columns(name).DisplayIndex = .Columns(previous).DisplayIndex + 1
-                previous = name
-            Next
+            ' The days run Monday to Sunday after Job.
+            PlaceAfter(DataGridView1, "Role", "Mon", "Tue", "Wed", "Thu", "Fri", "Sat", "Sun", "Total", "PayRate", "ChargeRate", "Shift", "Site", "StartDate", "UserName")
 
             .Columns("UserName").Width = 80
             .Columns("UserName").HeaderText = "Consultant"
