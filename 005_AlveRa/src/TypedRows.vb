@@ -11,7 +11,7 @@ Public Class TypedRows
         Me.grid = grid
         Me.rows = rows
         For Each row As DataRowView In rows
-            grid.Rows(grid.Rows.Add(grid.Columns.Cast(Of DataGridViewColumn).Select(Function(c) row(c.DataPropertyName)).ToArray)).Tag = row.Row
+            grid.Rows(grid.Rows.Add(grid.Columns.Cast(Of DataGridViewColumn).Select(Function(c) Swapped(c, row(c.DataPropertyName), False)).ToArray)).Tag = row.Row
         Next
         grid.AllowUserToAddRows = False
         grid.Rows.Add()
@@ -27,8 +27,21 @@ Public Class TypedRows
             grid.Rows(e.RowIndex).Tag = row
             grid.Rows.Add()
         End If
-        row(grid.Columns(e.ColumnIndex).DataPropertyName) = If(grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value, DBNull.Value)
+        row(grid.Columns(e.ColumnIndex).DataPropertyName) = If(Swapped(grid.Columns(e.ColumnIndex), grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value, True), DBNull.Value)
     End Sub
+
+    ''' <summary>
+    ''' Mono's combo cell holds the text it shows (a pick gives the item's name), so a combo column's
+    ''' cells take the name for the table's value and the table takes the value for the name.
+    ''' </summary>
+    Private Shared Function Swapped(ByVal column As DataGridViewColumn, ByVal value As Object, ByVal toValue As Boolean) As Object
+        Dim combo = TryCast(column, DataGridViewComboBoxColumn)
+        If combo Is Nothing Then Return value
+        For Each item As DataRowView In combo.DataSource
+            If Equals(item(If(toValue, combo.DisplayMember, combo.ValueMember)), value) Then Return item(If(toValue, combo.ValueMember, combo.DisplayMember))
+        Next
+        Return value
+    End Function
 
     ''' <summary>
     ''' Deletes the rows no longer shown: Mono's grid removes a row on Delete without telling.
