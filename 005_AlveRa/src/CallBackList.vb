@@ -70,10 +70,12 @@ Public Class CallBackList
         Datasource = RSObjectModel.Application.ActiveDocument.DataObject
         Controller = CType(RSObjectModel.Application.ActiveDocument.Inspector, CallBacks).Controller
         dragsize = SystemInformation.DragSize
-        ' Sizes Panel1 so Panel2 is just wider than the fixed-width calendar. FixedPanel then
-        ' keeps Panel2 at that width on resize.
+        ' Sizes Panel1 so Panel2 is just wider than the fixed-width calendar, and ends the notes
+        ' above the calendar (Mono's anchoring stretched them over it). FixedPanel then keeps
+        ' Panel2 at that width on resize.
         SplitContainer1.SplitterDistance = Me.Width - MonthCalendar1.Width - 7
         TextBox1.Width = MonthCalendar1.Width
+        TextBox1.Height = MonthCalendar1.Top - TextBox1.Top - 7
         SplitContainer1.FixedPanel = FixedPanel.Panel2
         SplitContainer1.IsSplitterFixed = True
 
