@@ -49,6 +49,13 @@ namespace Crownwood.DotNetMagic.Controls
             if (control != null) control.Visible = true;
         }
 
+        // A page disposed in its control leaves it as Remove does, first, so the next page is selected with its body shown.
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && Parent is TabControl t) t.TabPages.Remove(this);
+            base.Dispose(disposing);
+        }
+
         public bool Selected
         {
             get => Parent is System.Windows.Forms.TabControl t && t.SelectedTab == this;
