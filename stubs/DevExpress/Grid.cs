@@ -310,8 +310,7 @@ namespace DevExpress.XtraGrid.Views.Base
             // Each visible column in turn moves to the end; Mono sorts display indexes unstably, so there it
             // goes past the end to avoid a tie.
             int end = Type.GetType("Mono.Runtime") == null ? g.Columns.Count - 1 : g.Columns.Count;
-            foreach (var c in Columns.Where(x => x.Visible).OrderBy(x => x.VisibleIndex).Select(x => GridColumnOf(x.FieldName))
-                .Concat(g.Columns.Cast<DataGridViewColumn>().Where(x => x.Tag is ContextButton)).Where(x => x != null).ToList())
+            foreach (var c in Columns.Where(x => x.Visible).OrderBy(x => x.VisibleIndex).Select(x => GridColumnOf(x.FieldName)).Where(x => x != null).ToList())
                 c.DisplayIndex = end;
         }
 
@@ -470,7 +469,7 @@ namespace DevExpress.XtraGrid.Views.Tile
     public delegate void TileViewItemCustomizeEventHandler(object sender, TileViewItemCustomizeEventArgs e);
     public delegate void ItemDropEventHandler(object sender, ItemDropEventArgs e);
 
-    // Tiles are grid rows sorted by the group column first; context buttons are button columns.
+    // Tiles are grid rows sorted by the group column first; context buttons are button columns, left in front.
     public class TileView : ColumnView
     {
         string caption;
