@@ -98,11 +98,19 @@ Public Class ContractForm
     Private Const TemplatesFolder As String = "Templates\Documents\"
 
     ''' <summary>
-    ''' The booked days are picked on a calendar and saved as the booking's Availability.
+    ''' The booked days are picked on a calendar and saved as the booking's Availability. Days picked
+    ''' outside the booking's dates move them on Yes, stored by the next save.
     ''' </summary>
     Private Sub EditDaysButton_Click(sender As Object, e As EventArgs) Handles EditDaysButton.Click
         Using days As New EditBooking(Booking)
-            If days.ShowDialog() = DialogResult.OK Then Controller1.RefreshAvailability()
+            If days.ShowDialog() <> DialogResult.OK Then Return
+            If days.EndDate <> Date.MinValue AndAlso (days.StartDate < Booking.StartDate.Date OrElse days.EndDate > Booking.EndDate) AndAlso
+               MessageBox.Show("The days picked run from " & days.StartDate.ToString("dd MMM yyyy") & " to " & days.EndDate.ToString("dd MMM yyyy") & ". Change the booking's dates to these?", "Days Check", MessageBoxButtons.YesNo) = DialogResult.Yes Then
+                Booking.StartDate = days.StartDate
+                Booking.EndDate = days.EndDate
+                PropertyGrid1.Refresh()
+            End If
+            Controller1.RefreshAvailability()
         End Using
     End Sub
 

@@ -31,7 +31,7 @@ Public Class EditBooking
 
     End Sub
 
-    'Passed back to caller - N.B. The captured values must be checked against contract details where they are available
+    'Passed back to caller - ContractForm checks the captured values against the booking's start and end
     Public Property StartDate() As Date
         Get
             Return startDate1

@@ -15,6 +15,7 @@ Public Class EditDaysTests
             ControllerObj.OpenContractForm("ED1")
             Dim form As ContractForm = Opened(Of ContractForm)()
             Dialogs.Handling(Sub(f)
+                                 If MessageText(f) IsNot Nothing Then f.Close()
                                  If Not TypeOf f Is EditBooking Then Return
                                  Ctl(Of DevExpress.XtraScheduler.DateNavigator)(f, "DateNavigator1").SelectedRanges.Add(New DevExpress.XtraEditors.Controls.DateRange With {.StartDate = Monday.AddDays(9), .EndDate = Monday.AddDays(10)})
                                  Ctl(Of Button)(f, "Button1").PerformClick()
