@@ -1303,7 +1303,7 @@ System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
             dr("WebSite") = drCompany("WebSite").ToString
             ' Phone text is cut to 25 characters. For example, a 30-character TelNo keeps its
             ' first 25.
-            dr("WorkTel") = StringLimit(drCompany("TelNo").ToString, 25)
+            dr("WorkTel") = StringLimit(drCompany("TelNo").ToString.Trim().Replace(" ", ""), 25)
             dr("TelTemplate") = StringLimit(drCompany("TelNo").ToString, 25)
             dr("CompanyId") = companyId
             dr("HasSkills") = False

@@ -355,7 +355,9 @@ Partial Public Class DalroNor
                         TextBox3.Text = RRdata.DataServer.GetItem("Companies", se(1), "CompanyName").Trim
                         BindingSource1.Current("Company") = TextBox3.Text
                         BindingSource1.Current("CompanyId") = se(1)
-                        BindingSource1.Current("WorkTel") = RRdata.DataServer.GetItem("Companies", se(1), "TelNo")
+                        BindingSource1.Current("TelTemplate") = RRdata.DataServer.GetItem("Companies", se(1), "TelNo")
+                        BindingSource1.Current("WorkTel") = RemoveSpaces(BindingSource1.Current("TelTemplate"))
+                        TextBox4.Text = BindingSource1.Current("TelTemplate")
                         BindingSource1.EndEdit()
                         BindingSource1.Current("Sector") = RRdata.DataServer.GetItem("Companies", se(1), "Sector")
 

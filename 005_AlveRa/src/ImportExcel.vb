@@ -54,6 +54,7 @@ Public Class ImportExcel
         row("Type") = If(descriptor = 2, "Candidate", "Client")
         row("Username") = user
         row("UserId") = userId
+        row("LastUser") = userId
         Return String.Format("Insert Into Contacts (ContactId, Descriptor, RegDate, {0}) Values (N'{1}', {2}, '{3}', {4})",
                              String.Join(", ", row.Keys), SqlText(contactId), descriptor, regDate.ToString("yyyy-MM-ddTHH:mm:00", CultureInfo.InvariantCulture),
                              String.Join(", ", row.Values.Select(Function(v) "N'" & SqlText(v) & "'")))
