@@ -257,6 +257,7 @@ Partial Class C3Attachment
     'DataGridView1
     '
     Me.DataGridView1.AllowDrop = True
+    Me.DataGridView1.AllowUserToAddRows = False
     Me.DataGridView1.BackgroundColor = System.Drawing.SystemColors.Window
     Me.DataGridView1.BorderStyle = System.Windows.Forms.BorderStyle.None
     Me.DataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize

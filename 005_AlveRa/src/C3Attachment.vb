@@ -294,6 +294,9 @@ Public Class C3Attachment
       ' Binding happens after normalisation. The column names below must exist in the Attachments
       ' table, or the outer Catch shows the error.
       BindingSource1.DataSource = dvAttached
+      ' Mono's grid makes all its columns again when its window is made, so the window is made
+      ' first (it then paints before Load, so the designer leaves out its new row).
+      Dim gridWindow As IntPtr = DataGridView1.Handle
       DataGridView1.DataSource = BindingSource1
       With DataGridView1
         .Columns("AttachmentId").Visible = False
@@ -304,6 +307,8 @@ Public Class C3Attachment
         .Columns("Folder").HeaderText = "File Type"
         .Columns("Text").HeaderText = "Description"
         .Columns("DateAttached").HeaderText = "Date Added"
+        ' Mono's grid fills its width again only on a layout, not when columns are hidden.
+        .PerformLayout()
       End With
       BindingSource1.Sort = "DateAttached ASC"
     Catch ex As Exception

@@ -48,6 +48,8 @@ Public Class CompanyVacancies
             .MultiSelect = True
             .SelectionMode = DataGridViewSelectionMode.FullRowSelect
             .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
+            ' Mono's grid fills its width only on a layout, and SetUp has set the columns already.
+            .PerformLayout()
             .Show()
         End With
         ' The status list must be loaded before rows paint, because RowPostPaint reads it for each
@@ -189,6 +191,9 @@ Public Class CompanyVacancies
             BindingSource1.DataMember = "Vacancies"
             ' Open vacancies (Status 0) sort ahead of closed ones (Status 1).
             BindingSource1.Sort = "Status ASC"
+            ' Mono's grid makes all its columns again when its window is made, so the window is
+            ' made first.
+            Dim gridWindow As IntPtr = DataGridView1.Handle
             DataGridView1.DataSource = BindingSource1
             SetColumns()
         Catch ex As SocketException

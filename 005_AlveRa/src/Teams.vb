@@ -47,6 +47,8 @@ Public Class Teams
       If DataGridView1.Columns.Contains("LastUpdate") Then
         DataGridView1.Columns("LastUpdate").Visible = False
       End If
+      ' Mono's grid fills its width again only on a layout, not when columns are hidden.
+      DataGridView1.PerformLayout()
 
       'Setup Bindings
       Bindings()
