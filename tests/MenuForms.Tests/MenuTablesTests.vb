@@ -1,4 +1,5 @@
-' Menu Tables > Skills and Clearances: rows typed into their grids, saved with the menu tables.
+' Menu Tables > Skills and Clearances: rows typed into their grids, saved with the menu tables; a
+' skill typed with a sector picked, as the skills listed by sector find it.
 <Collection("Server")>
 Public Class MenuTablesTests
     Public Sub New(server As ServerFixture)
@@ -18,6 +19,27 @@ Public Class MenuTablesTests
         RRdata.DiaryData.UpdateTables(True) ' as Menu Tables' close answered Yes
         Assert.Equal({"Kotlin 0", "Rust 0"}, RRdata.DataServer.SQLQuery("Select Skill, SkillType From Skills Order By Skill").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
         Assert.Equal({"Barred List", "DBS", "DBS Check", "First Aid", "Forklift", "Right to Work", "Visa"}, RRdata.DataServer.SQLQuery("Select Certificate From Certificates Order By Certificate").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+    End Sub
+
+    <Fact>
+    Public Sub TypedSkillIsStoredWithItsSectorId()
+        Using form = Shown(New EnterSkills(0))
+            Dim grid = form.DataGridView1
+            TypeRows(grid, 0, "Welding")
+            grid.CurrentCell = grid.Rows(grid.Rows.Count - 2).Cells(1)
+            grid.BeginEdit(True)
+            Dim sectors As ComboBox = grid.EditingControl
+            sectors.SelectedIndex = sectors.FindStringExact("Engineering")
+            grid.EndEdit()
+            form.Close()
+        End Using
+        Dim listed = RRdata.menuSource.Skills(0, "Engineering")
+        Assert.Equal({"Welding SE2"}, listed.Cast(Of DataRowView).Select(Function(s) s("Skill") & " " & s("SectorId")))
+        Using form = Shown(New EnterSkills(0))
+            Assert.Equal("Engineering", form.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Tag Is listed(0).Row).Cells(1).FormattedValue)
+            form.Close()
+        End Using
+        listed(0).Row.Delete() ' not saved with the other test's skills
     End Sub
 
     ' Types each name into the grid's last row, as a user clicks it, types and presses Enter.

@@ -10,14 +10,6 @@ Public Class CompanyClientsImportTests
         Workspace.Ready()
     End Sub
 
-    ' Find > Tel No with the number typed as the company has it: the record it opens.
-    Private Function FoundByTel(number As String) As String
-        Workspace.Main.ToolStripMenuItem10.PerformClick()
-        Workspace.Main.ToolStripTextBox1.Text = number
-        Workspace.Raise(Workspace.Main, "ToolStripTextBox1_KeyUp", Workspace.Enter())
-        Return CStr(RSObjectModel.Application.ActiveDocument.Id)
-    End Function
-
     <Fact>
     Public Sub AClientGivenACompanyByADropIsFoundByTheCompanysNumber()
         Dim company = Workspace.NewCompany("Moor Quarries")
@@ -29,7 +21,7 @@ Public Class CompanyClientsImportTests
         Workspace.Answering(Sub() Workspace.Raise(client.PersonalPanel, "Panel1_DragDrop", New DragEventArgs(drop, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy), Workspace.Part(Of Panel)(client.PersonalPanel, "Panel1")), DialogResult.No)
         Assert.Equal("01947 600711", Workspace.Part(Of TextBox)(client.PersonalPanel, "TextBox4").Text)
         Assert.True(Workspace.CloseActive())
-        Assert.Equal(client.Id, FoundByTel("01947 600711"))
+        Assert.Equal(client.Id, Workspace.FoundByTel("01947 600711"))
         Workspace.CloseActive()
     End Sub
 
@@ -46,7 +38,7 @@ Public Class CompanyClientsImportTests
                                           End Sub, Sub() Workspace.Raise(company.OutlookPanelEx1.Controls.OfType(Of BranchExplorer).Single(), "KryptonButton3_Click"))
         Dim clientId = company.DataSource.ContactsTable.Select("Descriptor = 1").Single()(0)
         Workspace.Answering(Sub() Workspace.CloseActive())
-        Assert.Equal(clientId, FoundByTel("01947 600822"))
+        Assert.Equal(clientId, Workspace.FoundByTel("01947 600822"))
         Workspace.CloseActive()
     End Sub
 

@@ -16,10 +16,7 @@ Public Class CompanyTelTests
         Workspace.Raise(client.PersonalPanel, "Company_Select", sender:=New MenuItem("Harbour Fish") With {.Tag = company.Id})
         Assert.Equal("01947 600123", Workspace.Part(Of TextBox)(client.PersonalPanel, "TextBox4").Text)
         Assert.True(Workspace.CloseActive())
-        Workspace.Main.ToolStripMenuItem10.PerformClick()
-        Workspace.Main.ToolStripTextBox1.Text = "01947 600123"
-        Workspace.Raise(Workspace.Main, "ToolStripTextBox1_KeyUp", Workspace.Enter())
-        Assert.Equal(client.Id, CStr(RSObjectModel.Application.ActiveDocument.Id))
+        Assert.Equal(client.Id, Workspace.FoundByTel("01947 600123"))
         Dim found = Workspace.Active(Of Contact2)()
         Assert.Equal("Whitby", found.DataSource.ContactsTable.Rows.Find(found.Id)("City"))
         Workspace.CloseActive()

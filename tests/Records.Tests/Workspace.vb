@@ -62,6 +62,14 @@ Public Module Workspace
         Return New KeyEventArgs(Keys.Enter)
     End Function
 
+    ' Find > Tel No with the number typed as the company has it: the record it opens.
+    Public Function FoundByTel(number As String) As String
+        Main.ToolStripMenuItem10.PerformClick()
+        Main.ToolStripTextBox1.Text = number
+        Raise(Main, "ToolStripTextBox1_KeyUp", Enter())
+        Return CStr(RSObjectModel.Application.ActiveDocument.Id)
+    End Function
+
     ' A control a window keeps private.
     Public Function Part(Of T As Control)(window As Control, name As String) As T
         Return CType(window.Controls.Find(name, True).Single(), T)
