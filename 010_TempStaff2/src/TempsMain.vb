@@ -169,6 +169,7 @@ Public Class TempsMain
     End Function
 
     Private Sub DataGridView1_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridView1.SelectionChanged
+        If Controller1.OperativesModel Is Nothing Then Return
         Dim row As DataRowView = SelectedOperative()
         Controller1.OperativesModel.SelectedOperativeId = If(row Is Nothing, "", row("ContactId").ToString)
     End Sub

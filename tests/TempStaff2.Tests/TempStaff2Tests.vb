@@ -100,6 +100,19 @@ Public Class TempStaff2Tests
     End Sub
 
     <Fact>
+    Public Sub ClosingTheTabWithAnOperativeSelectedClosesItAndItOpensAgain()
+        RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, DisplayName, LastName, Descriptor) VALUES ('CS1P', 'Temp CS1', 'CS1', 2)")
+        RRdata.DataSave.SQLNonQuery("INSERT INTO HotLists (HotListId, ObjectId, Username, Type) VALUES ('CS1H', 'CS1P', 'Admin', 4)")
+        CloseModule()
+        Dim main As TempsMain = AddInHost.OpenModule()
+        Dim grid = main.Controls.Find("DataGridView1", True).Cast(Of DataGridView).First(Function(g) g.Columns.Contains("MobileTel"))
+        grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("DisplayName").Value) = "Temp CS1").Selected = True
+        CloseModule()
+        Assert.True(main.IsDisposed)
+        Assert.NotSame(main, AddInHost.OpenModule())
+    End Sub
+
+    <Fact>
     Public Sub TheWeekViewShowsTheBookingsOfTheWeek()
         AddBooking("WV1", "Week View Ltd", "Admin", weekEnding.AddDays(-6), Day(weekEnding.AddDays(-2)))
         AddBooking("WV2", "Last Week Ltd", "Admin", weekEnding.AddDays(-20), Day(weekEnding.AddDays(-7)))
