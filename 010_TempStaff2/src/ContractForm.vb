@@ -47,6 +47,13 @@ Public Class ContractForm
     Private Sub ShowRates()
         DataGridView1.DataSource = Nothing
         DataGridView1.DataSource = Booking.Rates
+        With DataGridView1
+            .Columns("RateId").Visible = False
+            .Columns("RateInstanceId").Visible = False
+            .Columns("ShiftId").Visible = False
+            ' Mono's grid fills its width again only on a layout, not when columns are hidden.
+            .PerformLayout()
+        End With
     End Sub
 
     Private Sub SaveButton_Click(sender As Object, e As EventArgs) Handles SaveButton.Click

@@ -85,8 +85,9 @@ Public Class BookingFormTests
                              End Sub, Sub() Ctl(Of ToolStripButton)(form, "NewRateButton").PerformClick())
             Dim rate As DataRow = Query("Select * From Rates INNER JOIN RateInstances ON Rates.RateId = RateInstances.RateId Where ContractId='RB1'").Rows(0)
             Assert.Equal(("Weekend Rate", 14D, 24D), (rate("RateName").ToString, CDec(rate("PayRate")), CDec(rate("ChargeRate"))))
-
             Dim grid As DataGridView = Ctl(Of DataGridView)(form, "DataGridView1")
+            Assert.Equal({"RateName", "PayPlan", "PayRate", "ChargeRate", "Role", "StartDate", "EndDate"}, grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.Name))
+
             Dialogs.Handling(Sub(f)
                                  If Not TypeOf f Is EditRateInstance Then Return
                                  Ctl(Of DateTimePicker)(f, "DateTimePicker2").Value = Monday.AddDays(3)
