@@ -144,10 +144,34 @@ namespace Crownwood.DotNetMagic.Controls
             for (int i = 0; i < TabCount; i++) if (GetTabRect(i).Contains(p)) SelectedIndex = i;
         }
 
-        // With ShowClose, a middle click on a tab selects it and asks for it to close.
+        // With ShowClose, a close button at the tab strip's right end, left of Mono's scroll arrows (17 pixels
+        // each) while the tabs overflow the strip; none while the tabs are hidden.
+        Rectangle CloseButton
+        {
+            get
+            {
+                if (!ShowClose || TabCount == 0 || hideTabsMode == HideTabsModes.HideAlways) return Rectangle.Empty;
+                int size = ItemSize.Height - 4, right = ClientSize.Width - (GetTabRect(0).X < 0 || GetTabRect(TabCount - 1).Right > ClientSize.Width ? 34 : 0);
+                return new Rectangle(right - size - 2, 2, size, size);
+            }
+        }
+
+        // Drawn over the painted strip: Mono paints a tab control without calling OnPaint.
+        protected override void WndProc(ref Message m)
+        {
+            base.WndProc(ref m);
+            if (m.Msg == 0x000F && !CloseButton.IsEmpty) using (var g = CreateGraphics()) ControlPaint.DrawCaptionButton(g, CloseButton, CaptionButton.Close, ButtonState.Flat);
+        }
+
+        // A press on the close button selects no tab beneath it.
+        protected override void OnMouseDown(MouseEventArgs e) { if (!CloseButton.Contains(e.Location)) base.OnMouseDown(e); }
+
+        // With ShowClose, a click on the close button asks for the selected tab to close, as a middle click on a
+        // tab does once it has selected the tab.
         protected override void OnMouseUp(MouseEventArgs e)
         {
             base.OnMouseUp(e);
+            if (e.Button == MouseButtons.Left && CloseButton.Contains(e.Location)) { ClosePressed?.Invoke(this, EventArgs.Empty); return; }
             if (e.Button != MouseButtons.Middle || !ShowClose) return;
             for (int i = 0; i < TabCount; i++)
                 if (GetTabRect(i).Contains(e.Location)) { SelectedIndex = i; ClosePressed?.Invoke(this, EventArgs.Empty); return; }

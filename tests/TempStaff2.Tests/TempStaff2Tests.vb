@@ -2,7 +2,7 @@ Imports System.IO
 Imports TempStaff2
 
 ' TempStaff2 joined to the program: the start loads it, its menu item and Ctrl+B open its tab, the
-' week view shows the week's bookings, and the tab closes.
+' week view shows the week's bookings, the tab closes, and a screen's tab closes by the close button.
 <Collection("Server")>
 Public Class TempStaff2Tests
     Implements IClassFixture(Of HostCleanup)
@@ -97,6 +97,24 @@ Public Class TempStaff2Tests
         CloseModule()
         Assert.DoesNotContain(doc, RSObjectModel.Application.Documents.Cast(Of RSObjectModel.Document))
         Assert.True(main.IsDisposed)
+    End Sub
+
+    ' Week View and Summary open; a left click on the close button at the right end of the screens' tab strip.
+    <Fact>
+    Public Sub TheCloseButtonClosesTheSelectedScreen()
+        Dim main As TempsMain = AddInHost.OpenModule()
+        Assert.Empty(Click(main, "Week", "Week View"))
+        Assert.Empty(Click(main, "Week", "Summary"))
+        Dim tabs = AddInHost.Find(Of Crownwood.DotNetMagic.Controls.TabControl)(main)
+        Dim summary = tabs.SelectedTab
+        Dim press As New MouseEventArgs(MouseButtons.Left, 1, tabs.Width - 10, 10, 0)
+        Assert.Empty(Dialogs.Answering(Sub()
+                                           For Each handler In {"OnMouseDown", "OnMouseUp"}
+                                               GetType(Control).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tabs, {press})
+                                           Next
+                                       End Sub))
+        Assert.False(tabs.TabPages.Contains(summary))
+        Assert.True(tabs.SelectedTab.Control.Visible)
     End Sub
 
     <Fact>
