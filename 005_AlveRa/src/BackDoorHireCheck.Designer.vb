@@ -73,6 +73,7 @@ Partial Class BackDoorHireCheck
         Me.DateTimePicker1.Location = New System.Drawing.Point(228, 179)
         Me.DateTimePicker1.Margin = New System.Windows.Forms.Padding(2)
         Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker1.Size = New System.Drawing.Size(134, 20)
         Me.DateTimePicker1.TabIndex = 14
         '

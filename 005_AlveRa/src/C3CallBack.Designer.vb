@@ -94,6 +94,7 @@ Partial Class C3CallBack
         Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DateTimePicker1.Location = New System.Drawing.Point(30, 166)
         Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker1.Size = New System.Drawing.Size(167, 20)
         Me.DateTimePicker1.TabIndex = 15
         '
@@ -205,6 +206,7 @@ Partial Class C3CallBack
         Me.DateTimePicker2.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DateTimePicker2.Location = New System.Drawing.Point(30, 217)
         Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker2.Size = New System.Drawing.Size(130, 20)
         Me.DateTimePicker2.TabIndex = 26
         '

@@ -343,6 +343,7 @@ Partial Class CandidateDetails
         Me.DateTimePicker4.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DateTimePicker4.Location = New System.Drawing.Point(211, 45)
         Me.DateTimePicker4.Name = "DateTimePicker4"
+        Me.DateTimePicker4.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker4.Size = New System.Drawing.Size(16, 23)
         Me.DateTimePicker4.TabIndex = 112
         '
@@ -421,6 +422,7 @@ Partial Class CandidateDetails
         Me.DateTimePicker2.CustomFormat = "dd MMM yyyy"
         Me.DateTimePicker2.Location = New System.Drawing.Point(191, 216)
         Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker2.Size = New System.Drawing.Size(16, 23)
         Me.DateTimePicker2.TabIndex = 5
         '
@@ -531,6 +533,7 @@ Partial Class CandidateDetails
         Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DateTimePicker1.Location = New System.Drawing.Point(188, 269)
         Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker1.Size = New System.Drawing.Size(16, 23)
         Me.DateTimePicker1.TabIndex = 29
         '
@@ -1003,6 +1006,7 @@ Partial Class CandidateDetails
         Me.DateTimePicker3.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DateTimePicker3.Location = New System.Drawing.Point(201, 290)
         Me.DateTimePicker3.Name = "DateTimePicker3"
+        Me.DateTimePicker3.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker3.Size = New System.Drawing.Size(18, 23)
         Me.DateTimePicker3.TabIndex = 30
         '

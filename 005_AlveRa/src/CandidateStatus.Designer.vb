@@ -431,6 +431,7 @@ Partial Class CandidateStatus
         Me.DateTimePicker2.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DateTimePicker2.Location = New System.Drawing.Point(401, 11)
         Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker2.Size = New System.Drawing.Size(124, 20)
         Me.DateTimePicker2.TabIndex = 34
         '
@@ -485,6 +486,7 @@ Partial Class CandidateStatus
         Me.DateTimePicker3.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DateTimePicker3.Location = New System.Drawing.Point(82, 56)
         Me.DateTimePicker3.Name = "DateTimePicker3"
+        Me.DateTimePicker3.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker3.Size = New System.Drawing.Size(128, 20)
         Me.DateTimePicker3.TabIndex = 14
         '

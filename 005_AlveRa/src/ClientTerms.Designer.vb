@@ -40,6 +40,7 @@ Partial Class ClientTerms
         Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DateTimePicker1.Location = New System.Drawing.Point(100, 12)
         Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker1.Size = New System.Drawing.Size(130, 20)
         Me.DateTimePicker1.TabIndex = 1
         Me.Label2.AutoSize = True

@@ -81,6 +81,7 @@ Partial Class CompanyPanel
         Me.ComboBox1 = New ComboBox With {.Name = "ComboBox1", .Location = New Point(104, 279), .Size = New Size(127, 21)}
         Me.ComboBox2 = New ComboBox With {.Name = "ComboBox2", .Location = New Point(237, 279), .Size = New Size(127, 21)}
         Me.DateTimePicker1 = New DateTimePicker With {.Name = "DateTimePicker1", .Location = New Point(370, 279), .Size = New Size(120, 20), .Format = DateTimePickerFormat.Custom, .CustomFormat = "dd MMM yyyy"}
+        Me.DateTimePicker1.CalendarFont = New Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.Button2 = New Button With {.Name = "Button2", .Text = "To Outlook", .Location = New Point(496, 279), .Size = New Size(80, 23)}
         Me.CheckBox1 = New CheckBox With {.Name = "CheckBox1", .Text = "Terms Agreed", .AutoSize = True, .Location = New Point(8, 309)}
         Me.CheckBox2 = New CheckBox With {.Name = "CheckBox2", .Text = "Restricted", .AutoSize = True, .Location = New Point(120, 309)}

@@ -21,8 +21,10 @@ Partial Class Contract2
         Me.Label1 = New Label With {.Name = "Label1", .AutoSize = True, .Location = New Point(12, 12)}
         Me.Label2 = New Label With {.Name = "Label2", .Text = "Start", .AutoSize = True, .Location = New Point(12, 41)}
         Me.DateTimePicker1 = New DateTimePicker With {.Name = "DateTimePicker1", .Format = DateTimePickerFormat.Custom, .CustomFormat = "dd MMM yyyy", .Location = New Point(90, 38), .Size = New Size(120, 20)}
+        Me.DateTimePicker1.CalendarFont = New Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.Label3 = New Label With {.Name = "Label3", .Text = "End", .AutoSize = True, .Location = New Point(12, 67)}
         Me.DateTimePicker2 = New DateTimePicker With {.Name = "DateTimePicker2", .Format = DateTimePickerFormat.Custom, .CustomFormat = "dd MMM yyyy", .Location = New Point(90, 64), .Size = New Size(120, 20)}
+        Me.DateTimePicker2.CalendarFont = New Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.Label4 = New Label With {.Name = "Label4", .Text = "Pay rate", .AutoSize = True, .Location = New Point(12, 93)}
         Me.TextBox1 = New TextBox With {.Name = "TextBox1", .Location = New Point(90, 90), .Size = New Size(80, 20)}
         Me.Label5 = New Label With {.Name = "Label5", .Text = "Charge rate", .AutoSize = True, .Location = New Point(12, 119)}

@@ -100,6 +100,7 @@ Partial Class DiaryEntry
         Me.DateTimePicker2.Location = New System.Drawing.Point(400, 181)
         Me.DateTimePicker2.MinDate = New Date(2003, 1, 1, 0, 0, 0, 0)
         Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker2.Size = New System.Drawing.Size(144, 20)
         Me.DateTimePicker2.TabIndex = 29
         '
@@ -130,6 +131,7 @@ Partial Class DiaryEntry
         Me.DateTimePicker1.Location = New System.Drawing.Point(137, 51)
         Me.DateTimePicker1.MinDate = New Date(2003, 1, 1, 0, 0, 0, 0)
         Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker1.Size = New System.Drawing.Size(120, 20)
         Me.DateTimePicker1.TabIndex = 25
         '

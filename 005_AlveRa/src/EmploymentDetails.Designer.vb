@@ -62,6 +62,7 @@ Partial Class EmploymentDetails
         Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DateTimePicker1.Location = New System.Drawing.Point(100, 64)
         Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker1.Size = New System.Drawing.Size(130, 20)
         Me.DateTimePicker1.TabIndex = 5
         Me.Label4.AutoSize = True
@@ -72,6 +73,7 @@ Partial Class EmploymentDetails
         Me.DateTimePicker2.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DateTimePicker2.Location = New System.Drawing.Point(100, 90)
         Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker2.Size = New System.Drawing.Size(130, 20)
         Me.DateTimePicker2.TabIndex = 7
         Me.Label5.AutoSize = True

@@ -39,6 +39,7 @@ Partial Class LeadDetails
         Me.ComboBoxOutcome = New System.Windows.Forms.ComboBox With {.Dock = System.Windows.Forms.DockStyle.Fill, .Name = "ComboBoxOutcome", .TabIndex = 8}
         Me.LabelNextContactDate = New System.Windows.Forms.Label With {.Anchor = System.Windows.Forms.AnchorStyles.Left, .AutoSize = True, .Text = "Next Contact"}
         Me.DateTimePickerNextContactDate = New System.Windows.Forms.DateTimePicker With {.Dock = System.Windows.Forms.DockStyle.Fill, .CustomFormat = "dd MMM yyyy", .Format = System.Windows.Forms.DateTimePickerFormat.Custom, .Name = "DateTimePickerNextContactDate", .TabIndex = 9}
+        Me.DateTimePickerNextContactDate.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.LabelSalary = New System.Windows.Forms.Label With {.Anchor = System.Windows.Forms.AnchorStyles.Left, .AutoSize = True, .Text = "Salary"}
         Me.TextBoxSalary = New System.Windows.Forms.TextBox With {.Dock = System.Windows.Forms.DockStyle.Fill, .Name = "TextBoxSalary", .TabIndex = 10}
         Me.LabelClosed = New System.Windows.Forms.Label With {.Anchor = System.Windows.Forms.AnchorStyles.Left, .AutoSize = True, .Text = "Closed"}

@@ -28,6 +28,7 @@ Partial Class LeadsCapture
         Me.ComboBox1 = New ComboBox With {.Name = "ComboBox1", .Location = New Point(90, 90), .Size = New Size(130, 21)}
         Me.Label5 = New Label With {.Name = "Label5", .Text = "Next contact", .AutoSize = True, .Location = New Point(12, 119)}
         Me.DateTimePicker1 = New DateTimePicker With {.Name = "DateTimePicker1", .Format = DateTimePickerFormat.Custom, .CustomFormat = "dd MMM yyyy", .Location = New Point(90, 116), .Size = New Size(120, 20)}
+        Me.DateTimePicker1.CalendarFont = New Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.Label6 = New Label With {.Name = "Label6", .Text = "Notes", .AutoSize = True, .Location = New Point(12, 145)}
         Me.TextBox4 = New TextBox With {.Name = "TextBox4", .Multiline = True, .ScrollBars = ScrollBars.Vertical, .Location = New Point(90, 142), .Size = New Size(260, 70)}
         Me.Button1 = New Button With {.Name = "Button1", .Text = "OK", .Location = New Point(194, 227), .Size = New Size(75, 23)}

@@ -298,6 +298,7 @@ Partial Class Placements2
         Me.DateTimePicker2.Location = New System.Drawing.Point(334, 131)
         Me.DateTimePicker2.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker2.Size = New System.Drawing.Size(26, 26)
         Me.DateTimePicker2.TabIndex = 3
         '
@@ -508,6 +509,7 @@ Partial Class Placements2
         Me.DateTimePicker1.Location = New System.Drawing.Point(352, 131)
         Me.DateTimePicker1.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker1.Size = New System.Drawing.Size(26, 26)
         Me.DateTimePicker1.TabIndex = 1
         '

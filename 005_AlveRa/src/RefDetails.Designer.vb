@@ -20,8 +20,10 @@ Partial Class RefDetails
         Me.SuspendLayout()
         Me.Label1 = New Label With {.Name = "Label1", .Text = "From", .AutoSize = True, .Location = New Point(12, 15)}
         Me.DateTimePicker1 = New DateTimePicker With {.Name = "DateTimePicker1", .Format = DateTimePickerFormat.Custom, .CustomFormat = "dd MMM yyyy", .Location = New Point(70, 12), .Size = New Size(120, 20)}
+        Me.DateTimePicker1.CalendarFont = New Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.Label2 = New Label With {.Name = "Label2", .Text = "To", .AutoSize = True, .Location = New Point(12, 41)}
         Me.DateTimePicker2 = New DateTimePicker With {.Name = "DateTimePicker2", .Format = DateTimePickerFormat.Custom, .CustomFormat = "dd MMM yyyy", .Location = New Point(70, 38), .Size = New Size(120, 20)}
+        Me.DateTimePicker2.CalendarFont = New Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.Label3 = New Label With {.Name = "Label3", .Text = "Notes", .AutoSize = True, .Location = New Point(12, 67)}
         Me.TextBox1 = New TextBox With {.Name = "TextBox1", .Multiline = True, .ScrollBars = ScrollBars.Vertical, .Location = New Point(70, 64), .Size = New Size(250, 90)}
         Me.Button1 = New Button With {.Name = "Button1", .Text = "OK", .Location = New Point(164, 166), .Size = New Size(75, 23)}

@@ -20,6 +20,7 @@ Partial Class SetCallPlan
         Me.SuspendLayout()
         Me.Label1 = New Label With {.Name = "Label1", .Text = "First call", .AutoSize = True, .Location = New Point(12, 15)}
         Me.DateTimePicker1 = New DateTimePicker With {.Name = "DateTimePicker1", .Format = DateTimePickerFormat.Custom, .CustomFormat = "dd MMM yyyy HH:mm", .Location = New Point(110, 12), .Size = New Size(140, 20)}
+        Me.DateTimePicker1.CalendarFont = New Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.Label2 = New Label With {.Name = "Label2", .Text = "Days between calls", .AutoSize = True, .Location = New Point(12, 41)}
         Me.NumericUpDown1 = New NumericUpDown With {.Name = "NumericUpDown1", .Minimum = 1, .Maximum = 365, .Value = 7, .Location = New Point(110, 38), .Size = New Size(60, 20)}
         Me.Label3 = New Label With {.Name = "Label3", .Text = "Number of calls", .AutoSize = True, .Location = New Point(12, 67)}

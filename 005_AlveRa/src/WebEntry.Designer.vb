@@ -26,6 +26,7 @@ Partial Class WebEntry
         Me.TextBox3 = New TextBox With {.Name = "TextBox3", .Location = New Point(80, 64), .Size = New Size(300, 20)}
         Me.Label4 = New Label With {.Name = "Label4", .Text = "Expires", .AutoSize = True, .Location = New Point(12, 93)}
         Me.DateTimePicker1 = New DateTimePicker With {.Name = "DateTimePicker1", .Format = DateTimePickerFormat.Custom, .CustomFormat = "dd MMM yyyy", .Location = New Point(80, 90), .Size = New Size(120, 20)}
+        Me.DateTimePicker1.CalendarFont = New Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.CheckBox1 = New CheckBox With {.Name = "CheckBox1", .Text = "Show on site", .AutoSize = True, .Location = New Point(220, 92)}
         Me.TextBox4 = New TextBox With {.Name = "TextBox4", .Multiline = True, .ScrollBars = ScrollBars.Vertical, .Location = New Point(12, 118), .Size = New Size(368, 160)}
         Me.Button1 = New Button With {.Name = "Button1", .Text = "OK", .Location = New Point(224, 292), .Size = New Size(75, 23)}

@@ -113,6 +113,7 @@ Partial Class EditRateInstance
         '
         Me.DateTimePicker1.Location = New System.Drawing.Point(243, 133)
         Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker1.Size = New System.Drawing.Size(21, 20)
         Me.DateTimePicker1.TabIndex = 9
         '
@@ -120,6 +121,7 @@ Partial Class EditRateInstance
         '
         Me.DateTimePicker2.Location = New System.Drawing.Point(243, 187)
         Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker2.Size = New System.Drawing.Size(21, 20)
         Me.DateTimePicker2.TabIndex = 10
         '

@@ -81,6 +81,7 @@ Partial Class NewBookingForm
         '
         Me.DateTimePicker1.Location = New System.Drawing.Point(120, 99)
         Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker1.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.Short
         '
@@ -95,6 +96,7 @@ Partial Class NewBookingForm
         '
         Me.DateTimePicker2.Location = New System.Drawing.Point(120, 127)
         Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker2.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker2.Format = System.Windows.Forms.DateTimePickerFormat.Short
         '

@@ -292,6 +292,7 @@ Partial Class PreSearch
         '
         Me.DateTimePicker1.Location = New System.Drawing.Point(47, 79)
         Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.CalendarFont = New System.Drawing.Font("Arial", 8.25!) ' Mono draws no day numbers in its default font, DejaVu Sans
         Me.DateTimePicker1.Size = New System.Drawing.Size(143, 20)
         Me.DateTimePicker1.TabIndex = 0
         '
