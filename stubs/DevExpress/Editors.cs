@@ -118,7 +118,8 @@ namespace DevExpress.XtraEditors.Repository
     public class RepositoryItemDateEdit : RepositoryItemButtonEdit
     {
         public RepositoryItemButtonEdit CalendarTimeProperties { get; } = new RepositoryItemButtonEdit();
-        internal override Control CreateEditor() => new DateTimePicker { Format = DateTimePickerFormat.Short };
+        // Arial, as the program's date pickers: Mono draws no day numbers in its default font, DejaVu Sans
+        internal override Control CreateEditor() => new DateTimePicker { Format = DateTimePickerFormat.Short, CalendarFont = new Font("Arial", 8.25f) };
     }
 }
 
