@@ -973,6 +973,14 @@ Public Class C3Attachment
   End Sub
 
   ''' <summary>
+  ''' In a narrow pane these drop-downs sit in the toolbar's overflow, which Mono leaves open when
+  ''' an item of theirs is clicked, so it is closed here.
+  ''' </summary>
+  Private Sub DropDownItemClicked(ByVal sender As System.Object, ByVal e As ToolStripItemClickedEventArgs) Handles ToolStripDropDownButton1.DropDownItemClicked, ToolStripDropDownButton2.DropDownItemClicked, ToolStripDropDownButton4.DropDownItemClicked
+    ToolStrip1.OverflowButton.HideDropDown()
+  End Sub
+
+  ''' <summary>
   ''' Only CVs (2) and PDFs (19) can become public, as 21 and 40. Cancel public status reverses
   ''' this.
   ''' </summary>
