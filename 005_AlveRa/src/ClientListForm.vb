@@ -554,6 +554,14 @@ Public Class ClientListForm
         ListControl.Notified(BindingSource2.Current(0))
     End Sub
 
+    ''' <summary>
+    ''' In the record's narrow pane these drop-downs sit in the toolbar's overflow, which Mono
+    ''' leaves open when an item of theirs is clicked, so it is closed here.
+    ''' </summary>
+    Private Sub DropDownItemClicked(ByVal sender As System.Object, ByVal e As ToolStripItemClickedEventArgs) Handles ToolStripDropDownButton1.DropDownItemClicked, ToolStripDropDownButton2.DropDownItemClicked
+        ToolStrip1.OverflowButton.HideDropDown()
+    End Sub
+
     Private Sub ToolStripDropDownButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripDropDownButton1.Click
         If DataGridView1.Rows.Count = 0 Or DataGridView1.SelectedRows.Count = 0 Then
             Exit Sub

@@ -378,6 +378,14 @@ Public Class Emailer3
         ToolStripButton6.Checked = False
         ToolStripButton7.Checked = True
     End Sub
+
+    ''' <summary>
+    ''' In a narrow window these drop-downs sit in the toolbar's overflow, which Mono leaves open
+    ''' when an item of theirs is clicked, so it is closed here.
+    ''' </summary>
+    Private Sub DropDownItemClicked(sender As System.Object, e As ToolStripItemClickedEventArgs) Handles ToolStripDropDownButton1.DropDownItemClicked, ToolStripDropDownButton2.DropDownItemClicked, ToolStripDropDownButton3.DropDownItemClicked, ToolStripDropDownButton4.DropDownItemClicked
+        ToolStrip1.OverflowButton.HideDropDown()
+    End Sub
     Private Sub ToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem2.Click, ToolStripMenuItem7.Click, ToolStripMenuItem1.Click, ToolStripMenuItem8.Click
         ' Warns only. The salutation is still added when CC or BCC is selected.
         If Not RadioButton1.Checked Then

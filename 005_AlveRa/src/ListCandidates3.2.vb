@@ -539,6 +539,14 @@ Partial Public Class ListCandidates3
         End Try
     End Sub
 
+    ''' <summary>
+    ''' In a narrow window these drop-downs sit in the toolbar's overflow, which Mono leaves open
+    ''' when an item of theirs is clicked, so it is closed here.
+    ''' </summary>
+    Private Sub DropDownItemClicked(sender As System.Object, e As ToolStripItemClickedEventArgs) Handles ToolStripDropDownButton1.DropDownItemClicked, ToolStripDropDownButton2.DropDownItemClicked, ToolStripDropDownButton3.DropDownItemClicked, ToolStripDropDownButton5.DropDownItemClicked, ToolStripDropDownButton6.DropDownItemClicked
+        ToolStrip1.OverflowButton.HideDropDown()
+    End Sub
+
     Private Sub ToolStripMenuItem6_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem6.Click
 
         If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
