@@ -2,7 +2,8 @@ Imports System.IO
 Imports System.Reflection
 
 ' Attachments: the administrator removes a contact's attachment (Remove on its Attachments tab),
-' and it is gone once the contact is saved.
+' and it is gone once the contact is saved; in the record's narrow pane the toolbar's CVs sit in
+' its overflow (»), and Make CV public picked there leaves no drop-down open over the screen.
 <Collection("Server")>
 Public Class AttachmentRemovalTests
     Private ReadOnly folder As String
@@ -12,17 +13,35 @@ Public Class AttachmentRemovalTests
         folder = server.Folder
     End Sub
 
+    ' A new candidate's Attachments tab, holding one text file attached as a CV (2) and selected.
+    Private Function AttachedOne(window As Contact2, file As String) As C3Attachment
+        Dim attached = Path.Combine(folder, file)
+        System.IO.File.WriteAllText(attached, "Old note")
+        window.TabControl1.TabPages.Item("Attachments").Selected = True
+        Dim attachments = CType(window.TabControl1.TabPages.Item("Attachments").Control, C3Attachment)
+        Workspace.Answering(Sub() GetType(C3Attachment).GetMethod("SaveAttachment", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(attachments, {attached, 2}))
+        attachments.DataGridView1.Rows(0).Selected = True
+        Return attachments
+    End Function
+
     <Fact>
     Public Sub TheAdministratorRemovesAnAttachment()
         Dim window = Workspace.NewContact(2, "Rob", "Removed")
-        Dim note = Path.Combine(folder, "rob_note.txt")
-        File.WriteAllText(note, "Old note")
-        window.TabControl1.TabPages.Item("Attachments").Selected = True
-        Dim attachments = CType(window.TabControl1.TabPages.Item("Attachments").Control, C3Attachment)
-        Workspace.Answering(Sub() GetType(C3Attachment).GetMethod("SaveAttachment", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(attachments, {note, 2}))
-        attachments.DataGridView1.Rows(0).Selected = True
+        Dim attachments = AttachedOne(window, "rob_note.txt")
         Assert.Empty(Workspace.Answering(Sub() Workspace.Raise(attachments, "ToolStripButton1_Click")))
         Assert.True(Workspace.CloseActive())
         Assert.Empty(Workspace.Stored("Attachments", $"Id = '{window.Id}'"))
+    End Sub
+
+    <Fact>
+    Public Sub MakeCVPublicFromTheOverflowClosesIt()
+        Dim attachments = AttachedOne(Workspace.NewContact(2, "Olive", "Overflow"), "olive_cv.txt")
+        Assert.True(attachments.ToolStripDropDownButton2.IsOnOverflow)
+        attachments.ToolStrip1.OverflowButton.ShowDropDown()
+        attachments.ToolStripDropDownButton2.ShowDropDown()
+        attachments.ToolStripMenuItem7.PerformClick()
+        Assert.Equal("Public CV", CType(attachments.DataGridView1.Rows(0).DataBoundItem, DataRowView)("Folder"))
+        Assert.False(attachments.ToolStrip1.OverflowButton.DropDown.Visible)
+        Assert.True(Workspace.CloseActive())
     End Sub
 End Class
