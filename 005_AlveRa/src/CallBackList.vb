@@ -219,8 +219,10 @@ Public Class CallBackList
         End Select
         Try
             Cursor.Current = Cursors.WaitCursor
-            ' The previous table is disposed before the new one is bound in its place.
+            ' The previous table is emptied, so the list lets go of its current row, and disposed
+            ' before the new one is bound in its place.
             If callsTable IsNot Nothing Then
+                callsTable.Clear()
                 callsTable.Dispose()
             End If
             callsTable = RRdata.DataServer.SQLQuery(String.Format(callRecords,

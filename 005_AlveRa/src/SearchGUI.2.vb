@@ -447,7 +447,7 @@ Partial Public Class SearchGUI
             If result = Windows.Forms.DialogResult.Cancel Then
                 Return False
             End If
-            If result = Windows.Forms.DialogResult.Yes And Controller.ActiveSearch.SearchTable = "Contacts" And Not String.IsNullOrEmpty(Controller.CurrentVacancy) Then
+            If result = Windows.Forms.DialogResult.Yes AndAlso Controller.ActiveSearch IsNot Nothing AndAlso Controller.ActiveSearch.SearchTable = "Contacts" AndAlso Not String.IsNullOrEmpty(Controller.CurrentVacancy) Then
                 SearchResults1.SaveVacanyToNewFile()
             End If
             DataSource.CompaniesTable.Clear()

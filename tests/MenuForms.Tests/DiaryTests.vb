@@ -3,6 +3,7 @@
 Public Class DiaryTests
     Public Sub New(server As ServerFixture)
         RRdata.sLogInName = "Admin"
+        RRdata.userId = "U1"
         RSObjectModel.Application.LoginName = "Admin"
     End Sub
 
@@ -50,10 +51,29 @@ Public Class DiaryTests
         Assert.Equal({"3", "15:00", "Admin", "Cal Back Call Back on "}, saved.ItemArray.Select(Function(v) v.ToString))
     End Sub
 
+    ' Call Backs > +30 Days lists two call-backs; with the second current, This Week reloads to the one of today.
+    <Fact>
+    Public Sub ACallBackListReloadedToFewerRowsFromItsLastRowShowsTheRest()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName) Values ('CW1', 1, 'Wee Kin', 'Kin'), ('CW2', 1, 'Lay Ter', 'Ter')")
+        RRdata.DataSave.SQLNonQuery(String.Format("Insert Into DiaryTable (DiaryItemId, ContactId, Type, Username, Text, ItemDate) Values ('DW1', 'CW1', 3, 'Admin', 'Ring today', '{0:yyyy-MM-dd} 10:00:00'), ('DW2', 'CW2', 3, 'Admin', 'Ring later', '{1:yyyy-MM-dd} 10:00:00')", Date.Today, Date.Today.AddDays(10)))
+        InDocumentArea(Sub()
+                           Dim calls = CType(RRdata.DisplayForms.ShowForm(GetType(CallBacks), "Call Backs"), CallBacks)
+                           Dim list = Application.OpenForms.OfType(Of CallBackList).Single
+                           Assert.Empty(Dialogs.Answering(Sub()
+                                                              calls.Controller.SelectClients()
+                                                              calls.Controller.ThirtyDays()
+                                                          End Sub))
+                           list.DataGridView1.CurrentCell = list.DataGridView1.Rows(1).Cells("DisplayName")
+                           Assert.Empty(Dialogs.Answering(Sub() calls.Controller.ThisWeek()))
+                           Assert.Equal({"Wee Kin"}, list.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DisplayName").Value.ToString))
+                           list.DataGridView1.Rows(0).Selected = True
+                           Assert.Equal("Ring today", list.TextBox1.Text)
+                       End Sub)
+    End Sub
+
     ' Today on the tool strip: today's diary in the day view beside the clients added today.
     <Fact>
     Public Sub TheTodayPageShowsTodaysDiaryAndTheClientsAddedToday()
-        RRdata.userId = "U1"
         RSObjectModel.Application.UIStyle = "Office 2003"
         RRdata.DataSave.SQLNonQuery(String.Format("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName, LastUser, RegDate) Values ('TD1', 1, 'Tod Day', 'Day', 'U1', '{0:yyyy-MM-dd HH:mm:ss}')", Date.Now))
         InDocumentArea(Sub()
