@@ -471,7 +471,7 @@ Public Class Vacancy3
                             .IncludeInSearch = False
                             .SearchString = "SalaryWanted <= " & .StringValue
                         End With
-
+                        sGui.Controller.SearchItems.Add(mySearchItem)
                     End If
                     Dim i As Integer = 1
                     ' Deleted skill rows are skipped because their values cannot be read. Skills

@@ -70,7 +70,13 @@ namespace GarteLix
 
         public DataTable SQLQuery(string query) => Db.Run(query);
 
-        public DataSet GetEmptyDataSet() => Db.EmptySet();
+        // The searches' company and vacancy results also hold each row's miles from a proximity search's centre (WDS1.DBSearch).
+        public DataSet GetEmptyDataSet()
+        {
+            var ds = Db.EmptySet();
+            foreach (var table in new[] { "Companies", "Vacancies" }) ds.Tables[table].Columns.Add("Distance", typeof(double));
+            return ds;
+        }
 
         // A blank row whose key is the next number.
         public DataTable NewEntry(string TableName)

@@ -89,16 +89,19 @@ namespace GarteLix
             string scope = searchFor == "Candidates" ? "Descriptor = 2" + (searchObj["IncludePlaced"] is true ? "" : " AND ContactId NOT IN (SELECT ContactId FROM Candidates WHERE Placed = 1)")
                 : searchFor == "Clients" ? "Descriptor = 1" : searchFor == "Vacancies" ? "Status = 0" : "1";
             var found = Db.Select(table, $"{scope} AND {where}", args.ToArray());
-            if (searchFor == "Candidates") AddCandidateColumns(found, centre);
+            AddColumns(found, centre, searchFor == "Candidates");
             return found;
         }
 
-        // What the results show of each candidate: miles from the proximity centre (none without one), key skills and bookings held.
-        static void AddCandidateColumns(DataTable dt, Hashtable centre)
+        // What the results show: miles from the proximity centre (none without one), and of each candidate key skills and bookings held.
+        static void AddColumns(DataTable dt, Hashtable centre, bool candidates)
         {
             dt.Columns.Add("Distance", typeof(double));
-            dt.Columns.Add("KeySkills");
-            dt.Columns.Add("PrevAssigned", typeof(int));
+            if (candidates)
+            {
+                dt.Columns.Add("KeySkills");
+                dt.Columns.Add("PrevAssigned", typeof(int));
+            }
             foreach (DataRow r in dt.Rows)
             {
                 if (centre != null && centre.Count > 0 && !(r["GridEast"] is DBNull) && !(r["GridNorth"] is DBNull))
@@ -106,6 +109,7 @@ namespace GarteLix
                     double dx = Convert.ToDouble(r["GridEast"]) - Convert.ToDouble(centre["XCoord"]), dy = Convert.ToDouble(r["GridNorth"]) - Convert.ToDouble(centre["YCoord"]);
                     r["Distance"] = Math.Round(Math.Sqrt(dx * dx + dy * dy) / MetresPerMile, 1);
                 }
+                if (!candidates) continue;
                 r["KeySkills"] = string.Join(", ", Db.Query("SELECT s.Skill FROM SkillInstances i JOIN Skills s ON i.SkillId = s.SkillId WHERE i.ObjectId = @p0 AND s.SkillType = 0",
                     r["ContactId"]).Rows.Cast<DataRow>().Select(x => x[0].ToString()));
                 r["PrevAssigned"] = Convert.ToInt32(Db.Query("SELECT COUNT(*) FROM Contracts2 WHERE OperativeId = @p0", r["ContactId"]).Rows[0][0]);

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 
 ' The vacancy work jobs from the program's start: the long list, the shortlist's summaries and exports,
 ' the job spec and the user's own lists.
@@ -124,6 +125,22 @@ Public Class VacancyWorkTests
         Assert.Single(Workspace.Stored("Attachments", $"Id = '{job}' AND AttachmentType = 8 AND Filename = 'welder.txt'"))
         Dim stored As New RichTextBox With {.Rtf = RRdata.DataFiles.GetFileAsString(current("Ref").ToString)}
         Assert.Equal("Welder wanted for steel frames in Leeds", stored.Text.Trim())
+    End Sub
+
+    ' A vacancy saved with its salary boxes emptied opens its Search with its items; one with a salary
+    ' also lists the candidates' salary wanted up to its top salary.
+    <Theory>
+    <InlineData("Salary Less", "")>
+    <InlineData("Salary Top", "30000")>
+    Public Sub AVacancysSearchListsItsItems(company As String, salary As String)
+        Workspace.NewVacancy(company, "Rigger", salary)
+        Dim vacancy = Workspace.OpenVacancy(company)
+        Assert.Empty(Workspace.Answering(Sub() GetType(Vacancy3).GetMethod("ActionsMenu", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(vacancy, {0})))
+        Dim items = Workspace.Active(Of SearchGUI)().Controller.SearchItems.Cast(Of SearchItem2).Select(Function(i) i.SearchString).ToList()
+        Assert.Contains("JobTitle StartsWith Rigger", items)
+        Assert.Equal(salary <> "", items.Contains("SalaryWanted <= " & salary))
+        Workspace.Answering(Sub() Workspace.CloseActive(), DialogResult.No)
+        Assert.True(Workspace.CloseActive())
     End Sub
 
     <Fact>

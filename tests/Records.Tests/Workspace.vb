@@ -129,9 +129,9 @@ Public Module Workspace
     End Function
 
     ' A company with a client and an open vacancy of that client, made in the company's window
-    ' (New Client, New Vacancy, the position typed, the client picked) and saved as it closes.
-    ' Returns the vacancy's JobNumber.
-    Public Function NewVacancy(company As String, position As String) As String
+    ' (New Client, New Vacancy, the position typed, any salary typed in both boxes, the client
+    ' picked) and saved as it closes. Returns the vacancy's JobNumber.
+    Public Function NewVacancy(company As String, position As String, Optional salary As String = Nothing) As String
         Dim window = NewCompany(company)
         Dim explorer = window.OutlookPanelEx1.Controls.OfType(Of BranchExplorer).Single()
         Filling(Of ContactName)(Sub(f)
@@ -144,6 +144,12 @@ Public Module Workspace
         Dim title = Part(Of TextBox)(summary, "TextBox1")
         title.Text = position
         title.DataBindings("Text").WriteValue()
+        For Each box In If(salary Is Nothing, {}, {"TextBox7", "TextBox8"})
+            Dim field = Part(Of TextBox)(summary, box)
+            field.Text = salary
+            ' leaving the box (its Validating event), where the binding writes what it can read
+            GetType(Control).GetMethod("OnValidating", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(field, {New ComponentModel.CancelEventArgs})
+        Next
         ' the Client link's menu of the company's clients (LinkLabel2_LinkClicked shows it and waits)
         Dim client = window.DataSource.ContactsTable.Select("Descriptor = 1").Single()
         Dim pick = summary.ContextMenu1.MenuItems.Add(client("DisplayName").ToString)
