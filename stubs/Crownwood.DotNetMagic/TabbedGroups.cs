@@ -110,9 +110,11 @@ namespace Crownwood.DotNetMagic.Controls
             var shown = Shown;
             var area = DisplayRectangle;
             var prominent = shown.FirstOrDefault(g => g.Holds(Owner.ProminentLeaf));
+            // The others are hidden, not sized to nothing: a form's window sized to nothing and back maps itself without end under Mono.
+            foreach (var g in shown) g.Visible = prominent == null || g == prominent;
             if (prominent != null)
             {
-                foreach (var g in shown) g.Bounds = g == prominent ? area : Rectangle.Empty;
+                prominent.Bounds = area;
                 (prominent as TabGroupSequence)?.PerformLayout();
                 return;
             }

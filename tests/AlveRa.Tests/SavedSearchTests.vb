@@ -1,5 +1,6 @@
 ' Search & Mailings: a search saved before is loaded once when the search window opens, and
-' Perform Search runs it again; company and vacancy searches list what they find.
+' Perform Search runs it again; company and vacancy searches list what they find, and the
+' Searches page shows its panes again after them.
 <Collection("Server")>
 Public Class SavedSearchTests
     Public Sub New(server As ServerFixture)
@@ -34,5 +35,7 @@ Public Class SavedSearchTests
         Dim saved As Search = Assert.Single(gui.Controller.Searches.Cast(Of Search).Where(Function(s) s.SearchId = "SEEK-" & table))
         Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() gui.Controller.RunSearch(saved))))
         Assert.Contains(shown, gui.SearchResults1.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(column).Value.ToString()))
+        ' back to the Searches page, where the panes the results filled are shown again
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() gui.RibbonControl1.SelectedPage = gui.RibbonControl1.Pages(0))))
     End Sub
 End Class
