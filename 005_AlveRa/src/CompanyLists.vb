@@ -27,8 +27,9 @@ Public Class CompanyLists
         arLogs.Add("LogDataIndex")
         arLogs.Add("Notes")
         arLogs.Add("LogNotes")
+        arLogs.Add("Companies")
         ' These tables feed the log panel. LogItems must be present because each row click clears
-        ' it.
+        ' it, and Companies because each row click finds its company there.
         dsData = RRdata.DataProperties.GetSubDataSet(arLogs)
         Datasource.SetDataset = dsData 'just in case, kludge to close datagridviews in companydetails
         TabbedGroups1.RootSequence.Clear()

@@ -1,6 +1,7 @@
 Imports System.IO
 
-' The jobs that bring in or keep data: an Excel import, a standard SMS text, a reminder, a named list.
+' The jobs that bring in or keep data: an Excel import, a standard SMS text, a reminder, a named list,
+' a company list whose rows show their companies' logs.
 <Collection("Server")>
 Public Class DataTests
     Private ReadOnly server As ServerFixture
@@ -110,6 +111,37 @@ Public Class DataTests
                                                              Typing("Leeds accountants", Sub() form.ToolStripButton2.PerformClick())
                                                          End Sub)
                            Assert.Contains("already exists", String.Join("", again))
+                       End Sub)
+    End Sub
+
+    ' Company Lists > Select List opens a list of two companies; a click on each row shows its log.
+    <Fact>
+    Public Sub ACompanyListRowShowsItsCompanysLog()
+        RSObjectModel.Application.LoginName = "Admin"
+        RRdata.userId = "U1"
+        RRdata.DataSave.SQLNonQuery("Insert Into Collections (ListItemId, ListId, ListName, ItemType, Username, AccessModifier) Values ('FL', 'FL', 'Firms', 4, 'Admin', 'Private')")
+        For Each id In {"F1", "F2"}
+            RRdata.DataSave.SQLNonQuery($"Insert Into Companies (CompanyId, CompanyName) Values ('{id}', 'Firm {id}')")
+            RRdata.DataSave.SQLNonQuery($"Insert Into LogItems (LogItemId, ItemId, LogDate, Subject, Type) Values ('L{id}', '{id}', '2026-01-02', 'Called {id}', 2)")
+            RRdata.DataSave.SQLNonQuery($"Insert Into Collections (ListItemId, ListId, ListName, ObjectId, ItemType) Values ('I{id}', 'FL', 'Firms', '{id}', 1)")
+        Next
+        InDocumentArea(Sub()
+                           Dim form = CType(RRdata.DisplayForms.ShowForm(GetType(CompanyLists), "Company Lists"), CompanyLists)
+                           Dialogs.Handling(Sub(box)
+                                                Dim lists = TryCast(box, ListSelection)
+                                                If lists Is Nothing Then Return
+                                                lists.TreeView1.SelectedNode = lists.TreeView1.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).Single(Function(n) CStr(n.Tag) = "FL")
+                                                lists.Button1.PerformClick()
+                                            End Sub, Sub() form.BarButtonItem1.PerformClick())
+                           Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                           Dim grid = CType(GetType(CompanyLists).GetProperty("DataGridview1", flags).GetValue(form), DataGridView)
+                           Dim logs = CType(GetType(CompanyLists).GetField("Logs", flags).GetValue(form), LogPanel)
+                           For Each row As DataGridViewRow In grid.Rows
+                               row.Selected = True
+                               GetType(Control).GetMethod("OnClick", flags).Invoke(grid, {EventArgs.Empty})
+                               Assert.Equal({"Called " & row.Cells("CompanyId").Value}, logs.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)("Subject")))
+                           Next
+                           form.Close()
                        End Sub)
     End Sub
 End Class
