@@ -125,7 +125,8 @@ namespace DevExpress.XtraBars
         {
             items.Add(this);
             editor = Edit?.CreateEditor() ?? new TextBox();
-            editor.Width = EditWidth;
+            // EditWidth fixed: Mono's ToolStrip sizes a TextBox's host to its text and leaves the box a few pixels wide in it.
+            editor.MinimumSize = editor.MaximumSize = new Size(EditWidth, 0);
             editor.Enabled = Enabled;
             Push();
             if (editor is DateTimePicker d) d.ValueChanged += (s, e) => Pull(d.Value);

@@ -128,7 +128,7 @@ Public Class VacancyWorkTests
     End Sub
 
     ' A vacancy saved with its salary boxes emptied opens its Search with its items; one with a salary
-    ' also lists the candidates' salary wanted up to its top salary.
+    ' also lists the candidates' salary wanted up to its top salary. The Vacancy page shows its company in a box of full width.
     <Theory>
     <InlineData("Salary Less", "")>
     <InlineData("Salary Top", "30000")>
@@ -139,6 +139,8 @@ Public Class VacancyWorkTests
         Dim items = Workspace.Active(Of SearchGUI)().Controller.SearchItems.Cast(Of SearchItem2).Select(Function(i) i.SearchString).ToList()
         Assert.Contains("JobTitle StartsWith Rigger", items)
         Assert.Equal(salary <> "", items.Contains("SalaryWanted <= " & salary))
+        Dim box = Workspace.Active(Of SearchGUI)().RibbonPageGroup28.Controls.OfType(Of ToolStrip)().Single().Items.OfType(Of ToolStripControlHost)().First().Control
+        Assert.Equal((company, 120), (box.Text, box.Width))
         Workspace.Answering(Sub() Workspace.CloseActive(), DialogResult.No)
         Assert.True(Workspace.CloseActive())
     End Sub
