@@ -101,7 +101,7 @@ Partial Class SearchGUI
         Me.BarEditItem8 = New DevExpress.XtraBars.BarEditItem With {.Caption = "Account", .Edit = Me.RepositoryItemComboBox3, .EditWidth = 120}
         Me.RepositoryItemComboBox4 = New DevExpress.XtraEditors.Repository.RepositoryItemComboBox()
         Me.BarEditItem9 = New DevExpress.XtraBars.BarEditItem With {.Caption = "Consultant", .Edit = Me.RepositoryItemComboBox4, .EditWidth = 120}
-        Me.RibbonControl1 = New DevExpress.XtraBars.Ribbon.RibbonControl With {.AllowDrop = True, .Dock = DockStyle.Top}
+        Me.RibbonControl1 = New DevExpress.XtraBars.Ribbon.RibbonControl With {.AllowDrop = True, .Dock = DockStyle.Top, .Height = 150}
         Me.RibbonPage1 = New DevExpress.XtraBars.Ribbon.RibbonPage With {.Text = "Searches"}
         Me.RibbonPageGroup18 = New DevExpress.XtraBars.Ribbon.RibbonPageGroup With {.Text = "New Search"}
         Me.BarCheckItem1 = New DevExpress.XtraBars.BarCheckItem With {.Caption = "Candidates", .GroupIndex = 1}
