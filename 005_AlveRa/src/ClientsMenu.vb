@@ -8,6 +8,7 @@ Public Class ClientsMenu
         Return New Dictionary(Of String, Action) From {
             {"New Client", Sub() RSObjectModel.Application.Factory.ShowContact("", "New Client", 1)},
             {"My Clients", Sub() RRdata.DisplayForms.ShowForm(GetType(Listing2), "My Clients", 1)},
+            {"My Contacts", Sub() RRdata.DisplayForms.ShowForm(GetType(MyContacts), "My Contacts")},
             {"Sales Calls", Sub() RRdata.DisplayForms.ShowForm(GetType(CallList), "Sales Calls")},
             {"Named Lists", Sub() RRdata.DisplayForms.ShowForm(GetType(ListsForm), "Lists")},
             {"Search", Sub() RRdata.DisplayForms.ShowForm(GetType(SearchGUI), "Search")}}

@@ -1,7 +1,8 @@
 Imports System.Reflection
 
 ' The screens the program now opens: Applicants from the candidates page, the Kanban from a
-' vacancy's long list, a candidate's Employments and References tabs, and the diary's new-task box.
+' vacancy's long list, a candidate's Employments and References tabs, the diary's new-task box and
+' My Contacts from the clients page.
 <Collection("Server")>
 Public Class ScreensJoinedTests
     Public Sub New(server As ServerFixture)
@@ -102,6 +103,39 @@ Public Class ScreensJoinedTests
         Assert.Equal(("2", "Admin", Date.Today), (saved("Type").ToString, saved("Username").ToString, CDate(saved("ItemDate"))))
         Workspace.Raise(tasks, "DataGridView1_CellContentClick", New DataGridViewCellEventArgs(0, 0))
         Assert.True(CBool(Workspace.Stored("DiaryTable", "Subject = 'Ring the bank'").Single()("TaskCompleted")))
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
+    ' Clients > My Contacts: the user's basic contacts (all users' after All Contacts); a click shows
+    ' one in Personal and Logs, a double-click opens its window, To Candidate takes it off the list.
+    <Fact>
+    Public Sub MyContactsFromTheClientsPageListsTheUsersBasicContactsAndMovesOneToCandidates()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, FirstName, LastName, Username) Values " &
+                                    "('MC1', 0, 'Mo Mine', 'Mo', 'Mine', 'Admin'), ('MC2', 0, 'Oz Other', 'Oz', 'Other', 'Bob')")
+        RRdata.DataSave.SQLNonQuery("Insert Into LogItems (LogItemId, ItemId, LogDate, Subject, Type) Values ('MCL1', 'MC1', '2024-01-02', 'Met Mo', 0)")
+        Using menu As New ClientsMenu
+            menu.Show()
+            CType(menu.TreeView1.Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "My Contacts").Tag, Action)()
+        End Using
+        Dim mine = Workspace.Active(Of MyContacts)()
+        Dim grid = CType(GetType(MyContacts).GetProperty("DataGridView1", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(mine), DataGridView)
+        Dim listed = Function() grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ContactId").Value.ToString).ToArray
+        Assert.Equal({"MC1"}, listed())
+        Workspace.Raise(mine, "AccordionControlElement6_Click")
+        Assert.Equal({"MC1", "MC2"}, listed())
+        grid.Rows(0).Selected = True
+        Workspace.Raise(mine, "DataGridView1_Click")
+        Assert.Equal("Mo Mine", Workspace.Part(Of TextBox)(mine, "TextBox1").Text)
+        Dim logs = Workspace.Part(Of LogPanel)(mine, "LogPanel").DataGridView1
+        Assert.Equal({"Met Mo"}, logs.Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)("Subject").ToString))
+        Workspace.Raise(mine, "DataGridView1_DoubleClick")
+        Assert.Equal("MC1", CStr(RSObjectModel.Application.ActiveDocument.Id))
+        Assert.True(Workspace.CloseActive())
+        Workspace.Activate(mine)
+        Workspace.Raise(mine, "AccordionControlElement10_Click")
+        Assert.Equal({"MC2"}, listed())
+        Assert.Equal("2", Workspace.Stored("Contacts", "ContactId = 'MC1'").Single()("Descriptor").ToString)
+        Assert.Single(Workspace.Stored("LogItems", "ItemId = 'MC1' And Subject = 'Changed from Contact to Candidate'"))
         Assert.True(Workspace.CloseActive())
     End Sub
 End Class
