@@ -103,9 +103,9 @@ Partial Public Class AddSearch
             ' CheckBox1 and the radio buttons above does not fire them. Moving them earlier would
             ' run the change logic during load.
             AddHandler CheckBox1.CheckedChanged, AddressOf CheckBox1_CheckedChanged
-            AddHandler RadioButton1.CheckedChanged, AddressOf RadioButton_CheckedChanged
-            AddHandler RadioButton2.CheckedChanged, AddressOf RadioButton_CheckedChanged
-            AddHandler RadioButton3.CheckedChanged, AddressOf RadioButton_CheckedChanged
+            AddHandler RadioButton1.CheckedChanged, AddressOf RadioButton2_CheckedChanged
+            AddHandler RadioButton2.CheckedChanged, AddressOf RadioButton2_CheckedChanged
+            AddHandler RadioButton3.CheckedChanged, AddressOf RadioButton2_CheckedChanged
 
             BindingSource1.DataSource = dtList
             With DataGridView1

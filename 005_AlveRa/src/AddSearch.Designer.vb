@@ -120,15 +120,15 @@ Partial Class AddSearch
         Me.Button6 = New Button With {.Name = "Button6", .Text = "Clear", .Location = New Point(368, 106), .Size = New Size(75, 23)}
         Me.Label7 = New Label With {.Name = "Label7", .Text = "Click an operator or drag it into the search string", .AutoSize = True, .Location = New Point(8, 138)}
         Me.GroupBox3 = New GroupBox With {.Name = "GroupBox3", .Text = "Default Operator", .Location = New Point(8, 541), .Size = New Size(220, 45)}
-        Me.RadioButton4 = New RadioButton With {.Name = "RadioButton4", .Text = "AND", .AutoSize = True, .Location = New Point(8, 21)}
-        Me.RadioButton5 = New RadioButton With {.Name = "RadioButton5", .Text = "OR", .AutoSize = True, .Location = New Point(57, 21), .Checked = True}
-        Me.RadioButton6 = New RadioButton With {.Name = "RadioButton6", .Text = "NOT", .AutoSize = True, .Location = New Point(99, 21)}
+        Me.RadioButton4 = New RadioButton With {.Name = "RadioButton4", .Text = "AND", .Location = New Point(8, 21), .Size = New Size(48, 17)}
+        Me.RadioButton5 = New RadioButton With {.Name = "RadioButton5", .Text = "OR", .Location = New Point(57, 21), .Size = New Size(41, 17), .Checked = True}
+        Me.RadioButton6 = New RadioButton With {.Name = "RadioButton6", .Text = "NOT", .Location = New Point(99, 21), .Size = New Size(48, 17)}
         Me.GroupBox6 = New GroupBox With {.Name = "GroupBox6", .Text = "Previous Results", .Location = New Point(234, 541), .Size = New Size(365, 68)}
         Me.CheckBox1 = New CheckBox With {.Name = "CheckBox1", .Text = "Clear Previous Results", .AutoSize = True, .Location = New Point(8, 21)}
         Me.Label1 = New Label With {.Name = "Label1", .Text = "Combine with previous results", .AutoSize = True, .Location = New Point(8, 46)}
-        Me.RadioButton1 = New RadioButton With {.Name = "RadioButton1", .Text = "AND", .AutoSize = True, .Location = New Point(223, 44)}
-        Me.RadioButton2 = New RadioButton With {.Name = "RadioButton2", .Text = "OR", .AutoSize = True, .Location = New Point(272, 44)}
-        Me.RadioButton3 = New RadioButton With {.Name = "RadioButton3", .Text = "NOT", .AutoSize = True, .Location = New Point(314, 44)}
+        Me.RadioButton1 = New RadioButton With {.Name = "RadioButton1", .Text = "AND", .Location = New Point(223, 44), .Size = New Size(48, 17)}
+        Me.RadioButton2 = New RadioButton With {.Name = "RadioButton2", .Text = "OR", .Location = New Point(272, 44), .Size = New Size(41, 17)}
+        Me.RadioButton3 = New RadioButton With {.Name = "RadioButton3", .Text = "NOT", .Location = New Point(314, 44), .Size = New Size(48, 17)}
         Me.CheckBox2 = New CheckBox With {.Name = "CheckBox2", .Text = "Include Placed", .AutoSize = True, .Location = New Point(8, 616), .Visible = False}
         Me.CheckBox3 = New CheckBox With {.Name = "CheckBox3", .Text = "Include Closed Vacancies", .AutoSize = True, .Location = New Point(134, 616), .Visible = False}
         Me.Button2 = New Button With {.Name = "Button2", .Text = "Run Search", .Location = New Point(370, 615), .Size = New Size(75, 23)}

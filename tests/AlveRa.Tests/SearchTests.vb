@@ -1,5 +1,6 @@
 ' The search builder's call-outcome items (AddSearch): each adds a call-log criterion carrying
-' the outcome's status code.
+' the outcome's status code; Add joins each new criterion with the ticked Default Operator,
+' whatever is ticked under Previous Results.
 <Collection("Server")>
 Public Class SearchTests
     Public Sub New(server As ServerFixture)
@@ -25,6 +26,21 @@ Public Class SearchTests
                 Assert.Equal(items(i).Text, added.StringValue)
             Next
             Assert.Equal("Do not call", form.Outcome8ToolStripMenuItem.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AddJoinsWithTheTickedDefaultOperator()
+        Dialogs.LogIn("Admin", "admin")
+        Workspace.Open()
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() RRdata.DisplayForms.ShowForm(GetType(SearchGUI), "Search"))))
+        Using form As New AddSearch(New Search With {.SearchFor = "Candidates", .SearchId = "S2"})
+            form.Show()
+            form.RadioButton4.Checked = True
+            form.RadioButton3.Checked = True
+            form.Outcome1ToolStripMenuItem.PerformClick()
+            form.Outcome2ToolStripMenuItem.PerformClick()
+            Assert.Equal("CallLogs1 AND CallLogs2", form.RichTextBox1.Text)
         End Using
     End Sub
 End Class
