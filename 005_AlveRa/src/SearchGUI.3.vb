@@ -5,7 +5,7 @@ Partial Public Class SearchGUI
 
     Private addressBooks As List(Of ResponseModel)
     Private currentAccount As String
-    Private addressBookName As String
+    Private addressBookName As String = ""
     Private addressBookId As Integer
 
     Friend WithEvents RibbonPage2 As DevExpress.XtraBars.Ribbon.RibbonPage

@@ -88,9 +88,9 @@ Partial Class SearchGUI
         Me.RepositoryItemTextEdit2 = New DevExpress.XtraEditors.Repository.RepositoryItemTextEdit()
         Me.BarEditItem2 = New DevExpress.XtraBars.BarEditItem With {.Caption = "Sub Folder", .Edit = Me.RepositoryItemTextEdit2, .EditWidth = 120}
         Me.RepositoryItemTextEdit3 = New DevExpress.XtraEditors.Repository.RepositoryItemTextEdit()
-        Me.BarEditItem3 = New DevExpress.XtraBars.BarEditItem With {.Caption = "Company", .Edit = Me.RepositoryItemTextEdit3, .EditWidth = 120}
+        Me.BarEditItem3 = New DevExpress.XtraBars.BarEditItem With {.Caption = "Company", .Edit = Me.RepositoryItemTextEdit3, .EditWidth = 200}
         Me.RepositoryItemTextEdit4 = New DevExpress.XtraEditors.Repository.RepositoryItemTextEdit()
-        Me.BarEditItem4 = New DevExpress.XtraBars.BarEditItem With {.Caption = "Job Title", .Edit = Me.RepositoryItemTextEdit4, .EditWidth = 120}
+        Me.BarEditItem4 = New DevExpress.XtraBars.BarEditItem With {.Caption = "Job Title", .Edit = Me.RepositoryItemTextEdit4, .EditWidth = 200}
         Me.RepositoryItemTextEdit5 = New DevExpress.XtraEditors.Repository.RepositoryItemTextEdit()
         Me.BarEditItem5 = New DevExpress.XtraBars.BarEditItem With {.Caption = "Salary", .Edit = Me.RepositoryItemTextEdit5, .EditWidth = 120}
         Me.RepositoryItemComboBox1 = New DevExpress.XtraEditors.Repository.RepositoryItemComboBox()

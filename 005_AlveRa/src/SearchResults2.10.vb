@@ -23,7 +23,6 @@ Partial Public Class SearchResults2
 
             Try
                 Dim aForm As Emailer3 = DirectCast(RRDATA.DisplayForms.ShowForm(GetType(Emailer3), "E-Mailer"), Emailer3)
-                Dim EmailDoc As Word.Document = RSObjectModel.Application.ActiveDocument
                 Dim drv As DataRowView
                 For Each oRow As DataGridViewRow In DataGridView1.SelectedRows
                     ' Relies on the grid row index matching the position in BindingSource1, so the

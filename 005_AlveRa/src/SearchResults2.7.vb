@@ -199,7 +199,7 @@ Partial Public Class SearchResults2
 
             Dim saveTo As String = GetFile()
 
-            If GetFile() Is Nothing Then
+            If saveTo Is Nothing Then
                 Exit Sub
             End If
             Dim swOutlook As New StreamWriter(saveTo)
@@ -274,14 +274,14 @@ Partial Public Class SearchResults2
     Public Sub CandidateAcceptedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CandidateAcceptedToolStripMenuItem.Click
         If Controller.ActiveSearch Is Nothing Then Exit Sub
         If DataGridView1.SelectedRows.Count = 0 Or Controller.ActiveSearch.SearchFor <> "Candidates" Then Exit Sub
-        For Each rw As DataGridViewRow In DataGridView1.SelectedRows
-            BindingSource1.Item(rw.Index)("Check1") = True
+        For Each drv As DataRowView In DataGridView1.SelectedRows.Cast(Of DataGridViewRow).Select(Function(rw) BindingSource1.Item(rw.Index)).ToList()
+            drv("Check1") = True
             ' candidateStatus is keyed by the bound row's first column. An existing key is
             ' overwritten, so marking a candidate twice keeps only the last choice.
-            If candidateStatus.ContainsKey(BindingSource1.Item(rw.Index)(0)) Then
-                candidateStatus.Item(BindingSource1.Item(rw.Index)(0)) = True
+            If candidateStatus.ContainsKey(drv(0)) Then
+                candidateStatus.Item(drv(0)) = True
             Else
-                candidateStatus.Add(BindingSource1.Item(rw.Index)(0), True)
+                candidateStatus.Add(drv(0), True)
             End If
         Next
         ' Only the bound rows and candidateStatus change here. Nothing is written to the database,
@@ -294,12 +294,12 @@ Partial Public Class SearchResults2
     Public Sub CandidateRejectedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CandidateRejectedToolStripMenuItem.Click
         If Controller.ActiveSearch Is Nothing Then Exit Sub
         If DataGridView1.SelectedRows.Count = 0 Or Controller.ActiveSearch.SearchFor <> "Candidates" Then Exit Sub
-        For Each rw As DataGridViewRow In DataGridView1.SelectedRows
-            BindingSource1.Item(rw.Index)("Check1") = False
-            If candidateStatus.ContainsKey(BindingSource1.Item(rw.Index)(0)) Then
-                candidateStatus.Item(BindingSource1.Item(rw.Index)(0)) = False
+        For Each drv As DataRowView In DataGridView1.SelectedRows.Cast(Of DataGridViewRow).Select(Function(rw) BindingSource1.Item(rw.Index)).ToList()
+            drv("Check1") = False
+            If candidateStatus.ContainsKey(drv(0)) Then
+                candidateStatus.Item(drv(0)) = False
             Else
-                candidateStatus.Add(BindingSource1.Item(rw.Index)(0), False)
+                candidateStatus.Add(drv(0), False)
             End If
         Next
         BindingSource1.EndEdit()
@@ -311,12 +311,12 @@ Partial Public Class SearchResults2
     Public Sub CandidateOnHoldToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CandidateOnHoldToolStripMenuItem.Click
         If Controller.ActiveSearch Is Nothing Then Exit Sub
         If DataGridView1.SelectedRows.Count = 0 Or Controller.ActiveSearch.SearchFor <> "Candidates" Then Exit Sub
-        For Each rw As DataGridViewRow In DataGridView1.SelectedRows
+        For Each drv As DataRowView In DataGridView1.SelectedRows.Cast(Of DataGridViewRow).Select(Function(rw) BindingSource1.Item(rw.Index)).ToList()
             ' On hold is the third state. Check1 becomes null and the key leaves candidateStatus,
             ' so the table has no entry rather than True or False.
-            BindingSource1.Item(rw.Index)("Check1") = DBNull.Value
-            If candidateStatus.ContainsKey(BindingSource1.Item(rw.Index)(0)) Then
-                candidateStatus.Remove(BindingSource1.Item(rw.Index)(0))
+            drv("Check1") = DBNull.Value
+            If candidateStatus.ContainsKey(drv(0)) Then
+                candidateStatus.Remove(drv(0))
             End If
         Next
         BindingSource1.EndEdit()

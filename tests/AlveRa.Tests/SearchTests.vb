@@ -43,4 +43,44 @@ Public Class SearchTests
             Assert.Equal("CallLogs1 AND CallLogs2", form.RichTextBox1.Text)
         End Using
     End Sub
+
+    ' Candidate Accepted on three selected results marks those three, though the results sort by
+    ' the mark (SearchResults2.7).
+    <Fact>
+    Public Sub AcceptedMarksEachSelectedResult()
+        Dialogs.LogIn("Admin", "admin")
+        Workspace.Open()
+        RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Location) VALUES " &
+                                    String.Join(", ", Enumerable.Range(1, 5).Select(Function(i) $"('AC-{i}', 2, 'Al', 'No{i}', 'Al No{i}', 'Acceptville')")))
+        Dim search As New MiniController
+        search.SetSearch(2, True)
+        search.SearchItem("Location", "Equals", "Acceptville", "Properties")
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() search.DoSearch(False))))
+        Dim results = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1
+        results.DataGridView1.ClearSelection()
+        For i = 1 To 3
+            results.DataGridView1.Rows(i).Selected = True
+        Next
+        Dim chosen = results.DataGridView1.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) results.BindingSource1(r.Index)("ContactId").ToString()).OrderBy(Function(id) id).ToList()
+        results.CandidateAcceptedToolStripMenuItem.PerformClick()
+        Assert.Equal(chosen, results.BindingSource1.Cast(Of DataRowView).Where(Function(v) True.Equals(v("Check1"))).Select(Function(v) v("ContactId").ToString()).OrderBy(Function(id) id))
+    End Sub
+
+    ' Outlook Mailer hands the selected contacts to the E-Mailer as its recipients (SearchResults2.10).
+    <Fact>
+    Public Sub OutlookMailerGivesTheEMailerTheSelectedContacts()
+        Dialogs.LogIn("Admin", "admin")
+        Workspace.Open()
+        RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Email, Location) VALUES " &
+                                    "('OM-1', 2, 'Ola', 'Mo', 'Ola Mo', 'ola@example.com', 'Mailerton'), ('OM-2', 2, 'Pip', 'Ng', 'Pip Ng', 'pip@example.com', 'Mailerton')")
+        Dim search As New MiniController
+        search.SetSearch(0, True)
+        search.SearchItem("Location", "Equals", "Mailerton", "Properties")
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() search.DoSearch(False))))
+        Dim gui = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI)
+        gui.SearchResults1.SelectAll()
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() gui.BarButtonItem3.PerformClick())))
+        Dim mailer = CType(RSObjectModel.Application.ActiveDocument.Inspector, Emailer3)
+        Assert.Equal({"ola@example.com", "pip@example.com"}, mailer.RecipObj.RecipientsList.Select(Function(r) r.EmailAddr).OrderBy(Function(a) a))
+    End Sub
 End Class

@@ -1,7 +1,7 @@
 Imports Newtonsoft.Json.Linq
 
 ' The search screen's E-Shot upload (SearchGUI's Upload → SearchResults2.EShotFileUpload) against
-' stubs/EShotApi: the list found or made, the selected contacts posted, each one's activity logged.
+' stubs/EShotApi: the list found or made, the selected contacts posted, each one's activity logged; and its dotdigital upload against stubs/DotDigitalApi.
 <Collection("Server")>
 Public Class EShotTests
     Implements IClassFixture(Of StandIns)
@@ -128,5 +128,21 @@ Public Class EShotTests
         End Try
         Assert.Equal({"Email,Firstname,Lastname", "bob@example.com,Bob,Ray", "ann@example.com,Ann,O_Neil"}.OrderBy(Function(s) s),
                      services.Read("eshot-export.csv").Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).OrderBy(Function(s) s))
+    End Sub
+
+    ' dotdigital's Upload (SearchGUI) makes the address book on the first upload to a new name and
+    ' sends it the selected contacts, each one logged; a second upload to the name reuses the book.
+    <Fact>
+    Public Sub ADotdigitalUploadMakesTheBookOnceAndSendsTheSelectedContacts()
+        RRdata.dtServices.Select("ServiceType = 43").Single()("ConnectionString") = services.DotDigital
+        gui.BarEditItem6.EditValue = "dotdigital"
+        gui.BarEditItem7.EditValue = "Spring book"
+        Assert.Equal({"Contacts uploaded to dotdigital", "Contacts uploaded to dotdigital"}, Run(Sub()
+                                                                                                  gui.BarButtonItem24.PerformClick()
+                                                                                                  gui.BarButtonItem24.PerformClick()
+                                                                                              End Sub, False))
+        Assert.Equal({"import1-book1.csv", "import2-book1.csv"}, Directory.GetFiles(Path.Combine(services.Folder, "dotdigital")).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+        Assert.Contains("ann@example.com,Ann,O'Neil", services.Read("dotdigital/import1-book1.csv"))
+        Assert.Equal(2, RRdata.DataServer.SQLQuery("SELECT ItemId FROM LogItems WHERE ItemId = 'ES-C1' AND Subject = 'E-Mailed via dotdigital using account dotdigital/Spring book'").Rows.Count)
     End Sub
 End Class

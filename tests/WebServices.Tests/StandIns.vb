@@ -2,13 +2,13 @@ Imports System.Configuration
 
 ' Test helper: starts the web services' stand-ins (stubs/) on free loopback ports, each writing to
 ' a new temporary folder, and points the program's settings at them: the postcode address and the
-' app settings SmsPostUrl, SendGridHost and EShotHost; the website's address goes in its Services row.
+' app settings SmsPostUrl, SendGridHost and EShotHost; the website's and dotdigital's addresses go in their Services rows.
 Public Class StandIns
     Implements IDisposable
 
     Private ReadOnly processes As New List(Of Process)
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "WebServices.Tests." & Guid.NewGuid().ToString("N"))
-    Public ReadOnly Postcode, Sms, SendGrid, Website As String
+    Public ReadOnly Postcode, Sms, SendGrid, Website, DotDigital As String
 
     Public Sub New()
         Directory.CreateDirectory(Folder)
@@ -16,6 +16,7 @@ Public Class StandIns
         Sms = Start("SmsGateway", "-out", Path.Combine(Folder, "sms.txt")) & "/postmsg.php?"
         SendGrid = Start("SendGridApi", "-out", Path.Combine(Folder, "mail.jsonl"))
         Website = Start("WebsiteVacancies", "-data", Path.Combine(Folder, "vacancies.xml"), "-password", "webpass") & "/service1.asmx"
+        DotDigital = Start("DotDigitalApi", "-out", Path.Combine(Folder, "dotdigital"))
         Global.AlveRa.My.MySettings.Default("AlveRa_uk_co_postcodeanywhere_services_LookupUK") = Postcode
         SetAppSetting("SmsPostUrl", Sms)
         SetAppSetting("SendGridHost", SendGrid)
