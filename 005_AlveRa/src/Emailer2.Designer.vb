@@ -108,11 +108,11 @@ Partial Class Emailer2
         Me.BarEditItem4 = New DevExpress.XtraBars.BarEditItem With {.Caption = "E-Mail Address", .Edit = Me.RepositoryItemTextEdit1, .EditWidth = 140}
         Me.RepositoryItemComboBox4 = New DevExpress.XtraEditors.Repository.RepositoryItemComboBox()
         Me.BarEditItem5 = New DevExpress.XtraBars.BarEditItem With {.Caption = "SMTP Signature", .Edit = Me.RepositoryItemComboBox4, .EditWidth = 140}
-        Me.RibbonControl1 = New DevExpress.XtraBars.Ribbon.RibbonControl With {.Dock = DockStyle.Top}
+        Me.RibbonControl1 = New DevExpress.XtraBars.Ribbon.RibbonControl With {.Dock = DockStyle.Top, .Height = 150}
         Me.RibbonPage1 = New DevExpress.XtraBars.Ribbon.RibbonPage With {.Text = "E-Mail"}
         Me.RibbonPageGroup1 = New DevExpress.XtraBars.Ribbon.RibbonPageGroup With {.Text = "Send"}
         Me.BarButtonItem14 = New DevExpress.XtraBars.BarButtonItem With {.Caption = "Send"}
-        Me.BarButtonItem12 = New DevExpress.XtraBars.BarButtonItem With {.Caption = "Send Later"}
+        Me.BarButtonItem12 = New DevExpress.XtraBars.BarButtonItem With {.Caption = "Day Rule From Date"}
         Me.BarButtonItem10 = New DevExpress.XtraBars.BarButtonItem With {.Caption = "Clear"}
         Me.BarButtonItem9 = New DevExpress.XtraBars.BarButtonItem With {.Caption = "Back To Record"}
         Me.RibbonPageGroup2 = New DevExpress.XtraBars.Ribbon.RibbonPageGroup With {.Text = "Recipients"}

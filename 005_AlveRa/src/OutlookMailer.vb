@@ -82,6 +82,7 @@ Public Class OutlookMailer
     End Function
 
     Private Sub Deliver(item As MailItem)
+        item.DeleteAfterSubmit = Not EmailItem1.SaveToSentFolder
         If EmailItem1.Preview Then item.Display() Else item.Send()
     End Sub
 

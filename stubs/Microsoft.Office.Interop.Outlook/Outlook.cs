@@ -5,6 +5,7 @@
 // window, where the user sends it: it is sent (the Application's ItemSend first) and its window closes
 // (the item's Close event). The folders list this run's items;
 // Inbox instead lists the .eml files in its subfolder Inbox, received mails a user drops there (read with MimeKit).
+// A sent item is also copied to the Sent subfolder, unless it is DeleteAfterSubmit (no copy kept in Sent Items).
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -47,6 +48,7 @@ namespace Microsoft.Office.Interop.Outlook
             Environment.GetEnvironmentVariable("OUTLOOK_OUTBOX") ?? Path.Combine(Path.GetTempPath(), "Outlook"), OlItemType.olMailItem, null);
         internal static readonly MAPIFolder Inbox = Outbox.Child("Inbox", OlItemType.olMailItem);
         internal static readonly MAPIFolder Drafts = Outbox.Child("Drafts", OlItemType.olMailItem);
+        internal static readonly MAPIFolder Sent = Outbox.Child("Sent", OlItemType.olMailItem);
         internal static readonly MAPIFolder Calendar = Outbox.Child("Calendar", OlItemType.olAppointmentItem);
         static Store() { Outbox.Child("Contacts", OlItemType.olContactItem); }
     }
@@ -164,6 +166,7 @@ namespace Microsoft.Office.Interop.Outlook
         public Attachments Attachments { get; } = new Attachments();
         public NameSpace Session => new NameSpace();
         public object SendUsingAccount { get; set; }
+        public bool DeleteAfterSubmit { get; set; }
         public string SenderName { get; } = Environment.UserName;
         public Inspector GetInspector => new Inspector(body);
 
@@ -182,6 +185,7 @@ namespace Microsoft.Office.Interop.Outlook
             var cancel = false;
             application?.Sending(this, ref cancel);
             if (!cancel) Write(Store.Outbox);
+            if (!cancel && !DeleteAfterSubmit) Store.Sent.Keep(this, null, ".eml", Mime(false));
             return !cancel;
         }
         public void Close(OlInspectorClose SaveMode) { if (SaveMode == OlInspectorClose.olSave && savedIn != Store.Outbox) Write(Store.Drafts); }
