@@ -585,9 +585,8 @@ Public Class ListSelection
 
             If String.IsNullOrEmpty(ue.SelectedUser) Then Exit Sub
 
-            ' Only ItemType=2 rows are reassigned. Exceptions are swallowed, and Finally still
-            ' disposes the dialog on the early exits.
-            Application.DataService.Datasave.SQLNonQuery(String.Format("Update Collections Set Username = N'{0}' Where ItemType=2 AND ListItemId = '{1}'", SqlText(ue.SelectedUser), SqlText(listId)))
+            ' Exceptions are swallowed, and Finally still disposes the dialog on the early exits.
+            Application.DataService.Datasave.SQLNonQuery(String.Format("Update Collections Set Username = N'{0}' Where ItemType={2} AND ListItemId = '{1}'", SqlText(ue.SelectedUser), SqlText(listId), itemType))
             ShowListsInTree()
 
         Catch ex As Exception

@@ -114,6 +114,24 @@ Public Class DataTests
                        End Sub)
     End Sub
 
+    ' Named Lists' Transfer List to other Consultant on a company list gives it to the user chosen.
+    <Fact>
+    Public Sub ACompanyListIsTransferredToTheUserChosen()
+        RSObjectModel.Application.LoginName = "Admin"
+        RRdata.userId = "U1"
+        RRdata.DataSave.SQLNonQuery("Insert Into Collections (ListItemId, ListId, ListName, ItemType, Username, AccessModifier) Values ('TL', 'TL', 'Builders', 4, 'Sue', 'Public')")
+        Using lists = Shown(New ListSelection(4))
+            lists.TreeView1.SelectedNode = lists.TreeView1.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).Single(Function(n) CStr(n.Tag) = "TL")
+            Dialogs.Handling(Sub(box)
+                                 Dim users = TryCast(box, UsersExplorer)
+                                 If users Is Nothing Then Return
+                                 users.ListBox1.SelectedIndex = users.ListBox1.FindStringExact("Admin")
+                                 users.Button1.PerformClick()
+                             End Sub, Sub() lists.TransferListToOtherConsultantToolStripMenuItem.PerformClick())
+        End Using
+        Assert.Equal("Admin", RRdata.DataServer.SQLQuery("Select Username From Collections Where ListItemId = 'TL'").Rows(0)(0).ToString)
+    End Sub
+
     ' Company Lists > Select List opens a list of two companies; a click on each row shows its log.
     <Fact>
     Public Sub ACompanyListRowShowsItsCompanysLog()
