@@ -122,7 +122,7 @@ Public Class MiniController
                     .StringValue = value.Trim
                     .Index = 1
                     .IncludeInSearch = True
-                    .SearchString = field & " " & oper & " " & .StringValue
+                    .SearchString = field & " " & oper & " " & .StringValue & " Hits >=1"
                     .SearchObject = search1
                     ' KeySkills is the only item type that sets HitsCount.
                     .HitsCount = "1"

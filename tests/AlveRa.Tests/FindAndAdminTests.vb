@@ -85,6 +85,31 @@ Public Class FindAndAdminTests
         Assert.Equal({"Ann Quimby"}, found)
     End Sub
 
+    ' The search's Change Hits Count On Selected, on the skill of a quick search, sets its count.
+    <Fact>
+    Public Sub AQuickSearchsSkillTakesANewHitsCount()
+        Using form As New MiniSearch
+            form.Show()
+            form.TextBox3.Text = "Welding"
+            Dialogs.Answering(Sub() Workspace.InLoop(Sub() form.Button1.PerformClick()))
+        End Using
+        Dim selection = CType(GetType(SearchGUI).GetField("SearchSelection", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Active(Of SearchGUI)()), SelectSearch)
+        Dim skill As TreeNode = selection.TreeView1.Nodes.Find("Skill1", True).Single()
+        selection.TreeView1.SelectedNode = skill
+        Dim seen As New List(Of String)
+        Dialogs.Handling(Sub(box)
+                             If Dialogs.MessageText(box) IsNot Nothing Then
+                                 seen.Add(Dialogs.MessageText(box))
+                                 box.Close()
+                             ElseIf box.Controls.OfType(Of TextBox).Any Then
+                                 box.Controls.OfType(Of TextBox).First.Text = "3"
+                                 box.AcceptButton.PerformClick()
+                             End If
+                         End Sub, Sub() selection.ChangeHitsCountToolStripMenuItem.PerformClick())
+        Assert.Empty(seen)
+        Assert.Equal("Skill Equals Welding Hits >=3", skill.Text)
+    End Sub
+
     <Fact>
     Public Sub ADeletedCandidateIsRecoveredFromTheDeletedFolder()
         AddCandidate("DEL-1", "Gone", 4713)
