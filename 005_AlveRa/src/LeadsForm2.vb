@@ -264,7 +264,7 @@ Public Class LeadsForm2
     End Sub
 
     Private Sub ToolStripButton6_Click(sender As Object, e As EventArgs) Handles ToolStripButton6.Click
-        SendKeys.Send("{F8}")
+        Form1.FormObj.ShowForm(9)
     End Sub
 
     ''' <summary>
