@@ -14,7 +14,15 @@ namespace GarteLix
         {
             string root = Program.Files + Path.DirectorySeparatorChar;
             string full = Path.GetFullPath(Path.Combine(root, fileRef.Replace('\\', '/').TrimStart('/')));
-            return full.StartsWith(root) || full + Path.DirectorySeparatorChar == root ? full : throw new UnauthorizedAccessException(fileRef);
+            return full.StartsWith(root) || full + Path.DirectorySeparatorChar == root ? Matched(full) : throw new UnauthorizedAccessException(fileRef);
+        }
+
+        // An existing file or folder whatever the case of the name asked for, as the Windows server finds it.
+        static string Matched(string full)
+        {
+            if (File.Exists(full) || Directory.Exists(full) || Path.GetDirectoryName(full) == null) return full;
+            string folder = Matched(Path.GetDirectoryName(full)), name = Path.GetFileName(full);
+            return (Directory.Exists(folder) ? Directory.GetFileSystemEntries(folder).FirstOrDefault(e => string.Equals(Path.GetFileName(e), name, StringComparison.OrdinalIgnoreCase)) : null) ?? Path.Combine(folder, name);
         }
 
         internal static string Written(string fileRef)

@@ -159,4 +159,26 @@ Public Class VacancyWorkTests
         Assert.Contains("Mine Shafts", vacancies.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Company").Value.ToString))
         Assert.True(Workspace.CloseActive())
     End Sub
+
+    ' The About page (setting 404, ShowWebNotesInTab) is saved as About.txt and read as about.txt.
+    <Fact>
+    Public Sub AVacancysWebNotesAboutPageShowsWhatWasSavedWhenReopened()
+        Dim settings = CType(RSObjectModel.Application.Settings, Settings)
+        settings.ShowWebNotesInTab = True
+        Try
+            Workspace.NewVacancy("Web Weavers", "Weaver")
+            Dim page = Workspace.OpenVacancy("Web Weavers").TabControl1.TabPages.Item("Web Notes")
+            page.Selected = True
+            Dim notes = Workspace.Part(Of RichTextBox)(page.Control, "RichTextBox1")
+            notes.Text = "Weavers of fine webs"
+            notes.Modified = True ' as typing leaves it
+            Assert.True(Workspace.CloseActive())
+            page = Workspace.OpenVacancy("Web Weavers").TabControl1.TabPages.Item("Web Notes")
+            page.Selected = True
+            Assert.Equal("Weavers of fine webs", Workspace.Part(Of RichTextBox)(page.Control, "RichTextBox1").Text)
+            Assert.True(Workspace.CloseActive())
+        Finally
+            settings.ShowWebNotesInTab = False
+        End Try
+    End Sub
 End Class
