@@ -122,7 +122,7 @@ Public Class OutLookInterface
             .Columns("JobTitle").DisplayIndex = 2
             .Columns("ContactType").Visible = True
             .Columns("ContactType").HeaderText = "Import As"
-            .Columns("EMail").Visible = True
+            .Columns("Email").Visible = True
         End With
     End Sub
 

@@ -4,7 +4,8 @@
 // Calendar (Calendar/<name> for another user's calendar). A displayed mail stands for the user's mail
 // window, where the user sends it: it is sent (the Application's ItemSend first) and its window closes
 // (the item's Close event). The folders list this run's items;
-// Inbox instead lists the .eml files in its subfolder Inbox, received mails a user drops there (read with MimeKit).
+// Inbox instead lists the .eml files in its subfolder Inbox, received mails a user drops there (read with MimeKit),
+// and Contacts the contacts of the vCard (.vcf) files a user drops into its subfolder Contacts.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -83,6 +84,12 @@ namespace Microsoft.Office.Interop.Outlook
         {
             get
             {
+                if (DefaultItemType == OlItemType.olContactItem && Directory.Exists(dir))
+                {
+                    var cards = new Items(this);
+                    cards.AddRange(Directory.GetFiles(dir, "*.vcf").OrderBy(f => f).SelectMany(ContactItem.Read));
+                    return cards;
+                }
                 if (this != Store.Inbox || !Directory.Exists(dir)) return items;
                 var received = new Items(this);
                 received.AddRange(Directory.GetFiles(dir, "*.eml").OrderBy(f => f).Select(f => new MailItem(MimeMessage.Load(f))));
@@ -262,6 +269,85 @@ namespace Microsoft.Office.Interop.Outlook
     {
         public new Attachment this[int Index] => base[Index - 1];
         public Attachment Add(object Source) { var a = new Attachment((string)Source); base.Add(a); return a; }
+    }
+
+    // A contact of a vCard (.vcf) file in the Contacts folder; a file may hold several cards.
+    public class ContactItem
+    {
+        readonly Dictionary<string, string> fields = new Dictionary<string, string>();
+        string this[string name] => fields.TryGetValue(name, out var v) ? v : "";
+
+        internal static IEnumerable<ContactItem> Read(string file)
+        {
+            ContactItem card = null;
+            foreach (var line in Regex.Replace(File.ReadAllText(file), @"\r?\n[ \t]", "").Split('\n').Select(l => l.TrimEnd('\r')))
+            {
+                int colon = line.IndexOf(':');
+                if (colon < 0) continue;
+                var head = line.Substring(0, colon).ToUpperInvariant().Split(';');
+                var name = head[0].Substring(head[0].IndexOf('.') + 1);
+                var value = line.Substring(colon + 1);
+                if (name == "BEGIN") card = new ContactItem();
+                else if (name == "END" && card != null) { yield return card; card = null; }
+                else card?.Add(name, string.Join(",", head.Skip(1)), value);
+            }
+        }
+
+        void Add(string name, string kinds, string value)
+        {
+            var parts = Regex.Split(value, @"(?<!\\);").Select(p => Regex.Replace(p, @"\\([nN])|\\(.)", m => m.Groups[1].Success ? "\r\n" : m.Groups[2].Value)).ToArray();
+            string Part(int i) => i < parts.Length ? parts[i] : "";
+            string kind = kinds.Contains("WORK") ? "Business" : kinds.Contains("HOME") ? "Home" : "Other";
+            void Set(string key, string v) { if (!fields.ContainsKey(key)) fields[key] = v; }
+            switch (name)
+            {
+                case "N": Set("LastName", Part(0)); Set("FirstName", Part(1)); Set("Title", Part(3)); break;
+                case "FN": Set("FullName", Part(0)); break;
+                case "ORG": Set("CompanyName", Part(0)); Set("Department", Part(1)); break;
+                case "TITLE": Set("JobTitle", Part(0)); break;
+                case "EMAIL": Set("Email1Address", Part(0)); break;
+                case "URL": Set("WebPage", value); break;
+                case "NOTE": Set("Body", Part(0)); break;
+                case "TEL": Set(kinds.Contains("CELL") ? "Mobile" : kind + (kinds.Contains("FAX") ? "Fax" : "Telephone"), value); break;
+                case "ADR":
+                    Set(kind + "AddressStreet", string.Join("\r\n", new[] { Part(0), Part(1), Part(2) }.Where(p => p != "")));
+                    Set(kind + "AddressCity", Part(3)); Set(kind + "AddressState", Part(4));
+                    Set(kind + "AddressPostalCode", Part(5)); Set(kind + "AddressCountry", Part(6));
+                    Set(kind + "Address", string.Join("\r\n", new[] { this[kind + "AddressStreet"], Part(3), Part(4), Part(5), Part(6) }.Where(p => p != "")));
+                    break;
+            }
+        }
+
+        public string FullName => fields.ContainsKey("FullName") ? this["FullName"] : (FirstName + " " + LastName).Trim();
+        public string FirstName => this["FirstName"];
+        public string LastName => this["LastName"];
+        public string Title => this["Title"];
+        public string CompanyName => this["CompanyName"];
+        public string Department => this["Department"];
+        public string JobTitle => this["JobTitle"];
+        public string Email1Address => this["Email1Address"];
+        public string WebPage => this["WebPage"];
+        public string Body => this["Body"];
+        public string BusinessTelephoneNumber => this["BusinessTelephone"];
+        public string BusinessFaxNumber => this["BusinessFax"];
+        public string HomeTelephoneNumber => this["HomeTelephone"];
+        public string MobileTelephoneNumber => this["Mobile"];
+        public string BusinessAddressStreet => this["BusinessAddressStreet"];
+        public string BusinessAddressCity => this["BusinessAddressCity"];
+        public string BusinessAddressState => this["BusinessAddressState"];
+        public string BusinessAddressPostalCode => this["BusinessAddressPostalCode"];
+        public string BusinessAddressCountry => this["BusinessAddressCountry"];
+        public string HomeAddress => this["HomeAddress"];
+        public string HomeAddressStreet => this["HomeAddressStreet"];
+        public string HomeAddressCity => this["HomeAddressCity"];
+        public string HomeAddressState => this["HomeAddressState"];
+        public string HomeAddressPostalCode => this["HomeAddressPostalCode"];
+        public string HomeAddressCountry => this["HomeAddressCountry"];
+        public string OtherAddress => this["OtherAddress"];
+        public string OtherAddressStreet => this["OtherAddressStreet"];
+        public string OtherAddressCity => this["OtherAddressCity"];
+        public string OtherAddressPostalCode => this["OtherAddressPostalCode"];
+        public string OtherAddressCountry => this["OtherAddressCountry"];
     }
 
     public class AppointmentItem
