@@ -37,7 +37,7 @@ namespace DevExpress.XtraRichEdit
 
 namespace DevExpress.XtraRichEdit.API.Native
 {
-    // The text of a control's or a document server's document; the server loads text formats and saves RTF.
+    // The text of a control's or a document server's document; the server loads text formats and saves RTF, a control shows what it loads in its box.
     public class Document
     {
         readonly RichTextBox box;
@@ -66,6 +66,9 @@ namespace DevExpress.XtraRichEdit.API.Native
                 case DocumentFormat.OpenXml: text = DocxText(fileName); break;
                 default: throw new NotSupportedException("Word 97-2003 (.doc) documents cannot be read here; save the file as .docx, .rtf or .txt.");
             }
+            if (box == null) return;
+            if (rtf != null) box.Rtf = rtf; else box.Text = text;
+            rtf = null;
         }
 
         public void SaveDocument(string fileName, DocumentFormat format)
