@@ -92,10 +92,12 @@ Public Class Contact2
             AddTab("Details", New CandidateDetails())
             CVSummary = New C2Summary(Id)
             AddTab("CV", CVSummary)
+            AddTab("Clients", New ClientListForm())
         Else
-            AddTab("Candidates", New ClientListForm())
+            AddTab("Vacancies", New CompanyVacancies())
         End If
         AddTab("Skills", New Skills())
+        AddTab("Addresses", New C2Addresses3())
         attachments = New C3Attachment()
         AddHandler attachments.ShowFile, AddressOf ShowInBrowser
         AddTab("Attachments", attachments)
