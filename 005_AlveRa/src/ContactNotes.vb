@@ -40,6 +40,11 @@ Public Class ContactNotes
     End Property
 
     Private Sub ConstructorSetup(ByVal type As String)
+        ' The box's font is set, and its window made, before any notes are loaded: the font set
+        ' later (on Load, once the tab is first shown) would clear the notes' bold and sizes, and
+        ' so does Mono's box when its window is made after the notes are in it.
+        RichTextBox1.Font = New Font("Segoe UI", 9, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+        Dim boxWindow As IntPtr = RichTextBox1.Handle
         formType = type
         Datasource = RSObjectModel.Application.ActiveDocument.DataObject
         dsData = Datasource.GetDataSet
@@ -75,10 +80,6 @@ Public Class ContactNotes
 
         AddHandler Datasource.OnReadOnly, AddressOf OnReadOnly
 
-    End Sub
-
-    Private Sub ContactNotes_Load(sender As Object, e As EventArgs) Handles Me.Load
-        RichTextBox1.Font = New Font("Segoe UI", 9, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
     End Sub
 
     Private Sub RichTextBox1_TextChanged(sender As Object, e As EventArgs)
@@ -148,7 +149,7 @@ Public Class ContactNotes
                 ' "CustomData\Contacts\A-12.txt".
                 Select Case dr("Comments").ToString.ToLower.Trim
                     Case "blob"
-                        RichTextBox1.Text = RRdata.DataFiles.GetFileAsString("CustomData\Contacts\" & Id.Replace("/", "-") & ".txt")
+                        RichTextBox1.Rtf = RRdata.DataFiles.GetFileAsString("CustomData\Contacts\" & Id.Replace("/", "-") & ".txt")
                         dr.EndEdit()
                     Case Else
                         If Not String.IsNullOrEmpty(dr("Comments").ToString) Then
@@ -197,7 +198,7 @@ Public Class ContactNotes
             If Not GetNotes() Then
                 Select Case dr(textField).ToString.ToLower.Trim
                     Case "blob"
-                        RichTextBox1.Text = RRdata.DataFiles.GetFileAsString("CustomData\Companies\" & Id.Replace("/", "-") & ".txt")
+                        RichTextBox1.Rtf = RRdata.DataFiles.GetFileAsString("CustomData\Companies\" & Id.Replace("/", "-") & ".txt")
                         dr.EndEdit()
                     Case Else
                         If Not String.IsNullOrEmpty(dr(textField).ToString) Then
@@ -247,7 +248,7 @@ Public Class ContactNotes
                     Case "blob"
                         ' The folder is "Vacans", not "Vacancies". SaveToFile maps the form type
                         ' to the same name, so load and save paths must stay in step.
-                        RichTextBox1.Text = RRdata.DataFiles.GetFileAsString("CustomData\Vacans\" & Id.Replace("/", "-") & ".txt")
+                        RichTextBox1.Rtf = RRdata.DataFiles.GetFileAsString("CustomData\Vacans\" & Id.Replace("/", "-") & ".txt")
                         dr.EndEdit()
                     Case Else
                         If Not String.IsNullOrEmpty(dr(textField).ToString) Then
