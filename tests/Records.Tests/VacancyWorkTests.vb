@@ -140,7 +140,7 @@ Public Class VacancyWorkTests
         Assert.Contains("JobTitle StartsWith Rigger", items)
         Assert.Equal(salary <> "", items.Contains("SalaryWanted <= " & salary))
         Dim box = Workspace.Active(Of SearchGUI)().RibbonPageGroup28.Controls.OfType(Of ToolStrip)().Single().Items.OfType(Of ToolStripControlHost)().First().Control
-        Assert.Equal((company, 120), (box.Text, box.Width))
+        Assert.Equal((company, 200), (box.Text, box.Width))
         Workspace.Answering(Sub() Workspace.CloseActive(), DialogResult.No)
         Assert.True(Workspace.CloseActive())
     End Sub
