@@ -190,11 +190,11 @@ namespace Crownwood.DotNetMagic.Controls
             if (!e.Cancel) leaf.TabPages.Remove(page);
         }
 
-        // The layout file keeps sequences, leaves, shares and page titles; hosted controls are not saved.
+        // The layout file keeps sequences with their directions, leaves, shares and page titles; hosted controls are not saved.
         public void SaveConfigToFile(string path) => Save(root).Save(path);
 
         XElement Save(TabGroupBase g) => g is TabGroupSequence s
-            ? new XElement("Sequence", new XAttribute("Space", g.Space), s.Items.Select(Save))
+            ? new XElement("Sequence", new XAttribute("Space", g.Space), new XAttribute("Direction", s.Direction), s.Items.Select(Save))
             : new XElement("Leaf", new XAttribute("Space", g.Space), ((TabGroupLeaf)g).TabPages.Cast<TabPage>()
                 .Select(p => new XElement("Page", new XAttribute("Title", p.Title), new XAttribute("Selected", p.Selected))));
 
@@ -202,6 +202,8 @@ namespace Crownwood.DotNetMagic.Controls
         {
             var x = XElement.Load(path);
             ProminentLeaf = null;
+            // A nested sequence runs across its parent, so the root's direction gives them all.
+            RootDirection = (LayoutDirection)Enum.Parse(typeof(LayoutDirection), (string)x.Attribute("Direction"));
             while (root.Count > 0) root.RemoveAt(0);
             Load(root, x);
             root.Reposition();

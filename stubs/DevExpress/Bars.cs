@@ -131,7 +131,11 @@ namespace DevExpress.XtraBars
             Push();
             if (editor is DateTimePicker d) d.ValueChanged += (s, e) => Pull(d.Value);
             else if (editor is ComboBox c) c.SelectedIndexChanged += (s, e) => Pull(c.SelectedItem ?? c.Text);
-            editor.Validated += (s, e) => Pull(editor is DateTimePicker p ? (object)p.Value : editor.Text);
+            // Mono raises no Validated on Enter, Tab or a click elsewhere: typed text is also taken on Enter and on losing the focus.
+            EventHandler take = (s, e) => Pull(editor is DateTimePicker p ? (object)p.Value : editor.Text);
+            editor.Validated += take;
+            editor.LostFocus += take;
+            editor.KeyDown += (s, e) => { if (e.KeyCode == Keys.Enter) take(s, e); };
             items.Add(new ToolStripControlHost(editor));
         }
 
@@ -233,17 +237,15 @@ namespace DevExpress.XtraBars.Ribbon
             Height = 100;
             Width = 40;
             Controls.Add(strip);
+            // The width follows the strip, as an item's caption or image may be given after it is added.
+            strip.Layout += (s, e) => Width = strip.PreferredSize.Width + Padding.Horizontal + 12;
             ItemLinks = new BarItemLinkCollection(this);
         }
 
         public BarItemLinkCollection ItemLinks { get; }
         public SuperToolTip SuperTip { get; set; }
 
-        internal void Add(BarItem item)
-        {
-            item.AddTo(strip.Items);
-            Width = strip.PreferredSize.Width + Padding.Horizontal + 12;
-        }
+        internal void Add(BarItem item) => item.AddTo(strip.Items);
     }
 }
 
