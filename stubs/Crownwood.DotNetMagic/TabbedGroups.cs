@@ -202,8 +202,9 @@ namespace Crownwood.DotNetMagic.Controls
         {
             var x = XElement.Load(path);
             ProminentLeaf = null;
-            // A nested sequence runs across its parent, so the root's direction gives them all.
-            RootDirection = (LayoutDirection)Enum.Parse(typeof(LayoutDirection), (string)x.Attribute("Direction"));
+            // A nested sequence runs across its parent, so the root's direction gives them all (a file
+            // saved before directions were kept leaves it as it is).
+            if (x.Attribute("Direction") is XAttribute direction) RootDirection = (LayoutDirection)Enum.Parse(typeof(LayoutDirection), direction.Value);
             while (root.Count > 0) root.RemoveAt(0);
             Load(root, x);
             root.Reposition();
