@@ -167,11 +167,13 @@ Public Class CallBackList
     Private Sub OnShowCandidateCalls()
         GetCallBackData(currentUser)
         contactDescriptor = 2
+        contactFilter = "Ident = 2"
     End Sub
 
     Private Sub OnShowClientCalls()
         GetCallBackData(currentUser)
         contactDescriptor = 1
+        contactFilter = "Ident = 1"
     End Sub
     Private Sub OnHistoryChanged()
         GetCallBackData(currentUser)

@@ -71,6 +71,23 @@ Public Class DiaryTests
                        End Sub)
     End Sub
 
+    ' Call Backs > Candidates > Previous, then Move to Today answered Yes: the candidates' earlier call-backs are today's, each logged.
+    <Fact>
+    Public Sub MoveToTodayMovesTheCandidatesEarlierCallBacks()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName) Values ('CM1', 2, 'Mo Ved', 'Ved'), ('CM2', 2, 'Lay Ted', 'Ted')")
+        RRdata.DataSave.SQLNonQuery(String.Format("Insert Into DiaryTable (DiaryItemId, ContactId, Type, Username, Text, ItemDate) Values ('DM1', 'CM1', 3, 'Admin', 'Ring', '{0:yyyy-MM-dd} 09:00:00'), ('DM2', 'CM2', 3, 'Admin', 'Ring', '{1:yyyy-MM-dd} 11:00:00')", Date.Today.AddDays(-1), Date.Today.AddDays(-5)))
+        InDocumentArea(Sub()
+                           Dim calls = CType(RRdata.DisplayForms.ShowForm(GetType(CallBacks), "Call Backs"), CallBacks)
+                           Dialogs.Handling(Sub(box) box.DialogResult = DialogResult.Yes, Sub()
+                                                                                            calls.Controller.SelectCandidates()
+                                                                                            calls.Controller.Previous()
+                                                                                            calls.Controller.MoveCallBacks()
+                                                                                        End Sub)
+                       End Sub)
+        Assert.Equal({Date.Today.AddHours(10), Date.Today.AddHours(10)}, RRdata.DataServer.SQLQuery("Select ItemDate From DiaryTable Where DiaryItemId In ('DM1', 'DM2')").Rows.Cast(Of DataRow).Select(Function(r) CDate(r(0))))
+        Assert.Equal(2, RRdata.DataServer.SQLQuery("Select LogItemId From LogItems Where ItemId In ('CM1', 'CM2') And Subject Like 'Call Back moved from%'").Rows.Count)
+    End Sub
+
     ' Today on the tool strip: today's diary in the day view beside the clients added today.
     <Fact>
     Public Sub TheTodayPageShowsTodaysDiaryAndTheClientsAddedToday()
