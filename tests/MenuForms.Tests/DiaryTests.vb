@@ -71,7 +71,7 @@ Public Class DiaryTests
                        End Sub)
     End Sub
 
-    ' Call Backs > Candidates > Previous, then Move to Today answered Yes: the candidates' earlier call-backs are today's, each logged.
+    ' Call Backs > Candidates > List All, then Move to Today answered Yes: the candidates' earlier call-backs are today's, each logged.
     <Fact>
     Public Sub MoveToTodayMovesTheCandidatesEarlierCallBacks()
         RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName) Values ('CM1', 2, 'Mo Ved', 'Ved'), ('CM2', 2, 'Lay Ted', 'Ted')")
@@ -80,12 +80,13 @@ Public Class DiaryTests
                            Dim calls = CType(RRdata.DisplayForms.ShowForm(GetType(CallBacks), "Call Backs"), CallBacks)
                            Dialogs.Handling(Sub(box) box.DialogResult = DialogResult.Yes, Sub()
                                                                                             calls.Controller.SelectCandidates()
-                                                                                            calls.Controller.Previous()
+                                                                                            calls.Controller.ListAll()
                                                                                             calls.Controller.MoveCallBacks()
                                                                                         End Sub)
                        End Sub)
         Assert.Equal({Date.Today.AddHours(10), Date.Today.AddHours(10)}, RRdata.DataServer.SQLQuery("Select ItemDate From DiaryTable Where DiaryItemId In ('DM1', 'DM2')").Rows.Cast(Of DataRow).Select(Function(r) CDate(r(0))))
         Assert.Equal(2, RRdata.DataServer.SQLQuery("Select LogItemId From LogItems Where ItemId In ('CM1', 'CM2') And Subject Like 'Call Back moved from%'").Rows.Count)
+        RRdata.DataSave.SQLNonQuery("Delete From DiaryTable Where DiaryItemId In ('DM1', 'DM2')") ' not to be listed among today's by the tests after
     End Sub
 
     ' Today on the tool strip: today's diary in the day view beside the clients added today.
