@@ -1,0 +1,63 @@
+' The Interview List's jobs on a selected interview: 2nd+ Interview and Show/Change Status.
+<Collection("Server")>
+Public Class InterviewListTests
+    Public Sub New(server As ServerFixture)
+        RRdata.sLogInName = "Admin"
+        RRdata.userId = "U1"
+        RSObjectModel.Application.LoginName = "Admin"
+    End Sub
+
+    ' Tomorrow's interview of a shortlisted candidate for a vacancy, selected in the Interview List.
+    Private Shared Function Selected(id As String) As Interviews2
+        RRdata.DataSave.SQLNonQuery(String.Format("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName) Values ('C{0}', 2, 'Ian Terview', 'Terview')", id))
+        RRdata.DataSave.SQLNonQuery(String.Format("Insert Into Vacancies (JobNumber, VacancyId, Status, Company, JobTitle) Values ('V{0}', 0, 0, 'Acme Ltd', 'Fitter')", id))
+        RRdata.DataSave.SQLNonQuery(String.Format("Insert Into CandidatesList2 (ShortListId, JobNumber, ContactId, DisplayName) Values ('S{0}', 'V{0}', 'C{0}', 'Ian Terview')", id))
+        RRdata.DataSave.SQLNonQuery(String.Format("Insert Into Interviews (InterviewId, VacancyId, CandidateId, CandidateName, Company, Username, InterviewNo, InterviewDate, CandidateStatusRecord) Values ('{0}', 'V{0}', 'C{0}', 'Ian Terview', 'Acme Ltd', 'Admin', 1, '{1:yyyy-MM-dd} 10:00:00', 'S{0}')", id, Date.Today.AddDays(1)))
+        Dim list = CType(RRdata.DisplayForms.ShowForm(GetType(Interviews2), "Interview List"), Interviews2)
+        list.BarButtonItem10.PerformClick()
+        list.DataGridView2.ClearSelection()
+        list.DataGridView2.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("InterviewId").Value.ToString = id).Selected = True
+        Return list
+    End Function
+
+    ' Runs the action with the dialog of type T filled in by fill; closes the other boxes it shows
+    ' (a message, an error) and returns their texts.
+    Private Shared Function Filling(Of T As Form)(fill As Action(Of T), action As Action) As List(Of String)
+        Dim seen As New List(Of String)
+        Dialogs.Handling(Sub(f)
+                             If TypeOf f Is T Then
+                                 fill(CType(f, T))
+                             ElseIf f.Visible Then
+                                 seen.Add(If(Dialogs.MessageText(f), f.Text))
+                                 f.Close()
+                             End If
+                         End Sub, action)
+        Return seen
+    End Function
+
+    ' 2nd+ Interview, its dialog OK'd: a second interview of the candidate for the vacancy, numbered 2, beside the first.
+    <Fact>
+    Public Sub SecondInterviewStoresTheNextInterviewOfTheCandidateForTheVacancy()
+        InDocumentArea(Sub()
+                           Dim list = Selected("IL2")
+                           Assert.Empty(Filling(Of InterviewEdit)(Sub(f) f.Button1.PerformClick(), Sub() list.BarButtonItem3.PerformClick()))
+                       End Sub)
+        Dim saved = RRdata.DataServer.SQLQuery("Select VacancyId, InterviewNo From Interviews Where CandidateId = 'CIL2' Order By InterviewNo").Rows
+        Assert.Equal({"VIL2 1", "VIL2 2"}, saved.Cast(Of DataRow).Select(Function(r) r(0).ToString & " " & r(1).ToString))
+        Assert.Equal("1", RRdata.DataServer.GetItem("Interviews", "IL2", "InterviewNo").ToString)
+    End Sub
+
+    ' Show/Change Status on the interview's candidate, Offered ticked and OK'd: the candidate's shortlist row is offered.
+    <Fact>
+    Public Sub ShowChangeStatusKeepsTheTickedStatusOnTheShortlistRow()
+        Dim list As Interviews2 = Nothing
+        InDocumentArea(Sub() list = Selected("IL3"))
+        Assert.Empty(Filling(Of SetStatus)(Sub(f)
+                                               f.CheckBox2.Checked = True
+                                               f.ValidateChildren()
+                                               f.Button1.PerformClick()
+                                           End Sub, Sub() list.BarButtonItem9.PerformClick()))
+        Dim shortlist As DataRow = CType(RSObjectModel.Application.ActiveDocument.DataObject, BusinessComponent).GetDataSet.Tables("CandidatesList2").Rows.Find("SIL3")
+        Assert.True(CBool(shortlist("Offered")))
+    End Sub
+End Class
