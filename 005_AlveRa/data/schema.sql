@@ -27,7 +27,13 @@ CREATE TABLE Candidates (ContactId TEXT PRIMARY KEY, Placed BIT, CurrentSalary M
 ALTER TABLE Contacts ADD COLUMN Latitude MONEY;
 ALTER TABLE Contacts ADD COLUMN Longitude MONEY;
 ALTER TABLE Contacts ADD COLUMN Email3 TEXT;
+ALTER TABLE Contacts ADD COLUMN AltContactId TEXT;
+ALTER TABLE Contacts ADD COLUMN AlsoKnownAs TEXT;
+ALTER TABLE Contacts ADD COLUMN LastReviewDate DATETIME;
+ALTER TABLE Contacts ADD COLUMN NotesEntry TEXT;
 ALTER TABLE Candidates ADD COLUMN RejectedKQ BIT;
+ALTER TABLE Candidates ADD COLUMN HasCSCS BIT;
+ALTER TABLE Candidates ADD COLUMN IsInterim BIT;
 CREATE TABLE Addresses (AddressId TEXT PRIMARY KEY, ContactId TEXT, Department TEXT, DisplayName TEXT, JobTitle TEXT, Address1 TEXT, Address2 TEXT, Address3 TEXT, City TEXT, County TEXT, Postcode TEXT, Country TEXT, TelNo TEXT, Email TEXT, IsHomeAddress BIT);
 ALTER TABLE Addresses ADD COLUMN Company TEXT;
 ALTER TABLE Addresses ADD COLUMN LastName TEXT;
@@ -44,6 +50,11 @@ CREATE TABLE Vacancies (JobNumber TEXT PRIMARY KEY, VacancyId INT, Status INT, C
 ALTER TABLE Vacancies ADD COLUMN UserReference TEXT;
 ALTER TABLE Vacancies ADD COLUMN Department TEXT;
 ALTER TABLE Vacancies ADD COLUMN VacancyType TEXT;
+ALTER TABLE Vacancies ADD COLUMN Latitude MONEY;
+ALTER TABLE Vacancies ADD COLUMN Longitude MONEY;
+ALTER TABLE Vacancies ADD COLUMN ProgressStageNo INT;
+ALTER TABLE Vacancies ADD COLUMN JobGrade TEXT;
+ALTER TABLE Vacancies ADD COLUMN Site TEXT;
 CREATE TABLE CandidatesList2 (ShortListId TEXT PRIMARY KEY, JobNumber TEXT, ContactId TEXT, DisplayName TEXT, ClientId TEXT, ClientName TEXT, Company TEXT, CompanyId TEXT, Position TEXT, UserName TEXT, UserId TEXT, Notes TEXT, NotesId TEXT, OfferId TEXT, Interview1 TEXT, InterviewNumber TEXT, Interviewer TEXT, ContactSource TEXT, RegDate DATETIME, DateCVSent DATETIME, StartDate DATETIME, LastUpdate DATETIME, CVSent BIT, CVReceived BIT, CVRevised BIT, Interested BIT, NotInterested BIT, ToBeArranged BIT, Rejected BIT, Withdrawn BIT, Offered BIT, Accepted BIT, RejectedOffer BIT, OnHold BIT, IsSource BIT, ReplacementNeeded BIT);
 CREATE TABLE Interviews (InterviewId TEXT PRIMARY KEY, VacancyId TEXT, ClientId TEXT, CandidateId TEXT, CandidateName TEXT, ClientName TEXT, Company TEXT, CompanyId TEXT, Job TEXT, Interviewer TEXT, InterviewerId TEXT, Address1 TEXT, Address2 TEXT, Address3 TEXT, City TEXT, Postcode TEXT, Telephone TEXT, Station TEXT, Notes TEXT, Status TEXT, Username TEXT, UserId TEXT, CandidateStatusRecord TEXT, InterviewDate DATETIME, RegDate DATETIME, InterviewNo INT, Notified BIT, IsFinalInterview BIT, MapRef TEXT);
 CREATE TABLE Offers (OfferId TEXT PRIMARY KEY, CandidateId TEXT, ShortlistId TEXT, Position TEXT, OfferStatus TEXT, Currency TEXT, Benefits TEXT, Notes TEXT, Username TEXT, DateOffered DATETIME, SalaryOffered INT);

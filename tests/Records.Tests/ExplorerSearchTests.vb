@@ -32,6 +32,7 @@ Public Class ExplorerSearchTests
         RRdata.DataSave.SQLNonQuery("Insert Into HotLists (HotListId, ObjectId, Username, Type) Values ('HC1', 'HOT-C1', 'Admin', 1)")
         Assert.Empty(Workspace.Answering(Sub() Workspace.Raise(Workspace.Companies, "AllHotListsToolStripMenuItem_Click")))
         Assert.Equal({"Hot One Ltd"}, Workspace.Companies.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("CompanyName").Value.ToString()))
+        Workspace.Raise(Workspace.Companies, "ToolStripMenuItem4_Click") ' back to Company Name, the other tests' search
     End Sub
 
     <Fact>
@@ -45,6 +46,7 @@ Public Class ExplorerSearchTests
                                              Workspace.Raise(view, "Textbox1_KeyUp", Workspace.Enter())
                                          End Sub))
         Assert.Equal({"Tess Third"}, view.DataGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DisplayName").Value.ToString()))
+        Workspace.Raise(view, "ByLastNameToolStripMenuItem_Click") ' back to By Last Name, the other tests' search
     End Sub
 
     <Fact>
@@ -63,5 +65,6 @@ Public Class ExplorerSearchTests
         Dim row = Workspace.Stored("Availability", "ContactId = 'AV-1'").Single()
         Assert.Equal(Date.Today, CDate(row("DateAvailable")).Date)
         Assert.Equal("Unavailable", row("Status"))
+        Workspace.Raise(view, "ByLastNameToolStripMenuItem_Click")
     End Sub
 End Class
