@@ -269,12 +269,17 @@ Partial Public Class SearchResults2
         End If
     End Sub
 #Region "Process Candidate Applications"
+    ' The selected rows' bound items, taken before any is marked: each mark re-sorts the list
+    ' (sorted by Check1), so a row index read after a mark may point at another item.
+    Private Function SelectedItems() As List(Of DataRowView)
+        Return DataGridView1.SelectedRows.Cast(Of DataGridViewRow).Select(Function(rw) CType(BindingSource1.Item(rw.Index), DataRowView)).ToList()
+    End Function
 
     ' Accepted
     Public Sub CandidateAcceptedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CandidateAcceptedToolStripMenuItem.Click
         If Controller.ActiveSearch Is Nothing Then Exit Sub
         If DataGridView1.SelectedRows.Count = 0 Or Controller.ActiveSearch.SearchFor <> "Candidates" Then Exit Sub
-        For Each drv As DataRowView In DataGridView1.SelectedRows.Cast(Of DataGridViewRow).Select(Function(rw) BindingSource1.Item(rw.Index)).ToList()
+        For Each drv As DataRowView In SelectedItems()
             drv("Check1") = True
             ' candidateStatus is keyed by the bound row's first column. An existing key is
             ' overwritten, so marking a candidate twice keeps only the last choice.
@@ -294,7 +299,7 @@ Partial Public Class SearchResults2
     Public Sub CandidateRejectedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CandidateRejectedToolStripMenuItem.Click
         If Controller.ActiveSearch Is Nothing Then Exit Sub
         If DataGridView1.SelectedRows.Count = 0 Or Controller.ActiveSearch.SearchFor <> "Candidates" Then Exit Sub
-        For Each drv As DataRowView In DataGridView1.SelectedRows.Cast(Of DataGridViewRow).Select(Function(rw) BindingSource1.Item(rw.Index)).ToList()
+        For Each drv As DataRowView In SelectedItems()
             drv("Check1") = False
             If candidateStatus.ContainsKey(drv(0)) Then
                 candidateStatus.Item(drv(0)) = False
@@ -311,7 +316,7 @@ Partial Public Class SearchResults2
     Public Sub CandidateOnHoldToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CandidateOnHoldToolStripMenuItem.Click
         If Controller.ActiveSearch Is Nothing Then Exit Sub
         If DataGridView1.SelectedRows.Count = 0 Or Controller.ActiveSearch.SearchFor <> "Candidates" Then Exit Sub
-        For Each drv As DataRowView In DataGridView1.SelectedRows.Cast(Of DataGridViewRow).Select(Function(rw) BindingSource1.Item(rw.Index)).ToList()
+        For Each drv As DataRowView In SelectedItems()
             ' On hold is the third state. Check1 becomes null and the key leaves candidateStatus,
             ' so the table has no entry rather than True or False.
             drv("Check1") = DBNull.Value
