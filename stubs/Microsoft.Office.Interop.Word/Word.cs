@@ -1,6 +1,7 @@
 // Stand-in for Microsoft.Office.Interop.Word, not Microsoft's library: documents are held as text,
 // merge fields are the «Name» spans of that text, and an edited document's text is written to
-// WORD_OUTPUT (default: <temp>/Word) as <name>.txt; Save writes it to the document's own file.
+// WORD_OUTPUT (default: <temp>/Word) as <name>.txt; Save writes it to the document's own file; an
+// inserted RTF file gives its text.
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -125,8 +126,13 @@ namespace Microsoft.Office.Interop.Word
         internal Range(DocumentClass doc, int start, int end) { Doc = doc; Start = start; End = end; doc.Track(this); }
         internal void Set(int start, int end) { Start = start; End = end; }
         public string Text { get => Doc.Text.Substring(Start, End - Start); set => Doc.Replace(this, value ?? ""); }
-        public void InsertFile(string FileName, object Range = null, object ConfirmConversions = null, object Link = null, object Attachment = null) =>
-            Doc.Replace(this, DocumentClass.ReadText(FileName));
+        // An RTF file is converted to its text, as Word converts it on insertion.
+        public void InsertFile(string FileName, object Range = null, object ConfirmConversions = null, object Link = null, object Attachment = null)
+        {
+            var text = DocumentClass.ReadText(FileName);
+            if (text.StartsWith(@"{\rtf")) using (var box = new System.Windows.Forms.RichTextBox { Rtf = text }) text = box.Text;
+            Doc.Replace(this, text);
+        }
     }
 
     public class Selection : Range
