@@ -126,7 +126,7 @@ Partial Public Class Emailer2
                 BarCheckItem2.Visibility = BarItemVisibility.Never
             End If
 
-            BarCheckItem1.PerformClick()
+            If emailClient = 0 Then BarCheckItem1.PerformClick()
 
             ' These settings overwrite the BarCheckItem6 and BarCheckItem7 values set above, so
             ' saved preferences win.

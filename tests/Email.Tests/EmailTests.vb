@@ -4,9 +4,12 @@
 Public Class EmailTests
     Implements IDisposable
     Private ReadOnly smtp As SmtpSink
+    ' Outlook's stand-in takes its outbox once a run, so the Outlook tests share one.
+    Private Shared ReadOnly outbox As String = Path.Combine(Path.GetTempPath(), "Email.Tests.Outlook." & Guid.NewGuid().ToString("N"))
 
     Public Sub New(server As ServerFixture, smtp As SmtpSink)
         Me.smtp = smtp
+        Environment.SetEnvironmentVariable("OUTLOOK_OUTBOX", outbox)
         Desk.Open()
     End Sub
 
@@ -133,12 +136,10 @@ Public Class EmailTests
         Assert.Empty(Journal(Id(record)))
     End Sub
 
-    ' The e-mailer opens on Outlook; sent so with Preview off, the mail goes to Outlook's outbox, with
-    ' no message on the way but the count.
+    ' With Outlook picked and Preview off, the mail goes to Outlook's outbox, with no message on the
+    ' way but the count.
     <Fact>
     Public Sub WithoutSmtpTheMailGoesToOutlooksOutbox()
-        Dim outbox As String = Path.Combine(Path.GetTempPath(), "Email.Tests.Outlook." & Guid.NewGuid().ToString("N"))
-        Environment.SetEnvironmentVariable("OUTLOOK_OUTBOX", outbox)
         Dim record = Candidate("Hal", "hal@example.com")
         Using emailer As New Emailer2(record)
             Dim messages = Drive(emailer, Sub()
@@ -147,18 +148,66 @@ Public Class EmailTests
                                               emailer.MailSubject("Your contract")
                                               emailer.AddBody("Please sign the contract.")
                                               emailer.AddLocalAttachment(Attachment("contract.txt", "Terms"))
+                                              emailer.BarCheckItem1.PerformClick()
                                               emailer.BarCheckItem7.Checked = False
                                               emailer.BarButtonItem14.PerformClick()
                                           End Sub)
             Assert.Equal({"1 E-Mails sent"}, messages)
         End Using
-        Dim mail As String = File.ReadAllText(Assert.Single(Directory.GetFiles(outbox, "*.eml")))
-        Assert.Contains("To: hal@example.com", mail)
+        Dim mail As String = Assert.Single(OutlookMailTo("hal@example.com"))
         Assert.Contains("Subject: Your contract", mail)
         Assert.Contains("Please sign the contract.", mail)
         Assert.Contains("filename=""contract.txt""", mail)
         Assert.Empty(smtp.MessagesTo("hal@example.com"))
         Assert.Equal({4}, Journal(Id(record)))
-        Directory.Delete(outbox, True)
     End Sub
+
+    ' SMTP Settings > OK keeps SMTP as the user's service (Settings row 50): the E-Mailer opened
+    ' again is on SMTP and sends through the SMTP server.
+    <Fact>
+    Public Sub TheEmailerReopensOnTheSmtpServiceChosen()
+        Dim record = Candidate("Jo", "jo@example.com")
+        Using first As New Emailer2(record)
+            Assert.Contains("Please close and re-open the RS E-Mailer", Drive(first, Sub()
+                                                                                 Show(first)
+                                                                                 first.BarCheckItem13.PerformClick()
+                                                                             End Sub, wait:=False))
+        End Using
+        Using emailer As New Emailer2(record)
+            Dim messages = Drive(emailer, Sub()
+                                              Show(emailer)
+                                              emailer.Recipient(Id(record), "jo@example.com")
+                                              emailer.MailSubject("Reopened")
+                                              emailer.AddBody("Sent by SMTP after a reopen.")
+                                              emailer.BarButtonItem14.PerformClick()
+                                          End Sub)
+            Assert.Contains("1 E-Mails sent", messages)
+        End Using
+        Assert.Contains("Sent by SMTP after a reopen.", Assert.Single(smtp.MessagesTo("jo@example.com")))
+    End Sub
+
+    ' E-Mailer Lite (Search results > Export > Outlook Mailer) sends its document through Outlook:
+    ' the mail holds the typed text, not the RTF the document is saved as.
+    <Fact>
+    Public Sub TheLiteMailersOutlookMailHoldsTheTypedText()
+        Dim record = Candidate("Ivy", "ivy@example.com")
+        Using mailer As New Emailer3(record)
+            Dim messages = Dialogs.Answering(Sub()
+                                                 mailer.Show()
+                                                 mailer.Recipient(Id(record), "ivy@example.com")
+                                                 mailer.MailSubject("Your start date")
+                                                 mailer.AddBody("You start on the first of May.")
+                                                 mailer.ToolStripButton7.PerformClick()
+                                                 mailer.ToolStripButton5.PerformClick()
+                                             End Sub)
+            Assert.Equal({"1 E-Mails sent"}, messages)
+        End Using
+        Dim mail As String = Assert.Single(OutlookMailTo("ivy@example.com"))
+        Assert.Contains("You start on the first of May.", mail)
+        Assert.DoesNotContain("\rtf", mail)
+    End Sub
+
+    Private Shared Function OutlookMailTo(address As String) As List(Of String)
+        Return Directory.GetFiles(outbox, "*.eml").Select(AddressOf File.ReadAllText).Where(Function(m) m.Contains("To: " & address)).ToList()
+    End Function
 End Class
