@@ -226,24 +226,26 @@ namespace GarteLix
             return Db.Select(table, where, args.ToArray());
         }
 
-        // Grid references (metres) within the radius of the postcode's; nothing when the postcode has none.
+        // Grid references (metres) within the radius of the postcode's; nothing when the postcode has none, nor a record at 0 / 0 (none found).
         static string Near(string postcode, decimal miles, Func<object, string> p)
         {
             var centre = GeoCodes(postcode);
             if (centre.Count == 0) return "0";
             string x = p(centre["XCoord"]), y = p(centre["YCoord"]), r = p((double)miles * MetresPerMile);
-            return $"(GridEast - {x}) * (GridEast - {x}) + (GridNorth - {y}) * (GridNorth - {y}) <= {r} * {r}";
+            return $"((GridEast <> 0 OR GridNorth <> 0) AND (GridEast - {x}) * (GridEast - {x}) + (GridNorth - {y}) * (GridNorth - {y}) <= {r} * {r})";
         }
 
-        // The grid reference already recorded for the postcode (or, for an outward code such as "SW1A", one in that district)
-        // on a contact or company; empty when none is.
+        // The stand-in's own made-up postcodes with their grid references (metres east, north): the postcode stand-in's three,
+        // a few miles apart, and one far away.
+        static readonly (string Code, int East, int North)[] Postcodes =
+            { ("ZZ1 1AA", 450000, 250000), ("ZZ1 2AB", 453000, 252000), ("ZZ9 9ZZ", 458000, 259000), ("ZZ5 5ZZ", 350000, 550000) };
+
+        // The grid reference of the postcode (or, for an outward code such as "ZZ1", of one in that district); empty when it is unknown.
         static Hashtable GeoCodes(string postcode)
         {
-            const string match = "(replace(upper(Postcode), ' ', '') = @p0 OR upper(Postcode) LIKE @p1) AND GridEast IS NOT NULL";
             string code = (postcode ?? "").Replace(" ", "").ToUpperInvariant();
-            var rows = Db.Query($@"SELECT GridEast, GridNorth FROM Contacts WHERE {match}
-                UNION ALL SELECT GridEast, GridNorth FROM Companies WHERE {match} LIMIT 1", code, code + " %").Rows;
-            return rows.Count == 0 ? new Hashtable() : new Hashtable { ["XCoord"] = rows[0][0], ["YCoord"] = rows[0][1] };
+            var found = Postcodes.FirstOrDefault(c => c.Code.Replace(" ", "") == code || c.Code.StartsWith(code + " "));
+            return found.Code == null ? new Hashtable() : new Hashtable { ["XCoord"] = found.East, ["YCoord"] = found.North };
         }
 
         public Hashtable GetGeoCodes(string postcode) => GeoCodes(postcode);

@@ -83,4 +83,21 @@ Public Class SearchTests
         Dim mailer = CType(RSObjectModel.Application.ActiveDocument.Inspector, Emailer3)
         Assert.Equal({"ola@example.com", "pip@example.com"}, mailer.RecipObj.RecipientsList.Select(Function(r) r.EmailAddr).OrderBy(Function(a) a))
     End Sub
+
+    ' A postcode radius search (the search editor's Proximity item, on the outward code) from ZZ1 lists the candidate whose
+    ' postcode, looked up as a contact's save does (GetLatLong), lies within the miles, and not one with no postcode (0 / 0).
+    <Fact>
+    Public Sub APostcodeRadiusSearchListsTheRecordsWithinTheMiles()
+        Dialogs.LogIn("Admin", "admin")
+        Workspace.Open()
+        Dim geo As GeoData = New GetLatLong().GetGeoValues("ZZ1 2AB")
+        RRdata.DataSave.SQLNonQuery($"INSERT INTO Contacts (ContactId, Descriptor, DisplayName, Postcode, GridEast, GridNorth) VALUES " &
+                                    $"('PX-1', 2, 'Pat Near', 'ZZ1 2AB', {geo.GridEast}, {geo.GridNorth}), ('PX-2', 2, 'Pat None', '', 0, 0)")
+        Dim search As New MiniController
+        search.SetSearch(2, True)
+        search.SearchItem("Proximity", "10", "ZZ1", "Proximity")
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() search.DoSearch(False))))
+        Dim results = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1
+        Assert.Equal({"PX-1"}, results.BindingSource1.Cast(Of DataRowView).Select(Function(v) v("ContactId").ToString()))
+    End Sub
 End Class

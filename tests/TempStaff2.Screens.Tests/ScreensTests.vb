@@ -27,7 +27,7 @@ Public Class ScreensTests
     Public Sub TempsAreFoundBySkillAndWithinTheRadiusOfThePostcode()
         Using Start()
             Dim search As New ComposePreSearch(ControllerObj)
-            Dim wanted As New PreSearchObj With {.PrimarySkill = "Welding", .Status = "", .Postcode = "SW1A 1AA", .Radius = "30"}
+            Dim wanted As New PreSearchObj With {.PrimarySkill = "Welding", .Status = "", .Postcode = "ZZ1 1AA", .Radius = "30"}
             Dim text As String = search.CreateSearchString(wanted)
             Assert.Equal("Proximity1 AND PrimarySkill1", text)
             Assert.Equal({"T1"}, search.PerformSearch(text).Rows.Cast(Of DataRow).Select(Function(r) r("ContactId").ToString))

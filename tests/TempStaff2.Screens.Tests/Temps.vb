@@ -15,12 +15,12 @@ Public Module Temps
         RSObjectModel.Application.LoginName = "Admin"
         RSObjectModel.Application.ShortUser = "Admin"
         If Not seeded Then
-            Seed("Companies", "CompanyId", "CO1", "CompanyName", "Acme Ltd", "Postcode", "SW1A 1AA", "GridEast", 529090, "GridNorth", 179645)
+            Seed("Companies", "CompanyId", "CO1", "CompanyName", "Acme Ltd", "Postcode", "ZZ1 1AA", "GridEast", 450000, "GridNorth", 250000)
             Seed("Contacts", "ContactId", "C1", "Descriptor", 1, "DisplayName", "Jane Client", "Company", "Acme Ltd", "CompanyId", "CO1",
-                 "Postcode", "SW1A 1AA", "CandidateRef", 501, "GridEast", 529090, "GridNorth", 179645)
+                 "Postcode", "ZZ1 1AA", "CandidateRef", 501, "GridEast", 450000, "GridNorth", 250000)
             Seed("Collections", "ListItemId", "L1", "ListName", "Temp Clients", "ObjectId", "C1", "ItemType", 0, "Username", "Admin")
             Seed("Skills", "SkillId", "SK1", "Skill", "Welding", "SkillType", 1)
-            For Each t In {("T1", "Tom Temp", "SW1A 2AA", 530000, 180000), ("T2", "Tina Worker", "M1 1AA", 384000, 398000), ("T3", "Terry Hand", "M1 2AA", 384100, 398100)}
+            For Each t In {("T1", "Tom Temp", "ZZ1 2AB", 453000, 252000), ("T2", "Tina Worker", "ZZ5 5ZZ", 350000, 550000), ("T3", "Terry Hand", "ZZ5 5ZZ", 350000, 550000)}
                 Seed("Contacts", "ContactId", t.Item1, "Descriptor", 2, "DisplayName", t.Item2, "Postcode", t.Item3, "GridEast", t.Item4,
                      "GridNorth", t.Item5, "CandidateRef", 100, "MobileTel", "07700 900001", "Email", "temp@test")
                 Seed("Candidates", "ContactId", t.Item1, "PayRollNo", "P" & t.Item1)
