@@ -13,6 +13,8 @@ INSERT INTO Titles (TitleId, Title) VALUES ('TI1', 'Mr'), ('TI2', 'Mrs'), ('TI3'
 INSERT INTO Countries (CountryId, Country) VALUES ('CO1', 'United Kingdom');
 INSERT INTO Locations (LocationId, Location, Collation) VALUES ('L1', 'London', 0);
 INSERT INTO Status (StatusId, StatusType, StatusValue) VALUES ('ST1', 1, 'Active'), ('ST2', 2, 'Available'), ('ST3', 2, 'Placed'), ('ST4', 3, 'Client'), ('ST5', 3, 'Prospect'), ('ST6', 4, 'Open'), ('ST7', 4, 'Filled'), ('ST8', 5, 'Arranged'), ('ST9', 6, 'British'), ('ST10', 7, 'Call back'), ('ST11', 10, 'Immediate');
+-- a vacancy's progress stages (its Progress box lists them by name, and stores the picked one's place in that list as ProgressStageNo)
+INSERT INTO Status (StatusId, StatusType, StatusValue) VALUES ('ST12', 11, 'Brief taken'), ('ST13', 11, 'CVs sent'), ('ST14', 11, 'Interviewing'), ('ST15', 11, 'Offer made'), ('ST16', 11, 'Start agreed');
 INSERT INTO Types (TypeId, TypeIdentifier, TypeValue) VALUES ('TY1', 0, 'Permanent'), ('TY2', 0, 'Contract'), ('TY3', 0, 'Temporary'), ('TY4', 1, 'Client'), ('TY5', 4, 'Permanent'), ('TY6', 7, 'Website'), ('TY7', 8, 'GBP'), ('TY8', 11, 'Website');
 INSERT INTO Status (StatusId, StatusType, StatusValue, BackColour) VALUES ('CO1', 8, 'No answer', 0), ('CO2', 8, 'Left message', 1), ('CO3', 8, 'Call back later', 3), ('CO4', 8, 'Not interested', 5), ('CO5', 8, 'Interested', 7), ('CO6', 8, 'Meeting booked', 8), ('CO7', 8, 'Wrong number', 9), ('CO8', 8, 'Do not call', 11);
 INSERT INTO Settings (SettingsId, Id, StrValue1) VALUES ('AD1', 300, '010_TempStaff2/src/bin/Debug/net48/');
