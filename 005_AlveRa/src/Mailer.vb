@@ -83,7 +83,7 @@ Public Class Mailer
             End If
             ' Fetches the raw list item, not sTemplateFile, so the ".doc" appended above only
             ' changes the log text.
-            Dim TempFilePath As String = RRdata.FileServer.ToTempFile("DrameNo\Templates\Letters\" + ListBox1.Items(iSelectedIndex))
+            Dim TempFilePath As String = RRdata.FileServer.ToTempFile("Templates\Letters\" + ListBox1.Items(iSelectedIndex))
             If TempFilePath Is Nothing Then Exit Sub
 
             ' The temporary copy is handed to the data object to delete later; Word still has it

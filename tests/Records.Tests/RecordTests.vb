@@ -146,4 +146,19 @@ Public Class RecordTests
         Assert.Equal("P1234567", clearance("IssuerReference"))
         Assert.True(CBool(Workspace.Stored("Contacts", $"ContactId = '{window.Id}'").Single()("HasCertifications")))
     End Sub
+
+    <Fact>
+    Public Sub TheLetterLinkMergesTheTemplatePicked()
+        RRdata.DataFiles.SaveFile("Templates\Letters\welcome.doc", Text.Encoding.UTF8.GetBytes("Dear «FirstName» «LastName»"))
+        Dim output = IO.Path.Combine(IO.Path.GetTempPath(), "letters-" & Guid.NewGuid.ToString("N"))
+        Environment.SetEnvironmentVariable("WORD_OUTPUT", output)
+        Dim window = Workspace.NewContact(2, "Lettie", "Letter")
+        Assert.Empty(Workspace.Filling(Of Mailer)(Sub(m)
+                                                      m.ListBox1.SelectedItem = "welcome.doc"
+                                                      m.Button1.PerformClick()
+                                                      m.Close()
+                                                  End Sub, Sub() Workspace.Raise(window.PersonalPanel, "LinkLabel5_LinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))))
+        Assert.Equal("Dear Lettie Letter", IO.File.ReadAllText(IO.Directory.GetFiles(output, "*.txt", IO.SearchOption.AllDirectories).Single()))
+        Workspace.Answering(Sub() Workspace.CloseActive())
+    End Sub
 End Class
