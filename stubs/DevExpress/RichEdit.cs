@@ -1,4 +1,4 @@
-// Stand-in for DevExpress XtraRichEdit, XtraPdfViewer and Pdf: text documents converted to RTF, a rich text box and a PDF text viewer; not the vendor's code.
+// Stand-in for DevExpress XtraRichEdit, XtraPdfViewer and Pdf: text documents saved as RTF, text or .docx, a rich text box and a PDF text viewer; not the vendor's code.
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -37,7 +37,7 @@ namespace DevExpress.XtraRichEdit
 
 namespace DevExpress.XtraRichEdit.API.Native
 {
-    // The text of a control's or a document server's document; the server loads text formats and saves RTF, a control shows what it loads in its box.
+    // The text of a control's or a document server's document; it loads text formats and saves RTF, text or .docx, a control shows what it loads in its box.
     public class Document
     {
         readonly RichTextBox box;
@@ -73,8 +73,25 @@ namespace DevExpress.XtraRichEdit.API.Native
 
         public void SaveDocument(string fileName, DocumentFormat format)
         {
-            if (format != DocumentFormat.Rtf) throw new NotSupportedException("Only RTF output is supported.");
-            File.WriteAllText(fileName, rtf ?? ToRtf(box?.Text ?? text), Encoding.ASCII);
+            if (format == DocumentFormat.PlainText) File.WriteAllText(fileName, box?.Text ?? text);
+            else if (format == DocumentFormat.OpenXml) WriteDocx(fileName, box?.Text ?? text);
+            else if (format != DocumentFormat.Rtf) throw new NotSupportedException("Only RTF, text and .docx output is supported.");
+            else File.WriteAllText(fileName, rtf ?? ToRtf(box?.Text ?? text), Encoding.ASCII);
+        }
+
+        // A .docx of one paragraph a line.
+        static void WriteDocx(string fileName, string s)
+        {
+            XNamespace w = "http://schemas.openxmlformats.org/wordprocessingml/2006/main";
+            File.Delete(fileName);
+            using (var zip = ZipFile.Open(fileName, ZipArchiveMode.Create))
+                foreach (var part in new Dictionary<string, object> {
+                    ["[Content_Types].xml"] = XElement.Parse("<Types xmlns='http://schemas.openxmlformats.org/package/2006/content-types'><Default Extension='rels' ContentType='application/vnd.openxmlformats-package.relationships+xml'/><Default Extension='xml' ContentType='application/xml'/><Override PartName='/word/document.xml' ContentType='application/vnd.openxmlformats-officedocument.wordprocessingml.document.main+xml'/></Types>"),
+                    ["_rels/.rels"] = XElement.Parse("<Relationships xmlns='http://schemas.openxmlformats.org/package/2006/relationships'><Relationship Id='rId1' Type='http://schemas.openxmlformats.org/officeDocument/2006/relationships/officeDocument' Target='word/document.xml'/></Relationships>"),
+                    ["word/document.xml"] = new XElement(w + "document", new XElement(w + "body", s.Replace("\r\n", "\n").Split('\n').Select(l =>
+                        new XElement(w + "p", new XElement(w + "r", new XElement(w + "t", new XAttribute(XNamespace.Xml + "space", "preserve"), l))))))
+                })
+                    using (var o = zip.CreateEntry(part.Key).Open()) new XDocument(part.Value).Save(o);
         }
 
         static DocumentFormat Detect(string fileName)

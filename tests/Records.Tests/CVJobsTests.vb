@@ -2,7 +2,8 @@ Imports System.IO
 Imports System.Reflection
 
 ' The CV jobs from the program's start: a CV in the new-CVs folder made into a candidate (Add CVs,
-' Create Candidate), and a file attached to a contact and opened again; results read back from
+' Create Candidate), a file attached to a contact and opened again, and a CV changed in the CV
+' Composer; results read back from
 ' the data server.
 <Collection("Server")>
 Public Class CVJobsTests
@@ -84,6 +85,23 @@ Public Class CVJobsTests
         Assert.Equal("Reference for Rita", File.ReadAllText(shown))
         Assert.True(Workspace.CloseActive())
     End Sub
+    <Fact>
+    Public Sub ACVChangedInTheCVComposerIsSavedToItsFile()
+        Dim window = Workspace.NewContact(2, "Cora", "Composer")
+        Dim cv = Path.Combine(folder, "cora_composer.txt")
+        File.WriteAllText(cv, "Cora Composer")
+        window.TabControl1.TabPages.Item("Attachments").Selected = True
+        Dim attachments = CType(window.TabControl1.TabPages.Item("Attachments").Control, C3Attachment)
+        Workspace.Answering(Sub() GetType(C3Attachment).GetMethod("SaveAttachment", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(attachments, {cv, 2}))
+        attachments.DataGridView1.Rows(0).Selected = True
+        Workspace.Raise(attachments, "ToolStripButton5_Click")
+        Dim composer = Workspace.Active(Of CVComposer)()
+        composer.RichEditControl1.SelectedText = "Welder, "
+        Assert.Equal({"Do you want to save changes to the CV ?"}, Workspace.Answering(Sub() Assert.True(Workspace.CloseActive())))
+        Assert.Equal("Welder, Cora Composer", RRdata.DataFiles.GetFileAsString($"Vacancies\Files\{window.Id}\cora_composer.txt"))
+        Workspace.Answering(Sub() Workspace.CloseActive())
+    End Sub
+
     <Fact>
     Public Sub MovingAssignedCVsTakesThemOutOfTheCVDatabaseFolder()
         Parser(Date.Today.AddDays(-1))
