@@ -49,6 +49,9 @@ Public Class C2Addresses3
                 dragsize = SystemInformation.DragSize
                 BindingSource1.DataSource = dsData
                 BindingSource1.DataMember = "Addresses"
+                ' Mono's grid makes all its columns again when its window is made, so the window
+                ' is made first.
+                Dim gridWindow As IntPtr = DataGridView1.Handle
                 DataGridView1.DataSource = BindingSource1
                 SetGrid()
                 bAlreadySetup = True

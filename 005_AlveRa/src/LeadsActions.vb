@@ -13,6 +13,8 @@ Public Class LeadsActions
             For Each column As DataGridViewColumn In DataGridView1.Columns
                 column.Visible = {"LeadDate", "Company", "Position", "Status"}.Contains(column.Name)
             Next
+            ' Mono's grid fills its width again only on a layout, not when columns are hidden.
+            DataGridView1.PerformLayout()
         Catch ex As Net.Sockets.SocketException
             MessageBox.Show("Data Service not available")
         Finally

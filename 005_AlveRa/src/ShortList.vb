@@ -40,6 +40,9 @@ Public Class ShortList
 
         BindingSource1.DataSource = dsData
         BindingSource1.DataMember = "CandidatesList2"
+        ' Mono's grid makes all its columns again when its window is made, so the window is made
+        ' first.
+        Dim gridWindow As IntPtr = DataGridView1.Handle
         DataGridView1.DataSource = BindingSource1
 
         SetColumns()
@@ -56,7 +59,8 @@ Public Class ShortList
         With DataGridView1
             .Columns("DisplayName").Visible = True
             .Columns("DisplayName").HeaderText = "Candidate (Double Click)"
-
+            ' Mono's grid fills its width again only on a layout, not when columns are hidden.
+            .PerformLayout()
         End With
 
     End Sub

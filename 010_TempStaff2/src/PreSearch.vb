@@ -183,6 +183,9 @@ Public Class PreSearch
     ''' </summary>
     Private Sub ShowInGrid(ByRef dt As DataTable)
         BindingSource1.DataSource = dt
+        ' Mono's grid makes all its columns again when its window is made, so the window is made
+        ' first.
+        Dim gridWindow As IntPtr = DataGridView1.Handle
         DataGridView1.DataSource = BindingSource1
         For Each col As DataGridViewColumn In DataGridView1.Columns
             col.Visible = False
@@ -193,6 +196,8 @@ Public Class PreSearch
             .Columns("MobileTel").Visible = True
             .Columns("Email").Visible = True
             Label15.Text = .Rows.Count.ToString & " Operatives"
+            ' Mono's grid fills its width again only on a layout, not when columns are hidden.
+            .PerformLayout()
         End With
         DataGridView1.Show()
     End Sub
