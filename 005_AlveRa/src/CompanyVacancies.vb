@@ -414,6 +414,14 @@ Public Class CompanyVacancies
     End Sub
 
     ''' <summary>
+    ''' In the record's narrow pane these drop-downs sit in the toolbar's overflow, which Mono
+    ''' leaves open when an item of theirs is clicked, so it is closed here.
+    ''' </summary>
+    Private Sub DropDownItemClicked(ByVal sender As System.Object, ByVal e As ToolStripItemClickedEventArgs) Handles ToolStripDropDownButton1.DropDownItemClicked, ToolStripDropDownButton2.DropDownItemClicked
+        ToolStrip1.OverflowButton.HideDropDown()
+    End Sub
+
+    ''' <summary>
     ''' Paint errors are swallowed so one bad row cannot stop the grid from drawing.
     ''' </summary>
     Private Sub DataGridView1_RowPostPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles DataGridView1.RowPostPaint
