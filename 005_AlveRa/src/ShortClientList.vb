@@ -65,6 +65,9 @@ Public Class ShortClientList
             dtCandidatesList = RRdata.DataServer.SQLQuery(String.Format(getCandsList, Id.Replace("'", "''")))
             If dtCandidatesList Is Nothing Then Exit Sub
             BindingSource1.DataSource = dtCandidatesList
+            ' Mono's grid makes all its columns again when its window is made, so the window is
+            ' made first.
+            Dim gridWindow As IntPtr = DataGridView1.Handle
             DataGridView1.DataSource = BindingSource1
             With DataGridView1
                 ' These names must match the SELECT in getCandsList. A missing one throws and is
@@ -80,7 +83,8 @@ Public Class ShortClientList
                 .Columns("JobNumber").Visible = False
                 .Columns("ClientId").Visible = False
                 .Columns("CVSent").Visible = True
-
+                ' Mono's grid fills its width again only on a layout, not when columns are hidden.
+                .PerformLayout()
             End With
             DataGridView1.ClearSelection()
             Dim foundrow1 As DataRow
