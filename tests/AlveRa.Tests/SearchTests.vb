@@ -44,6 +44,25 @@ Public Class SearchTests
         End Using
     End Sub
 
+    ' The Delete key on a criterion drops it from the search string, and the next one added does
+    ' not bring it back (the grid's UserDeletedRow, raised through GridDeleteKey).
+    <Fact>
+    Public Sub TheDeleteKeyRemovesACriterion()
+        Dialogs.LogIn("Admin", "admin")
+        Workspace.Open()
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() RRdata.DisplayForms.ShowForm(GetType(SearchGUI), "Search"))))
+        Using form As New AddSearch(New Search With {.SearchFor = "Candidates", .SearchId = "S3"})
+            form.Show()
+            form.Outcome1ToolStripMenuItem.PerformClick()
+            form.Outcome2ToolStripMenuItem.PerformClick()
+            form.DataGridView1.ClearSelection()
+            form.DataGridView1.Rows(0).Selected = True
+            Assert.True(New GridDeleteKey().PreFilterMessage(Message.Create(form.DataGridView1.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero)))
+            form.Outcome3ToolStripMenuItem.PerformClick()
+            Assert.Equal("CallLogs2 OR CallLogs3", form.RichTextBox1.Text)
+        End Using
+    End Sub
+
     ' Candidate Accepted on three selected results marks those three, though the results sort by
     ' the mark (SearchResults2.7).
     <Fact>

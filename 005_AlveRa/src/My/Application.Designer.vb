@@ -1,4 +1,5 @@
-' The Visual Basic application framework's start-up part: Form1 (its default instance) is the main form.
+' The Visual Basic application framework's start-up part: Form1 (its default instance) is the main form,
+' and the Delete key in grids goes through GridDeleteKey.
 Option Strict On
 Option Explicit On
 
@@ -17,6 +18,7 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
+            Global.System.Windows.Forms.Application.AddMessageFilter(New Global.AlveRa.GridDeleteKey)
             Me.MainForm = Global.AlveRa.Form1
         End Sub
     End Class

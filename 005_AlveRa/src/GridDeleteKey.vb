@@ -1,0 +1,34 @@
+Imports System.Reflection
+
+''' <summary>
+''' The Delete key in a grid, as .NET's DataGridView takes it: UserDeletingRow for each selected
+''' row, a row whose Cancel is set stays, the others are removed and UserDeletedRow follows. Mono's
+''' grid removes the rows without either event, so the program sets this filter going at its start;
+''' a grid in edit mode, or one that does not allow deleting rows, keeps its own behaviour.
+''' </summary>
+Public Class GridDeleteKey
+    Implements IMessageFilter
+
+    Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+        Const WM_KEYDOWN As Integer = &H100
+        If m.Msg <> WM_KEYDOWN OrElse CInt(m.WParam) <> Keys.Delete Then Return False
+        Dim grid As DataGridView = TryCast(Control.FromHandle(m.HWnd), DataGridView)
+        If grid Is Nothing OrElse Not grid.AllowUserToDeleteRows OrElse grid.IsCurrentCellInEditMode OrElse grid.SelectedRows.Count = 0 Then Return False
+
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        For Each row As DataGridViewRow In grid.SelectedRows.Cast(Of DataGridViewRow).ToList
+            If row.Index < 0 OrElse row.IsNewRow Then Continue For
+            Dim e As New DataGridViewRowCancelEventArgs(row)
+            GetType(DataGridView).GetMethod("OnUserDeletingRow", flags).Invoke(grid, {e})
+            ' A handler may have removed the row itself.
+            If e.Cancel OrElse row.Index < 0 Then Continue For
+            If grid.DataSource Is Nothing Then
+                grid.Rows.Remove(row)
+            Else
+                CType(grid.BindingContext(grid.DataSource, grid.DataMember), CurrencyManager).RemoveAt(row.Index)
+            End If
+            GetType(DataGridView).GetMethod("OnUserDeletedRow", flags).Invoke(grid, {New DataGridViewRowEventArgs(row)})
+        Next
+        Return True
+    End Function
+End Class
