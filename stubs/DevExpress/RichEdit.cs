@@ -37,7 +37,7 @@ namespace DevExpress.XtraRichEdit
 
 namespace DevExpress.XtraRichEdit.API.Native
 {
-    // The text of a control's or a document server's document; it loads text formats and saves RTF, text or .docx, a control shows what it loads in its box.
+    // The text of a control's or a document server's document; it loads text formats and saves RTF, text or .docx, a control shows what it loads in its box and saves its box's own RTF.
     public class Document
     {
         readonly RichTextBox box;
@@ -76,7 +76,7 @@ namespace DevExpress.XtraRichEdit.API.Native
             if (format == DocumentFormat.PlainText) File.WriteAllText(fileName, box?.Text ?? text);
             else if (format == DocumentFormat.OpenXml) WriteDocx(fileName, box?.Text ?? text);
             else if (format != DocumentFormat.Rtf) throw new NotSupportedException("Only RTF, text and .docx output is supported.");
-            else File.WriteAllText(fileName, rtf ?? ToRtf(box?.Text ?? text), Encoding.ASCII);
+            else File.WriteAllText(fileName, box?.Rtf ?? rtf ?? ToRtf(text), Encoding.ASCII);
         }
 
         // A .docx of one paragraph a line.
