@@ -103,6 +103,25 @@ Public Class SearchTests
         Assert.Equal({"ola@example.com", "pip@example.com"}, mailer.RecipObj.RecipientsList.Select(Function(r) r.EmailAddr).OrderBy(Function(a) a))
     End Sub
 
+    ' Delete on two selected recipients asks once and, on Yes, removes those two only (Emailer3's
+    ' UserDeletingRow, raised through GridDeleteKey).
+    <Fact>
+    Public Sub TheDeleteKeyAsksOnceForTheSelectedRecipients()
+        Dialogs.LogIn("Admin", "admin")
+        Workspace.Open()
+        Dim mailer As Emailer3 = Nothing
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() mailer = CType(RRdata.DisplayForms.ShowForm(GetType(Emailer3), "E-Mailer"), Emailer3))))
+        For Each name In {"ann", "ben", "cat"}
+            mailer.AddRecipient(name, name, "", "", name & "@example.com")
+        Next
+        mailer.DataGridView1.ClearSelection()
+        mailer.DataGridView1.Rows(0).Selected = True
+        mailer.DataGridView1.Rows(1).Selected = True
+        Assert.Equal({"Are you sure you want to remove the selected recipients?"},
+                     Dialogs.Answering(Sub() Call New GridDeleteKey().PreFilterMessage(Message.Create(mailer.DataGridView1.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero))))
+        Assert.Equal({"cat@example.com"}, mailer.RecipObj.RecipientsList.Select(Function(r) r.EmailAddr))
+    End Sub
+
     ' A postcode radius search (the search editor's Proximity item, on the outward code) from ZZ1 lists the candidate whose
     ' postcode, looked up as a contact's save does (GetLatLong), lies within the miles, and not one with no postcode (0 / 0).
     <Fact>
