@@ -17,12 +17,11 @@ Public Class GridDeleteKey
 
         Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
         For Each row As DataGridViewRow In grid.SelectedRows.Cast(Of DataGridViewRow).ToList
-            ' A row gone in an earlier handler's reset keeps its index but leaves the grid.
-            If row.Index < 0 OrElse row.DataGridView Is Nothing OrElse row.IsNewRow Then Continue For
+            ' A row that a handler removed keeps its index under Mono but leaves the grid.
+            If row.DataGridView Is Nothing OrElse row.IsNewRow Then Continue For
             Dim e As New DataGridViewRowCancelEventArgs(row)
             GetType(DataGridView).GetMethod("OnUserDeletingRow", flags).Invoke(grid, {e})
-            ' A handler may have removed the row itself.
-            If e.Cancel OrElse row.Index < 0 Then Continue For
+            If e.Cancel OrElse row.DataGridView Is Nothing Then Continue For
             If grid.DataSource Is Nothing Then
                 grid.Rows.Remove(row)
             Else
