@@ -18,14 +18,19 @@ Public Class GridDeleteKey
         Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
         For Each row As DataGridViewRow In grid.SelectedRows.Cast(Of DataGridViewRow).ToList
             If row.Index < 0 OrElse row.IsNewRow Then Continue For
+            Dim index As Integer = row.Index
             Dim e As New DataGridViewRowCancelEventArgs(row)
             GetType(DataGridView).GetMethod("OnUserDeletingRow", flags).Invoke(grid, {e})
-            ' A handler may have removed the row itself.
+            ' A handler may have removed the row itself. One that resets the list (AcceptChanges on the
+            ' bound table) leaves the row a stale Index under Mono, so the index from before is removed.
             If e.Cancel OrElse row.Index < 0 Then Continue For
             If grid.DataSource Is Nothing Then
                 grid.Rows.Remove(row)
             Else
-                CType(grid.BindingContext(grid.DataSource, grid.DataMember), CurrencyManager).RemoveAt(row.Index)
+                ' Mono's grid unselects the row only once its item has left the list, when a SelectionChanged
+                ' handler reading the current row's item fails and the row stays: unselect it first.
+                grid.Rows(index).Selected = False
+                CType(grid.BindingContext(grid.DataSource, grid.DataMember), CurrencyManager).RemoveAt(index)
             End If
             GetType(DataGridView).GetMethod("OnUserDeletedRow", flags).Invoke(grid, {New DataGridViewRowEventArgs(row)})
         Next

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports TempStaff2
 
-' The shifts, search, unfilled bookings, work record and accounts export screens.
+' The shifts, search, unfilled bookings, work record and accounts export screens, and the operatives list.
 <Collection("Server")>
 Public Class ScreensTests
     Private ReadOnly server As ServerFixture
@@ -83,6 +83,23 @@ Public Class ScreensTests
             Dim sheet As String = File.ReadAllText(Directory.GetFiles(output, "*.csv").Single())
             Assert.Contains(",Tina Worker,100,501,Jane Client,", sheet)
             Assert.Contains(",15.50,11.00,21.00,", sheet)
+        End Using
+    End Sub
+
+    ' The Delete key on the last operative, just dragged in, removes that one from the list and the
+    ' HotLists, though the handler's AcceptChanges resets the sorted list and the SelectionChanged
+    ' handler reads the current row's item (GridDeleteKey).
+    <Fact>
+    Public Sub TheDeleteKeyRemovesTheSelectedOperative()
+        Seed("Contacts", "ContactId", "T4", "Descriptor", 2, "DisplayName", "Zoe Zed")
+        Seed("Candidates", "ContactId", "T4", "PayRollNo", "PT4")
+        Using main As TempsMain = Start()
+            ControllerObj.AddToOperatives("T4")
+            Dim grid As DataGridView = Ctl(Of DataGridView)(main, "DataGridView1")
+            grid.CurrentCell = grid.Rows(3).Cells("DisplayName")
+            Assert.True(New GridDeleteKey().PreFilterMessage(Message.Create(grid.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero)))
+            Assert.Equal({"Terry Hand", "Tina Worker", "Tom Temp"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("DisplayName").Value)))
+            Assert.Empty(Query("Select * From HotLists Where ObjectId='T4'").Rows)
         End Using
     End Sub
 End Class
