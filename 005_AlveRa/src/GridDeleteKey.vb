@@ -17,15 +17,21 @@ Public Class GridDeleteKey
 
         Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
         For Each row As DataGridViewRow In grid.SelectedRows.Cast(Of DataGridViewRow).ToList
-            ' A row that a handler removed keeps its index under Mono but leaves the grid.
+            ' A row that an earlier handler removed keeps its index under Mono but leaves the grid.
             If row.DataGridView Is Nothing OrElse row.IsNewRow Then Continue For
+            Dim index As Integer = row.Index
             Dim e As New DataGridViewRowCancelEventArgs(row)
             GetType(DataGridView).GetMethod("OnUserDeletingRow", flags).Invoke(grid, {e})
-            If e.Cancel OrElse row.DataGridView Is Nothing Then Continue For
+            ' A handler that resets the list (AcceptChanges on the bound table) leaves the row a stale
+            ' index under Mono, so the index from before is removed.
+            If e.Cancel Then Continue For
             If grid.DataSource Is Nothing Then
                 grid.Rows.Remove(row)
             Else
-                CType(grid.BindingContext(grid.DataSource, grid.DataMember), CurrencyManager).RemoveAt(row.Index)
+                ' Mono's grid unselects the row only once its item has left the list, when a SelectionChanged
+                ' handler reading the current row's item fails and the row stays: unselect it first.
+                grid.Rows(index).Selected = False
+                CType(grid.BindingContext(grid.DataSource, grid.DataMember), CurrencyManager).RemoveAt(index)
             End If
             GetType(DataGridView).GetMethod("OnUserDeletedRow", flags).Invoke(grid, {New DataGridViewRowEventArgs(row)})
         Next
