@@ -91,6 +91,9 @@ Public Class DataTests
         End Using
         RRdata.DiaryData.Save()
         Assert.Equal("", RRdata.DataServer.GetItem("DiaryTable", note(0), "Reminder"))
+        ' The entry goes again, so the diary tests' week finds no other entry on today.
+        note.Delete()
+        RRdata.DiaryData.Save()
     End Sub
 
     <Fact>
