@@ -41,7 +41,12 @@ Public Class InterviewsTab
             Case 3
                 interviewView.RowFilter = String.Format("VacancyId = '{0}'", key)
             Case Else
-                interviewView.RowFilter = String.Format("CompanyId = '{0}'", key)
+                ' A booked interview keeps no CompanyId: the company's are also those of its vacancies and clients.
+                Dim ids As New List(Of String) From {key}
+                For Each dr As DataRow In Datasource.VacanciesTable.Select(String.Format("CompanyId = '{0}'", key)).Concat(Datasource.ContactsTable.Select(String.Format("CompanyId = '{0}'", key)))
+                    ids.Add(dr(0).ToString.Replace("'", "''"))
+                Next
+                interviewView.RowFilter = String.Format("CompanyId = '{0}' OR VacancyId IN ('{1}') OR ClientId IN ('{1}')", key, String.Join("', '", ids))
         End Select
     End Sub
 

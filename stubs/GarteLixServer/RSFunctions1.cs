@@ -38,11 +38,20 @@ namespace GarteLix
             return ds;
         }
 
-        public DataSet GetContactSet(string Id) => RecordSet("Contacts", Id, ContactLinks);
+        // A contact's set also holds the interviews where they are the client (ClientId stays out of ContactLinks, by which DeleteItem deletes).
+        public DataSet GetContactSet(string Id) => WithInterviews(RecordSet("Contacts", Id, ContactLinks), Id, "ClientId = @p0");
 
         public DataTable GetContact(string Id) => Db.Select("Contacts", "ContactId = @p0", Id);
 
-        public DataSet GetCompanySet(string Id, string Username) => RecordSet("Companies", Id, CompanyLinks);
+        // A company's set also holds the interviews of its vacancies and of its clients (a booked interview keeps no CompanyId).
+        public DataSet GetCompanySet(string Id, string Username) => WithInterviews(RecordSet("Companies", Id, CompanyLinks), Id,
+            "VacancyId IN (SELECT JobNumber FROM Vacancies WHERE CompanyId = @p0) OR ClientId IN (SELECT ContactId FROM Contacts WHERE CompanyId = @p0)");
+
+        static DataSet WithInterviews(DataSet ds, string id, string where)
+        {
+            if (id != "") ds.Tables["Interviews"].Merge(Db.Select("Interviews", where, id));
+            return ds;
+        }
 
         public DataTable GetContactLogs(ArrayList contacts) =>
             Db.Select("LogItems", $"ItemId IN ({string.Join(", ", contacts.Cast<object>().Select((c, i) => "@p" + i))})", contacts.ToArray());

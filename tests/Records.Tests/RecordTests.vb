@@ -108,6 +108,24 @@ Public Class RecordTests
     End Sub
 
     <Fact>
+    Public Sub TheClientAndTheCompanyListTheInterview()
+        Dim candidate = Workspace.NewContact(2, "Ida", "Listed")
+        Workspace.CloseActive()
+        Dim job = Workspace.NewVacancy("Ash Mills", "Miller")
+        Dim list = Workspace.Shortlist(Workspace.OpenVacancy("Ash Mills"), candidate.Id, "Ida Listed")
+        Workspace.Filling(Of NewInterview)(Sub(f) f.Button1.PerformClick(), Sub() Workspace.Raise(list, "ToolStripButton1_Click"))
+        Assert.True(Workspace.CloseActive())
+        Dim interview = Workspace.Stored("Interviews", $"VacancyId = '{job}'").Single()
+        Dim listed = Function() Workspace.Part(Of DataGridView)(Workspace.Active(Of Control)().Controls.Find("InterviewsTab", True).Single(), "DataGridView1").Rows.Count
+        RRdata.DisplayForms.ShowForm(GetType(Contact2), "Harry Ash Mills", interview("ClientId"), 1)
+        Assert.Equal(1, listed())
+        Assert.True(Workspace.CloseActive())
+        RRdata.DisplayForms.ShowForm(GetType(Company2), "Ash Mills", Workspace.Stored("Vacancies", $"JobNumber = '{job}'").Single()("CompanyId"))
+        Assert.Equal(1, listed())
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
+    <Fact>
     Public Sub APlacementIsRecordedAndTheVacancyClosed()
         Dim candidate = Workspace.NewContact(2, "Paul", "Placed")
         Workspace.CloseActive()
