@@ -221,6 +221,9 @@ Public Class DayForm
         Dim index As Integer
         RemoveHandler dvDay.ListChanged, AddressOf ListChanged
         RemoveHandler dvEvent.ListChanged, AddressOf EventListChanged
+        ' A view raises this while DiaryTable is still updating the views made after it, and the save in SetupDay
+        ' (AcceptChanges) would free the row's old record before they move it off their index: redraw once that is over.
+        If args IsNot Nothing AndAlso IsHandleCreated Then BeginInvoke(New MethodInvoker(Sub() ListChanged(sender, Nothing))) : Exit Sub
         For index = 0 To iStatus.Length - 1
             If iStatus(index) = 3 Then
                 iDVIndex(index) = -1
