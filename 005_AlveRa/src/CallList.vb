@@ -44,8 +44,10 @@ Public Class CallList
                             Controller.ShowInterviews()
                             Controller.TodaysMeetings()
                         End Sub}}
+        ' Each button runs its action on its own Click, which it raises in the strip's overflow too.
         For Each item In actions
-            ToolStrip1.Items.Add(New ToolStripButton(item.Key) With {.Tag = item.Value, .DisplayStyle = ToolStripItemDisplayStyle.Text})
+            Dim run As Action = item.Value
+            ToolStrip1.Items.Add(New ToolStripButton(item.Key, Nothing, Sub() run()) With {.DisplayStyle = ToolStripItemDisplayStyle.Text})
         Next
         For Each user As DataRowView In RRdata.menuSource.Users
             ToolStripComboBox1.Items.Add(user("UserName").ToString)
@@ -54,10 +56,6 @@ Public Class CallList
         ToolStripComboBox2.Items.AddRange((From r As DataRowView In RRdata.menuSource.Sectors Select r("Sector")).ToArray)
         ToolStripComboBox3.Items.AddRange((From r As DataRowView In RRdata.menuSource.Segments("") Select r("Segment")).ToArray)
         AddHandler ToolStripComboBox1.SelectedIndexChanged, AddressOf UserSelected
-    End Sub
-
-    Private Sub ToolStrip1_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles ToolStrip1.ItemClicked
-        If TypeOf e.ClickedItem.Tag Is Action Then CType(e.ClickedItem.Tag, Action)()
     End Sub
 
     Private Sub UserSelected(sender As Object, e As EventArgs)

@@ -96,9 +96,7 @@ Public Class DesktopSalesLeadsTests
                            CType(menu.TreeView1.Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "Sales Calls").Tag, Action)()
                            Dim calls = CType(RSObjectModel.Application.ActiveDocument.Inspector, CallList)
                            Dim grid = CType(calls.TabControl1.TabPages(0).Controls(0), ClientCallList).DataGridView1
-                           ' A click on a tool-strip button, as the strip reports it (Mono's PerformClick does not).
-                           Dim onItemClicked = GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance)
-                           Dim click = Sub(button As String) Dialogs.Answering(Sub() onItemClicked.Invoke(calls.ToolStrip1, {New ToolStripItemClickedEventArgs(calls.ToolStrip1.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = button))}))
+                           Dim click = Sub(button As String) Dialogs.Answering(Sub() calls.ToolStrip1.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = button).PerformClick())
                            Dim listed = Function() grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ContactId").Value.ToString).ToArray
                            calls.ToolStripComboBox2.Text = "IT"
                            click("Show List")
