@@ -16,12 +16,14 @@ Public Class GridDeleteKey
         If grid Is Nothing OrElse Not grid.AllowUserToDeleteRows OrElse grid.IsCurrentCellInEditMode OrElse grid.SelectedRows.Count = 0 Then Return False
 
         Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Dim onDeleting As MethodInfo = GetType(DataGridView).GetMethod("OnUserDeletingRow", flags)
+        Dim onDeleted As MethodInfo = GetType(DataGridView).GetMethod("OnUserDeletedRow", flags)
         For Each row As DataGridViewRow In grid.SelectedRows.Cast(Of DataGridViewRow).ToList
             ' A row that an earlier handler removed keeps its index under Mono but leaves the grid.
             If row.DataGridView Is Nothing OrElse row.IsNewRow Then Continue For
             Dim index As Integer = row.Index
             Dim e As New DataGridViewRowCancelEventArgs(row)
-            GetType(DataGridView).GetMethod("OnUserDeletingRow", flags).Invoke(grid, {e})
+            onDeleting.Invoke(grid, {e})
             ' A handler that resets the list (AcceptChanges on the bound table) leaves the row a stale
             ' index under Mono, so the index from before is removed.
             If e.Cancel Then Continue For
@@ -33,7 +35,7 @@ Public Class GridDeleteKey
                 grid.Rows(index).Selected = False
                 CType(grid.BindingContext(grid.DataSource, grid.DataMember), CurrencyManager).RemoveAt(index)
             End If
-            GetType(DataGridView).GetMethod("OnUserDeletedRow", flags).Invoke(grid, {New DataGridViewRowEventArgs(row)})
+            onDeleted.Invoke(grid, {New DataGridViewRowEventArgs(row)})
         Next
         Return True
     End Function
