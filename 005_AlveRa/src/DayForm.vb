@@ -200,6 +200,7 @@ Public Class DayForm
             MessageBox.Show(err.ToString)
             Exit Sub
         End Try
+        EventListChanged(dvEvent, New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemChanged, -1)) ' the day's event on the banner
         AddHandler dvDay.ListChanged, AddressOf ListChanged
         AddHandler dvEvent.ListChanged, AddressOf EventListChanged
     End Sub
@@ -338,6 +339,7 @@ Public Class DayForm
                         Dim d8 As String = dCurrentDate.ToString("yyyy-MM-dd")
                         Dim sSql As String = String.Format("Insert Into DiaryTable (DiaryItemId, ItemDate, Time, Username, Type, Subject, Text, TaskCompleted) 
                                         Values('{0}','{1}','{2}','{3}',0,'{4}','',False)", newrow(0), d8, iTimes(i), sCurrentDiary, oTB(i).text.Replace("'", "''"))
+                        RRdata.DataSave.SQLNonQuery(sSql)
 
                         oTB(i).DoDragDrop(id, DragDropEffects.Copy)
 
@@ -390,6 +392,7 @@ Public Class DayForm
                             Dim d8 As String = dCurrentDate.ToString("yyyy-MM-dd")
                             Dim sSql As String = String.Format("Insert Into DiaryTable (DiaryItemId, ItemDate, Time, Username, Type, Subject, Text, TaskCompleted) 
                                         Values('{0}','{1}','{2}','{3}',0,'{4}','',False)", newrow(0), d8, iTimes(i), sCurrentDiary, oTB(i).text.Replace("'", "''"))
+                            RRdata.DataSave.SQLNonQuery(sSql)
 
                         Case 3 'has data end not yet saved
                             If Not AddrDiary Is Nothing Then
@@ -426,6 +429,7 @@ Public Class DayForm
                             Dim d8 As String = dCurrentDate.ToString("yyyy-MM-dd")
                             Dim sSql As String = String.Format("Insert Into DiaryTable (DiaryItemId, ItemDate, Time, Username, Type, Subject, Text, TaskCompleted) 
                                         Values('{0}','{1}','{2}','{3}',0,'{4}','',False)", newrow(0), d8, iTimes(i), sCurrentDiary, oTB(i).text.Replace("'", "''"))
+                            RRdata.DataSave.SQLNonQuery(sSql)
                             Dim x As New DiaryEntry(newrow(0), True)
                             ' A double-click on a highlighted or typed slot first creates the row,
                             ' then opens it in the editor and saves after the editor closes.
@@ -453,6 +457,7 @@ Public Class DayForm
                             Dim d8 As String = dCurrentDate.ToString("yyyy-MM-dd")
                             Dim sSql As String = String.Format("Insert Into DiaryTable (DiaryItemId, ItemDate, Time, Username, Type, Subject, Text, TaskCompleted) 
                                         Values('{0}','{1}','{2}','{3}',0,'{4}','',False)", newrow(0), d8, iTimes(i), sCurrentDiary, s.Replace("'", "''"))
+                            RRdata.DataSave.SQLNonQuery(sSql)
                             Dim x As New DiaryEntry(newrow(0), True)
                             x.ShowDialog()
                             x.Dispose()
@@ -539,6 +544,7 @@ Public Class DayForm
                         Dim d8 As String = dCurrentDate.ToString("yyyy-MM-dd")
                         Dim sSql As String = String.Format("Insert Into DiaryTable (DiaryItemId, ItemDate, Time, Username, Type, Subject, Text, TaskCompleted) 
                                         Values('{0}','{1}','{2}','{3}',0,'{4}','',False)", newrow(0), d8, iTimes(index), sCurrentDiary, sender.text.trim.Replace("'", "''"))
+                        RRdata.DataSave.SQLNonQuery(sSql)
 
                     End If
                 Catch err As Exception
@@ -812,6 +818,7 @@ Public Class DayForm
             Dim d8 As String = dCurrentDate.ToString("yyyy-MM-dd")
             Dim sSql As String = String.Format("Insert Into DiaryTable (DiaryItemId, ItemDate, Time, Username, Type, Subject, Text, TaskCompleted) 
                                         Values('{0}','{1}','{2}','{3}','{4}','','',False)", newrow(0), d8, sTime, sCurrentDiary, DiaryType)
+            RRdata.DataSave.SQLNonQuery(sSql)
 
             Dim x As New DiaryEntry(newrow(0), True)
             x.ShowDialog()
@@ -857,6 +864,7 @@ Public Class DayForm
                     Dim d8 As String = dCurrentDate.ToString("yyyy-MM-dd")
                     Dim sSql As String = String.Format("Insert Into DiaryTable (DiaryItemId, ItemDate, Time, Username, Type, Subject, Text, TaskCompleted) 
                                         Values('{0}','{1}','{2}','{3}',0,'{4}','',False)", newrow(0), d8, iTimes(Index), sCurrentDiary, oTB(Index).text.Replace("'", "''"))
+                    RRdata.DataSave.SQLNonQuery(sSql)
 
                 End If
             Next

@@ -32,6 +32,24 @@ Public Class DiaryTests
         Assert.Equal({wednesday.AddHours(14), "14:00", "Admin", "0"}, {CDate(saved(0)), saved(1), saved(2), saved(3).ToString})
     End Sub
 
+    ' Day View: a click on today's 11:30 slot, a subject typed and Enter.
+    <Fact>
+    Public Sub ASubjectTypedIntoADaySlotIsStored()
+        Dim handler = Function(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        InDocumentArea(Sub()
+                           Dim diary = CType(RRdata.DisplayForms.ShowForm(GetType(IDEDiary), "Diary"), IDEDiary)
+                           handler("OnMouseDown").Invoke(diary.dayForm1.PictureBox2, {New MouseEventArgs(MouseButtons.Left, 1, 100, 210, 0)})
+                           diary.dayForm1.TextBox9.Text = "Payroll run"
+                           handler("OnKeyDown").Invoke(diary.dayForm1.TextBox9, {New KeyEventArgs(Keys.P)})
+                           handler("OnKeyDown").Invoke(diary.dayForm1.TextBox9, {New KeyEventArgs(Keys.Enter)})
+                           Application.DoEvents() ' the day view's redraw
+                           Assert.Empty(Dialogs.Answering(Sub() diary.Close()))
+                       End Sub)
+        Dim saved As DataRow = RRdata.DataServer.SQLQuery("Select ItemDate, Time, Username, Type From DiaryTable Where Subject = 'Payroll run'").Rows(0)
+        Assert.Equal({Date.Today, "11:30", "Admin", "0"}, {CDate(saved(0)), saved(1), saved(2), saved(3).ToString})
+        RRdata.DataSave.SQLNonQuery("Delete From DiaryTable Where Subject = 'Payroll run'") ' today is the week test's Wednesday
+    End Sub
+
     ' Set Call Back on a candidate of the Contacts explorer, then Call Backs > Candidates lists it today.
     <Fact>
     Public Sub ACallBackSetOnACandidateIsListedInCallBacks()
