@@ -164,7 +164,7 @@ Public Class TempsMain
     End Sub
 
     Private Function SelectedOperative() As DataRowView
-        If DataGridView1.CurrentRow Is Nothing Then Return Nothing
+        If DataGridView1.CurrentRow Is Nothing OrElse DataGridView1.CurrentRow.Index >= BindingSource1.Count Then Return Nothing
         Return CType(BindingSource1(DataGridView1.CurrentRow.Index), DataRowView)
     End Function
 

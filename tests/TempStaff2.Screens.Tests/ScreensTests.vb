@@ -86,20 +86,23 @@ Public Class ScreensTests
         End Using
     End Sub
 
-    ' The Delete key on the last operative, just dragged in, removes that one from the list and the
+    ' The Delete key on a middle operative, just dragged in, removes that one from the list and the
     ' HotLists, though the handler's AcceptChanges resets the sorted list and the SelectionChanged
-    ' handler reads the current row's item (GridDeleteKey).
+    ' handler reads the current row's item (GridDeleteKey); no blank row stays to be clicked.
     <Fact>
     Public Sub TheDeleteKeyRemovesTheSelectedOperative()
-        Seed("Contacts", "ContactId", "T4", "Descriptor", 2, "DisplayName", "Zoe Zed")
+        Seed("Contacts", "ContactId", "T4", "Descriptor", 2, "DisplayName", "Tobi Mid")
         Seed("Candidates", "ContactId", "T4", "PayRollNo", "PT4")
         Using main As TempsMain = Start()
             ControllerObj.AddToOperatives("T4")
             Dim grid As DataGridView = Ctl(Of DataGridView)(main, "DataGridView1")
-            grid.CurrentCell = grid.Rows(3).Cells("DisplayName")
+            grid.CurrentCell = grid.Rows(2).Cells("DisplayName")
             Assert.True(New GridDeleteKey().PreFilterMessage(Message.Create(grid.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero)))
             Assert.Equal({"Terry Hand", "Tina Worker", "Tom Temp"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("DisplayName").Value)))
             Assert.Empty(Query("Select * From HotLists Where ObjectId='T4'").Rows)
+            For Each row As DataGridViewRow In grid.Rows
+                grid.CurrentCell = row.Cells("DisplayName")
+            Next
         End Using
     End Sub
 End Class
