@@ -691,6 +691,12 @@ Public Class DayForm
     ' When an event is added the listchanged is raised by the dataset
 
     Private Sub ContextMenu1_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles ContextMenu1.Popup
+        ContextMenu1.MenuItems.Clear()
+        ContextMenu1.MenuItems.Add("Delete Event", AddressOf EventItems)
+        ContextMenu1.MenuItems.Add("-")
+        For Each dvrEvent As DataRowView In dvEvent
+            ContextMenu1.MenuItems.Add(dvrEvent.Item("Subject").ToString, AddressOf EventItems)
+        Next
     End Sub
 
     Protected Sub EventItems(ByVal sender As Object, ByVal e As System.EventArgs)

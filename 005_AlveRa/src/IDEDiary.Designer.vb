@@ -238,6 +238,7 @@ Partial Class IDEDiary
         Me.TabControl1.OfficeDockSides = False
         Me.TabControl1.ShowDropSelect = False
         Me.TabControl1.Size = New System.Drawing.Size(974, 547)
+        Me.TabControl1.ContextMenu = Me.ContextMenu5
         Me.TabControl1.TabIndex = 9
         Me.TabControl1.TextTips = True
         '
