@@ -23,6 +23,7 @@ Public Class DiaryTests
                                                 entry.Button1.PerformClick()
                                             End Sub, Sub() diary.weekForm.NewEntry(2))
                            Assert.Equal({"14:00", "Interview prep"}, diary.weekForm.ListView4.Items.Cast(Of ListViewItem).Single.SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(1).Select(Function(s) s.Text))
+                           Application.DoEvents() ' the day view's redraw
                            diary.DisplayDay(wednesday)
                            Assert.Equal("Interview prep", diary.dayForm1.TextBox14.Text)
                            Assert.True(diary.dayForm1.TextBox14.Visible)
@@ -43,11 +44,15 @@ Public Class DiaryTests
                            handler("OnKeyDown").Invoke(diary.dayForm1.TextBox9, {New KeyEventArgs(Keys.P)})
                            handler("OnKeyDown").Invoke(diary.dayForm1.TextBox9, {New KeyEventArgs(Keys.Enter)})
                            Application.DoEvents() ' the day view's redraw
-                           Assert.Empty(Dialogs.Answering(Sub() diary.Close()))
+                           Dim saved As DataRow = RRdata.DataServer.SQLQuery("Select ItemDate, Time, Username, Type From DiaryTable Where Subject = 'Payroll run'").Rows(0)
+                           Assert.Equal({Date.Today, "11:30", "Admin", "0"}, {CDate(saved(0)), saved(1), saved(2), saved(3).ToString})
+                           ' The entry goes again, so the week test finds no other entry on today.
+                           RRdata.DiaryData.DiaryTable.Select("Subject = 'Payroll run'")(0).Delete()
+                           RRdata.DiaryData.Save()
+                           Dim page = CType(diary.Parent, Crownwood.DotNetMagic.Controls.TabPage)
+                           Assert.Empty(Dialogs.Answering(Sub() Workspace.Controller.CloseTabPage(page)))
+                           page.Dispose()
                        End Sub)
-        Dim saved As DataRow = RRdata.DataServer.SQLQuery("Select ItemDate, Time, Username, Type From DiaryTable Where Subject = 'Payroll run'").Rows(0)
-        Assert.Equal({Date.Today, "11:30", "Admin", "0"}, {CDate(saved(0)), saved(1), saved(2), saved(3).ToString})
-        RRdata.DataSave.SQLNonQuery("Delete From DiaryTable Where Subject = 'Payroll run'") ' today is the week test's Wednesday
     End Sub
 
     ' Set Call Back on a candidate of the Contacts explorer, then Call Backs > Candidates lists it today.
