@@ -847,7 +847,7 @@ Public Class DayForm
 
     ''' <summary>
     ''' Each typed slot becomes a type 0 row at the slot's time on dCurrentDate, and is marked 3 so
-    ''' it is not added twice. One Save covers them all.
+    ''' it is not added twice. Each row's Insert stores it.
     ''' </summary>
     Private Sub MakeRows()
         ' Save any new rows that the user has typed but not yet saved
