@@ -460,6 +460,9 @@ Public Class WeekViewForm
         Finally
             AddHandler Me.DataGridView1.CellValueChanged, AddressOf Me.DataGridView1_CellValueChanged
             AddHandler Me.DataGridView1.CellFormatting, AddressOf Me.DataGridView1_CellFormatting
+            ' Mono repaints no cell whose Style changes, so the colour set above is given to this
+            ' paint too; otherwise rows rebuilt by a week change show it only on a later repaint.
+            e.CellStyle.BackColor = Me.DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).InheritedStyle.BackColor
         End Try
     End Sub
     Private Function GetCellDate(colIndex As Integer) As Date

@@ -95,6 +95,14 @@ Public Class BookingTests
             Assert.Equal(("Acme Ltd", "Tina Worker", 12D), (row.Company, row.Operative, row.PayRate))
             Assert.Equal(Monday.AddDays(2), New WorkWeek().GetCellDate("Wed", Monday.AddDays(6)))
             Assert.Equal(Nothing, New WorkWeek().GetCellDate("Company", Monday.AddDays(6)))
+            ' The booked Monday is painted in the booked colour after a week forward and back.
+            Dim grid As DataGridView = Ctl(Of DataGridView)(Opened(Of WeekViewForm)(), "DataGridView1")
+            Dim painted As Drawing.Color
+            AddHandler grid.CellPainting, Sub(s, e) If e.RowIndex >= 0 AndAlso e.ColumnIndex = grid.Columns("Mon").Index AndAlso CType(grid.Rows(e.RowIndex).DataBoundItem, WeekViewObj).ContractId = "WV1" Then painted = e.CellStyle.BackColor
+            ControllerObj.WeekForward()
+            ControllerObj.WeekBack()
+            Application.DoEvents()
+            Assert.Equal(Drawing.Color.FromArgb(255, 90, 147), painted)
         End Using
     End Sub
 
