@@ -168,7 +168,7 @@ Public Class TempsMain
         Return CType(BindingSource1(DataGridView1.CurrentRow.Index), DataRowView)
     End Function
 
-    Private Sub DataGridView1_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridView1.SelectionChanged
+    Private Sub DataGridView1_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridView1.SelectionChanged, DataGridView1.UserDeletedRow
         If Controller1.OperativesModel Is Nothing Then Return
         Dim row As DataRowView = SelectedOperative()
         Controller1.OperativesModel.SelectedOperativeId = If(row Is Nothing, "", row("ContactId").ToString)

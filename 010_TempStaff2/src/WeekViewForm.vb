@@ -285,8 +285,14 @@ Public Class WeekViewForm
 
         Try
             RemoveHandler WVModel.WeekViewDataReady, AddressOf OnDataReady
+            RemoveHandler Controller1.OneWeekForward, AddressOf OnWeekForward
+            RemoveHandler Controller1.OneWeekBack, AddressOf OnWeekBack
+            RemoveHandler Controller1.SetWeekEnd, AddressOf OnWeekEndingSet
+            RemoveHandler Controller1.ShowInForm, AddressOf ShowAllUsers
+            RemoveHandler Controller1.ToClipBoard, AddressOf ExcelOutput
+            RemoveHandler Controller1.RefreshData, AddressOf OnRefreshData
+            RemoveHandler Controller1.UserChanged, AddressOf OnUserChanged
             DataGridView1.Dispose()
-            Controller1.CurrentUser = Nothing
             WVModel = Nothing
         Catch ex As System.Exception
             MessageBox.Show(ex.ToString)

@@ -85,12 +85,20 @@ Public Class BookingTests
         End Using
     End Sub
 
+    ' The Week View closed as its tab's close button closes it, then opened again, moves a week on
+    ' and back, and the closed view leaves the user that the whole screen shares.
     <Fact>
     Public Sub TheWeekViewShowsTheBooking()
         SeedBooking("WV1", "T2", 12D)
         Using Start()
             ControllerObj.ShowPlan()
+            Dim page As Crownwood.DotNetMagic.Controls.TabPage = ControllerObj.TabCollection.Single(Function(i) i.ItemId = "Week View").Tab
+            If ControllerObj.CloseTabPage(page) Then ControllerObj.TabControl.TabPages.Remove(page)
+            ControllerObj.ShowPlan()
             Application.DoEvents()
+            ControllerObj.WeekForward()
+            ControllerObj.WeekBack()
+            Assert.Equal("Admin", ControllerObj.CurrentUser)
             Dim row As WeekViewObj = WeekViewModelObj.WeekViewData.Single(Function(w) w.ContractId = "WV1")
             Assert.Equal(("Acme Ltd", "Tina Worker", 12D), (row.Company, row.Operative, row.PayRate))
             Assert.Equal(Monday.AddDays(2), New WorkWeek().GetCellDate("Wed", Monday.AddDays(6)))

@@ -88,7 +88,8 @@ Public Class ScreensTests
 
     ' The Delete key on a middle operative, just dragged in, removes that one from the list and the
     ' HotLists, though the handler's AcceptChanges resets the sorted list and the SelectionChanged
-    ' handler reads the current row's item (GridDeleteKey); no blank row stays to be clicked.
+    ' handler reads the current row's item (GridDeleteKey); no blank row stays to be clicked, and the
+    ' held operative is the current row's (taken again on UserDeletedRow).
     <Fact>
     Public Sub TheDeleteKeyRemovesTheSelectedOperative()
         Seed("Contacts", "ContactId", "T4", "Descriptor", 2, "DisplayName", "Tobi Mid")
@@ -100,6 +101,7 @@ Public Class ScreensTests
             Assert.True(New GridDeleteKey().PreFilterMessage(Message.Create(grid.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero)))
             Assert.Equal({"Terry Hand", "Tina Worker", "Tom Temp"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("DisplayName").Value)))
             Assert.Empty(Query("Select * From HotLists Where ObjectId='T4'").Rows)
+            Assert.Equal(CStr(grid.CurrentRow.Cells("ContactId").Value), ControllerObj.OperativesModel.SelectedOperativeId)
             For Each row As DataGridViewRow In grid.Rows
                 grid.CurrentCell = row.Cells("DisplayName")
             Next
