@@ -51,8 +51,6 @@ Public Class ContractForm
             .Columns("RateId").Visible = False
             .Columns("RateInstanceId").Visible = False
             .Columns("ShiftId").Visible = False
-            ' Mono's grid fills its width again only on a layout, not when columns are hidden.
-            .PerformLayout()
         End With
     End Sub
 
@@ -106,7 +104,7 @@ Public Class ContractForm
 
     ''' <summary>
     ''' The booked days are picked on a calendar and saved as the booking's Availability. Days picked
-    ''' outside the booking's dates move them on Yes, stored by the next save.
+    ''' outside the booking's dates move them on Yes, stored by the next save; on No they are not kept.
     ''' </summary>
     Private Sub EditDaysButton_Click(sender As Object, e As EventArgs) Handles EditDaysButton.Click
         Using days As New EditBooking(Booking)
@@ -116,6 +114,21 @@ Public Class ContractForm
                 Booking.StartDate = days.StartDate
                 Booking.EndDate = days.EndDate
                 PropertyGrid1.Refresh()
+            Else
+                ' The booking keeps its dates, so the days saved outside them are taken off again. An end
+                ' of 1 Jan 2000 is a booking with no end.
+                Dim lastDay As Date = If(Booking.EndDate = Date.Parse("2000-01-01"), Date.MaxValue, Booking.EndDate)
+                Dim saved As DataTable = RSObjectModel.Application.DataService.DataServer.SQLQuery(String.Format("Select * From Availability Where ContractId='{0}'", SqlText(Booking.ContractId)))
+                saved.TableName = "Availability"
+                For Each dr As DataRow In saved.Select
+                    If CDate(dr("EndDate")) < Booking.StartDate.Date OrElse CDate(dr("StartDate")) > lastDay Then
+                        dr.Delete()
+                    Else
+                        If CDate(dr("StartDate")) < Booking.StartDate.Date Then dr("StartDate") = Booking.StartDate.Date
+                        If CDate(dr("EndDate")) > lastDay Then dr("EndDate") = lastDay.Date
+                    End If
+                Next
+                SaveTable(saved)
             End If
             Controller1.RefreshAvailability()
         End Using

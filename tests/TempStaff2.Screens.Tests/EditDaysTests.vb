@@ -1,7 +1,7 @@
 Imports TempStaff2
 
 ' A booking's days picked again on Edit Days, from the booking form; days past the booking's end
-' move the booking's dates when the user says Yes.
+' move the booking's dates when the user says Yes and are not kept on No.
 <Collection("Server")>
 Public Class EditDaysTests
     Public Sub New(server As ServerFixture)
@@ -15,7 +15,7 @@ Public Class EditDaysTests
         Using Start()
             ControllerObj.OpenContractForm("ED1")
             Dim form As ContractForm = Opened(Of ContractForm)()
-            AddDays(form, "No")
+            AddDays(form, "Yes")
             Dim runs = Query("Select StartDate, EndDate From Availability Where ContractId='ED1' Order By StartDate").Rows.Cast(Of DataRow).Select(Function(r) (CDate(r(0)), CDate(r(1))))
             Assert.Equal({(Monday, Monday.AddDays(4)), (Monday.AddDays(7), Monday.AddDays(7)), (Monday.AddDays(9), Monday.AddDays(9))}, runs)
         End Using
@@ -31,6 +31,17 @@ Public Class EditDaysTests
             Assert.Contains("Booking saved", Dialogs.Answering(Sub() Ctl(Of ToolStripButton)(form, "SaveButton").PerformClick()))
             Dim row As DataRow = Query("Select StartDate, EndDate From Contracts2 Where ContractId='EX1'").Rows(0)
             Assert.Equal((Monday, Monday.AddDays(9)), (CDate(row(0)), CDate(row(1))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DaysPickedPastTheEndAreNotKeptOnNo()
+        SeedBooking("EN1", "T2", 12D)
+        Using Start()
+            ControllerObj.OpenContractForm("EN1")
+            AddDays(Opened(Of ContractForm)(), "No")
+            Dim row As DataRow = Query("Select Min(StartDate), Max(EndDate) From Availability Where ContractId='EN1'").Rows(0)
+            Assert.Equal((Monday, Monday.AddDays(4)), (CDate(row(0)), CDate(row(1))))
         End Using
     End Sub
 
