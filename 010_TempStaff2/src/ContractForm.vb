@@ -48,9 +48,10 @@ Public Class ContractForm
         DataGridView1.DataSource = Nothing
         DataGridView1.DataSource = Booking.Rates
         With DataGridView1
-            .Columns("RateId").Visible = False
-            .Columns("RateInstanceId").Visible = False
-            .Columns("ShiftId").Visible = False
+            ' Removed, not hidden: Mono's grid does not scroll sideways when its first columns are hidden.
+            .Columns.Remove("RateId")
+            .Columns.Remove("RateInstanceId")
+            .Columns.Remove("ShiftId")
         End With
     End Sub
 
