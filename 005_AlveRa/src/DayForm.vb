@@ -740,9 +740,9 @@ Public Class DayForm
 
         lbEvent.Visible = False
         iCurrentEventIndex = -1
-        ' The filter matches every user's type 1 rows on this date; whose event it is gets sorted
-        ' out in the loop below.
-        dvEvent.RowFilter = String.Format("ItemDate = '{1}' AND Type = 1", sCurrentDiary, dCurrentDate)
+        ' The filter matches every user's type 1 rows at any time of this day; whose event it is
+        ' gets sorted out in the loop below.
+        dvEvent.RowFilter = String.Format("ItemDate >= '{1:yyyy-MM-dd}T00:00:00' AND ItemDate < '{2:yyyy-MM-dd}T00:00:00' AND Type = 1", sCurrentDiary, dCurrentDate, dCurrentDate.AddDays(1))
         If dvEvent.Count = 0 Then Exit Sub
         ' An Admin event is shown at once and ends the scan. Of this diary's own events, the last
         ' in view order is kept. Events of other users are skipped. iCurrentEventIndex is a

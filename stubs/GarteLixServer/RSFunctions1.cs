@@ -68,9 +68,9 @@ namespace GarteLix
 
         public string GetStringKey(string TableName) => Guid.NewGuid().ToString();
 
-        // The user's diary from the given number of days back onwards.
+        // The user's diary, and the other users' events (Type 1), from the given number of days back onwards.
         public DataTable GetDiary(string user, int days) =>
-            Db.Select("DiaryTable", "Username = @p0 AND ItemDate >= @p1", user, DateTime.Today.AddDays(-days));
+            Db.Select("DiaryTable", "(Username = @p0 OR Type = @p2) AND ItemDate >= @p1", user, DateTime.Today.AddDays(-days), 1);
 
         public DataTable SelectFromTable(string Table, string SearchString) =>
             Db.Run($"SELECT * FROM [{Existing(Table)}]" + (string.IsNullOrWhiteSpace(SearchString) ? "" : " WHERE " + SearchString));

@@ -55,6 +55,29 @@ Public Class DiaryTests
                        End Sub)
     End Sub
 
+    ' Day View: right-click the date header > Event for this day, then OK in the entry dialog with a subject and the time 09:00.
+    <Fact>
+    Public Sub AnEventForThisDayWithATimeIsOnTheBanner()
+        InDocumentArea(Sub()
+                           Dim diary = CType(RRdata.DisplayForms.ShowForm(GetType(IDEDiary), "Diary"), IDEDiary)
+                           Dialogs.Handling(Sub(box)
+                                                Dim entry = TryCast(box, DiaryEntry)
+                                                If entry Is Nothing OrElse Not entry.Visible Then Return
+                                                entry.TextBox3.Text = "Staff party"
+                                                entry.ComboBox1.Text = "09:00"
+                                                entry.ValidateChildren()
+                                                entry.Button1.PerformClick()
+                                            End Sub, Sub() diary.dayForm1.NewEntry("", 1))
+                           Assert.True(diary.dayForm1.lbEvent.Visible)
+                           Assert.Equal("Staff party", diary.dayForm1.lbEvent.Text)
+                           RRdata.DiaryData.DiaryTable.Select("Subject = 'Staff party'")(0).Delete() ' not to be in the week test's day
+                           RRdata.DiaryData.Save()
+                           Dim page = CType(diary.Parent, Crownwood.DotNetMagic.Controls.TabPage)
+                           Assert.Empty(Dialogs.Answering(Sub() Workspace.Controller.CloseTabPage(page)))
+                           page.Dispose()
+                       End Sub)
+    End Sub
+
     ' Set Call Back on a candidate of the Contacts explorer, then Call Backs > Candidates lists it today.
     <Fact>
     Public Sub ACallBackSetOnACandidateIsListedInCallBacks()
