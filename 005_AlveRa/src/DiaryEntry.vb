@@ -145,7 +145,8 @@ Public Class DiaryEntry
             Me.ComboBox4.DataBindings.Add(New Binding("Text", drRow, "Username"))
             Me.TextBox5.DataBindings.Add(New Binding("Text", drRow, "Text"))
             Me.TextBox3.DataBindings.Add(New Binding("Text", drRow, "Subject"))
-            Me.ComboBox1.DataBindings.Add(New Binding("Text", drRow, "Time"))
+            ' The time is written by a chosen time and by OK after its check, so an emptied time is never stored
+            Me.ComboBox1.DataBindings.Add(New Binding("Text", drRow, "Time", False, DataSourceUpdateMode.Never))
             Dim DateBinding As New Binding("Value", drRow, "ItemDate")
             AddHandler DateBinding.Format, AddressOf DateFormat
             AddHandler DateBinding.Parse, AddressOf DateParse
@@ -189,7 +190,8 @@ Public Class DiaryEntry
             Try
 
                 ' Without a time nothing is saved and the dialog stays open.
-                If String.IsNullOrEmpty(drRow("Time").ToString) Then Exit Sub
+                If String.IsNullOrEmpty(ComboBox1.Text) Then Exit Sub
+                ComboBox1.DataBindings("Text").WriteValue()
 
                 'be sure there is a time for the entry
 
@@ -288,6 +290,7 @@ Public Class DiaryEntry
             ' DataRow column lookup ignores case, so "Itemdate" and "ItemDate" are the same
             ' column.
             drRow("Itemdate") = CDate(drRow("ItemDate")).Date.Add(New TimeSpan(myHour, myMinutes, 0))
+            ComboBox1.DataBindings("Text").WriteValue()
 
             If timeDiff = New TimeSpan(0) Then
                 drRow("Reminder") = DBNull.Value

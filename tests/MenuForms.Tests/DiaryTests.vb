@@ -55,6 +55,41 @@ Public Class DiaryTests
                        End Sub)
     End Sub
 
+    ' Day View: a stored entry double-clicked, its Time emptied and left (OK refuses), then Cancel.
+    <Fact>
+    Public Sub AnEntrysEmptiedTimeIsNotStoredAndCancelKeepsItInItsSlot()
+        Dim handler = Function(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim seen As New List(Of String)
+        Dim shown As Object() = Nothing
+        InDocumentArea(Sub()
+                           Dim diary = CType(RRdata.DisplayForms.ShowForm(GetType(IDEDiary), "Diary"), IDEDiary)
+                           handler("OnMouseDown").Invoke(diary.dayForm1.PictureBox2, {New MouseEventArgs(MouseButtons.Left, 1, 100, 210, 0)})
+                           diary.dayForm1.TextBox9.Text = "Time off"
+                           handler("OnKeyDown").Invoke(diary.dayForm1.TextBox9, {New KeyEventArgs(Keys.T)})
+                           handler("OnKeyDown").Invoke(diary.dayForm1.TextBox9, {New KeyEventArgs(Keys.Enter)})
+                           Application.DoEvents()
+                           Dim emptied As Boolean
+                           Dialogs.Handling(Sub(box)
+                                                If Dialogs.MessageText(box) IsNot Nothing Then seen.Add(Dialogs.MessageText(box)) : box.Close() : Return
+                                                Dim entry = TryCast(box, DiaryEntry)
+                                                If entry Is Nothing OrElse Not entry.Visible Then Return
+                                                If emptied Then entry.Button1.PerformClick() : entry.Button2.PerformClick() : Return
+                                                entry.ComboBox1.Text = ""
+                                                entry.ValidateChildren()
+                                                emptied = True
+                                            End Sub, Sub() handler("OnMouseDown").Invoke(diary.dayForm1.TextBox9, {New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)}))
+                           Application.DoEvents() ' the day view's redraw
+                           shown = {diary.dayForm1.TextBox9.Text, RRdata.DataServer.SQLQuery("Select Time From DiaryTable Where Subject = 'Time off'").Rows(0)(0)}
+                           RRdata.DiaryData.DiaryTable.Select("Subject = 'Time off'")(0).Delete()
+                           RRdata.DiaryData.Save()
+                           Dim page = CType(diary.Parent, Crownwood.DotNetMagic.Controls.TabPage)
+                           seen.AddRange(Dialogs.Answering(Sub() Workspace.Controller.CloseTabPage(page)))
+                           page.Dispose()
+                       End Sub)
+        Assert.Equal({"Time off", "11:30"}, shown)
+        Assert.Empty(seen)
+    End Sub
+
     ' Set Call Back on a candidate of the Contacts explorer, then Call Backs > Candidates lists it today.
     <Fact>
     Public Sub ACallBackSetOnACandidateIsListedInCallBacks()
