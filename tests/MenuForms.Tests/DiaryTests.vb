@@ -49,9 +49,7 @@ Public Class DiaryTests
                            ' The entry goes again, so the week test finds no other entry on today.
                            RRdata.DiaryData.DiaryTable.Select("Subject = 'Payroll run'")(0).Delete()
                            RRdata.DiaryData.Save()
-                           Dim page = CType(diary.Parent, Crownwood.DotNetMagic.Controls.TabPage)
-                           Assert.Empty(Dialogs.Answering(Sub() Workspace.Controller.CloseTabPage(page)))
-                           page.Dispose()
+                           Assert.Empty(ClosedThroughItsTab(diary))
                        End Sub)
     End Sub
 
@@ -72,9 +70,7 @@ Public Class DiaryTests
                            Assert.Equal("Staff party", diary.dayForm1.lbEvent.Text)
                            RRdata.DiaryData.DiaryTable.Select("Subject = 'Staff party'")(0).Delete() ' not to be in the week test's day
                            RRdata.DiaryData.Save()
-                           Dim page = CType(diary.Parent, Crownwood.DotNetMagic.Controls.TabPage)
-                           Assert.Empty(Dialogs.Answering(Sub() Workspace.Controller.CloseTabPage(page)))
-                           page.Dispose()
+                           Assert.Empty(ClosedThroughItsTab(diary))
                        End Sub)
     End Sub
 
@@ -105,9 +101,7 @@ Public Class DiaryTests
                            shown = {diary.dayForm1.TextBox9.Text, RRdata.DataServer.SQLQuery("Select Time From DiaryTable Where Subject = 'Time off'").Rows(0)(0)}
                            RRdata.DiaryData.DiaryTable.Select("Subject = 'Time off'")(0).Delete()
                            RRdata.DiaryData.Save()
-                           Dim page = CType(diary.Parent, Crownwood.DotNetMagic.Controls.TabPage)
-                           seen.AddRange(Dialogs.Answering(Sub() Workspace.Controller.CloseTabPage(page)))
-                           page.Dispose()
+                           seen.AddRange(ClosedThroughItsTab(diary))
                        End Sub)
         Assert.Equal({"Time off", "11:30"}, shown)
         Assert.Empty(seen)
@@ -196,5 +190,12 @@ Public Class DiaryTests
             If found IsNot Nothing Then Return found
         Next
         Return Nothing
+    End Function
+
+    ' Closes the diary as its tab's close button does, and returns the messages shown.
+    Private Shared Function ClosedThroughItsTab(diary As IDEDiary) As List(Of String)
+        Dim page = CType(diary.Parent, Crownwood.DotNetMagic.Controls.TabPage)
+        ClosedThroughItsTab = Dialogs.Answering(Sub() Workspace.Controller.CloseTabPage(page))
+        page.Dispose()
     End Function
 End Class
