@@ -126,9 +126,8 @@ Public Class WeekViewModel
     ''' <summary>
     ''' Reloads the week. The step order matters. AddTimeWorked needs the items, GetContracts looks
     ''' up operatives built by GetOperatives, and GetAvailability finds bookings in
-    ''' operative.NewContracts. An empty or rejected order string falls back to orderBy. With no
-    ''' bookings the list is left empty, Operatives is not rebuilt and WeekViewDataReady is not
-    ''' raised. Errors are shown, not rethrown.
+    ''' operative.NewContracts. An empty or rejected order string falls back to orderBy. Errors are
+    ''' shown, not rethrown.
     ''' </summary>
     Public Sub GetData(ByVal user As String, ByVal weekEnding As Date, ByVal orderByString As String)
         RSObjectModel.Application.ShowStatus(Me, "")
@@ -148,7 +147,6 @@ Public Class WeekViewModel
                 String.Format(query.ToString, weekEnding.ToString("yyyy-MM-dd"),
                 weekEnding.AddDays(-6).ToString("yyyy-MM-dd"), SqlText(user), order))
 
-            If dt.Rows.Count = 0 Then Exit Sub
             dtRateInstances = RSObjectModel.Application.DataService.DataServer.SQLQuery(String.Format(sqlRateInstances, weekEnding.ToString("yyyy-MM-dd")))
 
             Dim item As WeekViewObj = Nothing

@@ -114,6 +114,19 @@ Public Class BookingTests
         End Using
     End Sub
 
+    ' The Week View opened on a week with no bookings for its user lays out its grid and names the
+    ' week, as it does for a week with bookings.
+    <Fact>
+    Public Sub TheWeekViewOfAnEmptyWeekShowsItsLayout()
+        Using Start()
+            ControllerObj.CurrentUser = "Nobody"
+            ControllerObj.ShowPlan()
+            Dim form As WeekViewForm = Opened(Of WeekViewForm)()
+            Assert.Equal("Job", Ctl(Of DataGridView)(form, "DataGridView1").Columns("Role").HeaderText)
+            Assert.Equal(Monday.ToString("dd MMM yyyy") & " to " & Monday.AddDays(6).ToString("dd MMM yyyy"), Ctl(Of ToolStripTextBox)(form, "ToolStripTextBox1").Text)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ChangingRatesSavesThemToTheBooking()
         SeedBooking("RC1", "T2", 12D)
