@@ -408,6 +408,7 @@ Public Class ClientViewData
         If Not String.Equals(item.TileType, "Pending") Then Exit Sub
         If item.IsSelected Then
             RemoveTileSelection(item)
+            SetAppearance()
             Exit Sub
         End If
         If item.AllocatedTo = 4 Then ' Period Assignment

@@ -1170,7 +1170,7 @@ Public Class Controller
 
             p.Tag = AddTabItem("Booking", b, p)
             TabControl1.TabPages.Add(p)
-            TabControl1.TabPages("Booking").Selected = True
+            p.Selected = True
 
             Return b
 
@@ -1214,7 +1214,7 @@ Public Class Controller
             p.Tag = AddTabItem("Booking", b, p)
 
             TabControl1.TabPages.Add(p)
-            TabControl1.TabPages("Booking").Selected = True
+            p.Selected = True
 
             Return b
 

@@ -85,6 +85,37 @@ Public Class BookingTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ARequestTileClickedOffLosesItsSelectedColour()
+        Using Start()
+            Assert.True(New PendingContract With {.PendingId = "PR-OFF", .Position = "Rigger", .StartDate = Monday, .EndDate = Monday,
+                        .PositionsCount = 1, .Company = "Acme Ltd", .CompanyId = "CO1", .ClientId = "C1", .Mon = True}.Save())
+            ControllerObj.ShowClientView("C1", "CO1", "Acme Ltd", Monday)
+            Dim tile As ClientViewItem = ControllerObj.ClientViewData.TilesDays.First(Function(t) t.ContractId = "PR-OFF")
+            Dim unselected As Drawing.Color = tile.BackColor
+            ControllerObj.ClientViewData.SetSelected(tile)
+            ControllerObj.ClientViewData.SetSelected(tile)
+            Assert.Equal(unselected, tile.BackColor)
+        End Using
+    End Sub
+
+    ' A new booking's tab is shown in front of a booking tab already open.
+    <Fact>
+    Public Sub BookingSelectedDaysShowsTheNewBookingsTab()
+        SeedBooking("NT1", "T2", 12D)
+        Using Start()
+            Assert.True(New PendingContract With {.PendingId = "PR-TAB", .Position = "Fitter", .StartDate = Monday.AddDays(5), .EndDate = Monday.AddDays(5),
+                        .PositionsCount = 1, .Company = "Acme Ltd", .CompanyId = "CO1", .ClientId = "C1", .Sat = True}.Save())
+            ControllerObj.ShowClientView("C1", "CO1", "Acme Ltd", Monday)
+            ControllerObj.OpenContractForm("NT1")
+            Dim data As ClientViewData = ControllerObj.ClientViewData
+            data.SetSelected(data.TilesDays.First(Function(t) t.ContractId = "PR-TAB"))
+            ControllerObj.OperativesModel.SelectedOperativeId = "T3"
+            Assert.Empty(Dialogs.Answering(Sub() data.BookSelectedDays()))
+            Assert.Same(Opened(Of ContractForm)(), ControllerObj.TabControl.SelectedTab.Control)
+        End Using
+    End Sub
+
     ' The Week View closed as its tab's close button closes it, then opened again, moves a week on
     ' and back, and the closed view leaves the user that the whole screen shares.
     <Fact>
