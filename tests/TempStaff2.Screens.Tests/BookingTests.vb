@@ -85,6 +85,7 @@ Public Class BookingTests
         End Using
     End Sub
 
+    ' A selected request tile clicked again leaves the selection and shows its unselected colour.
     <Fact>
     Public Sub ARequestTileClickedOffLosesItsSelectedColour()
         Using Start()
