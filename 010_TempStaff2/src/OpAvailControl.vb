@@ -219,7 +219,7 @@ Public Class OpAvailControl
                                     End If
                                 End If
 
-                                Dim work As Boolean = True
+                                Dim work As Boolean = False
                                 Select Case contractDate.DayOfWeek
                                     Case DayOfWeek.Monday
                                         If myContract.WorkMon Then work = True
@@ -294,9 +294,11 @@ Public Class OpAvailControl
                 Else
                     thisContract.WorkSun = (CBool(row("WorkSun")))
                 End If
+                thisContract.WorkMon = True
                 thisContract.WorkThu = True
                 thisContract.WorkTue = True
                 thisContract.WorkWed = True
+                thisContract.WorkFri = True
                 Op.Contracts.Add(thisContract)
             End If
         Next

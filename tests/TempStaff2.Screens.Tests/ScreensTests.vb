@@ -1,7 +1,7 @@
 Imports System.IO
 Imports TempStaff2
 
-' The shifts, search, unfilled bookings, work record and accounts export screens, and the operatives list.
+' The shifts, search, unfilled bookings, availability, work record and accounts export screens, and the operatives list.
 <Collection("Server")>
 Public Class ScreensTests
     Private ReadOnly server As ServerFixture
@@ -83,6 +83,19 @@ Public Class ScreensTests
             Dim sheet As String = File.ReadAllText(Directory.GetFiles(output, "*.csv").Single())
             Assert.Contains(",Tina Worker,100,501,Jane Client,", sheet)
             Assert.Contains(",15.50,11.00,21.00,", sheet)
+        End Using
+    End Sub
+
+    ' A booking whose availability runs to the week end but works Monday to Friday shows its company on
+    ' the weekdays only.
+    <Fact>
+    Public Sub AvailabilityShowsABookingOnItsWorkingDaysOnly()
+        SeedBooking("AV1", "T3", 10D)
+        Query("Update Availability Set EndDate='" & Monday.AddDays(6).ToString("yyyy-MM-dd") & "' Where AvailabilityId='AAV1'")
+        Using Start()
+            ControllerObj.OpenAvailability()
+            Dim row As DataRowView = Ctl(Of BindingSource)(Opened(Of OpAvailability)(), "BindingSource1").Cast(Of DataRowView).Single(Function(r) r("ContactId").ToString = "T3")
+            Assert.Equal({True, True, False, False}, {"Mon", "Fri", "Sat", "Sun"}.Select(Function(d) row(d).ToString = "Acme Ltd"))
         End Using
     End Sub
 
