@@ -191,7 +191,7 @@ Public Class OpAvailability
                     For i As Integer = 0 To 6
                         j = -6 + i
                         PlaceAfter(DataGridView1, If(i = 0, "Username", .GetColumHeaders(i - 1)), .GetColumHeaders(i))
-                        DataGridView1.Columns(.GetColumHeaders(i)).HeaderText = .GetColumHeaders(i) & "/" & controller.WeekEnding.AddDays(j).ToString("dd")
+                        DataGridView1.Columns(.GetColumHeaders(i)).HeaderText = .GetColumHeaders(i) & "/" & OpControl.WeekEnding.AddDays(j).ToString("dd")
                     Next
                 End With
             End With

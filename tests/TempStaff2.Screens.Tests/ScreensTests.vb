@@ -99,6 +99,20 @@ Public Class ScreensTests
         End Using
     End Sub
 
+    ' A week picked in the list heads its day columns with that week's dates.
+    <Fact>
+    Public Sub AvailabilityHeadsAPickedWeekWithItsDates()
+        Using Start()
+            ControllerObj.OpenAvailability()
+            Dim form As OpAvailability = Opened(Of OpAvailability)()
+            Handling(Sub(f)
+                         Ctl(Of MonthCalendar)(f, "MonthCalendar1").SetDate(Monday.AddDays(7))
+                         Ctl(Of Button)(f, "Button1").PerformClick()
+                     End Sub, Sub() Ctl(Of ToolStripButton)(form, "ToolStripButton1").PerformClick())
+            Assert.Equal("Mon/" & Monday.AddDays(7).ToString("dd"), Ctl(Of DataGridView)(form, "DataGridView1").Columns("Mon").HeaderText)
+        End Using
+    End Sub
+
     ' The Delete key on a middle operative, just dragged in, removes that one from the list and the
     ' HotLists, though the handler's AcceptChanges resets the sorted list and the SelectionChanged
     ' handler reads the current row's item (GridDeleteKey); no blank row stays to be clicked, and the
