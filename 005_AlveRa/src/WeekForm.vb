@@ -273,9 +273,9 @@ Public Class WeekForm
             dv = dvSatSun
         End If
         Try
-            ' The UId travels as the drag data and is read back as text in DragDrop, so it must
+            ' The DiaryItemId travels as the drag data and is read back as text in DragDrop, so it must
             ' convert cleanly to a string.
-            sender.DoDragDrop(dv.Item(index.Item(0)).Item("UId"), DragDropEffects.Copy)
+            sender.DoDragDrop(dv.Item(index.Item(0)).Item("DiaryItemId"), DragDropEffects.Copy)
         Catch
         End Try
     End Sub
@@ -286,8 +286,8 @@ Public Class WeekForm
     ''' </summary>
     Private Sub ListViewWeek_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles ListView2.DragDrop, ListView3.DragDrop, ListView4.DragDrop, ListView5.DragDrop, ListView6.DragDrop, ListView7.DragDrop
         Dim sID As String = e.Data.GetData(DataFormats.Text).ToString
-        Dim dr() As DataRow = DiaryData.DiaryTable.Select("UId = '" & Replace(sID, "'", "''") & "'")
-        ' Text that matches no UId, for example text from another program, is ignored.
+        Dim dr() As DataRow = DiaryData.DiaryTable.Select("DiaryItemId = '" & Replace(sID, "'", "''") & "'")
+        ' Text that matches no DiaryItemId, for example text from another program, is ignored.
         If dr.Length = 0 Then Exit Sub
         dr(0)("Username") = sCurrentDiary
         dr(0)("Type") = 0
@@ -308,7 +308,7 @@ Public Class WeekForm
         End If
     End Sub
     Private Sub ListViewWeek_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles ListView2.DragEnter, ListView3.DragEnter, ListView4.DragEnter, ListView5.DragEnter, ListView6.DragEnter, ListView7.DragEnter
-        ' Every drag is accepted here. Only the UId lookup in DragDrop decides whether anything
+        ' Every drag is accepted here. Only the DiaryItemId lookup in DragDrop decides whether anything
         ' changes.
         e.Effect = DragDropEffects.All
     End Sub

@@ -184,6 +184,30 @@ Public Class DiaryTests
                        End Sub)
     End Sub
 
+    ' Week View: an entry on Thursday dragged onto Friday's list.
+    <Fact>
+    Public Sub AWeekEntryDroppedOnAnotherDayMovesToThatDay()
+        Dim friday As Date = Date.Today.AddDays(4 - (CInt(Date.Today.DayOfWeek) + 6) Mod 7)
+        InDocumentArea(Sub()
+                           Dim entry As DataRow = RRdata.DiaryData.GetNewEntry
+                           entry("Type") = 0
+                           entry("Username") = "Admin"
+                           entry("ItemDate") = friday.AddDays(-1).AddHours(15)
+                           entry("Time") = "15:00"
+                           entry("Subject") = "Moved visit"
+                           RRdata.DiaryData.DiaryTable.Rows.Add(entry)
+                           Dim diary = CType(RRdata.DisplayForms.ShowForm(GetType(IDEDiary), "Diary"), IDEDiary)
+                           diary.ShowForm(1)
+                           Dim drop = GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                           drop.Invoke(diary.weekForm.ListView6, {New DragEventArgs(New DataObject(DataFormats.Text, entry("DiaryItemId").ToString), 0, 0, 0, DragDropEffects.All, DragDropEffects.Copy)})
+                           Assert.Equal(friday, CDate(entry("ItemDate")))
+                           Assert.Contains("Moved visit", diary.weekForm.ListView6.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text))
+                           entry.Delete()
+                           RRdata.DiaryData.Save()
+                           Assert.Empty(ClosedThroughItsTab(diary))
+                       End Sub)
+    End Sub
+
     Private Shared Function Inside(Of T As Control)(parent As Control) As T
         For Each c As Control In parent.Controls
             Dim found As T = If(TryCast(c, T), Inside(Of T)(c))
