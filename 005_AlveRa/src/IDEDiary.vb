@@ -582,7 +582,7 @@ Partial Public Class IDEDiary
             weekForm.SetupWeek(dCurrentDate)
             taskForm1.ShowTasks(dCurrentDate)
             ' Today returns to the Day tab unless the CallBack tab is showing.
-            If TabControl1.TabPages("CallBack").Selected = False Then TabControl1.TabPages(0).Selected = True
+            If TabControl1.TabPages("CallBack") Is Nothing OrElse TabControl1.TabPages("CallBack").Selected = False Then TabControl1.TabPages(0).Selected = True
             Textbox28.Text = ""  'disable any edit still in progress
         Catch
             'ignore if no recruiter selected

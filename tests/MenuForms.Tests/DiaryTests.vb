@@ -208,6 +208,18 @@ Public Class DiaryTests
                        End Sub)
     End Sub
 
+    ' Week View, then Today on the diary's tool strip.
+    <Fact>
+    Public Sub TodayFromTheWeekViewShowsTheDay()
+        InDocumentArea(Sub()
+                           Dim diary = CType(RRdata.DisplayForms.ShowForm(GetType(IDEDiary), "Diary"), IDEDiary)
+                           diary.ShowForm(1)
+                           diary.ToolStripButton16.PerformClick()
+                           Assert.Equal("Day", diary.TabControl1.SelectedTab.Title)
+                           Assert.Empty(ClosedThroughItsTab(diary))
+                       End Sub)
+    End Sub
+
     Private Shared Function Inside(Of T As Control)(parent As Control) As T
         For Each c As Control In parent.Controls
             Dim found As T = If(TryCast(c, T), Inside(Of T)(c))
