@@ -534,7 +534,7 @@ Public Class V2Attachment
                         Try
                             Dim row As DataRow = RRdata.DiaryData.DiaryTable.Rows.Find(dr("Ref"))
                             If row IsNot Nothing Then
-                                Dim DiaryForm As New DiaryEntry(CStr(row("UId")), False)
+                                Dim DiaryForm As New DiaryEntry(CStr(row("DiaryItemId")), False)
                                 DiaryForm.MdiParent = Form1.FormObj
                                 DiaryForm.Show()
                             End If
@@ -686,11 +686,11 @@ Public Class V2Attachment
                 Dim appSettings As Settings = CType(RSObjectModel.Application.Settings, Settings)
 
                 If appSettings.CanDeleteAttachments Then
-                    ' Removing a diary attachment also deletes every diary row whose UId equals
+                    ' Removing a diary attachment also deletes every diary row whose DiaryItemId equals
                     ' the attachment's Ref.
                     If CInt(dr.Item("AttachmentType")) = 3 Then
                         'Diary entry - find associated diary row and remove it
-                        Dim drows() As DataRow = RRdata.DiaryData.DiaryTable.Select(String.Format("UId = '{0}'", dr("Ref").ToString))
+                        Dim drows() As DataRow = RRdata.DiaryData.DiaryTable.Select(String.Format("DiaryItemId = '{0}'", dr("Ref").ToString))
                         If drows.Length > 0 Then
                             Dim row As DataRow
                             For Each row In drows
