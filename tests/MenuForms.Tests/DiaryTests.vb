@@ -14,14 +14,7 @@ Public Class DiaryTests
         InDocumentArea(Sub()
                            Dim diary = CType(RRdata.DisplayForms.ShowForm(GetType(IDEDiary), "Diary"), IDEDiary)
                            diary.ShowForm(1)
-                           Dialogs.Handling(Sub(box)
-                                                Dim entry = TryCast(box, DiaryEntry)
-                                                If entry Is Nothing OrElse Not entry.Visible Then Return
-                                                entry.TextBox3.Text = "Interview prep"
-                                                entry.ComboBox1.Text = "14:00"
-                                                entry.ValidateChildren()
-                                                entry.Button1.PerformClick()
-                                            End Sub, Sub() diary.weekForm.NewEntry(2))
+                           Dialogs.Handling(Entering("Interview prep", "14:00"), Sub() diary.weekForm.NewEntry(2))
                            Assert.Equal({"14:00", "Interview prep"}, diary.weekForm.ListView4.Items.Cast(Of ListViewItem).Single.SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(1).Select(Function(s) s.Text))
                            Application.DoEvents() ' the day view's redraw
                            diary.DisplayDay(wednesday)
@@ -58,14 +51,7 @@ Public Class DiaryTests
     Public Sub AnEventForThisDayWithATimeIsOnTheBanner()
         InDocumentArea(Sub()
                            Dim diary = CType(RRdata.DisplayForms.ShowForm(GetType(IDEDiary), "Diary"), IDEDiary)
-                           Dialogs.Handling(Sub(box)
-                                                Dim entry = TryCast(box, DiaryEntry)
-                                                If entry Is Nothing OrElse Not entry.Visible Then Return
-                                                entry.TextBox3.Text = "Staff party"
-                                                entry.ComboBox1.Text = "09:00"
-                                                entry.ValidateChildren()
-                                                entry.Button1.PerformClick()
-                                            End Sub, Sub() diary.dayForm1.NewEntry("", 1))
+                           Dialogs.Handling(Entering("Staff party", "09:00"), Sub() diary.dayForm1.NewEntry("", 1))
                            Assert.True(diary.dayForm1.lbEvent.Visible)
                            Assert.Equal("Staff party", diary.dayForm1.lbEvent.Text)
                            RRdata.DiaryData.DiaryTable.Select("Subject = 'Staff party'")(0).Delete() ' not to be in the week test's day
@@ -226,6 +212,18 @@ Public Class DiaryTests
             If found IsNot Nothing Then Return found
         Next
         Return Nothing
+    End Function
+
+    ' OK in the diary's entry dialog, once it shows, with the given subject and time.
+    Private Shared Function Entering(subject As String, time As String) As Action(Of Form)
+        Return Sub(box)
+                   Dim entry = TryCast(box, DiaryEntry)
+                   If entry Is Nothing OrElse Not entry.Visible Then Return
+                   entry.TextBox3.Text = subject
+                   entry.ComboBox1.Text = time
+                   entry.ValidateChildren()
+                   entry.Button1.PerformClick()
+               End Sub
     End Function
 
     ' Closes the diary as its tab's close button does, and returns the messages shown.
