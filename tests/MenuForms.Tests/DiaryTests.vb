@@ -29,14 +29,9 @@ Public Class DiaryTests
     ' Day View: a click on today's 11:30 slot, a subject typed and Enter.
     <Fact>
     Public Sub ASubjectTypedIntoADaySlotIsStored()
-        Dim handler = Function(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         InDocumentArea(Sub()
                            Dim diary = CType(RRdata.DisplayForms.ShowForm(GetType(IDEDiary), "Diary"), IDEDiary)
-                           handler("OnMouseDown").Invoke(diary.dayForm1.PictureBox2, {New MouseEventArgs(MouseButtons.Left, 1, 100, 210, 0)})
-                           diary.dayForm1.TextBox9.Text = "Payroll run"
-                           handler("OnKeyDown").Invoke(diary.dayForm1.TextBox9, {New KeyEventArgs(Keys.P)})
-                           handler("OnKeyDown").Invoke(diary.dayForm1.TextBox9, {New KeyEventArgs(Keys.Enter)})
-                           Application.DoEvents() ' the day view's redraw
+                           TypedIntoTheHalfPastElevenSlot(diary, "Payroll run")
                            Dim saved As DataRow = RRdata.DataServer.SQLQuery("Select ItemDate, Time, Username, Type From DiaryTable Where Subject = 'Payroll run'").Rows(0)
                            Assert.Equal({Date.Today, "11:30", "Admin", "0"}, {CDate(saved(0)), saved(1), saved(2), saved(3).ToString})
                            ' The entry goes again, so the week test finds no other entry on today.
@@ -63,16 +58,11 @@ Public Class DiaryTests
     ' Day View: a stored entry double-clicked, its Time emptied and left (OK refuses), then Cancel.
     <Fact>
     Public Sub AnEntrysEmptiedTimeIsNotStoredAndCancelKeepsItInItsSlot()
-        Dim handler = Function(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim seen As New List(Of String)
         Dim shown As Object() = Nothing
         InDocumentArea(Sub()
                            Dim diary = CType(RRdata.DisplayForms.ShowForm(GetType(IDEDiary), "Diary"), IDEDiary)
-                           handler("OnMouseDown").Invoke(diary.dayForm1.PictureBox2, {New MouseEventArgs(MouseButtons.Left, 1, 100, 210, 0)})
-                           diary.dayForm1.TextBox9.Text = "Time off"
-                           handler("OnKeyDown").Invoke(diary.dayForm1.TextBox9, {New KeyEventArgs(Keys.T)})
-                           handler("OnKeyDown").Invoke(diary.dayForm1.TextBox9, {New KeyEventArgs(Keys.Enter)})
-                           Application.DoEvents()
+                           TypedIntoTheHalfPastElevenSlot(diary, "Time off")
                            Dim emptied As Boolean
                            Dialogs.Handling(Sub(box)
                                                 If Dialogs.MessageText(box) IsNot Nothing Then seen.Add(Dialogs.MessageText(box)) : box.Close() : Return
@@ -82,7 +72,7 @@ Public Class DiaryTests
                                                 entry.ComboBox1.Text = ""
                                                 entry.ValidateChildren()
                                                 emptied = True
-                                            End Sub, Sub() handler("OnMouseDown").Invoke(diary.dayForm1.TextBox9, {New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)}))
+                                            End Sub, Sub() Raiser("OnMouseDown").Invoke(diary.dayForm1.TextBox9, {New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)}))
                            Application.DoEvents() ' the day view's redraw
                            shown = {diary.dayForm1.TextBox9.Text, RRdata.DataServer.SQLQuery("Select Time From DiaryTable Where Subject = 'Time off'").Rows(0)(0)}
                            RRdata.DiaryData.DiaryTable.Select("Subject = 'Time off'")(0).Delete()
@@ -184,8 +174,7 @@ Public Class DiaryTests
                            RRdata.DiaryData.DiaryTable.Rows.Add(entry)
                            Dim diary = CType(RRdata.DisplayForms.ShowForm(GetType(IDEDiary), "Diary"), IDEDiary)
                            diary.ShowForm(1)
-                           Dim drop = GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                           drop.Invoke(diary.weekForm.ListView6, {New DragEventArgs(New DataObject(DataFormats.Text, entry("DiaryItemId").ToString), 0, 0, 0, DragDropEffects.All, DragDropEffects.Copy)})
+                           Raiser("OnDragDrop").Invoke(diary.weekForm.ListView6, {New DragEventArgs(New DataObject(DataFormats.Text, entry("DiaryItemId").ToString), 0, 0, 0, DragDropEffects.All, DragDropEffects.Copy)})
                            Assert.Equal(friday, CDate(entry("ItemDate")))
                            Assert.Contains("Moved visit", diary.weekForm.ListView6.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text))
                            entry.Delete()
@@ -213,6 +202,20 @@ Public Class DiaryTests
         Next
         Return Nothing
     End Function
+
+    ' A control's protected event raiser, such as OnKeyDown, which the control's window messages call.
+    Private Shared Function Raiser(name As String) As Reflection.MethodInfo
+        Return GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+    End Function
+
+    ' Day View: a click on today's 11:30 slot, the subject typed and Enter, then the day view's redraw.
+    Private Shared Sub TypedIntoTheHalfPastElevenSlot(diary As IDEDiary, subject As String)
+        Raiser("OnMouseDown").Invoke(diary.dayForm1.PictureBox2, {New MouseEventArgs(MouseButtons.Left, 1, 100, 210, 0)})
+        diary.dayForm1.TextBox9.Text = subject
+        Raiser("OnKeyDown").Invoke(diary.dayForm1.TextBox9, {New KeyEventArgs(CType(AscW(subject(0)), Keys))})
+        Raiser("OnKeyDown").Invoke(diary.dayForm1.TextBox9, {New KeyEventArgs(Keys.Enter)})
+        Application.DoEvents()
+    End Sub
 
     ' OK in the diary's entry dialog, once it shows, with the given subject and time.
     Private Shared Function Entering(subject As String, time As String) As Action(Of Form)
