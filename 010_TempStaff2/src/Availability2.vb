@@ -480,8 +480,12 @@ Public Class Availability2
         Call SetDate(calendarDisplayDate)
     End Sub
 
+    ''' <summary>
+    ''' Deletes the booking on currentCellDate, under the same date rule as the menu actions.
+    ''' </summary>
     Private Sub OnDeleteBooking()
-
+        CalendarModel1.DeleteBooking(currentCellDate)
+        Call OnOpenContact(contactId)
     End Sub
 
     ''' <summary>
@@ -579,11 +583,7 @@ Public Class Availability2
         Call OnCalendarForward()
     End Sub
 
-    ''' <summary>
-    ''' Deletes the booking on currentCellDate, under the same date rule as the menu actions.
-    ''' </summary>
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        CalendarModel1.DeleteBooking(currentCellDate)
-        Call OnOpenContact(contactId)
+        Call OnDeleteBooking()
     End Sub
 End Class

@@ -134,4 +134,33 @@ Public Class ScreensTests
             Next
         End Using
     End Sub
+
+    ' Operatives > Delete Calendar Booking asks, as the calendar's own button does, about the booking
+    ' on the day pressed in the operative's calendar: No keeps it, Yes removes its rows.
+    <Fact>
+    Public Sub DeleteCalendarBookingRemovesTheBookingOnThePressedDay()
+        Seed("Contacts", "ContactId", "T5", "Descriptor", 2, "DisplayName", "Dee Cal")
+        SeedBooking("DC1", "T5", 11D)
+        Seed("RateInstances", "RateInstanceId", "RDC1", "ContractId", "DC1", "RateId", "RDC", "StartDate", Monday, "ExpiryDate", Monday.AddDays(4), "PayRate", 11, "ChargeRate", 21)
+        Using main As TempsMain = Start()
+            Dim grid As DataGridView = Ctl(Of DataGridView)(ControllerObj.OperativeDblClick("T5", "Dee Cal", False), "Calendar1")
+            Application.DoEvents()
+            Dim item As ToolStripItem = CType(Ctl(Of MenuStrip)(main, "MenuStrip1").Items.Cast(Of ToolStripItem).First(Function(m) m.Text = "Operatives"), ToolStripMenuItem).DropDownItems.Cast(Of ToolStripItem).First(Function(m) m.Text = "Delete Calendar Booking")
+            For Each answer In {"No", "Yes"}
+                Dim day As Object = grid.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of Object)).First(Function(c) c.StartTime = Monday.AddDays(1))
+                Dim cell As Drawing.Rectangle = grid.GetCellDisplayRectangle(day.ColumnIndex, day.RowIndex, False)
+                GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0)})
+                Dim asked As New List(Of String)
+                Dialogs.Handling(Sub(f)
+                                     If MessageText(f) Is Nothing Then Return
+                                     asked.Add(MessageText(f))
+                                     f.Controls.OfType(Of Button).First(Function(b) b.Text = answer).PerformClick()
+                                 End Sub, Sub() item.PerformClick())
+                Assert.Equal({"Are you sure you want to delete the booking with Acme Ltd?"}, asked)
+                Assert.Equal(If(answer = "No", 1, 0), Query("Select * From Contracts2 Where ContractId='DC1'").Rows.Count)
+            Next
+            Assert.Empty(Query("Select * From Availability Where ContractId='DC1'").Rows)
+            Assert.Empty(Query("Select * From RateInstances Where ContractId='DC1'").Rows)
+        End Using
+    End Sub
 End Class
