@@ -535,6 +535,7 @@ Public Class Contract
         End Get
         Set(ByVal Value As String)
             rateId1 = Value
+            OnPropertyChanged("RateId")
         End Set
     End Property
 

@@ -150,7 +150,8 @@ Public Class ContractForm
 
     ''' <summary>
     ''' The rate entered is saved as a rate of the booking's company with an instance for the
-    ''' booking's dates, and joins the booking's rates.
+    ''' booking's dates, and joins the booking's rates. A booking with no rate yet takes its pay,
+    ''' charge and rate id.
     ''' </summary>
     Private Sub NewRateButton_Click(sender As Object, e As EventArgs) Handles NewRateButton.Click
         Using box As New RateBox(Booking)
@@ -166,6 +167,12 @@ Public Class ContractForm
                 Return
             End If
             Booking.Rates.Add(rate)
+            If String.IsNullOrEmpty(Booking.RateId) Then
+                Booking.PayRate = rate.PayRate
+                Booking.ChargeRate = rate.ChargeRate
+                Booking.RateId = rate.RateId
+                PropertyGrid1.Refresh()
+            End If
         End Using
         ShowRates()
     End Sub

@@ -76,13 +76,7 @@ Public Class BookingFormTests
         Using Start()
             ControllerObj.OpenContractForm("RB1")
             Dim form As ContractForm = Opened(Of ContractForm)()
-            Dialogs.Handling(Sub(f)
-                                 If Not TypeOf f Is RateBox Then Return
-                                 Ctl(Of TextBox)(f, "TextBox1").Text = "Weekend Rate"
-                                 Ctl(Of TextBox)(f, "TextBox2").Text = "14"
-                                 Ctl(Of TextBox)(f, "TextBox4").Text = "24"
-                                 Ctl(Of Button)(f, "Button1").PerformClick()
-                             End Sub, Sub() Ctl(Of ToolStripButton)(form, "NewRateButton").PerformClick())
+            NewRate(form, "Weekend Rate", "14", "24")
             Dim rate As DataRow = Query("Select * From Rates INNER JOIN RateInstances ON Rates.RateId = RateInstances.RateId Where ContractId='RB1'").Rows(0)
             Assert.Equal(("Weekend Rate", 14D, 24D), (rate("RateName").ToString, CDec(rate("PayRate")), CDec(rate("ChargeRate"))))
             Dim grid As DataGridView = Ctl(Of DataGridView)(form, "DataGridView1")
@@ -94,6 +88,23 @@ Public Class BookingFormTests
                                  Ctl(Of Button)(f, "Button3").PerformClick()
                              End Sub, Sub() GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(0, 0)}))
             Assert.Equal(Monday.AddDays(3), CDate(Query("Select ExpiryDate From RateInstances Where ContractId='RB1'").Rows(0)(0)))
+
+            ' The booking had no rate, so it takes the first new one's pay and charge; a second keeps them.
+            NewRate(form, "Night Rate", "16", "26")
+            Assert.Contains("Booking saved", Dialogs.Answering(Sub() Ctl(Of ToolStripButton)(form, "SaveButton").PerformClick()))
+            Dim booking As DataRow = Query("Select Contracts2.PayRate, Contracts2.ChargeRate, RateName From Contracts2 INNER JOIN Rates ON Contracts2.CandidateProvider = Rates.RateId Where ContractId='RB1'").Rows(0)
+            Assert.Equal((14D, 24D, "Weekend Rate"), (CDec(booking(0)), CDec(booking(1)), booking(2).ToString))
         End Using
+    End Sub
+
+    ' A rate typed into the booking form's New Rate box.
+    Private Sub NewRate(form As ContractForm, name As String, pay As String, charge As String)
+        Dialogs.Handling(Sub(f)
+                             If Not TypeOf f Is RateBox Then Return
+                             Ctl(Of TextBox)(f, "TextBox1").Text = name
+                             Ctl(Of TextBox)(f, "TextBox2").Text = pay
+                             Ctl(Of TextBox)(f, "TextBox4").Text = charge
+                             Ctl(Of Button)(f, "Button1").PerformClick()
+                         End Sub, Sub() Ctl(Of ToolStripButton)(form, "NewRateButton").PerformClick())
     End Sub
 End Class
