@@ -77,7 +77,7 @@ Public Class Availability2
         ' Handlers are detached before controller, CalendarModel1 and Calendar1 are set to
         ' Nothing, so a later controller event cannot reach a torn-down form.
         RemoveHandler controller.RefreshAvailabilityCalendar, AddressOf OnRefresh
-        RemoveHandler controller.CalendarDeleteCurrentContract, AddressOf OnDeleteBooking
+        RemoveHandler controller.CalendarDeleteCurrentContract, AddressOf OnDeleteCurrentContract
         RemoveHandler controller.CalendarBack, AddressOf OnCalendarBack
         RemoveHandler controller.CalendarForward, AddressOf OnCalendarForward
 
@@ -123,7 +123,7 @@ Public Class Availability2
         Call OnOpenContact(contactId)
 
         AddHandler controller.RefreshAvailabilityCalendar, AddressOf OnRefresh
-        AddHandler controller.CalendarDeleteCurrentContract, AddressOf OnDeleteBooking
+        AddHandler controller.CalendarDeleteCurrentContract, AddressOf OnDeleteCurrentContract
         AddHandler controller.CalendarBack, AddressOf OnCalendarBack
         AddHandler controller.CalendarForward, AddressOf OnCalendarForward
         AddHandler controller.UpdateCalendar, Sub(a0) OnRefresh()
@@ -478,6 +478,13 @@ Public Class Availability2
     Private Sub OnCalendarBack()
         calendarDisplayDate = calendarDisplayDate.AddMonths(-1)
         Call SetDate(calendarDisplayDate)
+    End Sub
+
+    ''' <summary>
+    ''' The menu's delete reaches every open calendar; only the one on screen acts on it.
+    ''' </summary>
+    Private Sub OnDeleteCurrentContract()
+        If controller.ActiveTab IsNot Nothing AndAlso controller.ActiveTab.ItemInstance Is Me Then OnDeleteBooking()
     End Sub
 
     ''' <summary>

@@ -74,6 +74,7 @@ Public Class ContractForm
             MessageBox.Show("Booking saved")
         End If
         Controller1.RefreshAvailability()
+        Controller1.RefreshCalendar()
     End Sub
 
     ''' <summary>
@@ -132,6 +133,7 @@ Public Class ContractForm
                 SaveTable(saved)
             End If
             Controller1.RefreshAvailability()
+            Controller1.RefreshCalendar()
         End Using
     End Sub
 

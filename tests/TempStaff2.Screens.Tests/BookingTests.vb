@@ -6,9 +6,13 @@ Public Class BookingTests
     Public Sub New(server As ServerFixture)
     End Sub
 
+    ' The operative's calendar, open in a tab behind, shows the saved booking's days.
     <Fact>
     Public Sub NewBookingSavesTheTempsBookingAtTheClient()
         Using Start()
+            Dim calendar As Kobush.Windows.Forms.Calendar = Ctl(Of Kobush.Windows.Forms.Calendar)(ControllerObj.OperativeDblClick("T1", "Tom Temp", False), "Calendar1")
+            Dim shown = Function() calendar.CalendarEvents.Where(Function(a) a.Text = "Acme Ltd" AndAlso a.StartTime >= Monday AndAlso a.StartTime <= Monday.AddDays(2)).Count()
+            Dim before As Integer = shown()
             ControllerObj.ShowBookingForm()
             Dim form As NewBookingForm = Opened(Of NewBookingForm)()
             Ctl(Of ComboBox)(form, "ComboBox2").SelectedValue = "T1"
@@ -26,6 +30,7 @@ Public Class BookingTests
             Dim booked As DataTable = Query("Select * From Availability Where Designator='Booked' AND ContractId='" & saved("ContractId").ToString & "'")
             Assert.Equal(Monday.AddDays(2), CDate(booked.Rows(0)("EndDate")))
             Assert.Equal(1, Query("Select * From Journal Where Event=36 AND Text='" & saved("ContractId").ToString & "'").Rows.Count)
+            Assert.Equal(before + 3, shown())
         End Using
     End Sub
 

@@ -136,20 +136,27 @@ Public Class ScreensTests
     End Sub
 
     ' Operatives > Delete Calendar Booking asks, as the calendar's own button does, about the booking
-    ' on the day pressed in the operative's calendar: No keeps it, Yes removes its rows.
+    ' on the day pressed in the calendar on screen: No keeps it, Yes removes its rows. Another
+    ' operative's calendar, open behind it with its booked day pressed, keeps its booking.
     <Fact>
     Public Sub DeleteCalendarBookingRemovesTheBookingOnThePressedDay()
         Seed("Contacts", "ContactId", "T5", "Descriptor", 2, "DisplayName", "Dee Cal")
+        Seed("Contacts", "ContactId", "T6", "Descriptor", 2, "DisplayName", "Eve Cal")
         SeedBooking("DC1", "T5", 11D)
+        SeedBooking("DC2", "T6", 12D)
         Seed("RateInstances", "RateInstanceId", "RDC1", "ContractId", "DC1", "RateId", "RDC", "StartDate", Monday, "ExpiryDate", Monday.AddDays(4), "PayRate", 11, "ChargeRate", 21)
         Using main As TempsMain = Start()
+            Dim press = Sub(calendar As DataGridView)
+                            Dim day As Object = calendar.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of Object)).First(Function(c) c.StartTime = Monday.AddDays(1))
+                            Dim cell As Drawing.Rectangle = calendar.GetCellDisplayRectangle(day.ColumnIndex, day.RowIndex, False)
+                            GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(calendar, {New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0)})
+                        End Sub
+            press(Ctl(Of DataGridView)(ControllerObj.OperativeDblClick("T6", "Eve Cal", False), "Calendar1"))
             Dim grid As DataGridView = Ctl(Of DataGridView)(ControllerObj.OperativeDblClick("T5", "Dee Cal", False), "Calendar1")
             Application.DoEvents()
             Dim item As ToolStripItem = CType(Ctl(Of MenuStrip)(main, "MenuStrip1").Items.Cast(Of ToolStripItem).First(Function(m) m.Text = "Operatives"), ToolStripMenuItem).DropDownItems.Cast(Of ToolStripItem).First(Function(m) m.Text = "Delete Calendar Booking")
             For Each answer In {"No", "Yes"}
-                Dim day As Object = grid.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of Object)).First(Function(c) c.StartTime = Monday.AddDays(1))
-                Dim cell As Drawing.Rectangle = grid.GetCellDisplayRectangle(day.ColumnIndex, day.RowIndex, False)
-                GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0)})
+                press(grid)
                 Dim asked As New List(Of String)
                 Dialogs.Handling(Sub(f)
                                      If MessageText(f) Is Nothing Then Return
@@ -161,6 +168,7 @@ Public Class ScreensTests
             Next
             Assert.Empty(Query("Select * From Availability Where ContractId='DC1'").Rows)
             Assert.Empty(Query("Select * From RateInstances Where ContractId='DC1'").Rows)
+            Assert.Single(Query("Select * From Contracts2 Where ContractId='DC2'").Rows)
         End Using
     End Sub
 End Class
