@@ -432,6 +432,7 @@ Partial Public Class DalroNor
 			SectorChanged(Id, BindingSource1.Current("Sector").ToString)
 
 			NextCall()
+			SetTrafficLights()
 
 			' The row state is read before ClearNulls, binding and template fallbacks fill in
 			' values. A row that arrived Unchanged is put back to Unchanged, so opening a record
@@ -477,7 +478,6 @@ Partial Public Class DalroNor
 
             DisableOnStatus()
 			ShowPhoto()
-			SetTrafficLights()
 
 		Catch ex As Exception
 
