@@ -1,5 +1,5 @@
 ' Closing a record's tab that is not the last one brings the next record's tab to the front with
-' its window shown.
+' its window shown; closing a contact's tab without an edit keeps what other screens wrote.
 <Collection("Server")>
 Public Class TabCloseTests
     Public Sub New(server As ServerFixture)
@@ -19,5 +19,17 @@ Public Class TabCloseTests
             Workspace.Activate(window)
             Workspace.Answering(Sub() Workspace.CloseActive())
         Next
+    End Sub
+
+    ' A saved candidate opened again, its JobTitle changed behind the tab (as Admin > SQL Command
+    ' does), the tab closed without an edit.
+    <Fact>
+    Public Sub ClosingAnUneditedContactKeepsWhatAnotherScreenWrote()
+        Dim id = Workspace.NewContact(2, "Una", "Edited").Id
+        Assert.True(Workspace.CloseActive())
+        RRdata.DisplayForms.ShowForm(GetType(Contact2), "Una Edited", id, 2)
+        RRdata.DataSave.SQLNonQuery($"Update Contacts Set JobTitle = 'Welder' Where ContactId = '{id}'")
+        Assert.True(Workspace.CloseActive())
+        Assert.Equal("Welder", Workspace.Stored("Contacts", $"ContactId = '{id}'").Single()("JobTitle"))
     End Sub
 End Class
