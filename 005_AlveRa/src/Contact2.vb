@@ -426,6 +426,12 @@ Public Class Contact2
         Try
             If refs IsNot Nothing Then StoreReferences()
             DataSource.EndEdits()
+            ' A box that only had focus writes its value back; a row whose values all stand as loaded is not a change.
+            For Each table As DataTable In dsData.Tables
+                For Each row As DataRow In table.Select("", "", DataViewRowState.ModifiedCurrent)
+                    If table.Columns.Cast(Of DataColumn).All(Function(c) Object.Equals(row(c, DataRowVersion.Original), row(c))) Then row.AcceptChanges()
+                Next
+            Next
             If Not dsData.HasChanges Then
                 CloseDown()
                 Return True

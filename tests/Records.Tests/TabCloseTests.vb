@@ -22,13 +22,14 @@ Public Class TabCloseTests
     End Sub
 
     ' A saved candidate opened again, its JobTitle changed behind the tab (as Admin > SQL Command
-    ' does), the tab closed without an edit.
+    ' does), its Job Title box left unedited (its binding writes the loaded value back), the tab closed.
     <Fact>
     Public Sub ClosingAnUneditedContactKeepsWhatAnotherScreenWrote()
         Dim id = Workspace.NewContact(2, "Una", "Edited").Id
         Assert.True(Workspace.CloseActive())
         RRdata.DisplayForms.ShowForm(GetType(Contact2), "Una Edited", id, 2)
         RRdata.DataSave.SQLNonQuery($"Update Contacts Set JobTitle = 'Welder' Where ContactId = '{id}'")
+        Workspace.Active(Of Contact2)().Controls.Find("TextBox2", True).Select(Function(c) c.DataBindings("Text")).Single(Function(b) b IsNot Nothing AndAlso b.BindingMemberInfo.BindingField = "JobTitle").WriteValue()
         Assert.True(Workspace.CloseActive())
         Assert.Equal("Welder", Workspace.Stored("Contacts", $"ContactId = '{id}'").Single()("JobTitle"))
     End Sub
