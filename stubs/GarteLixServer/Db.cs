@@ -104,7 +104,7 @@ namespace GarteLix
             return dt;
         }
 
-        // Applies the Added, Modified and Deleted rows of every table the database has, matched by primary key.
+        // Applies the Added, Modified (changed columns only) and Deleted rows of every table the database has, matched by primary key.
         public static string Save(DataSet ds)
         {
             if (ds == null) return "ok";
@@ -132,8 +132,11 @@ namespace GarteLix
                                 }
                                 else if (row.RowState == DataRowState.Modified && key.All(dt.Columns.Contains))
                                 {
-                                    sql = $"UPDATE [{table}] SET {string.Join(", ", cols.Select((c, i) => $"[{c.ColumnName}] = @p{i}"))} WHERE {where}";
-                                    args.AddRange(cols.Select(c => row[c]));
+                                    // Only the columns this copy changed, so a screen's older copy keeps what another wrote.
+                                    var changed = cols.Where(c => !Equals(row[c, DataRowVersion.Original], row[c])).ToList();
+                                    if (changed.Count == 0) continue;
+                                    sql = $"UPDATE [{table}] SET {string.Join(", ", changed.Select((c, i) => $"[{c.ColumnName}] = @p{i}"))} WHERE {where}";
+                                    args.AddRange(changed.Select(c => row[c]));
                                 }
                                 else if (row.RowState == DataRowState.Deleted && key.All(dt.Columns.Contains))
                                     sql = $"DELETE FROM [{table}] WHERE {where}";

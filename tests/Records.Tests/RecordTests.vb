@@ -146,6 +146,8 @@ Public Class RecordTests
         Assert.Equal("Pipe Layers", placement("Company"))
         Assert.Equal(1, CInt(Workspace.Stored("Vacancies", $"JobNumber = '{job}'").Single()("Status")))
         Assert.True(CBool(Workspace.Stored("Candidates", $"ContactId = '{candidate.Id}'").Single()("Placed")))
+        ' The vacancy's save keeps the salary the placement wrote behind its copy of the contact.
+        Assert.Equal(42000D, CDec(Workspace.Stored("Contacts", $"ContactId = '{candidate.Id}'").Single()("CurrentSalary")))
     End Sub
 
     <Fact>
