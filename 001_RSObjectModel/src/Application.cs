@@ -306,13 +306,12 @@ namespace RSObjectModel
         }
 
         /// <summary>
-        /// Loops while any tab remains. The ref overload never removes tabs, so with tabs open this
-        /// returns early only when e becomes null or EventArgs.Empty; otherwise the loop depends on
-        /// the tab count dropping. OnClose fires only after the loop exits with no tabs.
+        /// Calls the ref overload once if any tab remains. The ref overload never removes tabs, so with tabs open this
+        /// returns early only when e becomes null or EventArgs.Empty; otherwise OnClose fires.
         /// </summary>
         public static void Close(Object source, EventArgs e)
         {
-            while (Tabs.Count > 0)
+            if (Tabs.Count > 0)
             {
                 Close(source, ref e);
 
