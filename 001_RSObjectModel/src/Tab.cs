@@ -21,7 +21,19 @@ namespace RSObjectModel
 
 			set
 			{
+				if(_Document!=null)
+				{
+					_Document.OnChange-=new ItemChangeHandler(Document_OnChange);
+					_Document.OnShow-=new ItemShowHandler(Document_OnShow);
+					_Document.OnQueryClose-=new ItemQueryCloseHandler(_Document_OnQueryClose);
+				}
 				_Document=value;
+				if(_Document!=null)
+				{
+					_Document.OnChange+=new ItemChangeHandler(Document_OnChange);
+					_Document.OnShow+=new ItemShowHandler(Document_OnShow);
+					_Document.OnQueryClose+=new ItemQueryCloseHandler(_Document_OnQueryClose);
+				}
 				// Any document or name assignment marks the tab dirty, even when the value is
 				// unchanged.
 				IsDirty=true;
