@@ -79,7 +79,9 @@ namespace HTTPSMS
             for (uint i = 0; i < inChars.Length; i++)
             {
                 string replaceChar = getASCIIReplacementCharacter(Convert.ToString(inChars[i]));
-                if (replaceChar.Equals(" "))
+                // No table entry holds the escape code 1B, so it finds nothing here; the code after
+                // it is then looked up in the escape table and read with it.
+                if (replaceChar.Equals("") && i + 1 < inChars.Length)
                 {
                     replaceChar = getUnicodeASCIIReplacementCharacter(Convert.ToString(inChars[i]), Convert.ToString((inChars[i + 1])));
                     if (replaceChar.Equals(" "))
@@ -89,6 +91,7 @@ namespace HTTPSMS
                     else
                     {
                         outValue.Append(replaceChar);
+                        if (replaceChar != "") i++;
                     }
 
                 }
@@ -194,7 +197,7 @@ namespace HTTPSMS
         private string getASCIIReplacementCharacter(string ch)
         {
 
-            int bestMatch = gsmConChar.BinarySearch(":" + ch);
+            int bestMatch = gsmConChar.FindIndex(s => s.EndsWith(":" + Convert.ToByte(ch).ToString("X2")));
             if (bestMatch >= 0)
             {
                 return gsmConChar[bestMatch].Split(':')[0];
@@ -208,7 +211,7 @@ namespace HTTPSMS
 
         private string getUnicodeASCIIReplacementCharacter(string ch1, string ch2)
         {
-            if (ch1 != "0x1b")
+            if (Convert.ToByte(ch1) != 0x1B)
             {
                 return "";
             }
@@ -219,7 +222,7 @@ namespace HTTPSMS
                 {
                     ch2 = "0" + ch2;
                 }
-                string tofind = ":" + ch2;
+                string tofind = ":" + Convert.ToByte(ch2).ToString("X2");
                 int i = -1;
                 int cnt = 0;
                 while (i.Equals(-1) && (cnt < uniCodeChar.Count))
@@ -228,6 +231,7 @@ namespace HTTPSMS
                     {
                         i = cnt;
                     }
+                    cnt++;
                 }
                 if (i >= 0)
                 {
