@@ -1,4 +1,4 @@
-// Stand-in for the click-to-dial web service (DalroNor.12.vb SPSCTD): records each call request to a file and reports its status in the body; not the provider's service.
+// Stand-in for the click-to-dial web service (DalroNor.LinkLabels.vb SPSCTD): records each call request to a file and reports its status in the body; not the provider's service.
 using System;
 using System.Collections.Generic;
 using System.IO;
