@@ -64,7 +64,7 @@ Public Class SearchTests
     End Sub
 
     ' Candidate Accepted on three selected results marks those three, though the results sort by
-    ' the mark (SearchResults2.7).
+    ' the mark (SearchResults2.ExportFilesAndApplications).
     <Fact>
     Public Sub AcceptedMarksEachSelectedResult()
         Dialogs.LogIn("Admin", "admin")
@@ -85,7 +85,7 @@ Public Class SearchTests
         Assert.Equal(chosen, results.BindingSource1.Cast(Of DataRowView).Where(Function(v) True.Equals(v("Check1"))).Select(Function(v) v("ContactId").ToString()).OrderBy(Function(id) id))
     End Sub
 
-    ' Outlook Mailer hands the selected contacts to the E-Mailer as its recipients (SearchResults2.10).
+    ' Outlook Mailer hands the selected contacts to the E-Mailer as its recipients (SearchResults2.ListsAndFilters).
     <Fact>
     Public Sub OutlookMailerGivesTheEMailerTheSelectedContacts()
         Dialogs.LogIn("Admin", "admin")
