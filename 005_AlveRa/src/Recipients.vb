@@ -676,34 +676,34 @@ Public Class Recipients
                 ' When the setting is on and the column exists, [FirstName] prefers AlsoKnownAs
                 ' and falls back to FirstName if it is empty.
                 If Datasource.ContactsTable.Columns.Contains("AlsoKnownAs") And RSObjectModel.Application.Settings.UseAkaSalutation Then
-                    If GetItem(Id, "AlsoKnownAs").ToString <> "" Then
-                        sb.Replace("[FirstName]", GetItem(Id, "AlsoKnownAs").ToString)
+                    If GetItem(Id, "AlsoKnownAs") <> "" Then
+                        sb.Replace("[FirstName]", GetItem(Id, "AlsoKnownAs"))
                     Else
-                        sb.Replace("[FirstName]", GetItem(Id, "FirstName").ToString)
+                        sb.Replace("[FirstName]", GetItem(Id, "FirstName"))
                     End If
                 Else
-                    sb.Replace("[FirstName]", GetItem(Id, "FirstName").ToString)
+                    sb.Replace("[FirstName]", GetItem(Id, "FirstName"))
                 End If
             End If
             ' [aka] falls back to FirstName when AlsoKnownAs is empty or the column is missing.
             If body.Contains("[aka]") Then
                 If Datasource.ContactsTable.Columns.Contains("AlsoKnownAs") Then
-                    If Not String.IsNullOrEmpty(GetItem(Id, "AlsoKnownAs").ToString) Then
-                        sb.Replace("[aka]", GetItem(Id, "AlsoKnownAs").ToString)
+                    If Not String.IsNullOrEmpty(GetItem(Id, "AlsoKnownAs")) Then
+                        sb.Replace("[aka]", GetItem(Id, "AlsoKnownAs"))
                     Else
-                        sb.Replace("[aka]", GetItem(Id, "FirstName").ToString)
+                        sb.Replace("[aka]", GetItem(Id, "FirstName"))
                     End If
                 Else
                     sb.Replace("[aka]", GetItem(Id, "FirstName"))
                 End If
             End If
             Dim bd As String = body
-            If body.Contains("[Title]") Then sb.Replace("[Title]", GetItem(Id, "Title").ToString)
-            If bd.Contains("[LastName]") Then sb.Replace("[LastName]", GetItem(Id, "LastName").ToString)
-            If bd.Contains("[DisplayName]") Then sb.Replace("[DisplayName]", GetItem(Id, "DisplayName").ToString)
-            If bd.Contains("[JobTitle]") Then sb.Replace("[JobTitle]", GetItem(Id, "JobTitle").ToString)
-            If bd.Contains("[Company]") Then sb.Replace("[Company]", GetItem(Id, "Company").ToString)
-            If bd.Contains("[EMailAddress]") Then sb.Replace("[EMailAddress]", GetItem(Id, "EMail").ToString.Trim)
+            If body.Contains("[Title]") Then sb.Replace("[Title]", GetItem(Id, "Title"))
+            If bd.Contains("[LastName]") Then sb.Replace("[LastName]", GetItem(Id, "LastName"))
+            If bd.Contains("[DisplayName]") Then sb.Replace("[DisplayName]", GetItem(Id, "DisplayName"))
+            If bd.Contains("[JobTitle]") Then sb.Replace("[JobTitle]", GetItem(Id, "JobTitle"))
+            If bd.Contains("[Company]") Then sb.Replace("[Company]", GetItem(Id, "Company"))
+            If bd.Contains("[EMailAddress]") Then sb.Replace("[EMailAddress]", GetItem(Id, "EMail").Trim)
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)

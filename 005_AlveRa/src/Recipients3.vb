@@ -426,37 +426,37 @@ Public Class Recipients3
         Try
 
             If content.Contains("[FirstName]") Then
-                Body.Replace("[FirstName]", GetItem(Id, "FirstName").ToString)
+                Body.Replace("[FirstName]", GetItem(Id, "FirstName"))
             End If
 
             Dim str As String = content
             If content.Contains("[Title]") Then
-                Body.Replace("[Title]", GetItem(Id, "Title").ToString)
+                Body.Replace("[Title]", GetItem(Id, "Title"))
             End If
 
             If str.Contains("[LastName]") Then
-                Body.Replace("[LastName]", GetItem(Id, "LastName").ToString)
+                Body.Replace("[LastName]", GetItem(Id, "LastName"))
             End If
 
             If str.Contains("[DisplayName]") Then
-                Body.Replace("[DisplayName]", GetItem(Id, "DisplayName").ToString)
+                Body.Replace("[DisplayName]", GetItem(Id, "DisplayName"))
             End If
 
 
             If str.Contains("[JobTitle]") Then
-                Body.Replace("[JobTitle]", GetItem(Id, "JobTitle").ToString)
+                Body.Replace("[JobTitle]", GetItem(Id, "JobTitle"))
             End If
 
             If str.Contains("[Company]") Then
-                Body.Replace("[Company]", GetItem(Id, "Company").ToString)
+                Body.Replace("[Company]", GetItem(Id, "Company"))
             End If
 
             If str.Contains("[EMailAddress]") Then
-                Body.Replace("[EMailAddress]", GetItem(Id, "EMail").ToString.Trim)
+                Body.Replace("[EMailAddress]", GetItem(Id, "EMail").Trim)
             End If
 
             If str.Contains("[FirstName]") Then
-                Body.Replace("[FirstName]", GetItem(Id, "FirstName").ToString)
+                Body.Replace("[FirstName]", GetItem(Id, "FirstName"))
             End If
 
         Catch ex As Exception
