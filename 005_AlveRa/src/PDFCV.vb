@@ -91,13 +91,13 @@ Public Class PDFCV
         OpenFileDialog1.Title = "Select a PDF CV File"
         OpenFileDialog1.Multiselect = False
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim localName As Object = "CVDatabase\" & monthFolder & "\" & Path.GetFileName(OpenFileDialog1.FileName)
+            Dim localName As String = "CVDatabase\" & monthFolder & "\" & Path.GetFileName(OpenFileDialog1.FileName)
             Cursor.Current = Cursors.WaitCursor
-            If Not FileServer.SaveToFileServer(OpenFileDialog1.FileName, CStr(localName)) Then
+            If Not FileServer.SaveToFileServer(OpenFileDialog1.FileName, localName) Then
                 MessageBox.Show("Error transfering CV to database")
             End If
 
-            MakeAttachment(19, CStr(localName))
+            MakeAttachment(19, localName)
             CreateSummaryFile(Path.GetFileName(OpenFileDialog1.FileName), OpenFileDialog1.FileName)
             PdfViewer1.LoadDocument(OpenFileDialog1.FileName)
 

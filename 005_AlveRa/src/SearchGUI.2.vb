@@ -331,31 +331,31 @@ Partial Public Class SearchGUI
         End If
 
         Dim subFolder As String = String.Empty
-        If CType(BarEditItem2.EditValue, String) IsNot Nothing Then subFolder = CType(BarEditItem2.EditValue, String).ToString
+        If CType(BarEditItem2.EditValue, String) IsNot Nothing Then subFolder = CType(BarEditItem2.EditValue, String)
         SearchResults1.ToOutlookFolder(BarEditItem1.EditValue.Trim, subFolder)
     End Sub
 
     Private Sub BarButtonItem14_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem14.ItemClick
         Dim subFolder As String = String.Empty
-        If CType(BarEditItem2.EditValue, String) IsNot Nothing Then subFolder = CType(BarEditItem2.EditValue, String).ToString
+        If CType(BarEditItem2.EditValue, String) IsNot Nothing Then subFolder = CType(BarEditItem2.EditValue, String)
         SearchResults1.ExportToWord(subFolder)
     End Sub
 
     Private Sub BarButtonItem16_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem16.ItemClick
         Dim subFolder As String = String.Empty
-        If CType(BarEditItem2.EditValue, String) IsNot Nothing Then subFolder = CType(BarEditItem2.EditValue, String).ToString
+        If CType(BarEditItem2.EditValue, String) IsNot Nothing Then subFolder = CType(BarEditItem2.EditValue, String)
         SearchResults1.ExportToClipboard(subFolder)
     End Sub
 
     Private Sub BarButtonItem17_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem17.ItemClick
         Dim subFolder As String = String.Empty
-        If CType(BarEditItem2.EditValue, String) IsNot Nothing Then subFolder = CType(BarEditItem2.EditValue, String).ToString
+        If CType(BarEditItem2.EditValue, String) IsNot Nothing Then subFolder = CType(BarEditItem2.EditValue, String)
         SearchResults1.ExportToXML(subFolder)
     End Sub
 
     Private Sub BarButtonItem15_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem15.ItemClick
         Dim subFolder As String = String.Empty
-        If CType(BarEditItem2.EditValue, String) IsNot Nothing Then subFolder = CType(BarEditItem2.EditValue, String).ToString
+        If CType(BarEditItem2.EditValue, String) IsNot Nothing Then subFolder = CType(BarEditItem2.EditValue, String)
         SearchResults1.ExportOutlookCSV(subFolder)
     End Sub
 

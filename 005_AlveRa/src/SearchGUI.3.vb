@@ -83,7 +83,7 @@ Partial Public Class SearchGUI
         ' Unchecking the all-consultants item does not reload anything, because its handler only
         ' acts when the item becomes checked.
         BarCheckItem9.Checked = False
-        Controller.ConsultantSelected(CStr(BarEditItem9.EditValue).ToString)
+        Controller.ConsultantSelected(CStr(BarEditItem9.EditValue))
 
     End Sub
 
@@ -154,7 +154,7 @@ Partial Public Class SearchGUI
         End If
 
         If CStr(BarEditItem8.EditValue) IsNot Nothing Then
-            account = CStr(BarEditItem8.EditValue).ToString
+            account = CStr(BarEditItem8.EditValue)
         End If
 
         Me.SearchResults1.EShotFileUpload(account, BarCheckItem15.Checked)
@@ -312,7 +312,7 @@ Partial Public Class SearchGUI
         End If
 
         If CStr(BarEditItem8.EditValue) IsNot Nothing Then
-            account = CStr(BarEditItem8.EditValue).ToString()
+            account = CStr(BarEditItem8.EditValue)
         End If
 
         Me.SearchResults1.CreateCSV(BarEditItem8.EditValue.ToString, BarCheckItem15.Checked)

@@ -53,7 +53,7 @@ Partial Public Class SearchResults2
                 End If
 
                 ' Addresses containing !, ? or an apostrophe are skipped rather than cleaned.
-                If CBool(drv("EMail").ToString.Contains("!") Or drv("EMail").ToString.Contains("?") Or drv("Email").ToString.Contains("'")) = True Then Continue For
+                If (drv("EMail").ToString.Contains("!") Or drv("EMail").ToString.Contains("?") Or drv("Email").ToString.Contains("'")) = True Then Continue For
                 If String.IsNullOrEmpty(drv("Email").ToString.Trim) = True Then Continue For
                 EMailer.AddRecipients(drv("ContactId").ToString, drv("Email").ToString.Trim, drv("Title").ToString, drv("DisplayName").ToString, drv("FirstName").ToString, drv("LastName").ToString)
             Next

@@ -188,7 +188,7 @@ Public Class V2Attachment
                             Case 16
                                 newItem = ListView1.Items.Add(CStr(drv.Item("Filename")), 16)
                             Case 18, 29
-                                newItem = ListView1.Items.Add(CStr(drv.Item("Text").ToString), 17)
+                                newItem = ListView1.Items.Add(drv.Item("Text").ToString, 17)
                             Case 19
                                 newItem = ListView1.Items.Add(CStr(drv.Item("Filename")), 18)
                             Case 22
@@ -659,7 +659,7 @@ Public Class V2Attachment
                     ' Link types carry the URL itself in Ref, so it is raised without fetching
                     ' anything.
                     Case 50, 51 'LinkedIn
-                        RaiseEvent ShowFile(CStr(dr("Ref").ToString))
+                        RaiseEvent ShowFile(dr("Ref").ToString)
 
                 End Select
             Catch ex As Exception
@@ -768,7 +768,7 @@ Public Class V2Attachment
 
     Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
         'add other file
-        Dim attachType As String = CStr(1)
+        Dim attachType As Integer = 1
         Try
             OpenFileDialog1.InitialDirectory = RRdata.sMyDocs
             OpenFileDialog1.Filter = "Office files |*.doc;*.rtf;*.docx;*.xls;*.xlsx|All Files|*.*"
@@ -784,15 +784,15 @@ Public Class V2Attachment
                     sName = System.IO.Path.GetExtension(sFilename).ToLower
                     Select Case sName
                         Case ".bmp", ".gif", ".jpg", ".jpeg", ".tif", ".png"
-                            attachType = CStr(16)
+                            attachType = 16
                         Case ".doc", ".txt", ".rtf", ".docx"
-                            attachType = CStr(2)
+                            attachType = 2
                         Case ".htm"
-                            attachType = CStr(12)
+                            attachType = 12
                         Case ".pdf"
-                            attachType = CStr(19)
+                            attachType = 19
                         Case ".xls", ".xlsx"
-                            attachType = CStr(22)
+                            attachType = 22
                         Case Else
                             MessageBox.Show("File type not supported")
                             Exit Sub
@@ -806,7 +806,7 @@ Public Class V2Attachment
                 sAttachedFile = serverFolder + fArgs(2)
                 If RRdata.FileServer.SaveToFileServer(sFilename, serverFolder + System.IO.Path.GetFileName(sFilename)) Then
                     fArgs(0) = sAttachedFile
-                    AddAttachment(fArgs, CInt(attachType))
+                    AddAttachment(fArgs, attachType)
                 End If
             End If
         Catch ex As Exception
