@@ -60,7 +60,7 @@ Public Class Mailer
             ' The brush is sized to the client area at construction time; "O" styles get the
             ' blue-to-white gradient.
             fillBrush = New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, _
-                    Color.FromArgb(CType(CType(184, Byte), Integer), CType(CType(205, Byte), Integer), CType(CType(245, Byte), Integer)), _
+                    Color.FromArgb(184, 205, 245), _
                     SystemColors.ControlLightLight, Drawing.Drawing2D.LinearGradientMode.Vertical)
         Else
             fillBrush = New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, _

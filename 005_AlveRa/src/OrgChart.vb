@@ -32,9 +32,9 @@ Public Class OrgChart
     ''' These defaults match Panel1's designer colour and the "O" branch of Style, so the first
     ''' drawing, made before Style runs, looks the same.
     ''' </summary>
-    Private backColour As Color = (Color.FromArgb(CType(CType(187, Byte), Integer), CType(CType(206, Byte), Integer), CType(CType(230, Byte), Integer)))
+    Private backColour As Color = (Color.FromArgb(187, 206, 230))
     Private fontColour As Color = (SystemColors.WindowText)
-    Private boxColour As Color = (Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(213, Byte), Integer)))
+    Private boxColour As Color = (Color.FromArgb(255, 255, 213))
 
     Sub New()
         MyBase.New()
@@ -373,9 +373,9 @@ Public Class OrgChart
         ' Styles starting with "O" use the same colours as the field defaults. Every other style
         ' uses greys.
         If Style.StartsWith("O") Then
-            backColour = (Color.FromArgb(CType(CType(187, Byte), Integer), CType(CType(206, Byte), Integer), CType(CType(230, Byte), Integer)))
+            backColour = (Color.FromArgb(187, 206, 230))
             fontColour = (SystemColors.WindowText)
-            boxColour = (Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(213, Byte), Integer)))
+            boxColour = (Color.FromArgb(255, 255, 213))
         Else
             backColour = Color.Gainsboro
             fontColour = Color.DimGray
