@@ -82,15 +82,13 @@ Public Class Skills : Inherits System.Windows.Forms.Form
     Private Function GetSector(ByVal Id As String) As String
         Dim tables() As String = New String() {"Contacts", "Companies", "Vacancies"}
         Dim table As String
-        Dim sector As String
 
         Try
             For Each table In tables
                 drItem = dsData.Tables(table).Rows.Find(Id)
                 If drItem IsNot Nothing Then
                     parentTableName = table
-                    sector = drItem.Item("Sector").ToString()
-                    Return sector
+                    Return drItem.Item("Sector").ToString()
                 End If
             Next
         Catch
