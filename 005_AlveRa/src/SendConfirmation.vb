@@ -83,8 +83,8 @@ Public Class SendConfirmation
             quicktextform = RSObjectModel.Application.Factory.GetQuickText(MobileNumber)
         End If
 
-        ' A value of 1 is DialogResult.OK; any other close sends nothing to the log.
-        If CInt(quicktextform.ShowDialog) = 1 Then
+        ' Any other close sends nothing to the log.
+        If CInt(quicktextform.ShowDialog) = DialogResult.OK Then
             quicktext = quicktextform.GetText
             ' The log stores the unconditioned mobile number as entered on the contact.
             If quicktext <> "" Then Datasource.CreateLog(0, ContactObj.ContactId, "Mobile Text sent: " & quicktext.Replace("'", "''"), quicktext.Replace("'", "''") & Environment.NewLine & ContactObj.MobileTel, 4, Date.Now, "")
