@@ -18,10 +18,10 @@ Public Class NoCallBacks
                 Exit Sub
             End If
             ' Names are trimmed and blank ones skipped, so the list holds only non-empty names.
-            For Each echeRow As DataRow In dtCompanies.Rows
-                If Not String.IsNullOrEmpty(echeRow(0).ToString.Trim) Then
+            For Each row As DataRow In dtCompanies.Rows
+                If Not String.IsNullOrEmpty(row(0).ToString.Trim) Then
                     Dim aCompanyItem As New CompanyItem
-                    aCompanyItem.CompanyName = echeRow(0).ToString.Trim
+                    aCompanyItem.CompanyName = row(0).ToString.Trim
                     companyList.Add(aCompanyItem)
                 End If
             Next
@@ -36,9 +36,9 @@ Public Class NoCallBacks
                 Close()
                 Exit Sub
             End If
-            For Each echeRow As DataRow In dt.Rows
-                Dim companyName As String = echeRow(0).ToString.Trim
-                If Not String.IsNullOrEmpty(echeRow(0).ToString.Trim) Then
+            For Each row As DataRow In dt.Rows
+                Dim companyName As String = row(0).ToString.Trim
+                If Not String.IsNullOrEmpty(row(0).ToString.Trim) Then
                     ' Each company with a future call back is taken off the list; Remove drops
                     ' only the first entry with that name.
                     Dim match As Object = companyList.Find(Function(p) p.CompanyName = companyName)
