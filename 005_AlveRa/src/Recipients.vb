@@ -547,15 +547,15 @@ Public Class Recipients
             Dim R As DataRow
             ' Follow-ups are due the next day, and a Saturday is moved to Monday. Only Saturday is
             ' moved.
-            Dim WRT As Date = dt.AddDays(1)
-            If WRT.DayOfWeek = DayOfWeek.Saturday Then WRT = WRT.AddDays(2)
+            Dim callBackDate As Date = dt.AddDays(1)
+            If callBackDate.DayOfWeek = DayOfWeek.Saturday Then callBackDate = callBackDate.AddDays(2)
             Dim n As Integer = 0
             For Each rr As Recipient In recipientsList1
                 ' Tasks are created for people with EmailItem set, whether or not they were sent.
                 If rr.TypeValue = 0 And rr.EmailItem Then
                     R = ds.Tables("DiaryTable").NewRow
                     R(0) = RSObjectModel.Application.Factory.GetStringKey
-                    R("ItemDate") = WRT
+                    R("ItemDate") = callBackDate
                     R("Icon") = 3
                     R("Type") = 3
                     R("Regdate") = DateTime.Now
@@ -572,8 +572,8 @@ Public Class Recipients
                     ' At most 20 tasks fall on one day. For example, 45 recipients give 20, 20 and
                     ' 5 tasks over three days.
                     If n = 20 Then
-                        WRT = WRT.AddDays(1)
-                        If WRT.DayOfWeek = DayOfWeek.Saturday Then WRT = WRT.AddDays(2)
+                        callBackDate = callBackDate.AddDays(1)
+                        If callBackDate.DayOfWeek = DayOfWeek.Saturday Then callBackDate = callBackDate.AddDays(2)
                         n = 0
                     End If
                 End If
