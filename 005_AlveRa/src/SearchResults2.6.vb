@@ -340,7 +340,7 @@ Partial Public Class SearchResults2
                 MessageBox.Show("You do not have permission to export contacts")
                 Return
             End If
-            Dim sb23 = New StringBuilder
+            Dim sb = New StringBuilder
             Dim fileOUT As String = GetFile()
             ' GetFile returns Nothing when the dialog is cancelled, and then no file is written.
             If fileOUT Is Nothing Then Exit Sub
@@ -349,20 +349,20 @@ Partial Public Class SearchResults2
             SW.WriteLine(HeadOfFile)
             For Each rowGr As DataGridViewRow In DataGridView1.SelectedRows
                 row = BindingSource1(rowGr.Index)
-                sb23.Length = 0
+                sb.Length = 0
                 ' Fields are written without quotes, so commas inside values become spaces to keep
                 ' the ten columns in line with the header.
-                sb23.Append(row("FirstName").ToString.Replace(",", " ") & ",")
-                sb23.Append(row("LastName").ToString.Replace(",", " ") & ",")
-                sb23.Append(row("Company").ToString.Replace(",", " ") & ",")
-                sb23.Append(row("JobTitle").ToString.Replace(",", " ") & ",")
-                sb23.Append(row("Address1").ToString.Replace(",", " ") & ",")
-                sb23.Append(row("Address2").ToString.Replace(",", " ") & ",")
-                sb23.Append(row("Address3").ToString.Replace(",", " ") & ",")
-                sb23.Append(row("City").ToString.Replace(",", " ") & ",")
-                sb23.Append(row("County").ToString.Replace(",", " ") & ",")
-                sb23.Append(row("Postcode").ToString.Replace(",", " "))
-                SW.WriteLine(sb23.ToString)
+                sb.Append(row("FirstName").ToString.Replace(",", " ") & ",")
+                sb.Append(row("LastName").ToString.Replace(",", " ") & ",")
+                sb.Append(row("Company").ToString.Replace(",", " ") & ",")
+                sb.Append(row("JobTitle").ToString.Replace(",", " ") & ",")
+                sb.Append(row("Address1").ToString.Replace(",", " ") & ",")
+                sb.Append(row("Address2").ToString.Replace(",", " ") & ",")
+                sb.Append(row("Address3").ToString.Replace(",", " ") & ",")
+                sb.Append(row("City").ToString.Replace(",", " ") & ",")
+                sb.Append(row("County").ToString.Replace(",", " ") & ",")
+                sb.Append(row("Postcode").ToString.Replace(",", " "))
+                SW.WriteLine(sb.ToString)
             Next
             SW.Flush()
             SW.Close()
@@ -398,24 +398,24 @@ Partial Public Class SearchResults2
             Return
         End If
         Dim row As DataRowView
-        Dim sb32 As New StringBuilder
+        Dim sb As New StringBuilder
         For Each rowGr As DataGridViewRow In DataGridView1.SelectedRows
             row = BindingSource1(rowGr.Index)
             ' Rows whose mobile number is blank after trimming are left out.
             If Not String.IsNullOrEmpty(row("MobileTel").ToString.Trim) Then
-                sb32.Append(row("MobileTel").ToString.Trim & ",")
+                sb.Append(row("MobileTel").ToString.Trim & ",")
             End If
         Next
-        If sb32.Length = 0 Then
+        If sb.Length = 0 Then
             MessageBox.Show("There are no mobile numbers in the list")
             Return
         End If
         ' Drops the trailing comma left by the last number.
-        sb32.Length -= 1
+        sb.Length -= 1
         ' Spaces are removed after joining, so "01 23" becomes "0123". The separating commas are
         ' kept.
-        sb32.Replace(" ", "")
-        Clipboard.SetDataObject(sb32.ToString)
+        sb.Replace(" ", "")
+        Clipboard.SetDataObject(sb.ToString)
         Me.JournalExport("Export Mobile Numbers to Clipboard")
         MessageBox.Show("Mobile numbers output to Clipboard")
     End Sub
