@@ -697,13 +697,12 @@ Public Class Recipients
                     sb.Replace("[aka]", GetItem(Id, "FirstName"))
                 End If
             End If
-            Dim bd As String = body
             If body.Contains("[Title]") Then sb.Replace("[Title]", GetItem(Id, "Title"))
-            If bd.Contains("[LastName]") Then sb.Replace("[LastName]", GetItem(Id, "LastName"))
-            If bd.Contains("[DisplayName]") Then sb.Replace("[DisplayName]", GetItem(Id, "DisplayName"))
-            If bd.Contains("[JobTitle]") Then sb.Replace("[JobTitle]", GetItem(Id, "JobTitle"))
-            If bd.Contains("[Company]") Then sb.Replace("[Company]", GetItem(Id, "Company"))
-            If bd.Contains("[EMailAddress]") Then sb.Replace("[EMailAddress]", GetItem(Id, "EMail").Trim)
+            If body.Contains("[LastName]") Then sb.Replace("[LastName]", GetItem(Id, "LastName"))
+            If body.Contains("[DisplayName]") Then sb.Replace("[DisplayName]", GetItem(Id, "DisplayName"))
+            If body.Contains("[JobTitle]") Then sb.Replace("[JobTitle]", GetItem(Id, "JobTitle"))
+            If body.Contains("[Company]") Then sb.Replace("[Company]", GetItem(Id, "Company"))
+            If body.Contains("[EMailAddress]") Then sb.Replace("[EMailAddress]", GetItem(Id, "EMail").Trim)
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)

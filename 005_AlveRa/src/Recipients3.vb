@@ -429,33 +429,32 @@ Public Class Recipients3
                 Body.Replace("[FirstName]", GetItem(Id, "FirstName"))
             End If
 
-            Dim str As String = content
             If content.Contains("[Title]") Then
                 Body.Replace("[Title]", GetItem(Id, "Title"))
             End If
 
-            If str.Contains("[LastName]") Then
+            If content.Contains("[LastName]") Then
                 Body.Replace("[LastName]", GetItem(Id, "LastName"))
             End If
 
-            If str.Contains("[DisplayName]") Then
+            If content.Contains("[DisplayName]") Then
                 Body.Replace("[DisplayName]", GetItem(Id, "DisplayName"))
             End If
 
 
-            If str.Contains("[JobTitle]") Then
+            If content.Contains("[JobTitle]") Then
                 Body.Replace("[JobTitle]", GetItem(Id, "JobTitle"))
             End If
 
-            If str.Contains("[Company]") Then
+            If content.Contains("[Company]") Then
                 Body.Replace("[Company]", GetItem(Id, "Company"))
             End If
 
-            If str.Contains("[EMailAddress]") Then
+            If content.Contains("[EMailAddress]") Then
                 Body.Replace("[EMailAddress]", GetItem(Id, "EMail").Trim)
             End If
 
-            If str.Contains("[FirstName]") Then
+            If content.Contains("[FirstName]") Then
                 Body.Replace("[FirstName]", GetItem(Id, "FirstName"))
             End If
 
