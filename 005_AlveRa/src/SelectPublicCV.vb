@@ -59,16 +59,16 @@ Public Class SelectPublicCV
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' Only the second tree level is read, so ticks on candidate nodes themselves add nothing.
         If topNode.Nodes.Count > 0 Then
-            Dim candNodew As TreeNode
-            candNodew = topNode.Nodes(0)
-            Do Until candNodew Is Nothing
-                For Each cvNode As TreeNode In candNodew.Nodes
+            Dim candNode As TreeNode
+            candNode = topNode.Nodes(0)
+            Do Until candNode Is Nothing
+                For Each cvNode As TreeNode In candNode.Nodes
                     If cvNode.Checked Then attachments.Add(cvNode.Tag)
                     ' The tag is cleared after reading, so the disposed tree no longer refers to
                     ' the PublicCVRef.
                     cvNode.Tag = Nothing
                 Next
-                candNodew = candNodew.NextNode()
+                candNode = candNode.NextNode()
             Loop
         End If
         TreeView1.Dispose()
