@@ -547,15 +547,15 @@ Public Class Recipients
             Dim R As DataRow
             ' Follow-ups are due the next day, and a Saturday is moved to Monday. Only Saturday is
             ' moved.
-            Dim WRT As Date = dt.AddDays(1)
-            If WRT.DayOfWeek = DayOfWeek.Saturday Then WRT = WRT.AddDays(2)
+            Dim callBackDate As Date = dt.AddDays(1)
+            If callBackDate.DayOfWeek = DayOfWeek.Saturday Then callBackDate = callBackDate.AddDays(2)
             Dim n As Integer = 0
             For Each rr As Recipient In recipientsList1
                 ' Tasks are created for people with EmailItem set, whether or not they were sent.
                 If rr.TypeValue = 0 And rr.EmailItem Then
                     R = ds.Tables("DiaryTable").NewRow
                     R(0) = RSObjectModel.Application.Factory.GetStringKey
-                    R("ItemDate") = WRT
+                    R("ItemDate") = callBackDate
                     R("Icon") = 3
                     R("Type") = 3
                     R("Regdate") = DateTime.Now
@@ -572,8 +572,8 @@ Public Class Recipients
                     ' At most 20 tasks fall on one day. For example, 45 recipients give 20, 20 and
                     ' 5 tasks over three days.
                     If n = 20 Then
-                        WRT = WRT.AddDays(1)
-                        If WRT.DayOfWeek = DayOfWeek.Saturday Then WRT = WRT.AddDays(2)
+                        callBackDate = callBackDate.AddDays(1)
+                        If callBackDate.DayOfWeek = DayOfWeek.Saturday Then callBackDate = callBackDate.AddDays(2)
                         n = 0
                     End If
                 End If
@@ -676,34 +676,33 @@ Public Class Recipients
                 ' When the setting is on and the column exists, [FirstName] prefers AlsoKnownAs
                 ' and falls back to FirstName if it is empty.
                 If Datasource.ContactsTable.Columns.Contains("AlsoKnownAs") And RSObjectModel.Application.Settings.UseAkaSalutation Then
-                    If GetItem(Id, "AlsoKnownAs").ToString <> "" Then
-                        sb.Replace("[FirstName]", GetItem(Id, "AlsoKnownAs").ToString)
+                    If GetItem(Id, "AlsoKnownAs") <> "" Then
+                        sb.Replace("[FirstName]", GetItem(Id, "AlsoKnownAs"))
                     Else
-                        sb.Replace("[FirstName]", GetItem(Id, "FirstName").ToString)
+                        sb.Replace("[FirstName]", GetItem(Id, "FirstName"))
                     End If
                 Else
-                    sb.Replace("[FirstName]", GetItem(Id, "FirstName").ToString)
+                    sb.Replace("[FirstName]", GetItem(Id, "FirstName"))
                 End If
             End If
             ' [aka] falls back to FirstName when AlsoKnownAs is empty or the column is missing.
             If body.Contains("[aka]") Then
                 If Datasource.ContactsTable.Columns.Contains("AlsoKnownAs") Then
-                    If Not String.IsNullOrEmpty(GetItem(Id, "AlsoKnownAs").ToString) Then
-                        sb.Replace("[aka]", GetItem(Id, "AlsoKnownAs").ToString)
+                    If Not String.IsNullOrEmpty(GetItem(Id, "AlsoKnownAs")) Then
+                        sb.Replace("[aka]", GetItem(Id, "AlsoKnownAs"))
                     Else
-                        sb.Replace("[aka]", GetItem(Id, "FirstName").ToString)
+                        sb.Replace("[aka]", GetItem(Id, "FirstName"))
                     End If
                 Else
                     sb.Replace("[aka]", GetItem(Id, "FirstName"))
                 End If
             End If
-            Dim bd As String = body
-            If body.Contains("[Title]") Then sb.Replace("[Title]", GetItem(Id, "Title").ToString)
-            If bd.Contains("[LastName]") Then sb.Replace("[LastName]", GetItem(Id, "LastName").ToString)
-            If bd.Contains("[DisplayName]") Then sb.Replace("[DisplayName]", GetItem(Id, "DisplayName").ToString)
-            If bd.Contains("[JobTitle]") Then sb.Replace("[JobTitle]", GetItem(Id, "JobTitle").ToString)
-            If bd.Contains("[Company]") Then sb.Replace("[Company]", GetItem(Id, "Company").ToString)
-            If bd.Contains("[EMailAddress]") Then sb.Replace("[EMailAddress]", GetItem(Id, "EMail").ToString.Trim)
+            If body.Contains("[Title]") Then sb.Replace("[Title]", GetItem(Id, "Title"))
+            If body.Contains("[LastName]") Then sb.Replace("[LastName]", GetItem(Id, "LastName"))
+            If body.Contains("[DisplayName]") Then sb.Replace("[DisplayName]", GetItem(Id, "DisplayName"))
+            If body.Contains("[JobTitle]") Then sb.Replace("[JobTitle]", GetItem(Id, "JobTitle"))
+            If body.Contains("[Company]") Then sb.Replace("[Company]", GetItem(Id, "Company"))
+            If body.Contains("[EMailAddress]") Then sb.Replace("[EMailAddress]", GetItem(Id, "EMail").Trim)
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
