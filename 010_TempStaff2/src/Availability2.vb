@@ -438,10 +438,10 @@ Public Class Availability2
                     ' A booking on the day takes precedence over its statuses as the dragged item.
                     For Each item In dayItems
                         If String.Equals(item.Designator, "Booked") Then
-                            Dim Dataonj As New DataObject(DataFormats.CommaSeparatedValue, "22" & "," & item.AvailabilityId & "," & item.ContractId & "," & item.CompanyId)
+                            Dim dragData As New DataObject(DataFormats.CommaSeparatedValue, "22" & "," & item.AvailabilityId & "," & item.ContractId & "," & item.CompanyId)
                             ' DoDragDrop returns only when the drop is done, so the reset below
                             ' ends this press's drag.
-                            Calendar1.DoDragDrop(Dataonj, DragDropEffects.Copy)
+                            Calendar1.DoDragDrop(dragData, DragDropEffects.Copy)
                             DragRectangle = Rectangle.Empty
                             Exit Sub
                         End If

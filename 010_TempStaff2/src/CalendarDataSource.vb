@@ -78,8 +78,8 @@ Public Class CalendarDataSource
         availabilityRecords.Clear()
 
         GetAvailability()
-        Dim bookedShibby = AvailabilityItems.FindAll(Function(p) p.Designator = "Booked")
-        If bookedShibby.Count > 0 Then GetContracts(bookedShibby)
+        Dim bookedItems = AvailabilityItems.FindAll(Function(p) p.Designator = "Booked")
+        If bookedItems.Count > 0 Then GetContracts(bookedItems)
         ' This must run after GetContracts, because it fills contact ids from the contracts loaded
         ' there.
         VerifyData()
@@ -205,14 +205,14 @@ Public Class CalendarDataSource
     Private Sub VerifyData()
         ' Records with an empty contact id, or one equal to the operative id, take the client id
         ' of their contract if that contract was loaded.
-        Dim shibby = availabilityRecords.FindAll(Function(p) p.ContactId = "" Or p.ContactId = p.OperativeId)
-        If shibby.Count > 0 Then
+        Dim recordsWithoutClient = availabilityRecords.FindAll(Function(p) p.ContactId = "" Or p.ContactId = p.OperativeId)
+        If recordsWithoutClient.Count > 0 Then
             Dim calendarContract As CalendarContract
-            For Each sb In shibby
+            For Each record In recordsWithoutClient
 
-                calendarContract = Contracts.Find(Function(p) p.ContractId = sb.ContractId)
+                calendarContract = Contracts.Find(Function(p) p.ContractId = record.ContractId)
                 If calendarContract IsNot Nothing Then
-                    availabilityRecords.Find(Function(p) p.AvailabilityId = sb.AvailabilityId).ContactId = calendarContract.ClientId
+                    availabilityRecords.Find(Function(p) p.AvailabilityId = record.AvailabilityId).ContactId = calendarContract.ClientId
                 End If
 
             Next

@@ -147,12 +147,12 @@ Public Class CandidateDetails
             ' Only the first contact row is used.
             Data = RSObjectModel.Application.DataService.DataServer.SQLQuery(String.Format(SQLQuery2, SafeId))
             If Data.Rows.Count > 0 Then
-                Dim Inst9 As DataRow = Data.Rows(0)
-                Me.JobTitle = Inst9.Item("JobTitle").ToString
-                If Not Inst9.IsNull("CandidateRef") Then
+                Dim contactRow As DataRow = Data.Rows(0)
+                Me.JobTitle = contactRow.Item("JobTitle").ToString
+                If Not contactRow.IsNull("CandidateRef") Then
                     ' CInt throws on a non-numeric reference. That jumps to the Catch, leaving the
                     ' address, name and profile fields unset.
-                    Me.CandidateNo = CInt(Inst9.Item("CandidateRef"))
+                    Me.CandidateNo = CInt(contactRow.Item("CandidateRef"))
                 Else
                     Me.CandidateNo = 0
                 End If
@@ -160,23 +160,23 @@ Public Class CandidateDetails
                 ' DBSNo is read from the Department column. The DfE number comes from
                 ' ContactSource and DoB from Discipline.
                 Me.DBSNo = ""
-                If Not String.IsNullOrEmpty(Inst9.Item("Department").ToString) Then
-                    Me.DBSNo = Inst9.Item("Department").ToString
+                If Not String.IsNullOrEmpty(contactRow.Item("Department").ToString) Then
+                    Me.DBSNo = contactRow.Item("Department").ToString
                 End If
 
                 ' An empty ContactSource keeps the "N/A" default.
-                If Not String.IsNullOrEmpty(Inst9.Item("ContactSource").ToString) Then
-                    Me.DFENo = Inst9.Item("ContactSource").ToString
+                If Not String.IsNullOrEmpty(contactRow.Item("ContactSource").ToString) Then
+                    Me.DFENo = contactRow.Item("ContactSource").ToString
                 End If
 
 
-                Me.DoB = Inst9.Item("Discipline").ToString
-                Me.CandidateName = Inst9.Item("DisplayName").ToString
-                Me.Address1 = Inst9.Item("Address1").ToString
-                Me.Address2 = Inst9.Item("Address2").ToString
-                Me.Address3 = Inst9.Item("Address3").ToString
-                Me.City = Inst9.Item("City").ToString
-                Me.CandidatePostcode = Inst9.Item("Postcode").ToString
+                Me.DoB = contactRow.Item("Discipline").ToString
+                Me.CandidateName = contactRow.Item("DisplayName").ToString
+                Me.Address1 = contactRow.Item("Address1").ToString
+                Me.Address2 = contactRow.Item("Address2").ToString
+                Me.Address3 = contactRow.Item("Address3").ToString
+                Me.City = contactRow.Item("City").ToString
+                Me.CandidatePostcode = contactRow.Item("Postcode").ToString
             End If
             Data.Dispose()
 

@@ -42,7 +42,7 @@ Public Class ClientViewItem
     Private operativeMobile1 As String
     Private payRate1 As Decimal
     Private customerOrderNumber1 As String
-    Private availabiltyId1 As String
+    Private availabilityId1 As String
     Private contractPerDay1 As Boolean
     Private allocatedTo1 As Integer
     ''' <summary>
@@ -337,10 +337,10 @@ Public Class ClientViewItem
 
     Public Property AvailabilityId As String
         Get
-            Return availabiltyId1
+            Return availabilityId1
         End Get
         Set(ByVal value As String)
-            availabiltyId1 = value
+            availabilityId1 = value
         End Set
     End Property
     Public Property TileType As String

@@ -391,13 +391,13 @@ Public Class Controller
 
         Dim versions() As String = row(0)("RSClientVersion").ToString().Split("."c)
 
-        Dim sats As Integer = CType(versions(1), Integer)
+        Dim minorVersion As Integer = CType(versions(1), Integer)
 
-        If sats < 20 Then Return False
+        If minorVersion < 20 Then Return False
 
-        If sats > 20 Then Return True
+        If minorVersion > 20 Then Return True
 
-        If sats = 20 Then
+        If minorVersion = 20 Then
 
             If CType(versions(2), Integer) <> 183 Then Return False
 

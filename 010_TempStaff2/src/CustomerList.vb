@@ -116,10 +116,10 @@ Public Class CustomerList
     Private Sub DataGridView1_DragDrop(sender As Object, e As DragEventArgs) Handles DataGridView1.DragDrop
         Dim dat As DataObject = e.Data
         If dat.GetDataPresent(DataFormats.CommaSeparatedValue, False) Then
-            Dim aa As String() = dat.GetData(DataFormats.CommaSeparatedValue, False).split(",")
+            Dim values As String() = dat.GetData(DataFormats.CommaSeparatedValue, False).split(",")
             ' Drops whose leading value is not 0 are ignored.
-            If CInt(aa(0)) = 0 Then 'genmailinstance
-                Controller.custModel.OnDraggedClient(aa(1))
+            If CInt(values(0)) = 0 Then 'genmailinstance
+                Controller.custModel.OnDraggedClient(values(1))
             End If
         End If
     End Sub
@@ -214,10 +214,10 @@ Public Class CustomerList
 
 
         ' Uses the row from the last cell mouse-down, which can differ from the selected row.
-        Dim aa = Application.Factory.GetBSClientData(BindingSource1(index)("ContactId").ToString)
-        aa.ShowDialog()
+        Dim clientForm = Application.Factory.GetBSClientData(BindingSource1(index)("ContactId").ToString)
+        clientForm.ShowDialog()
         ' A form shown with ShowDialog is not disposed when it closes, so it is released here.
-        aa.dispose()
+        clientForm.dispose()
 
     End Sub
 

@@ -268,13 +268,13 @@ Public Class PreSearch
         If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
         'Build a list of selected operatives
         Dim names As New StringBuilder
-        Dim messa As New StringBuilder
+        Dim smsText As New StringBuilder
         Dim Assignment As Boolean = True
-        Dim foralmm As String = RsObjectModel.Application.DataService.DataFiles.GetFileAsString("Templates\Documents\DoYouWantThisJob.txt")
-        If Not String.IsNullOrEmpty(foralmm) Then
-            messa.Append(foralmm)
+        Dim template As String = RsObjectModel.Application.DataService.DataFiles.GetFileAsString("Templates\Documents\DoYouWantThisJob.txt")
+        If Not String.IsNullOrEmpty(template) Then
+            smsText.Append(template)
         Else
-            messa.Append("Hi" & Environment.NewLine)
+            smsText.Append("Hi" & Environment.NewLine)
         End If
         ' When the Services table has no ServiceType=23 row, each target becomes
         ' "mobile|DisplayName|FirstName" instead of the bare number. The grid rows must then carry
@@ -307,7 +307,7 @@ Public Class PreSearch
             If names.Length > 0 Then names.Length = names.Length - 1
             If Not String.IsNullOrEmpty(names.ToString) Then
                 Dim oSender As Object = RsObjectModel.Application.Factory.GetQuickText(names.ToString)
-                oSender.SetText(messa.ToString)
+                oSender.SetText(smsText.ToString)
                 oSender.showDialog
                 ' The logged message is the text read back after the dialog closes, so any edits
                 ' made in the dialog are recorded.
@@ -351,9 +351,9 @@ Public Class PreSearch
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
         Dim message As New StringBuilder
-        Dim foralmm As String = RsObjectModel.Application.DataService.DataFiles.GetFileAsString("Templates\Documents\DoYouWantThisJob.txt")
-        If Not String.IsNullOrEmpty(foralmm) Then
-            message.Append(foralmm)
+        Dim template As String = RsObjectModel.Application.DataService.DataFiles.GetFileAsString("Templates\Documents\DoYouWantThisJob.txt")
+        If Not String.IsNullOrEmpty(template) Then
+            message.Append(template)
         Else
             ' This fallback greeting includes a [FirstName] token, unlike the plain "Hi" used for
             ' texts.

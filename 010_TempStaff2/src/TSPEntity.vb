@@ -25,22 +25,22 @@ Public Class TSPCheckPersonnel
             Dim webadd As New Uri(String.Format("{0}/users?codes={1}", service("ConnectionString"), entityId))
 
             ' Create request
-            Dim htc As New Net.Http.HttpRequestMessage(HttpMethod.Get, webadd)
+            Dim request As New Net.Http.HttpRequestMessage(HttpMethod.Get, webadd)
             ' The token from Login is sent as the whole header value, with no scheme prefix.
-            htc.Headers.Add("Authorization", token)
+            request.Headers.Add("Authorization", token)
 
             ' Blocking on Result holds the UI thread until the reply arrives, which is why the
             ' wait cursor is shown.
-            Dim res As Net.Http.HttpResponseMessage = HttpClient1.SendAsync(htc).Result
+            Dim res As Net.Http.HttpResponseMessage = HttpClient1.SendAsync(request).Result
 
             ' The status is compared by enum name, so only 200 OK passes; 201 Created gives
             ' "created" and takes the failure branch.
             If String.Equals(res.StatusCode.ToString.ToLower, "ok") Then
                 ' Only the first user returned for the code is used; an empty list returns Nothing
                 ' without a message.
-                Dim comps As List(Of User) = JsonConvert.DeserializeObject(Of List(Of User))(res.Content.ReadAsStringAsync().Result)
-                If comps.Count > 0 Then
-                    Return comps(0)
+                Dim users As List(Of User) = JsonConvert.DeserializeObject(Of List(Of User))(res.Content.ReadAsStringAsync().Result)
+                If users.Count > 0 Then
+                    Return users(0)
                 Else
                     Return Nothing
                 End If
@@ -72,10 +72,10 @@ Public Class TSPCheckPersonnel
             Dim webadd As New Uri(String.Format("{0}/approvers?id={1}", service("ConnectionString"), approverId))
 
             ' Create request
-            Dim htc As New Net.Http.HttpRequestMessage(HttpMethod.Get, webadd)
-            htc.Headers.Add("Authorization", token)
+            Dim request As New Net.Http.HttpRequestMessage(HttpMethod.Get, webadd)
+            request.Headers.Add("Authorization", token)
 
-            Dim res As Net.Http.HttpResponseMessage = HttpClient1.SendAsync(htc).Result
+            Dim res As Net.Http.HttpResponseMessage = HttpClient1.SendAsync(request).Result
 
             If String.Equals(res.StatusCode.ToString.ToLower, "ok") Then
 
@@ -119,10 +119,10 @@ Public Class TSPCheckPersonnel
             Dim webadd As New Uri(String.Format("{0}/approvers", service("ConnectionString")))
 
             ' Create request
-            Dim htc As New Net.Http.HttpRequestMessage(HttpMethod.Get, webadd)
-            htc.Headers.Add("Authorization", token)
+            Dim request As New Net.Http.HttpRequestMessage(HttpMethod.Get, webadd)
+            request.Headers.Add("Authorization", token)
 
-            Dim res As Net.Http.HttpResponseMessage = HttpClient1.SendAsync(htc).Result
+            Dim res As Net.Http.HttpResponseMessage = HttpClient1.SendAsync(request).Result
             Dim approvers As List(Of Approver)
             If String.Equals(res.StatusCode.ToString.ToLower, "ok") Then
                 approvers = JsonConvert.DeserializeObject(Of List(Of Approver))(res.Content.ReadAsStringAsync().Result)
@@ -198,11 +198,11 @@ Public Class TSPCheckPersonnel
             Dim webadd As New Uri(String.Format("{0}/approvers", service("ConnectionString")))
 
             ' Create request
-            Dim htc As New Net.Http.HttpRequestMessage(HttpMethod.Post, webadd)
-            htc.Headers.Add("Authorization", token)
-            htc.Content = content
+            Dim request As New Net.Http.HttpRequestMessage(HttpMethod.Post, webadd)
+            request.Headers.Add("Authorization", token)
+            request.Content = content
 
-            Dim res As Net.Http.HttpResponseMessage = HttpClient1.SendAsync(htc).Result
+            Dim res As Net.Http.HttpResponseMessage = HttpClient1.SendAsync(request).Result
 
             If String.Equals(res.StatusCode.ToString.ToLower, "ok") Then
                 MessageBox.Show("Error creating Approver")
@@ -266,11 +266,11 @@ Public Class TSPCheckPersonnel
             Dim webadd As New Uri(String.Format("{0}/clientusers", service("ConnectionString")))
 
             ' Create request
-            Dim htc As New Net.Http.HttpRequestMessage(HttpMethod.Post, webadd)
-            htc.Headers.Add("Authorization", token)
-            htc.Content = content
+            Dim request As New Net.Http.HttpRequestMessage(HttpMethod.Post, webadd)
+            request.Headers.Add("Authorization", token)
+            request.Content = content
 
-            Dim res As Net.Http.HttpResponseMessage = HttpClient1.SendAsync(htc).Result
+            Dim res As Net.Http.HttpResponseMessage = HttpClient1.SendAsync(request).Result
 
             If String.Equals(res.StatusCode.ToString.ToLower, "ok") Then
                 MsgBox(res.Content.ReadAsStringAsync().Result.ToString)

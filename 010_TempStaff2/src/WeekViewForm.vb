@@ -397,10 +397,10 @@ Public Class WeekViewForm
                     End If
                 End If
 
-                Dim with1 As String = Nothing
+                Dim personalStatus As String = Nothing
                 If Not WVModel.Operatives(Me.BindingSource1(e.RowIndex).OperativeId).Personal Is Nothing Then
                     If Not WVModel.Operatives(Me.BindingSource1(e.RowIndex).OperativeId).Personal(theDate) Is Nothing Then
-                        with1 = WVModel.Operatives(Me.BindingSource1(e.RowIndex).OperativeId).Personal(theDate).Descriptor.ToString
+                        personalStatus = WVModel.Operatives(Me.BindingSource1(e.RowIndex).OperativeId).Personal(theDate).Descriptor.ToString
                     End If
                 End If
                 ' Zero hours are shown blank. This runs after the forecast step, so a substituted
@@ -411,12 +411,12 @@ Public Class WeekViewForm
                 End If
                 ' The booking colour applies only when the operative has no personal status for
                 ' that date. Sick, holiday and availability states take priority over it.
-                If String.IsNullOrEmpty(with1) And Not thecolor = Nothing Then
+                If String.IsNullOrEmpty(personalStatus) And Not thecolor = Nothing Then
                     thecell.Style.BackColor = thecolor
                     Exit Sub
                 End If
-                If Not String.IsNullOrEmpty(with1) Then
-                    Select Case with1
+                If Not String.IsNullOrEmpty(personalStatus) Then
+                    Select Case personalStatus
                         Case "Sick"
                             thecell.Style.BackColor = sick
                             Exit Sub
@@ -581,10 +581,10 @@ Public Class WeekViewForm
         ' grid is bound to a new list holding the matching rows, so edits and deletes address that
         ' list by row index.
         Dim searchValue As String = Me.ToolStripTextBox2.Text.Trim.ToLower
-        Dim fiteredList As IEnumerable(Of WeekViewObj) = From s In WVModel.WeekViewData
+        Dim filteredList As IEnumerable(Of WeekViewObj) = From s In WVModel.WeekViewData
                                                          Where s.LastName.ToLower.StartsWith(searchValue)
                                                          Select s
-        Dim newList = New ComponentModel.BindingList(Of WeekViewObj)(fiteredList.ToList)
+        Dim newList = New ComponentModel.BindingList(Of WeekViewObj)(filteredList.ToList)
         Me.BindingSource1.DataSource = newList
         Me.DataGridView1.DataSource = Me.BindingSource1
         Me.DataGridView1.Refresh()
@@ -608,10 +608,10 @@ Public Class WeekViewForm
             Exit Sub
         End If
         Dim searchValue As String = Me.ToolStripTextBox3.Text.Trim.ToLower
-        Dim fiteredList As IEnumerable(Of WeekViewObj) = From s In WVModel.WeekViewData
+        Dim filteredList As IEnumerable(Of WeekViewObj) = From s In WVModel.WeekViewData
                                                          Where s.Company.ToLower.StartsWith(searchValue)
                                                          Select s
-        Dim newList = New ComponentModel.BindingList(Of WeekViewObj)(fiteredList.ToList)
+        Dim newList = New ComponentModel.BindingList(Of WeekViewObj)(filteredList.ToList)
         Me.BindingSource1.DataSource = newList
         Me.DataGridView1.DataSource = Me.BindingSource1
         Me.DataGridView1.Refresh()
