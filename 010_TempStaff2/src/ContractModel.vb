@@ -156,7 +156,7 @@ Public Class ContractModel
             booking1.Currency = dr("Currency").ToString
             booking1.PayRollNo = dr("PayRollNo").ToString
             If dr.IsNull("VATExempt") Then
-                booking1.VATExempt = CType("False", Boolean)
+                booking1.VATExempt = False
             Else
                 booking1.VATExempt = CType(dr("VATExempt"), Boolean)
             End If

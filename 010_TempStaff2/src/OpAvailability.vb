@@ -163,7 +163,7 @@ Public Class OpAvailability
             e.Graphics.DrawRectangle(Pens.DimGray, buttonArea)
 
             If e.Value IsNot Nothing Then
-                e.Graphics.DrawString(CType(e.Value, String), e.CellStyle.Font, cellTextBrush, CType(e.CellBounds.X + 2, Single), CType(e.CellBounds.Y + 2, Single), StringFormat.GenericDefault)
+                e.Graphics.DrawString(CType(e.Value, String), e.CellStyle.Font, cellTextBrush, e.CellBounds.X + 2, e.CellBounds.Y + 2, StringFormat.GenericDefault)
             End If
 
             ' Setting Handled stops the grid drawing over the custom background, border and text.

@@ -59,7 +59,7 @@ Public Class PreSearch
     Private Sub GridSetup()
         With DataGridView1
             .AllowDrop = True
-            .BackgroundColor = Color.FromArgb(CType(237, Byte), CType(237, Byte), CType(237, Byte))
+            .BackgroundColor = Color.FromArgb(237, 237, 237)
             .ReadOnly = False
             .EnableHeadersVisualStyles = False
             .RowHeadersDefaultCellStyle.BackColor = Color.WhiteSmoke
@@ -73,7 +73,7 @@ Public Class PreSearch
             ' Turn off ability to add or delete rows
             .AllowUserToAddRows = False
             .AllowUserToDeleteRows = False
-            .GridColor = Color.FromArgb(CType(208, Byte), CType(194, Byte), CType(159, Byte))
+            .GridColor = Color.FromArgb(208, 194, 159)
             ' Multi-row selection is what lets the text and email buttons act on several
             ' operatives at once.
             .MultiSelect = True

@@ -349,7 +349,7 @@ Public Class SearchTemps
         searchString = searchString.Replace("(", " ( ")
         searchString = searchString.Replace(")", " ) ")
         Dim delimiters() As String = {" "}
-        Dim words() As String = CType(searchString.Split(delimiters, StringSplitOptions.RemoveEmptyEntries), String())
+        Dim words() As String = searchString.Split(delimiters, StringSplitOptions.RemoveEmptyEntries)
         Dim bracketCount As Integer = 0
         Dim LastToken As Tokens = Tokens.Whitespace
 

@@ -565,14 +565,14 @@ Public Class WeekViewModel
 
             For Each contract As WeekViewObj In WeekViewData
                 If String.IsNullOrEmpty(contract.ParentContract) Then
-                    If Convert.ToDouble(contract.EstimatedValue) <> 0 Then
+                    If contract.EstimatedValue <> 0 Then
                         Dim numDays As Integer = 0
                         For Each day As Day In contract.Days
                             If day.DayDate <= currentWeekEnding And day.DayDate >= currentWeekEnding.AddDays(-6) Then numDays += 1
                         Next
                         Dim grossMargin As Decimal = contract.ChargeRate - contract.PayRate
-                        If Convert.ToDouble(grossMargin) >= 0 Then
-                            totalGrossMargin += grossMargin * contract.EstimatedValue * CType(numDays, Decimal)
+                        If grossMargin >= 0 Then
+                            totalGrossMargin += grossMargin * contract.EstimatedValue * numDays
                         End If
                     End If
                 End If
