@@ -264,9 +264,7 @@ Public Class Availability2
             Else
                 nextColor += 1
             End If
-            Dim val1 As Integer
-            val1 = companyColors.Item(contractId)
-            Return coloursList(val1)
+            Return coloursList(companyColors.Item(contractId))
         End If
     End Function
 

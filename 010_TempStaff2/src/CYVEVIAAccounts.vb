@@ -120,8 +120,7 @@ Public Class CYVEVIAAccounts
         Dim ci As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Dim DayofWk As DayOfWeek = ci.DateTimeFormat.FirstDayOfWeek
         Dim rule As System.Globalization.CalendarWeekRule = ci.DateTimeFormat.CalendarWeekRule
-        Dim WkNo As Integer = ci.Calendar.GetWeekOfYear(xd, rule, DayofWk)
-        Return WkNo
+        Return ci.Calendar.GetWeekOfYear(xd, rule, DayofWk)
     End Function
 
     Public Sub CreateSpreadsheet()

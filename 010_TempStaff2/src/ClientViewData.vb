@@ -150,8 +150,7 @@ Public Class ClientViewData
     Public Function GetTilesListByDate(dt As Date) As List(Of ClientViewItem)
         Try
             ' Exact DateTime equality, so dt must carry the same time part as the tile's DayDate.
-            Dim results = dayTiles1.FindAll(Function(p) p.DayDate = dt)
-            Return results
+            Return dayTiles1.FindAll(Function(p) p.DayDate = dt)
         Catch
             MessageBox.Show("Error in tile data request by date")
             ' Callers must handle Nothing here.

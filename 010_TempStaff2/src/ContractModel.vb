@@ -669,8 +669,7 @@ Public Class ContractModel
     ''' and 16.81 gives about 15.00.
     ''' </summary>
     Private Function PayRate(ByVal rate As Decimal) As Decimal
-        Dim result As Decimal = rate / 112.07 * 100.00
-        Return result
+        Return rate / 112.07 * 100.00
     End Function
     ''' <summary>
     ''' Only runs when details is loaded, which happens only in SupplyRoom mode. Otherwise the

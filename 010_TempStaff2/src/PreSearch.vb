@@ -428,8 +428,6 @@ Public Class PreSearch
         Dim row As Integer = DataGridView1.SelectedRows(0).Index
         Controller1.OperativeDblClick(BindingSource1(row)("ContactId").ToString, BindingSource1(row)("DisplayName").ToString, False)
         newBooking = GetBooking()   'Create a New booking object form the Pre Search criteria
-        Dim watch As Contract
-        watch = newBooking
     End Sub
     Private Function GetBooking() As Contract
         Try
