@@ -50,7 +50,7 @@ Public Class Controller
     Private Availability As DataTable
 
 
-    Private solsaNo As Boolean = False
+    Private isSolsano1 As Boolean = False
 
     Private sectorBasedSelection As Boolean = False
     Private selectedContract1 As String
@@ -220,10 +220,10 @@ Public Class Controller
 
     Public Property IsSolsano As Boolean
         Get
-            Return solsaNo
+            Return isSolsano1
         End Get
         Set(value As Boolean)
-            solsaNo = value
+            isSolsano1 = value
         End Set
     End Property
 
