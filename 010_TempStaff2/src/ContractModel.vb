@@ -156,7 +156,7 @@ Public Class ContractModel
             booking1.Currency = dr("Currency").ToString
             booking1.PayRollNo = dr("PayRollNo").ToString
             If dr.IsNull("VATExempt") Then
-                booking1.VATExempt = CType("False", Boolean)
+                booking1.VATExempt = False
             Else
                 booking1.VATExempt = CType(dr("VATExempt"), Boolean)
             End If
@@ -669,8 +669,7 @@ Public Class ContractModel
     ''' and 16.81 gives about 15.00.
     ''' </summary>
     Private Function PayRate(ByVal rate As Decimal) As Decimal
-        Dim result As Decimal = rate / 112.07 * 100.00
-        Return result
+        Return rate / 112.07 * 100.00
     End Function
     ''' <summary>
     ''' Only runs when details is loaded, which happens only in SupplyRoom mode. Otherwise the

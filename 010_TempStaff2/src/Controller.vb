@@ -50,7 +50,7 @@ Public Class Controller
     Private Availability As DataTable
 
 
-    Private solsaNo As Boolean = False
+    Private isSolsano1 As Boolean = False
 
     Private sectorBasedSelection As Boolean = False
     Private selectedContract1 As String
@@ -220,10 +220,10 @@ Public Class Controller
 
     Public Property IsSolsano As Boolean
         Get
-            Return solsaNo
+            Return isSolsano1
         End Get
         Set(value As Boolean)
-            solsaNo = value
+            isSolsano1 = value
         End Set
     End Property
 
@@ -391,13 +391,13 @@ Public Class Controller
 
         Dim versions() As String = row(0)("RSClientVersion").ToString().Split("."c)
 
-        Dim sats As Integer = CType(versions(1), Integer)
+        Dim minorVersion As Integer = CType(versions(1), Integer)
 
-        If sats < 20 Then Return False
+        If minorVersion < 20 Then Return False
 
-        If sats > 20 Then Return True
+        If minorVersion > 20 Then Return True
 
-        If sats = 20 Then
+        If minorVersion = 20 Then
 
             If CType(versions(2), Integer) <> 183 Then Return False
 
