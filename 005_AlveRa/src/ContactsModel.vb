@@ -213,7 +213,7 @@ Public Class ContactsModel
 		End Try
 	End Sub
 
-	Public Sub GelLastNameByContains(value As String, descriptor As Integer)
+	Public Sub GetLastNameByContains(value As String, descriptor As Integer)
 		Dim baseQuery As String = "Select ContactId, Descriptor, DisplayName, Type, LastName, Username, Company, JobTitle, Postcode, Restricted, Email,AccessList, Location From Contacts Where "
 		Try
 			System.Windows.Forms.Cursor.Current() = Cursors.WaitCursor

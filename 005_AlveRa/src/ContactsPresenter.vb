@@ -61,7 +61,7 @@ Public Class ContactsPresenter
             Case "contains"
                 Model.GetNameByContains(View.TextValue, View.Descriptor)
             Case "lastnamecontains"
-                Model.GelLastNameByContains(View.TextValue, View.Descriptor)
+                Model.GetLastNameByContains(View.TextValue, View.Descriptor)
             Case "mobiletel"
                 Model.GetMobileTel(View.Selection, View.TextValue, View.Descriptor)
             Case "updated from sharpspring"
