@@ -364,7 +364,7 @@ Public Class BusinessComponent
         RaiseEvent OnShowJobSpec(attachmentId)
     End Sub
 
-    Public Sub DiscplineChanged(ByVal Id As String, ByVal discipline As String)
+    Public Sub DisciplineChanged(ByVal Id As String, ByVal discipline As String)
         RaiseEvent OnDisciplineChanged(Id, discipline)
     End Sub
 

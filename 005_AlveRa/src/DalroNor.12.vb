@@ -25,7 +25,7 @@ Partial Public Class DalroNor
                 If selectDiscipline.ShowDialog = DialogResult.OK Then
                     TextBox8.Text = selectDiscipline.SelectedDiscipline
                     BindingSource1.Current("Discipline") = selectDiscipline.SelectedDiscipline
-                    Datasource.DiscplineChanged(sContactId, selectDiscipline.SelectedDiscipline)
+                    Datasource.DisciplineChanged(sContactId, selectDiscipline.SelectedDiscipline)
                 End If
                 BindingSource1.EndEdit()
                 selectDiscipline.Dispose()

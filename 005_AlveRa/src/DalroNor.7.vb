@@ -251,7 +251,7 @@ Partial Public Class DalroNor
             BindingSource1.Current("Discipline") = ContextMenu1.MenuItems.Item(sender.index).Text
             BindingSource1.EndEdit()
             ' The discipline change is reported only after the row holds the new value.
-            Datasource.DiscplineChanged(sContactId, ContextMenu1.MenuItems.Item(sender.index).Text)
+            Datasource.DisciplineChanged(sContactId, ContextMenu1.MenuItems.Item(sender.index).Text)
             Me.TextBox8.BackColor = SystemColors.Window
 
             For Each item As MenuItem In Me.ContextMenu1.MenuItems
@@ -265,7 +265,7 @@ Partial Public Class DalroNor
     Private Sub Discp_Clear(ByVal sender As Object, ByVal e As EventArgs)
         BindingSource1.Current("Discipline") = ""
         BindingSource1.EndEdit()
-        Datasource.DiscplineChanged(sContactId, "")
+        Datasource.DisciplineChanged(sContactId, "")
     End Sub
 
     Private Sub LinkLabel40_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel40.LinkClicked

@@ -683,7 +683,7 @@ Public Class V2Client
         BindingSource1.Current("Discipline") = ContextMenu3.MenuItems.Item(sender.index).Text
         TextBox3.Text = ContextMenu3.MenuItems.Item(sender.index).Text
         BindingSource1.EndEdit()
-        datasource.DiscplineChanged(vacancyId, BindingSource1.Current("Discipline").ToString)
+        datasource.DisciplineChanged(vacancyId, BindingSource1.Current("Discipline").ToString)
 
         TextBox3.BackColor = SystemColors.Window
     End Sub
@@ -863,7 +863,7 @@ WRITEIT:
 
                 If frmDisc.ShowDialog = Windows.Forms.DialogResult.OK Then
                     BindingSource1.Current("Discipline") = frmDisc.SelectedDiscipline
-                    datasource.DiscplineChanged(vacancyId, frmDisc.SelectedDiscipline)
+                    datasource.DisciplineChanged(vacancyId, frmDisc.SelectedDiscipline)
 
                 End If
 

@@ -444,7 +444,7 @@ Public Class VacancySummary
         Me.TextBox11.BackColor = SystemColors.Window
         Me.BindingSource1.Current("Discipline") = Me.ContextMenu1.MenuItems.Item(sender.index).Text
         Me.BindingSource1.EndEdit()
-        Datasource.DiscplineChanged(vacancyId, Me.BindingSource1.Current("Discipline").ToString)
+        Datasource.DisciplineChanged(vacancyId, Me.BindingSource1.Current("Discipline").ToString)
 
     End Sub
     ''' <summary>
@@ -666,7 +666,7 @@ Public Class VacancySummary
                 Dim dlg As New SelectDisciplines
                 If dlg.ShowDialog = DialogResult.OK Then
                     Me.BindingSource1.Current("Discipline") = dlg.SelectedDiscipline
-                    Datasource.DiscplineChanged(vacancyId, dlg.SelectedDiscipline)
+                    Datasource.DisciplineChanged(vacancyId, dlg.SelectedDiscipline)
                 End If
                 dlg.Dispose()
                 If CType(RSObjectModel.Application.Settings, Settings).IsQuataRex AndAlso CType(Me.BindingSource1.Current, DataRowView).Row.RowState = DataRowState.Added Then
