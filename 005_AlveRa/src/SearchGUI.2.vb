@@ -448,7 +448,7 @@ Partial Public Class SearchGUI
                 Return False
             End If
             If result = Windows.Forms.DialogResult.Yes AndAlso Controller.ActiveSearch IsNot Nothing AndAlso Controller.ActiveSearch.SearchTable = "Contacts" AndAlso Not String.IsNullOrEmpty(Controller.CurrentVacancy) Then
-                SearchResults1.SaveVacanyToNewFile()
+                SearchResults1.SaveVacancyToNewFile()
             End If
             DataSource.CompaniesTable.Clear()
             DataSource.VacanciesTable.Clear()

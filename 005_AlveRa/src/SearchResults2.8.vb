@@ -130,7 +130,7 @@ Partial Public Class SearchResults2
                 ToDesktopFile()
 
             Case 2 'save to new vacancy attachment
-                SaveVacanyToNewFile()
+                SaveVacancyToNewFile()
 
             Case 3 ' save to local file
                 SaveResultsLocal()
@@ -368,7 +368,7 @@ Partial Public Class SearchResults2
 
     End Sub
 
-    Public Sub SaveVacanyToNewFile()
+    Public Sub SaveVacancyToNewFile()
 
         Dim fileRef As String
         Dim dataRow As DataRow
