@@ -62,8 +62,8 @@ Public Class OpAvailability
                     ' - i). With a week ending on the 14th, i = 0 gives "/08" and i = 6 gives
                     ' "/14". Each day column goes just after the one before it, the first after
                     ' the six detail columns.
-                    PlaceAfter(DataGridView1, If(i = 0, "Username", .GetColumHeaders(i - 1)), .GetColumHeaders(i))
-                    DataGridView1.Columns(.GetColumHeaders(i)).HeaderText = .GetColumHeaders(i) & "/" & controller.WeekEnding.AddDays(j).ToString("dd")
+                    PlaceAfter(DataGridView1, If(i = 0, "Username", .GetColumnHeader(i - 1)), .GetColumnHeader(i))
+                    DataGridView1.Columns(.GetColumnHeader(i)).HeaderText = .GetColumnHeader(i) & "/" & controller.WeekEnding.AddDays(j).ToString("dd")
                 Next
             End With
 
@@ -190,8 +190,8 @@ Public Class OpAvailability
                 With controller.WorkWeek
                     For i As Integer = 0 To 6
                         j = -6 + i
-                        PlaceAfter(DataGridView1, If(i = 0, "Username", .GetColumHeaders(i - 1)), .GetColumHeaders(i))
-                        DataGridView1.Columns(.GetColumHeaders(i)).HeaderText = .GetColumHeaders(i) & "/" & OpControl.WeekEnding.AddDays(j).ToString("dd")
+                        PlaceAfter(DataGridView1, If(i = 0, "Username", .GetColumnHeader(i - 1)), .GetColumnHeader(i))
+                        DataGridView1.Columns(.GetColumnHeader(i)).HeaderText = .GetColumnHeader(i) & "/" & OpControl.WeekEnding.AddDays(j).ToString("dd")
                     Next
                 End With
             End With

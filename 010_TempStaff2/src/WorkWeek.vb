@@ -16,7 +16,7 @@ Public Class WorkWeek
     ''' <summary>
     ''' The column name of day i of the week, 0 being Monday.
     ''' </summary>
-    Public Function GetColumHeaders(ByVal i As Integer) As String
+    Public Function GetColumnHeader(ByVal i As Integer) As String
         Return dayNames(i)
     End Function
 
