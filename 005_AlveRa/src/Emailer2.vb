@@ -98,7 +98,7 @@ Partial Public Class Emailer2
 
             ' Read only at load; setting IsMailShot afterwards does not reach RecipientsObj.
             If IsMailShot Then
-                RecipientsObj.IsEamilShot = True
+                RecipientsObj.IsMailShot = True
             End If
 
             If CType(RSObjectModel.Application.Settings, Settings).IsCoreCompany Then

@@ -60,7 +60,7 @@ Public Class Recipients
             Return recipientsList1.Count
         End Get
     End Property
-    Property IsEamilShot() As Boolean
+    Property IsMailShot() As Boolean
         Get
             Return mailShot
         End Get
