@@ -22,49 +22,49 @@ namespace GarteLix
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetContactSet")]
         public System.Data.DataSet GetContactSet(string Id)
         {
-            return ((System.Data.DataSet)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetContact")]
         public System.Data.DataTable GetContact(string Id)
         {
-            return ((System.Data.DataTable)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetCompanySet")]
         public System.Data.DataSet GetCompanySet(string Id, string Username)
         {
-            return ((System.Data.DataSet)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetContactLogs")]
         public System.Data.DataTable GetContactLogs(System.Collections.ArrayList contacts)
         {
-            return ((System.Data.DataTable)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetBranchList")]
         public System.Data.DataTable GetBranchList(string Id)
         {
-            return ((System.Data.DataTable)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetCompany")]
         public System.Data.DataTable GetCompany(string Id)
         {
-            return ((System.Data.DataTable)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetVacancySet")]
         public System.Data.DataSet GetVacancySet(string Id)
         {
-            return ((System.Data.DataSet)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetVacancy")]
         public System.Data.DataTable GetVacancy(string Id)
         {
-            return ((System.Data.DataTable)(null));
+            return null;
         }
 
         /// <summary>
@@ -73,37 +73,37 @@ namespace GarteLix
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetStringKey")]
         public string GetStringKey(string TableName)
         {
-            return ((string)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetMenuTables")]
         public System.Data.DataSet GetMenuTables()
         {
-            return ((System.Data.DataSet)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetDeskTop")]
         public DataTable GetDeskTop(string user)
         {
-            return (((System.Data.DataTable)(null)));
+            return null;
         }
         
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetDiary")]
         public System.Data.DataTable GetDiary(string user, int days)
         {
-            return ((System.Data.DataTable)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#SelectFromTable")]
         public DataTable SelectFromTable(string Table, string SearchString)
         {
-            return (((System.Data.DataTable)(null)));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#SQLQuery")]
         public System.Data.DataTable SQLQuery(string table, string query)
         {
-            return ((System.Data.DataTable)(null));
+            return null;
         }
 
         /// <summary>
@@ -113,7 +113,7 @@ namespace GarteLix
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction = "http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#SQLQuery")]
         public System.Data.DataTable SQLQuery(string query)
         {
-            return ((System.Data.DataTable)(null));
+            return null;
         }
 
         /// <summary>
@@ -122,7 +122,7 @@ namespace GarteLix
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetEmptyDataSet")]
         public System.Data.DataSet GetEmptyDataSet()
         {
-            return ((System.Data.DataSet)(null));
+            return null;
         }
 
         /// <summary>
@@ -131,13 +131,13 @@ namespace GarteLix
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#NewEntry")]
         public System.Data.DataTable NewEntry(string TableName)
         {
-            return ((System.Data.DataTable)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetItem")]
         public string GetItem(string TableName, object Id, string Col)
         {
-            return ((string)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetDateItem")]
@@ -151,37 +151,37 @@ namespace GarteLix
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetOperatives")]
         public System.Data.DataTable GetOperatives(string Id)
         {
-            return ((System.Data.DataTable)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetVacanciesSummary")]
         public System.Data.DataSet GetVacanciesSummary()
         {
-            return ((System.Data.DataSet)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#InterviewList")]
         public System.Data.DataSet InterviewList(string Username)
         {
-            return ((System.Data.DataSet)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetContactsIndex")]
         public System.Data.DataTable GetContactsIndex(string SearchString)
         {
-            return ((System.Data.DataTable)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetCompaniesIndex")]
         public System.Data.DataTable GetCompaniesIndex(string SearchString)
         {
-            return ((System.Data.DataTable)(null));
+            return null;
         }
 
         [System.Runtime.Remoting.Metadata.SoapMethodAttribute(SoapAction="http://schemas.microsoft.com/clr/nsassem/GarteLix.RSFunctions1/GarteLix#GetVacanciesIndex")]
         public System.Data.DataTable GetVacanciesIndex(string SearchString)
         {
-            return ((System.Data.DataTable)(null));
+            return null;
         }
         
         /// <summary>
