@@ -45,7 +45,7 @@ namespace RSObjectModel
             // through this menu.
             _Items = new MainMenuItemCollection(this);
             _Items.OnClick += new MainMenuItemClickHandler(_Items_OnClick);
-            ListenCollection((CollectionBase)_Items);
+            ListenCollection(_Items);
         }
 
 

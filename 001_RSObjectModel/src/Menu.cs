@@ -49,7 +49,7 @@ namespace RSObjectModel
             _Tag = tag;
             // The item collection gets the menu's parent, not the menu, unlike MainMenu.
             _Items = new MenuItemCollection(parent);
-            ListenCollection((CollectionBase)_Items);
+            ListenCollection(_Items);
             // Subscribed after ListenCollection, so child collection events are wired before
             // clicks.
             _Items.OnClick += new MenuItemClickHandler(_Items_OnClick);
