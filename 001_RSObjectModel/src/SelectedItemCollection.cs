@@ -30,8 +30,7 @@ namespace RSObjectModel
 		{
 			get
 			{
-				// This returns null instead of throwing when an entry is not an ItemBase.
-				return base[index] as ItemBase;
+				return base[index];
 			}
 			set
 			{
