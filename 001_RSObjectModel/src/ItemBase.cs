@@ -340,7 +340,7 @@ namespace RSObjectModel
                 OnSelectionChanged(collection, e);
         }
 
-        private void item_OnRecordState(ItemBase item, StringArgs s)
+        private void item_OnBeginUpdate(ItemBase item, StringArgs s)
         {
             if (this.OnBeginUpdate != null)
                 this.OnBeginUpdate(item, s);
