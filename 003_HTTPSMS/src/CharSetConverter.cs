@@ -344,7 +344,7 @@ namespace HTTPSMS
                 retCharArray = " ".ToCharArray();
                 return retCharArray;
             }
-            string HexString = Convert.ToString(chByte.ToString("X"));
+            string HexString = chByte.ToString("X");
             // Pads to two digits so the prefix matches a full key.
             if (HexString.Length == 1)
             {
