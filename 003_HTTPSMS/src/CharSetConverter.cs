@@ -181,10 +181,9 @@ namespace HTTPSMS
             char c;
             int i;
             
-            string sAscii = asciiString;
-            for (int count = 0; count < sAscii.Length; count++)
+            for (int count = 0; count < asciiString.Length; count++)
             {                               
-                c = sAscii[count];                
+                c = asciiString[count];                
                 i = (int) c;
 
                 hex += String.Format("{0:x2}", Convert.ToUInt32(i.ToString()));
@@ -292,8 +291,7 @@ namespace HTTPSMS
 
             if (bestMatch >= 0)
             {
-                string s1 = gsmConChar[bestMatch];
-                string s = s1.Split(':')[1];
+                string s = gsmConChar[bestMatch].Split(':')[1];
 
                 if (s.Equals("0"))
                 {
@@ -363,8 +361,7 @@ namespace HTTPSMS
 
             if (bestMatch >= 0)
             {
-                string s1 = uniCodeChar[bestMatch];
-                string s = s1.Split(':')[1];
+                string s = uniCodeChar[bestMatch].Split(':')[1];
 
                 retCharArray = s.ToCharArray();
 
