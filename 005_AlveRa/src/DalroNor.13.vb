@@ -79,7 +79,6 @@ Partial Public Class DalroNor
     Private Sub LinkLabel37_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel37.LinkClicked
         MenuItem18_Click(Me, Nothing)
     End Sub
-    '#11955
     Public Sub EnterStars()
         MenuItem18_Click(Me, Nothing)
     End Sub
@@ -204,7 +203,6 @@ Partial Public Class DalroNor
                 ClearTrafficLights()
         End Select
     End Sub
-    '#14886
     Private Sub ClearTrafficLights()
         Button6.BackColor = Color.Silver
         Button4.BackColor = Color.Silver
