@@ -58,7 +58,7 @@ Public Class Browser
             ' exists, so a value already set is never overwritten. A registry failure is reported
             ' and loading goes on.
             registriaKey = Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Internet Explorer\Main\FeatureControl\FEATURE_BROWSER_EMULATION", RegistryKeyPermissionCheck.ReadWriteSubTree)
-            If CType(registriaKey.GetValue(Process.GetCurrentProcess().ProcessName + ".exe"), Object) Is Nothing Then
+            If registriaKey.GetValue(Process.GetCurrentProcess().ProcessName + ".exe") Is Nothing Then
                 registriaKey.SetValue(Process.GetCurrentProcess().ProcessName + ".exe", mode, RegistryValueKind.DWord)
             End If
         Catch ex As Exception

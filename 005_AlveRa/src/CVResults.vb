@@ -94,7 +94,7 @@ Partial Public Class CVResults
 
         If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
 
-        iRowIndex = CType(DataGridView1.SelectedRows.Item(0).Index, Integer)
+        iRowIndex = DataGridView1.SelectedRows.Item(0).Index
         ' Only the first selected row is deleted, even when several are selected.
         dvResults.Item(iRowIndex).Delete()
         RSObjectModel.Application.ShowStatus(Me, dvResults.Count.ToString & " Items")

@@ -605,7 +605,7 @@ Public Class CallBackList
         Try
             If e.RowIndex < 0 Or e.ColumnIndex < 0 Then Exit Sub
             If Not RRdata.DiaryData.DiaryTable.Columns.Contains("TaskCompleted") Then Exit Sub
-            If CStr(DataGridView1.Columns(e.ColumnIndex).HeaderText) = "Called" Then
+            If DataGridView1.Columns(e.ColumnIndex).HeaderText = "Called" Then
                 ' A DBNull flag is set to False in the list rather than toggled.
                 If BindingSource1(e.RowIndex).Item("TaskCompleted") Is DBNull.Value Then
                     BindingSource1(e.RowIndex).Item("TaskCompleted") = (False)
@@ -1224,7 +1224,7 @@ Public Class CallBackList
                 Exit Sub
             End If
             Try
-                Dim status As String = CStr(RRdata.DataServer.GetItem("Companies", CStr(companyid), "CompanyStatus").ToString)
+                Dim status As String = CStr(RRdata.DataServer.GetItem("Companies", companyid, "CompanyStatus").ToString)
                 If String.IsNullOrEmpty(status) Then
                     MessageBox.Show("Company status not set")
                     Exit Sub

@@ -195,22 +195,22 @@ Public Class CandidateDetails
 
     Private Sub OnSectorChanged(ByVal Id As String, ByVal sector As String)
         ' Events are raised for any contact, so only the one currently shown is updated.
-        If CType(BindingSource1.Current, Object)(0) <> Id Then Exit Sub
+        If BindingSource1.Current(0) <> Id Then Exit Sub
 
         ' An existing sector is kept. The row and the box are both set so the display matches at
         ' once.
-        If CType(BindingSource1.Current, Object)("SectorWanted").ToString = "" Then
-            CType(BindingSource1.Current, Object)("SectorWanted") = sector
+        If BindingSource1.Current("SectorWanted").ToString = "" Then
+            BindingSource1.Current("SectorWanted") = sector
             TextBox4.Text = sector
         End If
         TextBox4.BackColor = SystemColors.Window
     End Sub
 
     Private Sub OnPositionChanged(ByVal Id As String, ByVal position As String)
-        If CType(BindingSource1.Current, Object)(0) <> Id Then Exit Sub
+        If BindingSource1.Current(0) <> Id Then Exit Sub
 
-        If CType(BindingSource1.Current, Object)("PositionWanted").ToString = "" Then
-            CType(BindingSource1.Current, Object)("PositionWanted") = position
+        If BindingSource1.Current("PositionWanted").ToString = "" Then
+            BindingSource1.Current("PositionWanted") = position
             TextBox6.Text = position
         End If
         TextBox6.BackColor = SystemColors.Window
@@ -467,17 +467,17 @@ Public Class CandidateDetails
             Dim prevRowState As DataRowState = DataRowState.Modified
             ' Column 0 is used as the primary key here, in OnSectorChanged and in
             ' OnPositionChanged.
-            Dim key As String = CType(BindingSource1(index), Object)(0).ToString
+            Dim key As String = BindingSource1(index)(0).ToString
             Dim dr As DataRow = dsdata.Tables("Candidates").Rows.Find(key)
             If Not dr Is Nothing Then prevRowState = dr.RowState
             For Each dc As DataColumn In dsdata.Tables("Candidates").Columns
                 If dc.DataType Is GetType(Boolean) Then
-                    If CType(BindingSource1(index), Object).Row.IsNull(dc.ColumnName) Then
-                        CType(BindingSource1(index), Object)(dc.ColumnName) = False
+                    If BindingSource1(index).Row.IsNull(dc.ColumnName) Then
+                        BindingSource1(index)(dc.ColumnName) = False
                     End If
                 End If
             Next
-            CType(BindingSource1(index), Object).EndEdit()
+            BindingSource1(index).EndEdit()
             If prevRowState = DataRowState.Unchanged Then dr.AcceptChanges()
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
@@ -495,19 +495,19 @@ Public Class CandidateDetails
     Private Sub Style(ByVal Style As String)
         Dim controls() As Control = New Control() {GroupBox2, GroupBox3, GroupBox4, GroupBox5}
         If Style.StartsWith("O") Then
-            CType(Me, Control).BackColor = Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(236, Byte), Integer), CType(CType(240, Byte), Integer))
+            Me.BackColor = Color.FromArgb(235, 236, 240)
         ElseIf Style.StartsWith("ID") Then
-            CType(Me, Control).BackColor = SystemColors.ControlLight
+            Me.BackColor = SystemColors.ControlLight
         ElseIf Style.StartsWith("Sil") Then
-            CType(Me, Control).BackColor = SystemColors.ControlLightLight
+            Me.BackColor = SystemColors.ControlLightLight
         ElseIf Style.StartsWith("RIS") Then
-            CType(Me, Control).BackColor = Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(249, Byte), Integer), CType(CType(252, Byte), Integer))
+            Me.BackColor = Color.FromArgb(252, 249, 252)
         Else
-            CType(Me, Control).BackColor = SystemColors.ControlLightLight
+            Me.BackColor = SystemColors.ControlLightLight
         End If
         For Each ctrl As Control In controls
             If Style.StartsWith("O") Then
-                ctrl.BackColor = Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(236, Byte), Integer), CType(CType(240, Byte), Integer))
+                ctrl.BackColor = Color.FromArgb(235, 236, 240)
             ElseIf Style.StartsWith("ID") Then
                 ctrl.BackColor = SystemColors.ControlLight
             ElseIf Style.StartsWith("Sil") Then
@@ -637,7 +637,7 @@ Public Class CandidateDetails
     Private Sub DateTimePicker2_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The date is written straight into the row at 12:00 of the chosen day, as with the other
         ' pickers. EndEdit commits it.
-        CType(BindingSource1.Current, Object)("DoB") = Me.DateTimePicker2.Value.Date.AddHours(12.0)
+        BindingSource1.Current("DoB") = Me.DateTimePicker2.Value.Date.AddHours(12.0)
         BindingSource1.EndEdit()
         TextBox22.Text = Me.DateTimePicker2.Value.Date.ToString("dd MMM yyyy")
         Dim iage As Integer = 0
@@ -649,17 +649,17 @@ Public Class CandidateDetails
     End Sub
 
     Private Sub DateTimePicker1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker1.ValueChanged
-        CType(BindingSource1.Current, Object)("Availability") = Me.DateTimePicker1.Value.Date.AddHours(12.0)
+        BindingSource1.Current("Availability") = Me.DateTimePicker1.Value.Date.AddHours(12.0)
         BindingSource1.EndEdit()
     End Sub
 
     Private Sub DateTimePicker4_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker4.ValueChanged
-        CType(BindingSource1.Current, Object)("DateSalaryEntered") = Me.DateTimePicker4.Value.Date.AddHours(12.0)
+        BindingSource1.Current("DateSalaryEntered") = Me.DateTimePicker4.Value.Date.AddHours(12.0)
         BindingSource1.EndEdit()
     End Sub
 
     Private Sub DateTimePicker3_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker3.ValueChanged
-        CType(BindingSource1.Current, Object)("StartDate") = Me.DateTimePicker3.Value.Date.AddHours(12.0)
+        BindingSource1.Current("StartDate") = Me.DateTimePicker3.Value.Date.AddHours(12.0)
         BindingSource1.EndEdit()
     End Sub
 
@@ -730,7 +730,7 @@ Public Class CandidateDetails
             Else
                 Me.TextBox8.Text = Me.ContextMenu1.MenuItems.Item(sender.index).Text
             End If
-            CType(BindingSource1.Current, Object)("LocationWanted") = TextBox8.Text
+            BindingSource1.Current("LocationWanted") = TextBox8.Text
             BindingSource1.EndEdit()
             TextBox8.BackColor = SystemColors.Window
             For Each m As MenuItem In ContextMenu1.MenuItems
@@ -823,7 +823,7 @@ Public Class CandidateDetails
             For Each kvp As KeyValuePair(Of String, String) In SelectJobPosition.SelectedTitles
                 If Not String.IsNullOrEmpty(kvp.Value) Then
                     Me.TextBox6.Text = kvp.Value
-                    CType(BindingSource1.Current, Object)("PositionWanted") = TextBox6.Text
+                    BindingSource1.Current("PositionWanted") = TextBox6.Text
                     Exit For
                 End If
             Next
@@ -926,19 +926,19 @@ Public Class CandidateDetails
     ''' EndEdit.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        CType(BindingSource1.Current, Object)("Availability") = DBNull.Value
+        BindingSource1.Current("Availability") = DBNull.Value
         TextBox17.Clear()
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        CType(BindingSource1.Current, Object)("AvailabilityStatus") = DBNull.Value
+        BindingSource1.Current("AvailabilityStatus") = DBNull.Value
         TextBox19.Clear()
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
 
         ' A null DoB makes DoBFormat leave both the date and the age blank.
-        CType(BindingSource1.Current, Object)("DoB") = DBNull.Value
+        BindingSource1.Current("DoB") = DBNull.Value
         TextBox22.Clear()
         TextBox15.Clear()
     End Sub

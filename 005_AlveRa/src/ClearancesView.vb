@@ -79,7 +79,7 @@ Public Class ClearancesView
             "Delete", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then Return
 
         ' Single quotes are doubled so the id stays one SQL string literal.
-        Dim SQL = String.Format("Delete From Certifications Where CertificationId='{0}'", CStr(_clearance.CertificationId).Replace("'", "''"))
+        Dim SQL = String.Format("Delete From Certifications Where CertificationId='{0}'", _clearance.CertificationId.Replace("'", "''"))
         RRdata.DataSave.SQLNonQuery(SQL)
         Certifications1.Remove(_clearance)
         ' A List(Of T) raises no change events, so the grid must be refreshed by hand.

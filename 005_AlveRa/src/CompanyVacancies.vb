@@ -289,9 +289,9 @@ Public Class CompanyVacancies
             sNotes = ""
             Dim f As New ClosedReasons
             If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                sReference = CStr("Vacancy Closed for " & BindingSource1(index)("JobTitle").ToString.Replace("'", "''") & ". Reason for vacancy closure: " + f.Reason)
-                sNotes = CStr(f.Notes.trim)
-                sProgressStage = CStr(f.Reason)
+                sReference = "Vacancy Closed for " & BindingSource1(index)("JobTitle").ToString.Replace("'", "''") & ". Reason for vacancy closure: " + f.Reason
+                sNotes = f.Notes.trim
+                sProgressStage = f.Reason
                 BindingSource1(index)("ProgressStage") = f.Reason
             Else
                 f.Dispose()
@@ -433,7 +433,7 @@ Public Class CompanyVacancies
             Else
                 br = New SolidBrush(Color.Red)
             End If
-            e.Graphics.FillEllipse(br, e.RowBounds.Location.X + 10, e.RowBounds.Y + 4, CInt(10), 10)
+            e.Graphics.FillEllipse(br, e.RowBounds.Location.X + 10, e.RowBounds.Y + 4, 10, 10)
             ' Second dot at X+23 takes its colour from the first VacancyStatus row whose
             ' StatusValue matches JobStatus, ignoring case and surrounding spaces. A null
             ' BackColour draws nothing. BackColour is read as an ARGB integer.
@@ -441,7 +441,7 @@ Public Class CompanyVacancies
                 If dr("StatusValue").ToString.ToLower.Trim = BindingSource1(e.RowIndex)("JobStatus").ToString.ToLower.Trim Then
                     If Not dr.Row.IsNull("BackColour") Then
                         br = New SolidBrush(Color.FromArgb(CInt(dr("BackColour"))))
-                        e.Graphics.FillEllipse(br, e.RowBounds.Location.X + 23, e.RowBounds.Y + 4, CInt(10), 10)
+                        e.Graphics.FillEllipse(br, e.RowBounds.Location.X + 23, e.RowBounds.Y + 4, 10, 10)
                     End If
                     Exit For
                 End If

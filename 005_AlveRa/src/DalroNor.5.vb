@@ -348,7 +348,7 @@ Partial Public Class DalroNor
         TextBox1.Text = BindingSource1.Current("DisplayName").ToString
 
         TextBox7.Text = BindingSource1.Current("Email").ToString
-        ToolTip4.SetToolTip(CType(TextBox1, Control), TextBox1.Text)
+        ToolTip4.SetToolTip(TextBox1, TextBox1.Text)
         ' Raised only after TextBox1 and its tooltip hold the new name.
         RaiseEvent ContactNameChanged()
 
