@@ -431,7 +431,7 @@ Public Class AddCV2
                             Exit Sub
                         End If
 
-                        Dim dr1 As DataRow = DiaryData.AddJournalEntry(2, 1)
+                        Dim dr1 As DataRow = DiaryData.AddJournalEntry(RRdata.JournalEvent.AddCV, 1)
                         dr1("Text") = path
                         dr1.EndEdit()
 

@@ -933,7 +933,7 @@ Public Class BusinessComponent
     Public Sub DeleteContact(ByVal Id As String)
         If Not NewItem Then
             Dim dr As DataRow = ContactsTable.Rows.Find(Id)
-            Dim newrow As DataRow = DiaryData.AddJournalEntry(17, 0)
+            Dim newrow As DataRow = DiaryData.AddJournalEntry(RRdata.JournalEvent.ContactDeleted, 0)
             newrow("Name") = dr("DisplayName").ToString()
             newrow("EntityId") = Id
             newrow("Value") = dr(1)
@@ -945,7 +945,7 @@ Public Class BusinessComponent
     Public Sub DeleteCompany(ByVal Id As String)
         If Not NewItem Then
             Dim dr As DataRow = CompaniesTable.Rows.Find(Id)
-            Dim newrow As DataRow = DiaryData.AddJournalEntry(19, 0)
+            Dim newrow As DataRow = DiaryData.AddJournalEntry(RRdata.JournalEvent.CompanyDeleted, 0)
             newrow("Text") = dr("CompanyName").ToString
             newrow("EntityId") = Id
             newrow.EndEdit()

@@ -311,7 +311,7 @@ Public Class C3CallBack
                              Environment.NewLine & "Mobile Tel:  " & drContact.Item("MobileTel").ToString, ComboBox1.Text)
                     End If
                     ' Add the journal entry 
-                    Dim dr As DataRow = Datasource.AddJournalEntry(7, 7)
+                    Dim dr As DataRow = Datasource.AddJournalEntry(RRdata.JournalEvent.CallBack, 7)
                     dr.Item("EntityId") = sContactId
                     dr.Item("Name") = drContact.Item("DisplayName").ToString
                     ' The journal keeps only the date, while the log text carries date and time.

@@ -614,7 +614,7 @@ Public Class CandidateDetails
                 newRow("DatePlaced") = Date.Today
                 newRow("RegDate") = Date.Now
                 dtp.Rows.Add(newRow)
-                Datasource.AddJournalEntry(0, CStr(newRow(0)), CStr(drContact("DisplayName")), "Not Known")
+                Datasource.AddJournalEntry(RRdata.JournalEvent.Placement, CStr(newRow(0)), CStr(drContact("DisplayName")), "Not Known")
                 RSObjectModel.Application.ShowStatus(Me, drContact("DisplayName") + " added to Placements list")
             End If
         End If

@@ -776,7 +776,7 @@ Public Class CandidateStatus
                 MakeDiaryEntry(5)
                 MakeDiaryEntry(0)
 
-                Dim drJournal As DataRow = DataSource.AddJournalEntry(12, drNew(0), drNew("CandidateName"), drNew("Company"))
+                Dim drJournal As DataRow = DataSource.AddJournalEntry(RRdata.JournalEvent.Interview, drNew(0), drNew("CandidateName"), drNew("Company"))
 
                 drJournal("Value") = drNew("InterviewNo")
 

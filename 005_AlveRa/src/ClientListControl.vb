@@ -516,7 +516,7 @@ Public Class ClientListControl
             drCand.EndEdit()
 
             'Make journal entry
-            Dim drJl As DataRow = Datasource.AddJournalEntry(12, CStr(drInt.Item(0)), drInt.Item("CandidateName").ToString, drInt.Item("Company").ToString)
+            Dim drJl As DataRow = Datasource.AddJournalEntry(RRdata.JournalEvent.Interview, CStr(drInt.Item(0)), drInt.Item("CandidateName").ToString, drInt.Item("Company").ToString)
             drJl("Value") = drInt("InterviewNo")
             drJl.EndEdit()
 
@@ -1007,7 +1007,7 @@ Public Class ClientListControl
         RRdata.DataSave.SQLNonQuery(String.Format("Update Contacts Set ContactStatus = 'Placed' Where ContactId = '{0}'", SqlEscape(drCandList.Item("ContactId"))))
         RRdata.DataSave.SQLNonQuery(String.Format("Update Candidates Set Placed = 1 Where ContactId = '{0}'", SqlEscape(drCandList.Item("ContactId"))))
 
-        Datasource.AddJournalEntry(0, CStr(drNew.Item(0)), drNew.Item("DisplayName").ToString, drNew.Item("Company").ToString)
+        Datasource.AddJournalEntry(RRdata.JournalEvent.Placement, CStr(drNew.Item(0)), drNew.Item("DisplayName").ToString, drNew.Item("Company").ToString)
     End Sub
 
     Public Sub CloseDown()

@@ -289,7 +289,7 @@ Private Sub LinkLabel12_LinkClicked(ByVal sender As System.Object, ByVal e As Sy
         CheckBox2.Checked = True
         BindingSource1.Current("AgreedTerms") = True
         ' log it
-        Dim row As DataRow = Datasource.AddJournalEntry(8, 1)
+        Dim row As DataRow = Datasource.AddJournalEntry(RRdata.JournalEvent.TermsAgreed, 1)
         row("Text") = "Terms Agreed"
         row("EntityId") = sContactId
         ' The name comes from the row at index, not from Current.

@@ -204,7 +204,7 @@ Partial Public Class DalroNor
                     If BindingSource1.Current("ContactStatus").ToString.ToLower = dr("StrValue1").ToString.ToLower Then
                         If dr("StrValue1").ToString.ToLower <> sOldStatus.ToLower Then
                             Datasource.StatusChanged(dr("StrValue1").ToString)
-                            Dim drJournal As DataRow = Datasource.AddJournalEntry(23, 0)
+                            Dim drJournal As DataRow = Datasource.AddJournalEntry(RRdata.JournalEvent.StatusSet, 0)
                             ' The display name is cut to 50 characters before it is stored in the
                             ' journal name.
                             drJournal("Name") = StringLimit(BindingSource1.Current("DisplayName").ToString, 50)
