@@ -121,7 +121,7 @@ Public Class BranchExplorer
             ' Reading a column of a deleted DataRow throws, so deleted rows are skipped.
             If Not row.RowState = DataRowState.Deleted Then
                 'This is for all of the Company's candidates and there is a status matching the ceases status
-                If CInt(row("Descriptor")) = 2 Then
+                If CInt(row("Descriptor")) = RRModule.Candidates Then
                     row("Newsletter") = False
                     row.EndEdit()
 
@@ -226,7 +226,7 @@ Public Class BranchExplorer
             Dim isNewsletterOff As Boolean = False
             ToolStripButton6.Visible = False
             For Each view As DataRowView In dvContacts
-                If CInt(view("Descriptor")) = 1 Then
+                If CInt(view("Descriptor")) = RRModule.Clients Then
                     If Not view.Row.IsNull("Newsletter") AndAlso String.Equals(companyId, view("CompanyId").ToString) Then
                         If view("Newsletter") Then
                             isNewsletterOff = False
@@ -1145,7 +1145,7 @@ Public Class BranchExplorer
         ' The in-memory change covers only clients whose CompanyId is the open company.
         dvContacts.RowFilter = String.Format("CompanyId = '{0}' AND Descriptor=1", companyId)
         For Each view As DataRowView In dvContacts
-            If CInt(view("Descriptor")) = 1 Then
+            If CInt(view("Descriptor")) = RRModule.Clients Then
                 view("Newsletter") = False
                 view.EndEdit()
             End If
@@ -1175,7 +1175,7 @@ Public Class BranchExplorer
         ' BranchCompanies row.
         dvContacts.RowFilter = String.Format("CompanyId = '{0}' AND Descriptor=1", companyId)
         For Each view As DataRowView In dvContacts
-            If CInt(view("Descriptor")) = 1 Then
+            If CInt(view("Descriptor")) = RRModule.Clients Then
                 view("Newsletter") = True
                 view.EndEdit()
             End If

@@ -169,7 +169,7 @@ Partial Public Class DalroNor
     Private Sub LinkLabel22_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel22.LinkClicked
         ' And does not short-circuit, so CInt on Descriptor runs even when this is not a core
         ' company; a null Descriptor throws here either way.
-        If Settings.IsCoreCompany And CInt(BindingSource1.Current("Descriptor")) = 2 Then
+        If Settings.IsCoreCompany And CInt(BindingSource1.Current("Descriptor")) = RRModule.Candidates Then
             ContextMenu1.MenuItems.Clear()
             ContextMenu1.MenuItems.Add("Single", New EventHandler(AddressOf SubLocationSelection))
             ContextMenu1.MenuItems.Add("Family", New EventHandler(AddressOf SubLocationSelection))
@@ -283,7 +283,7 @@ Partial Public Class DalroNor
             ' The company address is copied only for Descriptor 1 and only from the company's
             ' 'main' address row. If no such row exists, the current address fields are left as
             ' they are.
-            If CInt(BindingSource1.Current("Descriptor")) = 1 Then
+            If CInt(BindingSource1.Current("Descriptor")) = RRModule.Clients Then
                 If Not String.IsNullOrEmpty(sender.tag.ToString) Then
                     Dim _dt2 = DataServer.SQLQuery(String.Format("Select Address1, Address2, Address3, City, Postcode, County, Country From Addresses where ContactId='{0}' AND Department='main'", sender.tag.ToString.Replace("'", "''")))
                     If _dt2.Rows.Count > 0 Then

@@ -330,7 +330,7 @@ Partial Public Class DalroNor
             Try
                 ' Descriptor 2 rows have a Candidates row keyed by ContactId. Other rows suspend
                 ' BindingSource3 so candidate fields show no stale candidate.
-                If CInt(BindingSource1(index)("Descriptor")) = 2 Then
+                If CInt(BindingSource1(index)("Descriptor")) = RRModule.Candidates Then
                     TextBox21.Visible = True
                     Label6.Visible = True
                     LinkLabel40.Visible = False
@@ -515,7 +515,7 @@ Partial Public Class DalroNor
 
 	Private Sub DisableOnStatus()
 
-		If CInt(BindingSource1.Current("Descriptor")) = 2 Then
+		If CInt(BindingSource1.Current("Descriptor")) = RRModule.Candidates Then
 
 			Dim drsettings As DataRow() = RRdata.dtSettings.Select("Id=203")
 			If drsettings.Length > 0 Then

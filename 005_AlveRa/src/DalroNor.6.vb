@@ -220,7 +220,7 @@ Partial Public Class DalroNor
                 RemoveHandler menuItem.Click, AddressOf Users5_Click
             Next
 
-            If BindingSource1.Current("Descriptor") = 2 Then
+            If BindingSource1.Current("Descriptor") = RRModule.Candidates Then
                 Dim dr As DataRow = ds.Tables("Candidates").Rows.Find(sContactId)
                 If dr Is Nothing Then Exit Sub
                 ' A null Placed is set to False without asking. Exit Sub here also returns before

@@ -329,7 +329,7 @@ Partial Public Class DalroNor
                     Case "9"
 
                         ' User wants to update the client's address from the company
-                        If BindingSource1.Current("Descriptor") = 1 Then
+                        If BindingSource1.Current("Descriptor") = RRModule.Clients Then
                             If MessageBox.Show("Do you want to update the Client's Address from the Company ?", "Change Company", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
 
                                 ' Quotes in the dropped id are doubled because the id is placed
