@@ -173,11 +173,11 @@ Public Class ContactView
         RSObjectModel.Application.ActiveExplorer = RSObjectModel.Application.Explorers.Item("AllContacts")
     End Sub
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        Dim Intervw As ContractorForm
+        Dim contractorWindow As ContractorForm
         Try
             Cursor.Current = Cursors.WaitCursor
             If (RRdata.dtSettings.Select()).Count(Function(p) p("Id") = 257) > 0 Then 'Contractor
-                Intervw = CType(RRdata.DisplayForms.ShowForm(GetType(ContractorForm), contactObj.DisplayName, contactObj.ContactId), ContractorForm)
+                contractorWindow = CType(RRdata.DisplayForms.ShowForm(GetType(ContractorForm), contactObj.DisplayName, contactObj.ContactId), ContractorForm)
             Else
                 RRdata.DisplayForms.ShowForm(GetType(Contact2), contactObj.DisplayName, contactObj.ContactId, contactObj.Descriptor)
             End If

@@ -254,7 +254,7 @@ Partial Public Class DalroNor
             _dt.Dispose()
             Exit Sub
         End If
-        Dim _none As Boolean = Settings.AllowRestrictedAccess
+        Dim canSeeRestricted As Boolean = Settings.AllowRestrictedAccess
         ContextMenu1.MenuItems.Clear()
         For Each _row As DataRow In _dt.Rows
             If _row.IsNull("Restricted") Then
@@ -262,7 +262,7 @@ Partial Public Class DalroNor
             Else
                 ' A restricted company is listed only when Restricted is false or the user has
                 ' AllowRestrictedAccess. The Tag carries CompanyId for Company_Select.
-                If Not (_row("Restricted") And Not _none) Then
+                If Not (_row("Restricted") And Not canSeeRestricted) Then
                     ContextMenu1.MenuItems.Add(_row("CompanyName").ToString(), New System.EventHandler(AddressOf Company_Select)).Tag = _row("CompanyId").ToString()
                 End If
             End If
