@@ -112,7 +112,7 @@ Public Class Company2
     Dim VacsPage As Crownwood.DotNetMagic.Controls.TabPage
     Dim addressesTab As Crownwood.DotNetMagic.Controls.TabPage
     Dim attachmentsTab As Crownwood.DotNetMagic.Controls.TabPage
-    Dim orgChcartTab As Crownwood.DotNetMagic.Controls.TabPage
+    Dim orgChartTab As Crownwood.DotNetMagic.Controls.TabPage
     Dim placementsTab As Crownwood.DotNetMagic.Controls.TabPage
     Dim blackListTab As Crownwood.DotNetMagic.Controls.TabPage
     Dim operativesTab As Crownwood.DotNetMagic.Controls.TabPage
@@ -943,7 +943,7 @@ System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
             AddHandler attachments.ShowFile, AddressOf OnShowFile
 
             OrgChart1 = New OrgChart
-            orgChcartTab = TabControl1.TabPages.Add(New Crownwood.DotNetMagic.Controls.TabPage("OrgChart", OrgChart1))
+            orgChartTab = TabControl1.TabPages.Add(New Crownwood.DotNetMagic.Controls.TabPage("OrgChart", OrgChart1))
 
             placements = New CompanyPlacements()
             placementsTab = TabControl1.TabPages.Add(New Crownwood.DotNetMagic.Controls.TabPage("Placements", placements))
@@ -1781,7 +1781,7 @@ System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
             VacsPage = Nothing
             addressesTab = Nothing
             attachmentsTab = Nothing
-            orgChcartTab = Nothing
+            orgChartTab = Nothing
             placementsTab = Nothing
             operativesTab = Nothing
             blackListTab = Nothing

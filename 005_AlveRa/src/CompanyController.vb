@@ -86,18 +86,18 @@ Public Class CompanyController
         ' Runs only when the last node picked in NodeSelected was a company (item 3); currentId is
         ' the incoming company and companyId1 the open one that absorbs it.
         If currentItem = 3 Then
-            Dim cmapny As DataRow = Datasource.CompaniesTable.Rows.Find(companyId1)
-            Dim cmapny1 As DataRow = Datasource.CompaniesTable.Rows.Find(currentId)
+            Dim absorbingCompany As DataRow = Datasource.CompaniesTable.Rows.Find(companyId1)
+            Dim incomingCompany As DataRow = Datasource.CompaniesTable.Rows.Find(currentId)
             ' The incoming row is made Unchanged so that the copy imported for the Deleted archive
             ' below carries no pending edits.
-            cmapny1.AcceptChanges()
+            incomingCompany.AcceptChanges()
             Dim contacts() As DataRow
             Dim dv As New DataView(Datasource.VacanciesTable)
             For Each drContact As DataRow In Datasource.ContactsTable.Rows
                 If drContact("Companyid").ToString = currentId Then
                     drContact("CompanyId") = companyId1
                     drContact("Company") = companyName1
-                    drContact("WorkTel") = cmapny("TelNo").ToString
+                    drContact("WorkTel") = absorbingCompany("TelNo").ToString
                     drContact("DirectTel") = ""
                     ' Only contacts whose second column is 1 also have their vacancies, main
                     ' address and interviews moved.
@@ -150,8 +150,8 @@ Public Class CompanyController
             Next
 
             ' One merge log is written under each id, so both companies' histories record it.
-            Datasource.CreateLog(2, currentId, cmapny1("CompanyName").ToString & " merged", "", 1, Date.Now, "")
-            Datasource.CreateLog(2, companyId1, cmapny1("CompanyName").ToString & " merged", "", 1, Date.Now, "")
+            Datasource.CreateLog(2, currentId, incomingCompany("CompanyName").ToString & " merged", "", 1, Date.Now, "")
+            Datasource.CreateLog(2, companyId1, incomingCompany("CompanyName").ToString & " merged", "", 1, Date.Now, "")
             ' If the incoming company was a branch, its branch link goes too; only the first match
             ' is deleted.
             Dim drs() As DataRow = dsData.Tables("BranchCompanies").Select(String.Format("BranchCompanyId = '{0}'", currentId))
@@ -165,14 +165,14 @@ Public Class CompanyController
                     Dim params As New ArrayList()
                     params.Add("Companies")
                     dsComp = RRdata.DataProperties.GetSubDataSet(params)
-                    dsComp.Tables(0).ImportRow(cmapny1)
+                    dsComp.Tables(0).ImportRow(incomingCompany)
                     ' Before the row is deleted, a copy is saved as XML under Deleted\, named
                     ' after the company with slashes removed so the name cannot add folders.
-                    RRdata.DataFiles.SaveDataSet("Deleted\" & cmapny1("CompanyName").ToString.Replace("\", "").Replace("/", "") & ".xml", dsComp)
+                    RRdata.DataFiles.SaveDataSet("Deleted\" & incomingCompany("CompanyName").ToString.Replace("\", "").Replace("/", "") & ".xml", dsComp)
                     Dim Query As String = "Delete From Companies Where CompanyId = '{0}'"
                     RRdata.DataSave.SQLNonQuery(String.Format(Query, currentId.Replace("'", "''")))
-                    Datasource.CreateLog(2, companyId1, cmapny1("CompanyName").ToString & " deleted", "", 1, Date.Now, "")
-                    Dim iarg2 As New RSObjectModel.RSItemArgs(CStr(cmapny1("CompanyName")), "Companies", currentId, 0)
+                    Datasource.CreateLog(2, companyId1, incomingCompany("CompanyName").ToString & " deleted", "", 1, Date.Now, "")
+                    Dim iarg2 As New RSObjectModel.RSItemArgs(CStr(incomingCompany("CompanyName")), "Companies", currentId, 0)
                     RSObjectModel.Application.Delete(Me, iarg2)
                 End If
             Catch ex As Exception
