@@ -169,7 +169,7 @@ Partial Public Class DalroNor
     Private Sub LinkLabel22_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel22.LinkClicked
         ' And does not short-circuit, so CInt on Descriptor runs even when this is not a core
         ' company; a null Descriptor throws here either way.
-        If Settings.IsCoreCompany And CInt(BindingSource1.Current("Descriptor")) = 2 Then
+        If Settings.IsCoreCompany And CInt(BindingSource1.Current("Descriptor")) = RRModule.Candidates Then
             ContextMenu1.MenuItems.Clear()
             ContextMenu1.MenuItems.Add("Single", New EventHandler(AddressOf SubLocationSelection))
             ContextMenu1.MenuItems.Add("Family", New EventHandler(AddressOf SubLocationSelection))
@@ -254,7 +254,7 @@ Partial Public Class DalroNor
             _dt.Dispose()
             Exit Sub
         End If
-        Dim _none As Boolean = Settings.AllowRestrictedAccess
+        Dim canSeeRestricted As Boolean = Settings.AllowRestrictedAccess
         ContextMenu1.MenuItems.Clear()
         For Each _row As DataRow In _dt.Rows
             If _row.IsNull("Restricted") Then
@@ -262,7 +262,7 @@ Partial Public Class DalroNor
             Else
                 ' A restricted company is listed only when Restricted is false or the user has
                 ' AllowRestrictedAccess. The Tag carries CompanyId for Company_Select.
-                If Not (_row("Restricted") And Not _none) Then
+                If Not (_row("Restricted") And Not canSeeRestricted) Then
                     ContextMenu1.MenuItems.Add(_row("CompanyName").ToString(), New System.EventHandler(AddressOf Company_Select)).Tag = _row("CompanyId").ToString()
                 End If
             End If
@@ -283,7 +283,7 @@ Partial Public Class DalroNor
             ' The company address is copied only for Descriptor 1 and only from the company's
             ' 'main' address row. If no such row exists, the current address fields are left as
             ' they are.
-            If CInt(BindingSource1.Current("Descriptor")) = 1 Then
+            If CInt(BindingSource1.Current("Descriptor")) = RRModule.Clients Then
                 If Not String.IsNullOrEmpty(sender.tag.ToString) Then
                     Dim _dt2 = DataServer.SQLQuery(String.Format("Select Address1, Address2, Address3, City, Postcode, County, Country From Addresses where ContactId='{0}' AND Department='main'", sender.tag.ToString.Replace("'", "''")))
                     If _dt2.Rows.Count > 0 Then

@@ -204,7 +204,7 @@ Partial Public Class DalroNor
                     If BindingSource1.Current("ContactStatus").ToString.ToLower = dr("StrValue1").ToString.ToLower Then
                         If dr("StrValue1").ToString.ToLower <> sOldStatus.ToLower Then
                             Datasource.StatusChanged(dr("StrValue1").ToString)
-                            Dim drJournal As DataRow = Datasource.AddJournalEntry(23, 0)
+                            Dim drJournal As DataRow = Datasource.AddJournalEntry(RRdata.JournalEvent.StatusSet, 0)
                             ' The display name is cut to 50 characters before it is stored in the
                             ' journal name.
                             drJournal("Name") = StringLimit(BindingSource1.Current("DisplayName").ToString, 50)
@@ -220,7 +220,7 @@ Partial Public Class DalroNor
                 RemoveHandler menuItem.Click, AddressOf Users5_Click
             Next
 
-            If BindingSource1.Current("Descriptor") = 2 Then
+            If BindingSource1.Current("Descriptor") = RRModule.Candidates Then
                 Dim dr As DataRow = ds.Tables("Candidates").Rows.Find(sContactId)
                 If dr Is Nothing Then Exit Sub
                 ' A null Placed is set to False without asking. Exit Sub here also returns before
