@@ -251,7 +251,7 @@ Public Class EMailLogger
         ' written, whose Value counts recipients with EmailSent set.
         If details.Recipients.Count = 1 Then
             Dim rec = details.Recipients(0)
-            Datasource.InsertJournalEntry(4, rec.ContactId, rec.FirstName & " " & rec.LastName, 1)
+            Datasource.InsertJournalEntry(RRdata.JournalEvent.EmailSent, rec.ContactId, rec.FirstName & " " & rec.LastName, 1)
         Else
             'Batch EMail
             Dim nEmailsSent As Integer = 0

@@ -730,7 +730,7 @@ Public Class ListController
 			dtShortlist.Rows.Add(dr2)
 
 			MakeLogEntry(Id, dr("DisplayName"))
-			Dim drJournal As DataRow = RRdata.DiaryData.AddJournalEntry(5, 1)
+			Dim drJournal As DataRow = RRdata.DiaryData.AddJournalEntry(RRdata.JournalEvent.ToShortlist, 1)
 			drJournal("Text") = drVacancy("Company").ToString + "/" + drVacancy("JobTitle").ToString + "/" + jobId
 			drJournal("EntityId") = Id
 			drJournal("Name") = dr("DisplayName").ToString
@@ -854,7 +854,7 @@ Public Class ListController
 				dr("ToBeArranged") = False
 				dr.EndEdit()
 
-				Dim drJournal As DataRow = Datasource.AddJournalEntry(12, drNewInterview(0), drNewInterview("CandidateName"), drNewInterview("Company"))
+				Dim drJournal As DataRow = Datasource.AddJournalEntry(RRdata.JournalEvent.Interview, drNewInterview(0), drNewInterview("CandidateName"), drNewInterview("Company"))
 				drJournal("Value") = drNewInterview("InterviewNo")
 				RaiseEvent NewInterviewSet(drNewInterview(0))
 			ElseIf res = DialogResult.Cancel Then
@@ -1484,7 +1484,7 @@ Public Class ListController
 				dr = FindRecord("ShortListId", s)
 				If dr IsNot Nothing Then
 					emailer.Recipient(dr("ContactId").ToString)
-					Datasource.AddJournalEntry(22, dr(0), dr("DisplayName"), jobId)
+					Datasource.AddJournalEntry(RRdata.JournalEvent.JobSpecSent, dr(0), dr("DisplayName"), jobId)
 				End If
 			Next
 			' PerPerson is set only when there is more than one shortlist id.
@@ -1734,7 +1734,7 @@ Public Class ListController
 			RSObjectModel.Application.ShowStatus(Me, drShortlist("DisplayName") + " added to Placements list")
 			'update candidates table placed
 			RRdata.DataSave.SQLNonQuery(String.Format("Update Candidates Set Placed = 1 Where ContactId = '{0}'", SqlEscape(drShortlist("ContactId"))))
-			Datasource.AddJournalEntry(0, dr2(0), dr2("DisplayName").ToString, dr2("Company").ToString)
+			Datasource.AddJournalEntry(RRdata.JournalEvent.Placement, dr2(0), dr2("DisplayName").ToString, dr2("Company").ToString)
 		Catch ex As Exception
 			MessageBox.Show(ex.ToString)
 		End Try
