@@ -375,7 +375,7 @@ Partial Public Class Form1
             'Add Log Out event
             If CType(RSObjectModel.Application.Settings, Settings).RecordLogInLogOut Then
                 ToolStripProgressBar1.PerformStep()
-                Dim newrow = RRdata.DiaryData.AddJournalEntry(EntityType.User, 1)
+                Dim newrow = RRdata.DiaryData.AddJournalEntry(Actions_Enum.User_Event, Priority_Enum.Information)
                 newrow("Text") = "User Log Out"
                 newrow("EntityId") = RRdata.userId
                 newrow("Name") = Environment.MachineName
