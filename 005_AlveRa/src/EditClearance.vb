@@ -197,7 +197,7 @@ Public Class EditClearance
                     ' The row is inserted first so the updates below have a row to change. RegDate
                     ' is today's date only.
                     mySQL = String.Format("Insert Into Certifications (CertificationId, RegDate, UserId) Values('{0}', '{1}','{2}')",
-                                           SqlText(CStr(Certification1.CertificationId)), thisDate, SqlText(CStr(RRdata.userId)))
+                                           SqlText(Certification1.CertificationId), thisDate, SqlText(RRdata.userId))
                     RRdata.DataSave.SQLNonQuery(mySQL)
                 End If
 
@@ -206,7 +206,7 @@ Public Class EditClearance
                         ' The key goes in unquoted as the column name, so every key in the two
                         ' dictionaries must match a column of Certifications. Only the value and
                         ' the id are escaped.
-                        mySQL = String.Format("Update Certifications set {0} = '{1}' where CertificationId='{2}'", itm.Key, SqlText(itm.Value), SqlText(CStr(Certification1.CertificationId)))
+                        mySQL = String.Format("Update Certifications set {0} = '{1}' where CertificationId='{2}'", itm.Key, SqlText(itm.Value), SqlText(Certification1.CertificationId))
                         RRdata.DataSave.SQLNonQuery(mySQL)
                     Next
                 End If
@@ -215,10 +215,10 @@ Public Class EditClearance
                         ' A cleared date holds the default Date value, which is written as SQL
                         ' null. Any other date is stored as yyyy-MM-dd, with the time dropped.
                         If itm.Value = Nothing Then
-                            mySQL = String.Format("Update Certifications set {0} = null where CertificationId='{1}'", itm.Key, SqlText(CStr(Certification1.CertificationId)))
+                            mySQL = String.Format("Update Certifications set {0} = null where CertificationId='{1}'", itm.Key, SqlText(Certification1.CertificationId))
                         Else
                             thisDate = itm.Value.ToString("yyyy-MM-dd")
-                            mySQL = String.Format("Update Certifications set {0} = '{1}' where CertificationId='{2}'", itm.Key, thisDate, SqlText(CStr(Certification1.CertificationId)))
+                            mySQL = String.Format("Update Certifications set {0} = '{1}' where CertificationId='{2}'", itm.Key, thisDate, SqlText(Certification1.CertificationId))
                         End If
                         RRdata.DataSave.SQLNonQuery(mySQL)
                     Next

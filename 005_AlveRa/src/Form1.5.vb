@@ -108,7 +108,7 @@ Partial Public Class Form1
     Private Function GetDescriptor(ByVal Id As String) As Integer
         Try
             Cursor.Current = Cursors.WaitCursor
-            Return CInt(RRdata.DataServer.GetItem("Contacts", CType(Id, Object), "Descriptor"))  '1.7.4 now a parameter
+            Return CInt(RRdata.DataServer.GetItem("Contacts", Id, "Descriptor"))  '1.7.4 now a parameter
         Catch ex As Exception
             Return 1  'candidate
         Finally

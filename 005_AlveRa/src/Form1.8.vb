@@ -234,7 +234,7 @@ Partial Public Class Form1
                 If row.IsNull("Reminder") Then Continue For
                 ' Skips reminders whose time is still in the future, so only reminders that are
                 ' already due appear.
-                If CType(Now, Date).CompareTo(row("Reminder")) < 0 Then Continue For
+                If Now.CompareTo(row("Reminder")) < 0 Then Continue For
                 itemFound = False
                 ' A row whose first column equals the Tag of an existing entry is not added again.
                 For Each m As ToolStripItem In ToolStripDropDownButton3.DropDownItems

@@ -438,7 +438,7 @@ Public Class ListVacancies
 
             ' Window runs from midnight ten days before today up to 23:59:59 today, so it covers
             ' eleven calendar days.
-            dvVacancies.RowFilter = String.Format("RegDate >= '{2}' AND RegDate < '{1} 23:59:59'  AND Status = {0}", vacancyStatus, Date.Today.ToString("dd MMM yyyy"), CDate(Date.Today).Subtract(New TimeSpan(10, 0, 0, 0)).ToString("dd MMM yyyy"))
+            dvVacancies.RowFilter = String.Format("RegDate >= '{2}' AND RegDate < '{1} 23:59:59'  AND Status = {0}", vacancyStatus, Date.Today.ToString("dd MMM yyyy"), Date.Today.Subtract(New TimeSpan(10, 0, 0, 0)).ToString("dd MMM yyyy"))
         Catch
 
         End Try
