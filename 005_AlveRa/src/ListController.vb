@@ -876,14 +876,14 @@ Public Class ListController
 	Public Sub ShortSummary()
 		' results are orderedBy interested desc
 		Dim thCurrent As Thread = Thread.CurrentThread
-		Dim enUsCIComparer As CultureInfo = thCurrent.CurrentCulture
+		Dim originalCulture As CultureInfo = thCurrent.CurrentCulture
 		Dim CVSent As String = "in process"
 		Dim Yes As String = "yes"
 		Dim No As String = "no"
 		Try
 			' The status words come from the user's culture. This must happen before the culture
 			' is switched to en-US below.
-			Select Case enUsCIComparer.TwoLetterISOLanguageName.ToLower
+			Select Case originalCulture.TwoLetterISOLanguageName.ToLower
 				Case "de"
 					CVSent = "in Bearbeitung"
 					Yes = "ja"
@@ -959,7 +959,7 @@ Public Class ListController
 		Catch ex As Exception
 			MessageBox.Show(ex.ToString)
 		Finally
-			thCurrent.CurrentCulture = enUsCIComparer
+			thCurrent.CurrentCulture = originalCulture
 			Cursor.Current = Cursors.Default
 		End Try
 	End Sub
@@ -982,7 +982,7 @@ Public Class ListController
 		Dim value As String
 
 		Dim thCurrent As Thread = Thread.CurrentThread
-		Dim enUsCIComparer As CultureInfo = thCurrent.CurrentCulture
+		Dim originalCulture As CultureInfo = thCurrent.CurrentCulture
 		Dim templatePath As String = RSObjectModel.Application.FileServer.ToTempFile("Templates\Letters\" & template)
 		If templatePath Is Nothing Then
 			MessageBox.Show("Template file not found")
@@ -990,7 +990,7 @@ Public Class ListController
 		End If
 		Datasource.AddToDeleteList(templatePath)
 
-		Select Case enUsCIComparer.TwoLetterISOLanguageName.ToLower
+		Select Case originalCulture.TwoLetterISOLanguageName.ToLower
 			Case "de"
 				CVSent = "in Bearbeitung"
 				Yes = "ja"
@@ -1005,7 +1005,7 @@ Public Class ListController
 
 		Dim doc As Microsoft.Office.Interop.Word.Document = app.Documents.Open(templatePath)
 
-		Dim selectionn As Microsoft.Office.Interop.Word.Selection
+		Dim selection As Microsoft.Office.Interop.Word.Selection
 
 		doc.Select()
 		app.Visible = True
@@ -1016,25 +1016,25 @@ Public Class ListController
 			Cursor.Current = Cursors.WaitCursor
 			For Each item As Microsoft.Office.Interop.Word.Field In doc.Fields
 				item.Select()
-				selectionn = app.Selection
+				selection = app.Selection
 				' Selection type 2 is a normal (non-empty) selection. Any other selection type
 				' leaves the field untouched.
-				If selectionn.Type <> 2 Then : Continue For : End If
-				If selectionn.Text.Length < 3 Then
+				If selection.Type <> 2 Then : Continue For : End If
+				If selection.Text.Length < 3 Then
 					SqlData = ""
 				Else
 					' The first and last characters of the field text are dropped, so «status»
 					' gives status. Text shorter than 3 characters leaves SqlData empty and
 					' matches no case.
-					SqlData = selectionn.Text.Substring(1, selectionn.Text.Length - 2)
+					SqlData = selection.Text.Substring(1, selection.Text.Length - 2)
 					' The row index i advances only on a "shortlist" field. Each candidate's block
 					' of fields in the template must therefore end with a shortlist field, or the
 					' next fields repeat the same candidate.
 					If i > CandL2.Rows.Count - 1 Then
 						' Once the rows run out, each further field is deleted along with the
 						' character before it, which removes unused template slots.
-						selectionn.Delete()
-						selectionn.TypeBackspace()
+						selection.Delete()
+						selection.TypeBackspace()
 						Continue For
 					End If
 					odr = CandL2.Rows(i)
@@ -1051,49 +1051,49 @@ Public Class ListController
 							' An empty value deletes the field and the preceding character, so no
 							' blank slot is left behind.
 							If odr("DisplayName").ToString = "" Then
-								selectionn.Delete()
-								selectionn.TypeBackspace()
+								selection.Delete()
+								selection.TypeBackspace()
 							Else
-								selectionn.TypeText(odr("DisplayName").ToString)
+								selection.TypeText(odr("DisplayName").ToString)
 							End If
 
 						Case "clientcompany"
 							If drVacancy("Company").ToString = "" Then
-								selectionn.Delete()
-								selectionn.TypeBackspace()
+								selection.Delete()
+								selection.TypeBackspace()
 							Else
-								selectionn.TypeText(drVacancy("Company").ToString)
+								selection.TypeText(drVacancy("Company").ToString)
 							End If
 						Case "position"
 							If drVacancy("JobTitle").ToString = "" Then
-								selectionn.Delete()
-								selectionn.TypeBackspace()
+								selection.Delete()
+								selection.TypeBackspace()
 							Else
-								selectionn.TypeText(drVacancy("JobTitle").ToString)
+								selection.TypeText(drVacancy("JobTitle").ToString)
 							End If
 						Case "jobtitle"
 
 							If drContact("JobTitle").ToString = "" Then
-								selectionn.Delete()
-								selectionn.TypeBackspace()
+								selection.Delete()
+								selection.TypeBackspace()
 							Else
-								selectionn.TypeText(drContact("JobTitle").ToString)
+								selection.TypeText(drContact("JobTitle").ToString)
 							End If
 						Case "company"
 							company = drContact("Company").ToString
 							If company = "" Then
-								selectionn.Delete()
-								selectionn.TypeBackspace()
+								selection.Delete()
+								selection.TypeBackspace()
 							Else
-								selectionn.TypeText(company)
+								selection.TypeText(company)
 							End If
 						Case "location"
 							location = drContact("Location").ToString
 							If location = "" Then
-								selectionn.Delete()
-								selectionn.TypeBackspace()
+								selection.Delete()
+								selection.TypeBackspace()
 							Else
-								selectionn.TypeText(location)
+								selection.TypeText(location)
 							End If
 						Case "status"
 							Dim notes As String = ""
@@ -1103,10 +1103,10 @@ Public Class ListController
 								notes = odr("Notes").ToString.Trim
 							End If
 							If String.IsNullOrEmpty(notes) Then
-								selectionn.Delete()
-								selectionn.TypeBackspace()
+								selection.Delete()
+								selection.TypeBackspace()
 							Else
-								selectionn.TypeText(notes.Trim)
+								selection.TypeText(notes.Trim)
 							End If
 						Case "shortlist"
 							value = CVSent
@@ -1116,7 +1116,7 @@ Public Class ListController
 							If CBool(odr("Withdrawn") Or odr("Rejected") Or odr("RejectedOffer")) Then
 								value = No
 							End If
-							selectionn.TypeText(value)
+							selection.TypeText(value)
 							i += 1
 
 					End Select
@@ -1138,7 +1138,7 @@ Public Class ListController
 	Public Sub FullSummary()
 
 		Dim thCurrent As Thread = Thread.CurrentThread
-		Dim enUsCIComparer As CultureInfo = thCurrent.CurrentCulture
+		Dim originalCulture As CultureInfo = thCurrent.CurrentCulture
 		Try
 
 			thCurrent.CurrentCulture = New CultureInfo("en-US")
@@ -1250,7 +1250,7 @@ Public Class ListController
 		Catch ex As Exception
 			MessageBox.Show(ex.ToString)
 		Finally
-			thCurrent.CurrentCulture = enUsCIComparer
+			thCurrent.CurrentCulture = originalCulture
 			Cursor.Current = Cursors.Default
 		End Try
 	End Sub
@@ -1261,7 +1261,7 @@ Public Class ListController
 	''' </summary>
 	Public Sub CandidatesPresented()
 		Dim thCurrent As Thread = Thread.CurrentThread
-		Dim enUsCIComparer As CultureInfo = thCurrent.CurrentCulture
+		Dim originalCulture As CultureInfo = thCurrent.CurrentCulture
 		Try
 
 			thCurrent.CurrentCulture = New CultureInfo("en-US")
@@ -1377,7 +1377,7 @@ Public Class ListController
 		Catch ex As Exception
 			MessageBox.Show(ex.ToString)
 		Finally
-			thCurrent.CurrentCulture = enUsCIComparer
+			thCurrent.CurrentCulture = originalCulture
 			Cursor.Current = Cursors.Default
 		End Try
 	End Sub
