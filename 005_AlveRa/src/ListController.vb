@@ -1019,7 +1019,7 @@ Public Class ListController
 				selection = app.Selection
 				' Selection type 2 is a normal (non-empty) selection. Any other selection type
 				' leaves the field untouched.
-				If selection.Type <> 2 Then : Continue For : End If
+				If selection.Type <> Microsoft.Office.Interop.Word.WdSelectionType.wdSelectionNormal Then : Continue For : End If
 				If selection.Text.Length < 3 Then
 					SqlData = ""
 				Else
