@@ -657,11 +657,11 @@ Partial Public Class Emailer2
     End Sub
 
     Private Sub BarButtonItem7_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BarButtonItem7.ItemClick
-        Dim starupFile As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "/RSFormSettings/OutlookSignature.docx"
-        If File.Exists(starupFile) Then
+        Dim signatureFile As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "/RSFormSettings/OutlookSignature.docx"
+        If File.Exists(signatureFile) Then
             ' Removing the stored copy is the whole update. The message shows whether or not a
             ' file existed.
-            File.Delete(starupFile)
+            File.Delete(signatureFile)
         End If
         MessageBox.Show("Signature updated")
 

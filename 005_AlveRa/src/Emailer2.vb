@@ -189,7 +189,7 @@ Partial Public Class Emailer2
             ComboBox4.Text = ComboBox4.Items(0)
 
             ' The object is not referenced again; GotGDPRCredentials on EmailItem1 is read next.
-            Dim ZGDPR1 As New GetGDPRCredentials(EmailItem1)
+            Dim gdprCredentials As New GetGDPRCredentials(EmailItem1)
             If EmailItem1.GotGDPRCredentials = False Then MessageBox.Show("GDPR credentials not present or incomplete")
 
             Exit Sub

@@ -95,9 +95,9 @@ Public Class JobsColumns
     End Sub
 
     Protected Overrides Sub OnPaintBackground(pevent As PaintEventArgs)
-        Dim pevList As Graphics = pevent.Graphics
+        Dim g As Graphics = pevent.Graphics
         Me.fillBrush = New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, Color.Gainsboro, Color.WhiteSmoke, System.Drawing.Drawing2D.LinearGradientMode.Vertical)
-        pevList.FillRectangle(Me.fillBrush, 0, 0, ClientSize.Width, ClientSize.Height)
+        g.FillRectangle(Me.fillBrush, 0, 0, ClientSize.Width, ClientSize.Height)
     End Sub
 
     ''' <summary>

@@ -384,11 +384,11 @@ Public Class ListContacts
             'now read the selected data file and reset the values selected there
             If System.IO.File.Exists(ColListFileName) Then
                 'create a file stream to be used in the reader
-                Dim filtpstream As IO.FileStream = New IO.FileStream(ColListFileName, IO.FileMode.Open, IO.FileAccess.Read)
+                Dim columnListStream As IO.FileStream = New IO.FileStream(ColListFileName, IO.FileMode.Open, IO.FileAccess.Read)
                 'create a stream reader
-                Dim filtpReader As IO.StreamReader = New IO.StreamReader(filtpstream)
+                Dim columnListReader As IO.StreamReader = New IO.StreamReader(columnListStream)
                 'read the first row in the file
-                Dim lineIn As String = filtpReader.ReadLine()
+                Dim lineIn As String = columnListReader.ReadLine()
                 Dim parsed() As String
                 'now loop through the file until end of file
                 While Not String.IsNullOrEmpty(lineIn)
@@ -404,12 +404,12 @@ Public Class ListContacts
                         listOfColumns(parsed(0)) = OnOff
                     End If
 
-                    lineIn = filtpReader.ReadLine()
+                    lineIn = columnListReader.ReadLine()
                 End While
-                filtpReader.Close()
-                filtpReader.Dispose()
-                filtpstream.Close()
-                filtpstream.Dispose()
+                columnListReader.Close()
+                columnListReader.Dispose()
+                columnListStream.Close()
+                columnListStream.Dispose()
                 For Each keyValues As KeyValuePair(Of String, Boolean) In listOfColumns
                     ' The source column is never changed. A name from the file that the grid lacks
                     ' throws here, and the catch asks the user to select columns again.

@@ -636,12 +636,12 @@ Public Class ListVacancies
     End Sub
 
     Private Sub MenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem10.Click
-        Dim oRProp1 As New OpenVacanciesSummary
-        oRProp1.ShowSpreadsheet()
+        Dim summary As New OpenVacanciesSummary
+        summary.ShowSpreadsheet()
     End Sub
 
     Private Sub MenuItem11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem11.Click
-        Dim oRProp1 As New ClosedVacanciesSummary
-        oRProp1.ShowSpreadsheet()
+        Dim summary As New ClosedVacanciesSummary
+        summary.ShowSpreadsheet()
     End Sub
 End Class
