@@ -333,7 +333,7 @@ Partial Public Class Emailer2
             EmailItem1.Content = String.Empty
 
 
-            If Service = 0 Then
+            If Service = MailService.Outlook Then
                 ' The salutation and privacy checks run only for Outlook (Service 0); SMTP and
                 ' SendGrid skip them.
                 If RecipientsObj.EmailCount >= 10 And hasSalutation And BarCheckItem6.Checked = False Then
@@ -389,7 +389,7 @@ Partial Public Class Emailer2
 
                     ' SendGrid is sent as HTML, so the Word-style content is copied into the HTML
                     ' editor and the user must confirm how it looks before anything is sent.
-                    If Service = 2 Then
+                    If Service = MailService.SendGrid Then
                         EmailItem1.HTMLEditor = WinFormHtmlEditor1
                         WinFormHtmlEditor1.Content.ClearContent()
                         WinFormHtmlEditor1.Content.InsertHtml(RichTextEditor1.RichEditControl.HtmlText)
@@ -410,7 +410,7 @@ Partial Public Class Emailer2
 
             ' When exporting for Outlook is turned on, Outlook sends are written out for export
             ' and nothing is sent from here.
-            If RSObjectModel.Application.Settings.ExportEmailsForOutlook And Service = 0 Then
+            If RSObjectModel.Application.Settings.ExportEmailsForOutlook And Service = MailService.Outlook Then
                 ExportEmails(EmailItem1)
             Else
 
@@ -434,7 +434,7 @@ Partial Public Class Emailer2
                             MessageBox.Show("GDPR template file not found or empty")
                             Exit Sub
                         End If
-                        If Service = 1 Then
+                        If Service = MailService.Direct Then
 
                             smtpForGDPR = New SMTPGDPRSender(EmailItem1, templateSMTP)
 
@@ -443,7 +443,7 @@ Partial Public Class Emailer2
                             BindingSource1.EndEdit()
 
 
-                        ElseIf Service = 2 Then
+                        ElseIf Service = MailService.SendGrid Then
                             SendGridObj = New SendGridMailer(EmailItem1)
 
                             AddHandler SendGridObj.MailComplete, AddressOf OnMailComplete
@@ -466,7 +466,7 @@ Partial Public Class Emailer2
                         ' Word templates are only sent through Outlook, so the service is switched
                         ' to 0 before the dispatch below; Service is a form member, so the change
                         ' outlasts this send.
-                        Service = 0
+                        Service = MailService.Outlook
 
 
                     End If
@@ -490,12 +490,12 @@ Partial Public Class Emailer2
                 Select Case Service
 
 
-                    Case 0
+                    Case MailService.Outlook
                         outlookObj = New OutlookMailer(EmailItem1)
                         AddHandler outlookObj.MailComplete, AddressOf OnMailComplete
                         outlookObj.SendEmails()
 
-                    Case 2
+                    Case MailService.SendGrid
                         SendGridObj = New SendGridMailer(EmailItem1)
 
                         AddHandler SendGridObj.MailComplete, AddressOf OnMailComplete
@@ -503,7 +503,7 @@ Partial Public Class Emailer2
                         ' The wait cursor set here stays on until OnMailComplete clears it.
                         Me.UseWaitCursor = True
 
-                    Case 1
+                    Case MailService.Direct
                         ' SMTP sends from this form never apply the newsletter.
                         EmailItem1.ApplyNewsletter = False
 

@@ -341,8 +341,8 @@ Partial Public Class Emailer2
             ' SendGridMail setting is on.
             emailClient = GetMailServiceValue()
             If emailClient = -1 Then
-                emailClient = 0                 ' default to transmittals
-                If CType(RSObjectModel.Application.Settings, Settings).SendGridMail = True Then emailClient = 2
+                emailClient = MailService.Outlook                 ' default to transmittals
+                If CType(RSObjectModel.Application.Settings, Settings).SendGridMail = True Then emailClient = MailService.SendGrid
             End If
 
             ' BarCheckItem7 is shown by default and only the SMTP branch hides it, so it must be
@@ -352,14 +352,14 @@ Partial Public Class Emailer2
             BarCheckItem12.Checked = False
             BarCheckItem13.Checked = False
             Select Case emailClient
-                Case 0 ' Outlook
+                Case MailService.Outlook
                     BarCheckItem11.Checked = True
-                Case 2 'SendGrid
+                Case MailService.SendGrid
                     ' With SendGrid these tabs are removed for the life of the form, not just
                     ' hidden.
                     TabControl1.TabPages.Remove(TabPage2)         ' no attachments in email
                     TabControl1.TabPages.Remove(TabPage3)         ' No need for AutoContacts
-                Case 1 ' SMTP
+                Case MailService.Direct ' SMTP
                     BarCheckItem7.Checked = False
                     BarCheckItem7.Visibility = BarItemVisibility.Never
                     GetSMTPSignaturesImages()
@@ -409,7 +409,7 @@ Partial Public Class Emailer2
             BarCheckItem17.Visibility = BarItemVisibility.Always       ' password group for outlook
             BarCheckItem4.Visibility = BarItemVisibility.Always
             CType(RSObjectModel.Application.Settings, Settings).SendGridMail = False
-            Service = 0
+            Service = MailService.Outlook
             SetProvider()                   ' update email object
             SaveMailSettings()
         End If
@@ -428,7 +428,7 @@ Partial Public Class Emailer2
             BarCheckItem8.Visibility = BarItemVisibility.Never
             BarCheckItem8.Checked = False
             CType(RSObjectModel.Application.Settings, Settings).SendGridMail = True
-            Service = 2
+            Service = MailService.SendGrid
             SaveMailSettings()
             SetProvider()
         End If
@@ -444,7 +444,7 @@ Partial Public Class Emailer2
             BarCheckItem7.Checked = False
             BarCheckItem7.Visibility = BarItemVisibility.Never
             CType(RSObjectModel.Application.Settings, Settings).SendGridMail = False
-            Service = 1
+            Service = MailService.Direct
             SetProvider()                   ' update email object
             SaveMailSettings()
 

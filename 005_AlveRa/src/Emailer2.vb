@@ -85,7 +85,7 @@ Partial Public Class Emailer2
 
             ' The signature goes into the body here only for SendGrid (2). firstSig is empty when
             ' no signatures exist.
-            If emailClient = 2 Then gotSignature = InsertSignature(SignaturesObj.GetSignature(firstSig))
+            If emailClient = MailService.SendGrid Then gotSignature = InsertSignature(SignaturesObj.GetSignature(firstSig))
 
             WinFormHtmlEditor1.Toolbar2.Items(0).Visible = False
 
@@ -126,7 +126,7 @@ Partial Public Class Emailer2
                 BarCheckItem2.Visibility = BarItemVisibility.Never
             End If
 
-            If emailClient = 0 Then BarCheckItem1.PerformClick()
+            If emailClient = MailService.Outlook Then BarCheckItem1.PerformClick()
 
             ' These settings overwrite the BarCheckItem6 and BarCheckItem7 values set above, so
             ' saved preferences win.
@@ -144,12 +144,12 @@ Partial Public Class Emailer2
     ''' </summary>
     Private Sub SetProvider()
         Select Case emailClient
-            Case 2
+            Case MailService.SendGrid
                 EmailItem1.Service = "SendGrid"
-            Case 1
+            Case MailService.Direct
                 EmailItem1.Service = "smtp"
                 TabControl1.TabPages.Remove(TabPage2)
-            Case 0
+            Case MailService.Outlook
                 EmailItem1.Service = "outlook"
                 If TabControl1.TabPages.Contains(TabPage2) = False Then
                     TabControl1.TabPages.Add(TabPage2)
