@@ -474,8 +474,8 @@ Partial Public Class Emailer2
         Dim safeLogin As String = Replace(RSObjectModel.Application.LoginName, "'", "''")
         ' -1 means this user has no row yet, so a new row is inserted with a fresh key. Otherwise
         ' the existing row is updated.
-        Dim dt = GetMailServiceValue()
-        If dt = -1 Then
+        Dim savedService = GetMailServiceValue()
+        If savedService = -1 Then
             RRdata.DataSave.SQLNonQuery($"Insert Into Settings (SettingsId,Id,Username,IntValue1,UserId) Values('{RSObjectModel.Application.Factory.GetStringKey}',50,'{safeLogin}',{emailClient},'{RRdata.userId}')")
         Else
             RRdata.DataSave.SQLNonQuery($"Update Settings Set IntValue1 = {emailClient} Where (Id=50 AND UserName = '{safeLogin}')")

@@ -531,10 +531,10 @@ Public Class Interviews2
         If DataGridView2.SelectedRows.Count = 0 Then Exit Sub
 
         Id = BindingSource1.Item(DataGridView2.SelectedRows(0).Index)(0)
-        Dim dr As InterviewEdit = New InterviewEdit(Id, False)
-        Dim result As DialogResult = dr.ShowDialog
+        Dim edit As InterviewEdit = New InterviewEdit(Id, False)
+        Dim result As DialogResult = edit.ShowDialog
 
-        dr.Dispose()
+        edit.Dispose()
 
         If result = DialogResult.OK Then
             BindingSource1.SuspendBinding()
@@ -1108,9 +1108,9 @@ Public Class Interviews2
         BindingSource1.EndEdit()
         ' The new row is saved before InterviewEdit opens, and the editor is given only its Id.
         DataSource.Save()
-        Dim dr As InterviewEdit = New InterviewEdit(Id, False)
-        dr.ShowDialog()
-        dr.Dispose()
+        Dim edit As InterviewEdit = New InterviewEdit(Id, False)
+        edit.ShowDialog()
+        edit.Dispose()
 
         BarButtonItem10.PerformClick()
         ' The row is read after the reload, so the logs show the date set in InterviewEdit. As

@@ -1656,14 +1656,14 @@ Public Class ListController
 			If drShortlist Is Nothing Then Return
 
 			Dim dtPlacements As DataTable = dsData.Tables("Placements")
-			Dim dr As DataTable = RRdata.DataServer.SQLQuery(String.Format("SELECT PlacementId FROM Placements WHERE ContactId = '{0}'", SqlEscape(drShortlist("ContactId"))))
+			Dim dt As DataTable = RRdata.DataServer.SQLQuery(String.Format("SELECT PlacementId FROM Placements WHERE ContactId = '{0}'", SqlEscape(drShortlist("ContactId"))))
 			' The existing-placement check is by ContactId in the database. Answering No adds
 			' nothing.
-			If dr.Rows.Count > 0 Then
+			If dt.Rows.Count > 0 Then
 				If MessageBox.Show(drShortlist("DisplayName") + " is already in the Placements list - Add again ?", "Candidate Placed", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then Exit Sub
 
 			End If
-			dr.Dispose()
+			dt.Dispose()
 
 			Dim drCompany As DataRow = Datasource.FindContact(drShortlist("ClientId").ToString)
 			Dim dr2 As DataRow = dtPlacements.NewRow
@@ -1777,9 +1777,9 @@ Public Class ListController
 	''' </summary>
 	Public Sub CreateContract(ByRef dr As DataRow, ByVal shortlistId As String)
 		Dim f As New Contract2("") With {.Company = dr("Company").ToString, .Job = dr("JobTitle").ToString, .CompanyId = dr("CompanyId").ToString, .VacancyId = dr(0).ToString}
-		Dim ds As DialogResult = f.ShowDialog
+		Dim result As DialogResult = f.ShowDialog
 		f.Dispose()
-		If ds = DialogResult.Cancel Then : Exit Sub : End If
+		If result = DialogResult.Cancel Then : Exit Sub : End If
 
 		Dim dr2 As DataRow = dsData.Tables("CandidatesList2").Rows.Find(shortlistId)
 		If dr2 IsNot Nothing Then
