@@ -108,7 +108,7 @@ Partial Public Class Form1
     Private Function GetDescriptor(ByVal Id As String) As Integer
         Try
             Cursor.Current = Cursors.WaitCursor
-            Return CInt(RRdata.DataServer.GetItem("Contacts", CType(Id, Object), "Descriptor"))  '1.7.4 now a parameter
+            Return CInt(RRdata.DataServer.GetItem("Contacts", Id, "Descriptor"))  '1.7.4 now a parameter
         Catch ex As Exception
             Return 1  'candidate
         Finally
@@ -375,7 +375,7 @@ Partial Public Class Form1
             'Add Log Out event
             If CType(RSObjectModel.Application.Settings, Settings).RecordLogInLogOut Then
                 ToolStripProgressBar1.PerformStep()
-                Dim newrow = RRdata.DiaryData.AddJournalEntry(EntityType.User, 1)
+                Dim newrow = RRdata.DiaryData.AddJournalEntry(Actions_Enum.User_Event, Priority_Enum.Information)
                 newrow("Text") = "User Log Out"
                 newrow("EntityId") = RRdata.userId
                 newrow("Name") = Environment.MachineName

@@ -730,7 +730,7 @@ Public Class ListController
 			dtShortlist.Rows.Add(dr2)
 
 			MakeLogEntry(Id, dr("DisplayName"))
-			Dim drJournal As DataRow = RRdata.DiaryData.AddJournalEntry(5, 1)
+			Dim drJournal As DataRow = RRdata.DiaryData.AddJournalEntry(RRdata.JournalEvent.ToShortlist, 1)
 			drJournal("Text") = drVacancy("Company").ToString + "/" + drVacancy("JobTitle").ToString + "/" + jobId
 			drJournal("EntityId") = Id
 			drJournal("Name") = dr("DisplayName").ToString
@@ -854,7 +854,7 @@ Public Class ListController
 				dr("ToBeArranged") = False
 				dr.EndEdit()
 
-				Dim drJournal As DataRow = Datasource.AddJournalEntry(12, drNewInterview(0), drNewInterview("CandidateName"), drNewInterview("Company"))
+				Dim drJournal As DataRow = Datasource.AddJournalEntry(RRdata.JournalEvent.Interview, drNewInterview(0), drNewInterview("CandidateName"), drNewInterview("Company"))
 				drJournal("Value") = drNewInterview("InterviewNo")
 				RaiseEvent NewInterviewSet(drNewInterview(0))
 			ElseIf res = DialogResult.Cancel Then
@@ -876,14 +876,14 @@ Public Class ListController
 	Public Sub ShortSummary()
 		' results are orderedBy interested desc
 		Dim thCurrent As Thread = Thread.CurrentThread
-		Dim enUsCIComparer As CultureInfo = thCurrent.CurrentCulture
+		Dim originalCulture As CultureInfo = thCurrent.CurrentCulture
 		Dim CVSent As String = "in process"
 		Dim Yes As String = "yes"
 		Dim No As String = "no"
 		Try
 			' The status words come from the user's culture. This must happen before the culture
 			' is switched to en-US below.
-			Select Case enUsCIComparer.TwoLetterISOLanguageName.ToLower
+			Select Case originalCulture.TwoLetterISOLanguageName.ToLower
 				Case "de"
 					CVSent = "in Bearbeitung"
 					Yes = "ja"
@@ -959,7 +959,7 @@ Public Class ListController
 		Catch ex As Exception
 			MessageBox.Show(ex.ToString)
 		Finally
-			thCurrent.CurrentCulture = enUsCIComparer
+			thCurrent.CurrentCulture = originalCulture
 			Cursor.Current = Cursors.Default
 		End Try
 	End Sub
@@ -982,7 +982,7 @@ Public Class ListController
 		Dim value As String
 
 		Dim thCurrent As Thread = Thread.CurrentThread
-		Dim enUsCIComparer As CultureInfo = thCurrent.CurrentCulture
+		Dim originalCulture As CultureInfo = thCurrent.CurrentCulture
 		Dim templatePath As String = RSObjectModel.Application.FileServer.ToTempFile("Templates\Letters\" & template)
 		If templatePath Is Nothing Then
 			MessageBox.Show("Template file not found")
@@ -990,7 +990,7 @@ Public Class ListController
 		End If
 		Datasource.AddToDeleteList(templatePath)
 
-		Select Case enUsCIComparer.TwoLetterISOLanguageName.ToLower
+		Select Case originalCulture.TwoLetterISOLanguageName.ToLower
 			Case "de"
 				CVSent = "in Bearbeitung"
 				Yes = "ja"
@@ -1005,7 +1005,7 @@ Public Class ListController
 
 		Dim doc As Microsoft.Office.Interop.Word.Document = app.Documents.Open(templatePath)
 
-		Dim selectionn As Microsoft.Office.Interop.Word.Selection
+		Dim selection As Microsoft.Office.Interop.Word.Selection
 
 		doc.Select()
 		app.Visible = True
@@ -1016,25 +1016,25 @@ Public Class ListController
 			Cursor.Current = Cursors.WaitCursor
 			For Each item As Microsoft.Office.Interop.Word.Field In doc.Fields
 				item.Select()
-				selectionn = app.Selection
+				selection = app.Selection
 				' Selection type 2 is a normal (non-empty) selection. Any other selection type
 				' leaves the field untouched.
-				If selectionn.Type <> 2 Then : Continue For : End If
-				If selectionn.Text.Length < 3 Then
+				If selection.Type <> Microsoft.Office.Interop.Word.WdSelectionType.wdSelectionNormal Then : Continue For : End If
+				If selection.Text.Length < 3 Then
 					SqlData = ""
 				Else
 					' The first and last characters of the field text are dropped, so «status»
 					' gives status. Text shorter than 3 characters leaves SqlData empty and
 					' matches no case.
-					SqlData = selectionn.Text.Substring(1, selectionn.Text.Length - 2)
+					SqlData = selection.Text.Substring(1, selection.Text.Length - 2)
 					' The row index i advances only on a "shortlist" field. Each candidate's block
 					' of fields in the template must therefore end with a shortlist field, or the
 					' next fields repeat the same candidate.
 					If i > CandL2.Rows.Count - 1 Then
 						' Once the rows run out, each further field is deleted along with the
 						' character before it, which removes unused template slots.
-						selectionn.Delete()
-						selectionn.TypeBackspace()
+						selection.Delete()
+						selection.TypeBackspace()
 						Continue For
 					End If
 					odr = CandL2.Rows(i)
@@ -1051,49 +1051,49 @@ Public Class ListController
 							' An empty value deletes the field and the preceding character, so no
 							' blank slot is left behind.
 							If odr("DisplayName").ToString = "" Then
-								selectionn.Delete()
-								selectionn.TypeBackspace()
+								selection.Delete()
+								selection.TypeBackspace()
 							Else
-								selectionn.TypeText(odr("DisplayName").ToString)
+								selection.TypeText(odr("DisplayName").ToString)
 							End If
 
 						Case "clientcompany"
 							If drVacancy("Company").ToString = "" Then
-								selectionn.Delete()
-								selectionn.TypeBackspace()
+								selection.Delete()
+								selection.TypeBackspace()
 							Else
-								selectionn.TypeText(drVacancy("Company").ToString)
+								selection.TypeText(drVacancy("Company").ToString)
 							End If
 						Case "position"
 							If drVacancy("JobTitle").ToString = "" Then
-								selectionn.Delete()
-								selectionn.TypeBackspace()
+								selection.Delete()
+								selection.TypeBackspace()
 							Else
-								selectionn.TypeText(drVacancy("JobTitle").ToString)
+								selection.TypeText(drVacancy("JobTitle").ToString)
 							End If
 						Case "jobtitle"
 
 							If drContact("JobTitle").ToString = "" Then
-								selectionn.Delete()
-								selectionn.TypeBackspace()
+								selection.Delete()
+								selection.TypeBackspace()
 							Else
-								selectionn.TypeText(drContact("JobTitle").ToString)
+								selection.TypeText(drContact("JobTitle").ToString)
 							End If
 						Case "company"
 							company = drContact("Company").ToString
 							If company = "" Then
-								selectionn.Delete()
-								selectionn.TypeBackspace()
+								selection.Delete()
+								selection.TypeBackspace()
 							Else
-								selectionn.TypeText(company)
+								selection.TypeText(company)
 							End If
 						Case "location"
 							location = drContact("Location").ToString
 							If location = "" Then
-								selectionn.Delete()
-								selectionn.TypeBackspace()
+								selection.Delete()
+								selection.TypeBackspace()
 							Else
-								selectionn.TypeText(location)
+								selection.TypeText(location)
 							End If
 						Case "status"
 							Dim notes As String = ""
@@ -1103,10 +1103,10 @@ Public Class ListController
 								notes = odr("Notes").ToString.Trim
 							End If
 							If String.IsNullOrEmpty(notes) Then
-								selectionn.Delete()
-								selectionn.TypeBackspace()
+								selection.Delete()
+								selection.TypeBackspace()
 							Else
-								selectionn.TypeText(notes.Trim)
+								selection.TypeText(notes.Trim)
 							End If
 						Case "shortlist"
 							value = CVSent
@@ -1116,7 +1116,7 @@ Public Class ListController
 							If CBool(odr("Withdrawn") Or odr("Rejected") Or odr("RejectedOffer")) Then
 								value = No
 							End If
-							selectionn.TypeText(value)
+							selection.TypeText(value)
 							i += 1
 
 					End Select
@@ -1138,7 +1138,7 @@ Public Class ListController
 	Public Sub FullSummary()
 
 		Dim thCurrent As Thread = Thread.CurrentThread
-		Dim enUsCIComparer As CultureInfo = thCurrent.CurrentCulture
+		Dim originalCulture As CultureInfo = thCurrent.CurrentCulture
 		Try
 
 			thCurrent.CurrentCulture = New CultureInfo("en-US")
@@ -1250,7 +1250,7 @@ Public Class ListController
 		Catch ex As Exception
 			MessageBox.Show(ex.ToString)
 		Finally
-			thCurrent.CurrentCulture = enUsCIComparer
+			thCurrent.CurrentCulture = originalCulture
 			Cursor.Current = Cursors.Default
 		End Try
 	End Sub
@@ -1261,7 +1261,7 @@ Public Class ListController
 	''' </summary>
 	Public Sub CandidatesPresented()
 		Dim thCurrent As Thread = Thread.CurrentThread
-		Dim enUsCIComparer As CultureInfo = thCurrent.CurrentCulture
+		Dim originalCulture As CultureInfo = thCurrent.CurrentCulture
 		Try
 
 			thCurrent.CurrentCulture = New CultureInfo("en-US")
@@ -1377,7 +1377,7 @@ Public Class ListController
 		Catch ex As Exception
 			MessageBox.Show(ex.ToString)
 		Finally
-			thCurrent.CurrentCulture = enUsCIComparer
+			thCurrent.CurrentCulture = originalCulture
 			Cursor.Current = Cursors.Default
 		End Try
 	End Sub
@@ -1484,7 +1484,7 @@ Public Class ListController
 				dr = FindRecord("ShortListId", s)
 				If dr IsNot Nothing Then
 					emailer.Recipient(dr("ContactId").ToString)
-					Datasource.AddJournalEntry(22, dr(0), dr("DisplayName"), jobId)
+					Datasource.AddJournalEntry(RRdata.JournalEvent.JobSpecSent, dr(0), dr("DisplayName"), jobId)
 				End If
 			Next
 			' PerPerson is set only when there is more than one shortlist id.
@@ -1656,14 +1656,14 @@ Public Class ListController
 			If drShortlist Is Nothing Then Return
 
 			Dim dtPlacements As DataTable = dsData.Tables("Placements")
-			Dim dr As DataTable = RRdata.DataServer.SQLQuery(String.Format("SELECT PlacementId FROM Placements WHERE ContactId = '{0}'", SqlEscape(drShortlist("ContactId"))))
+			Dim dt As DataTable = RRdata.DataServer.SQLQuery(String.Format("SELECT PlacementId FROM Placements WHERE ContactId = '{0}'", SqlEscape(drShortlist("ContactId"))))
 			' The existing-placement check is by ContactId in the database. Answering No adds
 			' nothing.
-			If dr.Rows.Count > 0 Then
+			If dt.Rows.Count > 0 Then
 				If MessageBox.Show(drShortlist("DisplayName") + " is already in the Placements list - Add again ?", "Candidate Placed", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then Exit Sub
 
 			End If
-			dr.Dispose()
+			dt.Dispose()
 
 			Dim drCompany As DataRow = Datasource.FindContact(drShortlist("ClientId").ToString)
 			Dim dr2 As DataRow = dtPlacements.NewRow
@@ -1734,7 +1734,7 @@ Public Class ListController
 			RSObjectModel.Application.ShowStatus(Me, drShortlist("DisplayName") + " added to Placements list")
 			'update candidates table placed
 			RRdata.DataSave.SQLNonQuery(String.Format("Update Candidates Set Placed = 1 Where ContactId = '{0}'", SqlEscape(drShortlist("ContactId"))))
-			Datasource.AddJournalEntry(0, dr2(0), dr2("DisplayName").ToString, dr2("Company").ToString)
+			Datasource.AddJournalEntry(RRdata.JournalEvent.Placement, dr2(0), dr2("DisplayName").ToString, dr2("Company").ToString)
 		Catch ex As Exception
 			MessageBox.Show(ex.ToString)
 		End Try
@@ -1777,9 +1777,9 @@ Public Class ListController
 	''' </summary>
 	Public Sub CreateContract(ByRef dr As DataRow, ByVal shortlistId As String)
 		Dim f As New Contract2("") With {.Company = dr("Company").ToString, .Job = dr("JobTitle").ToString, .CompanyId = dr("CompanyId").ToString, .VacancyId = dr(0).ToString}
-		Dim ds As DialogResult = f.ShowDialog
+		Dim result As DialogResult = f.ShowDialog
 		f.Dispose()
-		If ds = DialogResult.Cancel Then : Exit Sub : End If
+		If result = DialogResult.Cancel Then : Exit Sub : End If
 
 		Dim dr2 As DataRow = dsData.Tables("CandidatesList2").Rows.Find(shortlistId)
 		If dr2 IsNot Nothing Then
