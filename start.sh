@@ -35,4 +35,4 @@ export PATH=$PWD/stubs/msedge:$PATH BROWSER_OUTPUT=$out/browser.txt
 /usr/bin/python3 -m aiosmtpd -n -l 127.0.0.1:25 -c aiosmtpd.handlers.Mailbox "$out/mail" &
 sleep 2
 trap 'kill $(jobs -p) 2>/dev/null' EXIT
-mono 005_AlveRa/src/bin/Debug/net48/AlveRa.exe
+mono AlveRa/bin/Debug/net48/AlveRa.exe

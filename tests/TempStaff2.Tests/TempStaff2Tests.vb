@@ -40,7 +40,7 @@ Public Class TempStaff2Tests
 
     <Fact>
     Public Sub TheStartLoadsTheConfiguredAddInAndItsMenuItem()
-        Assert.Equal("010_TempStaff2/src/bin/Debug/net48/", CType(RSObjectModel.Application.Settings, Settings).AddInsFolder)
+        Assert.Equal("TempStaff2/bin/Debug/net48/", CType(RSObjectModel.Application.Settings, Settings).AddInsFolder)
         Dim before As Integer = AddInHost.MenuItems.Count
         Assert.Empty(AddInHost.LoadAddIns("TempStaff2"))
         Assert.Equal(before + 1, AddInHost.MenuItems.Count)

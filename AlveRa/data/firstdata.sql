@@ -17,7 +17,7 @@ INSERT INTO Status (StatusId, StatusType, StatusValue) VALUES ('ST1', 1, 'Active
 INSERT INTO Status (StatusId, StatusType, StatusValue) VALUES ('ST12', 11, 'Brief taken'), ('ST13', 11, 'CVs sent'), ('ST14', 11, 'Interviewing'), ('ST15', 11, 'Offer made'), ('ST16', 11, 'Start agreed');
 INSERT INTO Types (TypeId, TypeIdentifier, TypeValue) VALUES ('TY1', 0, 'Permanent'), ('TY2', 0, 'Contract'), ('TY3', 0, 'Temporary'), ('TY4', 1, 'Client'), ('TY5', 4, 'Permanent'), ('TY6', 7, 'Website'), ('TY7', 8, 'GBP'), ('TY8', 11, 'Website');
 INSERT INTO Status (StatusId, StatusType, StatusValue, BackColour) VALUES ('CO1', 8, 'No answer', 0), ('CO2', 8, 'Left message', 1), ('CO3', 8, 'Call back later', 3), ('CO4', 8, 'Not interested', 5), ('CO5', 8, 'Interested', 7), ('CO6', 8, 'Meeting booked', 8), ('CO7', 8, 'Wrong number', 9), ('CO8', 8, 'Do not call', 11);
-INSERT INTO Settings (SettingsId, Id, StrValue1) VALUES ('AD1', 300, '010_TempStaff2/src/bin/Debug/net48/');
+INSERT INTO Settings (SettingsId, Id, StrValue1) VALUES ('AD1', 300, 'TempStaff2/bin/Debug/net48/');
 INSERT INTO Certificates (CertificateId, Certificate, Description, Issuer) VALUES ('CE1', 'DBS Check', 'Criminal record check', 'DBS'), ('CE2', 'Right to Work', 'Passport or visa', 'Home Office');
 -- TempStaff2: bookings are sent to the Time Sheet Portal (Settings 264; BoolValue1 shows the full log), the compliance checks' certificate types
 INSERT INTO Settings (SettingsId, Id, BoolValue1) VALUES ('TS1', 264, 0);
