@@ -150,8 +150,8 @@ Public Class CompanyController
             Next
 
             ' One merge log is written under each id, so both companies' histories record it.
-            Datasource.CreateLog(2, currentId, incomingCompany("CompanyName").ToString & " merged", "", 1, Date.Now, "")
-            Datasource.CreateLog(2, companyId1, incomingCompany("CompanyName").ToString & " merged", "", 1, Date.Now, "")
+            Datasource.CreateLog(LogType.Company, currentId, incomingCompany("CompanyName").ToString & " merged", "", 1, Date.Now, "")
+            Datasource.CreateLog(LogType.Company, companyId1, incomingCompany("CompanyName").ToString & " merged", "", 1, Date.Now, "")
             ' If the incoming company was a branch, its branch link goes too; only the first match
             ' is deleted.
             Dim drs() As DataRow = dsData.Tables("BranchCompanies").Select(String.Format("BranchCompanyId = '{0}'", currentId))
@@ -171,7 +171,7 @@ Public Class CompanyController
                     RRdata.DataFiles.SaveDataSet("Deleted\" & incomingCompany("CompanyName").ToString.Replace("\", "").Replace("/", "") & ".xml", dsComp)
                     Dim Query As String = "Delete From Companies Where CompanyId = '{0}'"
                     RRdata.DataSave.SQLNonQuery(String.Format(Query, currentId.Replace("'", "''")))
-                    Datasource.CreateLog(2, companyId1, incomingCompany("CompanyName").ToString & " deleted", "", 1, Date.Now, "")
+                    Datasource.CreateLog(LogType.Company, companyId1, incomingCompany("CompanyName").ToString & " deleted", "", 1, Date.Now, "")
                     Dim iarg2 As New RSObjectModel.RSItemArgs(CStr(incomingCompany("CompanyName")), "Companies", currentId, 0)
                     RSObjectModel.Application.Delete(Me, iarg2)
                 End If

@@ -404,8 +404,7 @@ Public Class ContactsView
                 MessageBox.Show("There is no mobile number for this Contact") : Exit Sub
             End If
             Dim frm As Object = RSObjectModel.Application.Factory.GetQuickText(RemoveSpaces(txtNumber))
-            ' A result of 1 is DialogResult.OK.
-            If CInt(frm.ShowDialog) = 1 Then
+            If CInt(frm.ShowDialog) = DialogResult.OK Then
                 Dim msg As String = frm.GetText
             End If
             frm.Dispose()

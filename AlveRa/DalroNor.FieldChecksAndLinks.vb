@@ -417,8 +417,8 @@ Partial Public Class DalroNor
             Else
                 form = Application.Factory.GetQuickText(tel & "|" & BindingSource1.Current("DisplayName").ToString & "|" & BindingSource1.Current("FirstName").ToString)
             End If
-            ' 1 is DialogResult.OK. An empty text is not logged.
-            If CInt(form.ShowDialog()) = 1 Then
+            ' An empty text is not logged.
+            If CInt(form.ShowDialog()) = DialogResult.OK Then
                 text = form.GetText
                 If text <> "" Then
                     ' Apostrophes are doubled in the log text and the number has its spaces
