@@ -46,7 +46,8 @@ Public Class AddCV2
         cvDragged = CVRef
         sFileOnServer = "CVDatabase\" & sMonthFolder & "\" & System.IO.Path.GetFileName(CVRef)
         Cursor.Current = Cursors.WaitCursor
-        If FileServer.SaveToFileServer(CVRef, sFileOnServer) = False Then
+        Dim bSaved As Boolean = FileServer.SaveToFileServer(CVRef, sFileOnServer)
+        If bSaved = False Then
             MessageBox.Show("Error transfering CV to database")
         End If
         Cursor.Current = Cursors.Default
@@ -177,6 +178,7 @@ Public Class AddCV2
                     Cursor.Current = Cursors.Default
                 End Try
             Case Else
+                If bSaved = False Then Exit Sub
                 MessageBox.Show("Cannot create candidate from CV from this file type - file transfered to CV database")
                 System.IO.File.Delete(CVRef)
                 Exit Sub
@@ -273,6 +275,7 @@ Public Class AddCV2
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+            Return -1
         Finally
             Cursor.Current = Cursors.Default
             System.Threading.Thread.CurrentThread.CurrentCulture = currentCulture
@@ -323,7 +326,11 @@ Public Class AddCV2
                 End If
                 For Each f As String In sFile
                     If System.IO.File.Exists(f) Then
-                        System.IO.File.Copy(f, sNewCVs & System.IO.Path.GetFileName(f))
+                        Try
+                            System.IO.File.Copy(f, sNewCVs & System.IO.Path.GetFileName(f))
+                        Catch ex As System.IO.IOException
+                            MessageBox.Show(System.IO.Path.GetFileName(f) & " could not be copied to NewCVs")
+                        End Try
                     End If
                 Next
             End If
@@ -428,7 +435,8 @@ Public Class AddCV2
                         Dim b As Boolean
                         b = FileServer.SaveToFileServer(dr(0), path)
                         If b = False Then
-                            Exit Sub
+                            MessageBox.Show("Error transfering " & System.IO.Path.GetFileName(dr(0)) & " to database")
+                            Continue For
                         End If
 
                         Dim dr1 As DataRow = DiaryData.AddJournalEntry(RRdata.JournalEvent.AddCV, 1)
