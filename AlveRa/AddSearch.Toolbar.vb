@@ -374,7 +374,7 @@ Partial Public Class AddSearch
         Dim x As New CVSearchString
         If x.ShowDialog = Windows.Forms.DialogResult.OK Then
             ClearChecks()
-            If x.SearchString = "" Then Exit Sub
+            If x.SearchString = "" Then x.Dispose() : Exit Sub
             Dim y As SearchItem2 = New SearchItem2
             y.SearchItemId = RSObjectModel.Application.Factory.GetStringKey
             y.SearchId = searchObject.SearchId
