@@ -376,6 +376,7 @@ Partial Public Class AddSearch
 
     Private Sub ComboBox4_SelectedValueChanged(sender As Object, e As EventArgs)
         If ComboBox4.Text = "" Then Exit Sub
+        If DataGridView1.CurrentRow Is Nothing Then Exit Sub
         Dim idx As Integer = DataGridView1.CurrentRow.Index
         If idx < 0 Then Exit Sub
         Dim s As String = DataGridView1.Rows(idx).Cells(0).Value
@@ -439,12 +440,15 @@ Partial Public Class AddSearch
 
             ' begin dragging
             dp = New DataObject(DataFormats.Text, " " + sender.text + " ")
+            ' The TextChanged handler is added once before the drop to recolour the dropped text
+            ' and removes itself on its first call.
+            AddHandler RichTextBox1.TextChanged, AddressOf RichTextBox1_TextChanged
             ' proceed with drag/drop . . . 
             CType(sender, Button).DoDragDrop(dp, DragDropEffects.All)
 
-            ' DoDragDrop returns when the drop is finished. The TextChanged handler is added once
-            ' to recolour the dropped text and removes itself on its first call.
-            AddHandler RichTextBox1.TextChanged, AddressOf RichTextBox1_TextChanged
+            ' DoDragDrop returns when the drop is finished. The handler is detached in case
+            ' nothing was dropped into the text box.
+            RemoveHandler RichTextBox1.TextChanged, AddressOf RichTextBox1_TextChanged
             ' dragging ends
 
             ' gives an invalid rectangle that won't affect checks and also indicates dnd operation ended
@@ -536,6 +540,7 @@ Partial Public Class AddSearch
         Next
 
         If bracketMismatch <> 0 Then Return False 'found more opening brackets than closing ones or vice versa
+        If previous = Tokens.OperatorAnd Or previous = Tokens.OperatorOr Or previous = Tokens.OperatorNot Then Return False 'found an operator at the end
 
         Return True
     End Function
