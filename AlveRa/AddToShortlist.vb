@@ -30,7 +30,7 @@ Public Class AddToShortlist
             rowA.AcceptChanges()
             rowA.SetModified()
             rowA("ContactId") = contactId
-            rowA("DisplayName") = contactRow("DisplayName").ToString.Replace("'", "''")
+            rowA("DisplayName") = contactRow("DisplayName").ToString
             rowA("RegDate") = Date.Today.Date
             rowA("JobNumber") = jobNumber
             rowA("Interested") = False
@@ -74,7 +74,10 @@ Public Class AddToShortlist
 
             rowA("Username") = (RSObjectModel.Application.LoginName)
             rowA.EndEdit()
-            AddNewRecordToDB(rowA)
+            If Not AddNewRecordToDB(rowA) Then
+                dt.Rows.Remove(rowA)
+                Exit Sub
+            End If
 
             DataSource.CreateLog(0, contactId, "Added to candidates list for vacancy at " & row("Company").ToString,
                                  "Position of " & row("JobTitle").ToString & " Vacancy ref " & jobNumber, 1, Date.Now, "")
@@ -92,7 +95,7 @@ Public Class AddToShortlist
 
             Dim contactedDate As String = CDate(dr.Item("RegDate")).ToString("yyyy-MM-dd")
 
-            Dim sql As String = String.Format("Insert Into CandidatesList2 (ShortListId, JobNumber, contactId, DisplayName, UserName, RegDate) " & "Values('{0}','{1}','{2}',N'{3}',N'{4}','{5}')", dr.Item(0).ToString.Replace("'", "''"), dr.Item("JobNumber").ToString.Replace("'", "''"), dr.Item("ContactId").ToString.Replace("'", "''"), dr.Item("DisplayName"), dr.Item("UserName").ToString.Replace("'", "''"), contactedDate)
+            Dim sql As String = String.Format("Insert Into CandidatesList2 (ShortListId, JobNumber, contactId, DisplayName, UserName, RegDate) " & "Values('{0}','{1}','{2}',N'{3}',N'{4}','{5}')", dr.Item(0).ToString.Replace("'", "''"), dr.Item("JobNumber").ToString.Replace("'", "''"), dr.Item("ContactId").ToString.Replace("'", "''"), dr.Item("DisplayName").ToString.Replace("'", "''"), dr.Item("UserName").ToString.Replace("'", "''"), contactedDate)
 
 
             Return RRdata.DataSave.SQLNonQuery(sql)
