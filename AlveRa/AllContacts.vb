@@ -51,6 +51,7 @@ Public Class AllContacts
         isDoubleClick = False
         clickTimer.Stop()
         ' Reads the row recorded by the last MouseDown.
+        If iGridRow < 0 Then Exit Sub
         Dim ContactId As String = BindingSource1.Item(iGridRow)("ContactId").ToString()
         ' A null ContactId gives an empty string, so no preview opens.
         If Not String.IsNullOrEmpty(ContactId) Then ' a single click - open
@@ -109,8 +110,10 @@ Public Class AllContacts
 
     Public Sub MobileQuery(number As String)
         Try
+            Dim descriptor As Integer = 1
+            If RRdata.isContractorCo Then descriptor = 0
             Dim query As String = String.Format("Select top 20 ContactId, DisplayName, MobileTel, Type, LastName, Descriptor From Contacts 
-                                    Where MobileTel Like '%{0}%' AND (Descriptor=1 or Descriptor=2) Order By LastName", Replace(number, "'", "''"))
+                                    Where MobileTel Like '%{0}%' AND (Descriptor={1} or Descriptor=2) Order By LastName", Replace(number, "'", "''"), descriptor)
             Dim SearchResult As DataTable = RRdata.DataServer.SQLQuery(query)
             BindingSource1.DataSource = SearchResult
             DataGridView1.DataSource = BindingSource1
