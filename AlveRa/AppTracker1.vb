@@ -137,7 +137,7 @@ Public Class AppTracker1
         ContextMenu1.MenuItems.Add("E-Mail Candidate", New EventHandler(Sub() OnEmailCandidate()))
         ContextMenu1.MenuItems.Add("Send CV", New EventHandler(Sub() OnSendCV()))
         'get screen location of the item (does not have an offset, so need to find relationship with the form)
-        Dim Location1 As Point = New Point(rect.X - 80, rect.Y - 100)
+        Dim Location1 As Point = Me.PointToClient(rect.Location)
         ContextMenu1.Show(Me, Location1)
     End Sub
     Private Sub ShowCVSentMenu(rect As Rectangle)
@@ -149,21 +149,21 @@ Public Class AppTracker1
         ContextMenu1.MenuItems.Add("Add to Longlist", New EventHandler(Sub() OnAddToLonglist()))
         ContextMenu1.MenuItems.Add("Add to Shortlist", New EventHandler(Sub() OnAddToShortlist()))
         ' need to get the position of the tile and then offset the values by the offset of the form
-        Dim Location1 As Point = New Point(rect.X - 80, rect.Y - 100)
+        Dim Location1 As Point = Me.PointToClient(rect.Location)
         ContextMenu1.Show(Me, Location1)
     End Sub
     Private Sub ShowShortlistedMenu(rect As Rectangle)
         ' open the vacancy, (can allow to remove the candidate from this shortlist)
         ContextMenu1.MenuItems.Clear()
         ContextMenu1.MenuItems.Add("Open Vacancy", New EventHandler(Sub() OnOpenVacancy()))
-        Dim Location1 As Point = New Point(rect.X - 80, rect.Y - 100)
+        Dim Location1 As Point = Me.PointToClient(rect.Location)
         ContextMenu1.Show(Me, Location1)
     End Sub
     Private Sub ShowLonglistedMenu(rect As Rectangle)
         ' open the vacancy (can allow to remove the candidate from this longlist)
         ContextMenu1.MenuItems.Clear()
         ContextMenu1.MenuItems.Add("Open Vacancy", New EventHandler(Sub() OnOpenVacancy()))
-        Dim Location1 As Point = New Point(rect.X - 80, rect.Y - 100)
+        Dim Location1 As Point = Me.PointToClient(rect.Location)
         ContextMenu1.Show(Me, Location1)
     End Sub
     Private Sub OnEmailCandidate()

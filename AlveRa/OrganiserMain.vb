@@ -98,7 +98,7 @@ Public Class OrganiserMain
 
         ContextMenu1.MenuItems.Add("Send Text", Sub() OnText())
         ContextMenu1.MenuItems.Add("Refresh", Sub() ShowBoard())
-        Dim loc As Point = New Point(rect.X - 80, rect.Y - 100)
+        Dim loc As Point = Me.PointToClient(rect.Location)
         ContextMenu1.Show(Me, loc)
     End Sub
     Private Sub AddStatuses(ByVal item As MenuItem)
