@@ -43,7 +43,7 @@ Public Class AssignmentInWord
         testString = ""
 
         If wordDoc.Fields.Count > 0 Then
-            For Each aField In wordDoc.Fields
+            For Each aField In wordDoc.Fields.Cast(Of Word.Field).ToList()
                 aField.Select()
                 aSelection = wordDoc.Application.Selection
                 If Not String.IsNullOrEmpty(aSelection.Text) Then

@@ -936,7 +936,7 @@ Public Class CandidateStatus
             ' Each field is selected and its text, minus the first and last character, is taken as
             ' the field name. For example, text of length 6 gives Substring(1, 4), its four middle
             ' characters. Text shorter than 3 gives "".
-            For Each fld As Microsoft.Office.Interop.Word.Field In doc.Fields
+            For Each fld As Microsoft.Office.Interop.Word.Field In doc.Fields.Cast(Of Microsoft.Office.Interop.Word.Field).ToList()
                 fld.Select()
                 sel = app.Selection
 
@@ -1016,7 +1016,7 @@ Public Class CandidateStatus
 
             drClient = dsData.Tables("Contacts").Rows.Find(sClientId)
 
-            For Each fld As Microsoft.Office.Interop.Word.Field In doc.Fields
+            For Each fld As Microsoft.Office.Interop.Word.Field In doc.Fields.Cast(Of Microsoft.Office.Interop.Word.Field).ToList()
                 fld.Select()
                 sel = app.Selection
 

@@ -63,7 +63,7 @@ Partial Public Class ComplianceTab
         If winword Is Nothing Then winword = New Word.Application
         Dim doc As Word.Document = winword.Documents.Open(file, , False)
         doc.Activate()
-        For Each fld As Word.Field In doc.Fields
+        For Each fld As Word.Field In doc.Fields.Cast(Of Word.Field).ToList()
             fld.Select()
             Dim sel As Word.Selection = winword.Selection
             If sel.Type = Word.WdSelectionType.wdSelectionNormal AndAlso sel.Text.Length >= 3 Then

@@ -28,7 +28,7 @@ Partial Public Class EmailDocments
             wordDoc = CType(inspector.WordEditor, Word.Document)
             wordDoc.Activate()
             wordDoc.Application.Selection.Range.InsertFile(FileName)
-            For Each fld As Word.Field In wordDoc.Fields
+            For Each fld As Word.Field In wordDoc.Fields.Cast(Of Word.Field).ToList()
                 fld.Select()
                 Dim sel As Word.Selection = wordDoc.Application.Selection
                 If sel.Type = Word.WdSelectionType.wdSelectionNormal AndAlso sel.Text.Length >= 3 Then

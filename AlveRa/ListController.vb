@@ -1014,7 +1014,7 @@ Public Class ListController
 			UpdateDataSet()
 			If doc.Fields.Count = 0 Then : Return : End If
 			Cursor.Current = Cursors.WaitCursor
-			For Each item As Microsoft.Office.Interop.Word.Field In doc.Fields
+			For Each item As Microsoft.Office.Interop.Word.Field In doc.Fields.Cast(Of Microsoft.Office.Interop.Word.Field).ToList()
 				item.Select()
 				selection = app.Selection
 				' Selection type 2 is a normal (non-empty) selection. Any other selection type

@@ -154,7 +154,7 @@ Public Class NewEmail
         WordSubs(selFind, "[FullName]", recip.ItemName)
 
         If wordDoc.Fields.Count > 0 Then
-            For Each fld In wordDoc.Fields
+            For Each fld In wordDoc.Fields.Cast(Of Word.Field).ToList()
                 fld.Select()
                 wordSelection = wordDoc.Application.Selection
                 If wordSelection.Type = Word.WdSelectionType.wdSelectionNormal AndAlso wordSelection.Text.Length >= 3 Then

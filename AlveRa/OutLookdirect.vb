@@ -271,7 +271,7 @@ Public Class OutlookDirect
             Dim selfld As Word.Selection
             Dim val As String = ""
             If wordDoc.Fields.Count > 0 Then
-                For Each ref In wordDoc.Fields
+                For Each ref In wordDoc.Fields.Cast(Of Field).ToList()
                     ref.Select()
 
                     selfld = wordDoc.Application.Selection

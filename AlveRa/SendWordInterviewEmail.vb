@@ -55,7 +55,7 @@ Public Class SendWordInterviewEmail
             Dim wordDoc As Word.Document = CType(objItem.GetInspector.WordEditor, Word.Document)
             wordDoc.Activate()
             wordDoc.Application.Selection.Range.InsertFile(tempFile)
-            For Each fld As Word.Field In wordDoc.Fields
+            For Each fld As Word.Field In wordDoc.Fields.Cast(Of Word.Field).ToList()
                 fld.Select()
                 Dim sel As Word.Selection = wordDoc.Application.Selection
                 If sel.Type = Word.WdSelectionType.wdSelectionNormal AndAlso sel.Text.Length >= 3 Then

@@ -695,7 +695,7 @@ Public Class ContractModel
             oDoc.Activate()
             str = ""
             If oDoc.Fields.Count > 0 Then
-                For Each afield As Word.Field In oDoc.Fields
+                For Each afield As Word.Field In oDoc.Fields.Cast(Of Word.Field).ToList()
                     afield.Select()
                     oSel = oDoc.Application.Selection
                     If Not String.IsNullOrEmpty(oSel.Text) Then
