@@ -3,6 +3,7 @@ Public Class BSClientData
     Private isNew As Boolean = False
     Public ClientDetails As New BSFinancial
     Private newAddress As Boolean
+    Private saveFailed As Boolean
     Public Sub New(Id As String)
 
         ' This call is required by the designer.
@@ -81,6 +82,7 @@ Public Class BSClientData
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+            Me.Close()
         End Try
     End Sub
     Private Sub FormatBoolean(ByVal sender As Object, ByVal e As System.Windows.Forms.ConvertEventArgs)
@@ -92,6 +94,7 @@ Public Class BSClientData
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         BindingSource1.EndEdit()
         SaveData()
+        If saveFailed Then Exit Sub
         BindingSource1.Dispose()
         Me.DialogResult = DialogResult.OK
         Me.Close()
@@ -111,6 +114,7 @@ Public Class BSClientData
         Dim SQLA As String = "Update Addresses Set Address1='{0}', Address2='{1}', Address3='{2}', City='{3}', County='{4}', Postcode='{5}' Where ContactId='{6}'"
 
         Try
+            saveFailed = False
             Cursor.Current = Cursors.WaitCursor
             If isNew = True Then
                 RRdata.DataSave.SQLNonQuery(String.Format(Insert, SqlEscape(ClientDetails.ContactId), Date.Now.ToString("yyyy-MM-dd"), SqlEscape(ClientDetails.BackOfficeRef), True, SqlEscape(ClientDetails.VATNo), "", SqlEscape(ClientDetails.InvoiceType), SqlEscape(ClientDetails.InvoiceMethod), SqlEscape(ClientDetails.InvoiceEmailAddress), SqlEscape(ClientDetails.AccountsTelNo)))
@@ -128,6 +132,7 @@ Public Class BSClientData
                 RRdata.DataSave.SQLNonQuery(String.Format(SQLA, ClientDetails.Address1.Replace("'", "''"), ClientDetails.Address2.Replace("'", "''"), ClientDetails.Address3.Replace("'", "''"), SqlEscape(ClientDetails.City), SqlEscape(ClientDetails.County), SqlEscape(ClientDetails.Postcode), SqlEscape(ClientDetails.ContactId)))
             End If
         Catch ex As Exception
+            saveFailed = True
             MessageBox.Show(ex.ToString)
         Finally
             Cursor.Current = Cursors.Default
