@@ -62,6 +62,7 @@ Public Class BasicContactForm3
             End If
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+            Exit Sub
         Finally
             Cursor.Current = Cursors.Default
         End Try
@@ -78,7 +79,7 @@ Public Class BasicContactForm3
         'Fill ListBox with address
         ListBox1.Items.Clear()
         ' Address1 is always listed, while the later parts are added only when non-empty.
-        ListBox1.Items.Add(dRow("Address1")).ToString
+        ListBox1.Items.Add(dRow("Address1").ToString)
         If Not String.IsNullOrEmpty(dRow("Address2").ToString) Then
             ListBox1.Items.Add(dRow("Address2").ToString)
         End If
