@@ -52,8 +52,8 @@ Public Class Browser
             Case Else
                 mode = 7000
         End Select
+        Dim registriaKey As RegistryKey = Nothing
         Try
-            Dim registriaKey As RegistryKey = Nothing
             ' Writes this exe's browser emulation value under the current user only when none
             ' exists, so a value already set is never overwritten. A registry failure is reported
             ' and loading goes on.
@@ -63,6 +63,8 @@ Public Class Browser
             End If
         Catch ex As Exception
             MessageBox.Show("Error in browser version setup - please continue")
+        Finally
+            If registriaKey IsNot Nothing Then registriaKey.Close()
         End Try
 
         WebBrowser1.BackColor = SystemColors.Window
@@ -264,7 +266,8 @@ Public Class Browser
                 row.EndEdit()
             End If
 
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
@@ -344,7 +347,8 @@ Public Class Browser
             Row.Item("YCoord") = p.Y
 
             dtDeskTop.Rows.Add(Row)
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
