@@ -57,7 +57,9 @@ Public Class BuildSearch
             Next
         End If
 
-        ComboBox1.Text = "30 Miles"
+        If Not CheckBox2.Checked Then
+            ComboBox1.Text = "30 Miles"
+        End If
         TextBox1.Focus()
     End Sub
 
@@ -115,9 +117,14 @@ Public Class BuildSearch
                 Select Case item.SearchType
                     Case "Properties"
                         If item.SearchField = "Location" Then
-                            ' Item names are matched exactly against the list loaded in
-                            ' BuildSearch_Load.
-                            CheckedListBox1.SetItemChecked(CheckedListBox1.FindStringExact(item.StringValue), True)
+                            ' Item names are matched, ignoring padding and case, against the list
+                            ' loaded in BuildSearch_Load.
+                            For locationIndex As Integer = 0 To CheckedListBox1.Items.Count - 1
+                                If String.Equals(CheckedListBox1.Items(locationIndex).ToString.Trim, item.StringValue.Trim, StringComparison.OrdinalIgnoreCase) Then
+                                    CheckedListBox1.SetItemChecked(locationIndex, True)
+                                    Exit For
+                                End If
+                            Next
                             CheckBox3.Checked = True
                         End If
 
@@ -136,8 +143,13 @@ Public Class BuildSearch
                                 RadioButton4.Checked = True
                             End If
                         End If
-                    Case "Proximity"
+                    Case "Proximity", "Proximity-D", "Proximity-US"
                         CheckBox2.Checked = True
+                        If item.SearchType = "Proximity-D" Then
+                            RadioButton6.Checked = True
+                        ElseIf item.SearchType = "Proximity-US" Then
+                            RadioButton7.Checked = True
+                        End If
                         ComboBox1.Text = item.Oper & " Miles"
                         TextBox2.Text = item.StringValue
                     Case "CVs"
