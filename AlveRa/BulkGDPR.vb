@@ -104,7 +104,7 @@ Public Class BulkGDPR
                     ComboBox1.Items.Add(t.ToString)
                 Next
                 If ComboBox1.Items.Count > 0 Then
-                    ComboBox2.Text = ComboBox2.Items(0)
+                    ComboBox1.SelectedIndex = 0
                     Exit Sub
                 End If
             Case "Lotus"
@@ -115,7 +115,7 @@ Public Class BulkGDPR
                     If (t.ToLower.EndsWith("doc") Or t.ToLower.EndsWith("docx")) = False Then ComboBox1.Items.Add(t.ToString)
                 Next
                 If ComboBox1.Items.Count > 0 Then
-                    ComboBox2.Text = ComboBox2.Items(0)
+                    ComboBox1.SelectedIndex = 0
                     Exit Sub
                 End If
             Case "SMTP"
@@ -124,7 +124,7 @@ Public Class BulkGDPR
                     If (t.ToLower.EndsWith("doc") Or t.ToLower.EndsWith("docx")) = False Then ComboBox1.Items.Add(t.ToString)
                 Next
                 If ComboBox1.Items.Count > 0 Then
-                    ComboBox2.Text = ComboBox2.Items(0)
+                    ComboBox1.SelectedIndex = 0
                     Exit Sub
                 End If
             Case "SendGrid"
