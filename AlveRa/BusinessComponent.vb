@@ -684,7 +684,7 @@ Public Class BusinessComponent
 
         dsDataSet.Tables("LogData").Rows.Add(newrow)
         ' this is a workaround for the missing datestamp migaration of LogData
-        Dim sLog As String = text.Replace("'", " ")
+        Dim sLog As String = EscapeSql(text)
         Dim sCommand As String = "Insert Into LogData (LogDataId, Text, SeqNo) Values ('{0}',N'{1}',{2})"
         DataSave.SQLNonQuery(String.Format(sCommand, newrow(0).ToString(), sLog, seq.ToString()))
 
@@ -716,6 +716,7 @@ Public Class BusinessComponent
         newRow = GetNewAttachment()
         newRow.BeginEdit()
 
+        newRow("Id") = Id
         newrow("Type") = iType
         newRow("AttachmentType") = AttachType
         newrow("Ref") = Ref
