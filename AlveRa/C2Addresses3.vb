@@ -276,6 +276,7 @@ Public Class C2Addresses3
     Private Sub ToolStripButton5_Click(sender As Object, e As EventArgs) Handles ToolStripButton5.Click
         Dim F2 As New BSClientData(sContactId)
         If F2.ShowDialog = DialogResult.Cancel Then
+            F2.Dispose()
             Exit Sub
         End If
         If BindingSource1.Count > 0 Then
