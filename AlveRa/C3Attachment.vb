@@ -33,6 +33,7 @@ Public Class C3Attachment
   Private currentDirectory As String = RRdata.sMyDocs
   Private isPlacements As Boolean = False
   Private DisplayName As String
+  Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
 
   ''' <summary>
   ''' Opens on the active document's data object. It registers for close and starts editing before
@@ -169,6 +170,7 @@ Public Class C3Attachment
       ShowAttachments()
 
       ' EndEdit removes this subscription.
+      RemoveHandler Datasource.OnContactRefreshed, AddressOf OnShowItem
       AddHandler Datasource.OnContactRefreshed, AddressOf OnShowItem
     Catch ex As Exception
       MessageBox.Show(ex.ToString)
@@ -440,7 +442,7 @@ Public Class C3Attachment
             ddItems(2) = foundRow("JobTitle")
             AddAttachment(ddItems, 6)
           ' The code itself becomes the AttachmentType, except that a Filename ending in .pdf
-          ' forces 19.
+          ' forces 19 and code 3 (a plain file) gives 1.
           Case "8", "2", "3", "4", "14", "23" ' File
             ddItems(0) = sArray(1)
             sAttachedFile = ddItems(0)
@@ -448,6 +450,8 @@ Public Class C3Attachment
             ddItems(2) = sArray(3)
             If sArray(3).ToLower.EndsWith(".pdf") Then
               AddAttachment(ddItems, 19)
+            ElseIf sArray(0) = "3" Then
+              AddAttachment(ddItems, 1)
             Else
               AddAttachment(ddItems, sArray(0))
             End If
@@ -527,7 +531,8 @@ Public Class C3Attachment
           End If
           iCon = Icon.FromHandle(bMapImage.GetHicon)
         Catch ex As SocketException
-          MessageBox.Show("Data Service not available")
+          bMapImage = New Bitmap(ImageList1.Images(9))
+          iCon = Icon.FromHandle(bMapImage.GetHicon)
         End Try
       Case 12 ' Map Reference
         bMapImage = CType(ImageList1.Images(10), Bitmap)
@@ -582,6 +587,11 @@ Public Class C3Attachment
       rcImage = New Rectangle(iconX, iconY, 14, 14)
       e.Graphics.DrawIcon(iCon, rcImage)
     End If
+    If iCon IsNot Nothing Then
+      If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(iCon.Handle)
+      iCon.Dispose()
+    End If
+    If bMapImage IsNot Nothing Then bMapImage.Dispose()
   End Sub
 
   Private Function AddAttachment(ByVal ddItems() As String, ByVal Type As Integer) As String
@@ -641,7 +651,7 @@ Public Class C3Attachment
       drRow("Ref") = ddItems(0)
       drRow("Folder") = String.Empty
       drRow("Filename") = ddItems(2)
-      drRow("Text") = Text
+      drRow("Text") = String.Empty
       If drRow("AttachmentType") <> 43 Then drRow("DateAttached") = DateTime.Now
       drRow.EndEdit()
       AddCVDate()
@@ -695,12 +705,21 @@ Public Class C3Attachment
       RemoveHandler Datasource.OnContactRefreshed, AddressOf OnShowItem
       If tempfiles.Count > 0 Then
         Cursor.Current = Cursors.WaitCursor
+        Dim failedTemp As New ArrayList
+        Dim failedNew As New ArrayList
         For idx As Integer = 0 To tempfiles.Count - 1
-          RRdata.FileServer.SaveToFileServer(CStr(tempfiles(idx)), CStr(newFiles(idx)))
-          Datasource.AddToDeleteList(CStr(tempfiles(idx)))
+          If RRdata.FileServer.SaveToFileServer(CStr(tempfiles(idx)), CStr(newFiles(idx))) Then
+            Datasource.AddToDeleteList(CStr(tempfiles(idx)))
+          Else
+            failedTemp.Add(tempfiles(idx))
+            failedNew.Add(newFiles(idx))
+          End If
         Next
         tempfiles.Clear()
         newFiles.Clear()
+        tempfiles.AddRange(failedTemp)
+        newFiles.AddRange(failedNew)
+        If failedTemp.Count > 0 Then MessageBox.Show("One or more edited documents could not be saved to the server")
       End If
     Catch ex As Exception
       MessageBox.Show(ex.ToString)
@@ -812,7 +831,9 @@ Public Class C3Attachment
             MessageBox.Show("File is not a text document")
             Continue For
         End Select
+        Dim attachmentCount As Integer = dsData.Tables("Attachments").Rows.Count
         SaveAttachment(file, attachmentType)
+        If dsData.Tables("Attachments").Rows.Count = attachmentCount Then Continue For
         drRow("AgreedTerms") = True
         drRow.EndEdit()
         Datasource.CreateLog(0, contactId, "Contract document added to Attachments: " & Path.GetFileName(file), "", 1, DateTime.Now, "")
@@ -1062,6 +1083,7 @@ Public Class C3Attachment
               Dim returnFile As String = RRdata.FileServer.ToTempFile(row("Ref").ToString)
               If returnFile Is Nothing Then
                 MessageBox.Show("File not found on server", "Download File")
+                dlg.Dispose()
                 Exit Sub
               Else
                 If File.Exists(dlg.FileName) Then File.Delete(dlg.FileName)
@@ -1080,7 +1102,7 @@ Public Class C3Attachment
 
   ''' <summary>
   ''' CV and PDF types are attached with contactId, other types without it. A failure on one
-  ''' attachment is shown and the loop continues; errors outside the loop are ignored.
+  ''' attachment is shown and the loop continues; errors outside the loop are also shown.
   ''' </summary>
   Private Sub ToolStripMenuItem15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem15.Click
     Try
@@ -1111,7 +1133,7 @@ Public Class C3Attachment
       Next
       frmMailer.LogRecipient(contactId, "Contact")
     Catch ex As Exception
-
+      MessageBox.Show(ex.ToString)
     End Try
   End Sub
 

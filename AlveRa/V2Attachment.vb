@@ -952,6 +952,7 @@ Public Class V2Attachment
                                 Dim filename As String = RRdata.FileServer.ToTempFile(dr("Ref").ToString)
                                 If filename Is Nothing Then
                                     MessageBox.Show("File not found on server", "Download File to PC")
+                                    sfd.Dispose()
                                     Exit Sub
                                 End If
 
