@@ -94,7 +94,10 @@ Public Class C3CallBack
 
         Try
             drContact = Datasource.ContactsTable.Rows.Find(sContactId)
-            If drContact Is Nothing Then Me.Close()
+            If drContact Is Nothing Then
+                Me.Close()
+                Return
+            End If
             TextBox1.Text = drContact.Item("DisplayName").ToString
             sUser = RRdata.sLogInName
             dtDiary = CType(RSObjectModel.Application.CustomTables, DataSet).Tables("DiaryTable")
@@ -360,19 +363,25 @@ Public Class C3CallBack
 
 
                     If CheckBox3.Checked Then
-                        Remind = DateTimePicker2.Value.ToString("yyyy-MM-ddTHH:mm:00")
+                        Remind = "'" & DateTimePicker2.Value.ToString("yyyy-MM-ddTHH:mm:00") & "'"
                     Else
-                        Remind = Nothing
+                        Remind = "NULL"
 
+                    End If
+                    Dim sDescCol As String = ""
+                    Dim sDescVal As String = ""
+                    If dtDiary.Columns.Contains("Descriptor") Then
+                        sDescCol = ", Descriptor"
+                        sDescVal = ",'" & drDiary.Item("Descriptor").ToString.Replace("'", "''") & "'"
                     End If
                     ' Type 10 and Icon 2 are the same values the meeting branch set on the row.
                     ' ItemDate is date only because the time is held in Time. RegDate is today's
-                    ' date rather than Now. With no reminder, {9} formats as an empty string, so
-                    ' the column gets ''.
-                    Dim sInsert As String = String.Format("Insert Into DiaryTable (DiaryItemId, ItemDate, Time, Subject, Text, Type, ContactId, Username, Icon, Descriptor, RegDate, Reminder)" & vbCrLf &
-                                "                                Values('{0}','{1}','{2}', '{3}', '{4}',10,'{5}','{6}',2,'{7}','{8}','{9}')", drDiary.Item(0).ToString.Replace("'", "''"), dtDate,
+                    ' date rather than Now. With no reminder, {9} is NULL, so the column is left
+                    ' null.
+                    Dim sInsert As String = String.Format("Insert Into DiaryTable (DiaryItemId, ItemDate, Time, Subject, Text, Type, ContactId, Username, Icon{10}, RegDate, Reminder)" & vbCrLf &
+                                "                                Values('{0}','{1}','{2}', '{3}', '{4}',10,'{5}','{6}',2{7},'{8}',{9})", drDiary.Item(0).ToString.Replace("'", "''"), dtDate,
                                 drDiary.Item("Time"), drDiary.Item("Subject").ToString.Replace("'", "''"), drDiary.Item("Text").ToString.Replace("'", "''"), sContactId.Replace("'", "''"), drDiary.Item("Username").ToString.Replace("'", "''"),
-                                drDiary.Item("Descriptor").ToString.Replace("'", "''"), sdate, Remind)
+                                sDescVal, sdate, Remind, sDescCol)
                     Try
                         Cursor.Current = Cursors.WaitCursor
                         RRdata.DataSave.SQLNonQuery(sInsert)
@@ -419,6 +428,7 @@ Public Class C3CallBack
             End If
         Catch ex As System.Exception
             MessageBox.Show("Cannot make diary entry " & ex.ToString)
+            Me.DialogResult = DialogResult.Cancel
             Return
         Finally
             Datasource = Nothing
@@ -441,6 +451,10 @@ Public Class C3CallBack
     ''' the style was applied.
     ''' </summary>
     Protected Overrides Sub OnPaintBackground(ByVal pevent As System.Windows.Forms.PaintEventArgs)
+        If fillBrush Is Nothing Then
+            MyBase.OnPaintBackground(pevent)
+            Return
+        End If
         pevent.Graphics.FillRectangle(fillBrush, 0, 0, ClientSize.Width, ClientSize.Height)
     End Sub
 
