@@ -70,7 +70,7 @@ Public Class CBSSMS
                 stRespBytes = webClient.UploadValues(url, "POST", strPostData)
                 Dim stResponce As String = (New UTF8Encoding).GetString(stRespBytes)
 
-                stResponce = "Message Sent"
+                If String.IsNullOrEmpty(stResponce) Then stResponce = "Message Sent"
 
                 Return stResponce
 
