@@ -17,10 +17,10 @@ Public Class CVSearchString
         Else
             ' With no operator highlighted, the whole search flips one way: every AND becomes OR,
             ' or, only if there is no AND, every OR becomes AND.
-            If RichTextBox1.Text.Contains("AND") Then
-                RichTextBox1.Text = RichTextBox1.Text.Replace("AND", "OR")
-            ElseIf RichTextBox1.Text.Contains("OR") Then
-                RichTextBox1.Text = RichTextBox1.Text.Replace("OR", "AND")
+            Dim flipped As String = SwapOperator(RichTextBox1.Text, " AND ", " OR ")
+            If flipped = RichTextBox1.Text Then flipped = SwapOperator(RichTextBox1.Text, " OR ", " AND ")
+            If flipped <> RichTextBox1.Text Then
+                RichTextBox1.Text = flipped
             End If
 
         End If
@@ -87,6 +87,15 @@ Public Class CVSearchString
 
         TextBox1.Clear()
     End Sub
+
+    ' Replaces a joining operator only outside quoted items.
+    Private Function SwapOperator(text As String, fromOp As String, toOp As String) As String
+        Dim parts() As String = text.Split(""""c)
+        For i As Integer = 0 To parts.Length - 1 Step 2
+            parts(i) = parts(i).Replace(fromOp, toOp)
+        Next
+        Return String.Join("""", parts)
+    End Function
 
     Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles Button4.Click
         RichTextBox1.Clear()
