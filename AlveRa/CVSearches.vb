@@ -44,7 +44,7 @@ Public Class CVSearches
                 CVSControl.ShowTab("Search Assistant")
             End With
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
