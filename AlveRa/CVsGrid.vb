@@ -111,6 +111,7 @@ Public Class CVsGrid
         Catch ex As Net.Sockets.SocketException
             Application.ShowStatus(Me, "CV Service not available")
         Catch ex As Exception
+            MessageBox.Show("Cannot load CVs: " & ex.Message)
         End Try
     End Sub
 
@@ -174,6 +175,7 @@ Public Class CVsGrid
         Catch ex As Net.Sockets.SocketException
             Application.ShowStatus(Me, "CV Service not available")
         Catch ex As Exception
+            MessageBox.Show("Cannot search CVs: " & ex.Message)
         End Try
     End Sub
 
@@ -378,6 +380,7 @@ Public Class CVsGrid
             End If
 
         Catch ex As Exception
+            MessageBox.Show("Cannot save CV: " & ex.Message)
         End Try
     End Sub
 
@@ -460,14 +463,14 @@ Public Class CVsGrid
             Dim i As Integer = DataGridView1.SelectedRows(0).Index
 
             ' The temporary copy is moved into the new-CVs folder under its original name. If a
-            ' file of that name is already there, File.Move throws, the error is swallowed, and
+            ' file of that name is already there, File.Move throws, the error is shown, and
             ' Add CVs is not shown.
             System.IO.File.Move(RRdata.FileServer.ToTempFile(CVFolder + dvCVs(i).Item(1) + "\" + dvCVs(i).Item(0)), RRdata.sNewCVs + dvCVs(i).Item(0))
 
             RRdata.DisplayForms.ShowForm(GetType(AddCV2), "Add CVs")
 
         Catch ex As Exception
-
+            MessageBox.Show("Cannot copy CV: " & ex.Message)
         End Try
     End Sub
 
