@@ -167,6 +167,7 @@ Public Class CVsPending
 
             RRdata.DisplayForms.ShowForm(GetType(Contact2), CStr(BindingSource1.Current("ClientName")), BindingSource1.Current("ClientId"), 1)
         Catch ex As Exception
+            MessageBox.Show(ex.ToString)
 
         End Try
     End Sub
