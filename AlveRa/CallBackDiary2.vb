@@ -188,7 +188,7 @@ Public Class CallBackDiary2
         Try
             lvTasks = ListView1.SelectedIndices
             If lvTasks.Count = 0 Then Exit Sub
-            ListView1.DoDragDrop(dvCallBacks(lvTasks(0)).Item("DiaryItemId"), DragDropEffects.Copy)
+            ListView1.DoDragDrop(RRdata.DiaryData.DiaryTable.Rows.Find(alItems(lvTasks(0))).Item("DiaryItemId"), DragDropEffects.Copy)
             ShowList()
         Catch : End Try
     End Sub
@@ -283,6 +283,7 @@ Public Class CallBackDiary2
             dsData.Tables("LogData").Clear()
             RemoveHandler RSObjectModel.Application.OnSetStyle, AddressOf OnUIStyleSelected
             RemoveHandler ListView1.ColumnClick, AddressOf ColumnClick
+            RemoveHandler DataSource.OnDiaryUpdate, AddressOf ShowList
             RemoveHandler dvCallBacks.ListChanged, AddressOf Listchanged
             If IDEForm IsNot Nothing Then
                 RemoveHandler IDEForm.DateChanged, AddressOf OnDateChanged
@@ -451,7 +452,7 @@ Public Class CallBackDiary2
             ' The DataRows are captured before any edit. Changing Username or ItemDate can move a
             ' row out of the current filter and shift the view indices.
             For Index As Integer = 0 To lvTasks.Count - 1
-                alRows.Add(dvCallBacks(lvTasks(Index)).Row)
+                alRows.Add(RRdata.DiaryData.DiaryTable.Rows.Find(alItems(lvTasks(Index))))
             Next
             MCB = New MoveCallBacks(sCurrentDiary)
             MCB.ShowDialog()
@@ -466,7 +467,7 @@ Public Class CallBackDiary2
             End If
             MCB.Dispose()
             ShowList()
-            RSObjectModel.Application.ShowStatus(Me, "Call Back Move to " & MCB.UserName & " on " & dDate.ToString("dd MMM yyyy"))
+            If MCB.DialogResult = DialogResult.OK Then RSObjectModel.Application.ShowStatus(Me, "Call Back Move to " & MCB.UserName & " on " & dDate.ToString("dd MMM yyyy"))
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
@@ -508,10 +509,9 @@ Public Class CallBackDiary2
         ToolStripLabel1.Text = "Previous this month"
         Dim ThisMonth As Integer = Date.Today.Month
         Dim ThisYear As Integer = Date.Today.Year
-        ' Date.Parse reads "01/month/year" in the current culture, so this relies on a day-first
-        ' date format. On the 1st of the month EndDate is yesterday, before StartDate, and the
-        ' filter matches nothing.
-        Dim StartDate As Date = Date.Parse("01/" & ThisMonth.ToString & "/" & ThisYear.ToString)
+        ' StartDate is the 1st of the current month. On the 1st of the month EndDate is
+        ' yesterday, before StartDate, and the filter matches nothing.
+        Dim StartDate As Date = New Date(ThisYear, ThisMonth, 1)
         Dim EndDate As Date = Date.Today.AddDays(-1)
         dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{2}T23:59:59')", sCurrentDiary, StartDate.ToString("yyyy-MM-dd"), EndDate.ToString("yyyy-MM-dd"))
         ShowList()
@@ -527,11 +527,11 @@ Public Class CallBackDiary2
             LastMonthYear -= 1
             LastMonth = 12
         End If
-        Dim StartDate As Date = Date.Parse("01/" & LastMonth.ToString & "/" & LastMonthYear.ToString)
-        ' Worked example: for February 2024 DaysInMonth gives 29, so EndDate is 29/2/2024 under
-        ' the same day-first parsing.
+        Dim StartDate As Date = New Date(LastMonthYear, LastMonth, 1)
+        ' Worked example: for February 2024 DaysInMonth gives 29, so EndDate is 29 February
+        ' 2024.
         Dim LastDayOfLastMonth As Integer = Date.DaysInMonth(LastMonthYear, LastMonth)
-        Dim EndDate As Date = Date.Parse(LastDayOfLastMonth.ToString & "/" & LastMonth.ToString & "/" & LastMonthYear.ToString)
+        Dim EndDate As Date = New Date(LastMonthYear, LastMonth, LastDayOfLastMonth)
         dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{2}T23:59:59')", sCurrentDiary, StartDate.ToString("yyyy-MM-dd"), EndDate.ToString("yyyy-MM-dd"))
         ShowList()
     End Sub
