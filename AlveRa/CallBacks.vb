@@ -125,7 +125,7 @@ Public Class CallBacks
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         Finally
-            us.Dispose()
+            If us IsNot Nothing Then us.Dispose()
         End Try
     End Sub
 
@@ -183,16 +183,18 @@ Public Class CallBacks
     Private Sub BarCheckItem10_CheckedChanged(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarCheckItem10.CheckedChanged
         If BarCheckItem10.Checked Then
             BarCheckItem2.Checked = False
+            Dim ds As DateSelector = Nothing
             Try
-                Dim ds As New DateSelector
+                ds = New DateSelector
 
                 ' A cancelled dialog leaves Select checked but the list unchanged.
                 If ds.ShowDialog = Windows.Forms.DialogResult.OK Then
                     Controller.ShowDate(ds.DaySelected)
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.ToString)
             Finally
-                DateSelector.Dispose()
+                If ds IsNot Nothing Then ds.Dispose()
             End Try
         End If
     End Sub
