@@ -131,9 +131,11 @@ Public Class CandidateDetails
             ' by the Catch below.
             dvContact = CType(BindingSource1.Item(index), System.Data.DataRowView)
             'clear null checkbox entries
+            RemoveHandler CheckBox5.CheckedChanged, AddressOf CheckBox5_CheckedChanged
             ClearNulls(index)
             BindingSource1.Position = index
             BindingSource1.ResumeBinding()
+            AddHandler CheckBox5.CheckedChanged, AddressOf CheckBox5_CheckedChanged
             'get corresponding contact record for data duplication
             drContact = Datasource.ContactsTable.Rows.Find(Id)
             Dim drCand As DataRow = dsdata.Tables("Candidates").Rows.Find(Id)
@@ -437,7 +439,7 @@ Public Class CandidateDetails
             End If
             TextBox22.Text = CDate(e.Value).Date.ToString("dd MMM yyyy")
             age = Date.Now.Year - CDate(e.Value).Year
-            If Date.Now.DayOfYear < (CDate(e.Value).DayOfYear) Then age -= 1
+            If Date.Today < CDate(e.Value).Date.AddYears(age) Then age -= 1
             TextBox15.Text = age.ToString
             e.Value = CDate(e.Value).ToString("dd MMM yyyy")
             'copy duplicate data if SiteCode=581 - Universities
@@ -641,10 +643,10 @@ Public Class CandidateDetails
         BindingSource1.EndEdit()
         TextBox22.Text = Me.DateTimePicker2.Value.Date.ToString("dd MMM yyyy")
         Dim iage As Integer = 0
-        ' Age is the difference in years, minus one if this year's day number has not reached the
-        ' birth day. For example, born 10 Mar 1990 and checked on 1 Mar 2024 gives 34 - 1 = 33.
+        ' Age is the difference in years, minus one if this year's birthday has not been
+        ' reached. For example, born 10 Mar 1990 and checked on 1 Mar 2024 gives 34 - 1 = 33.
         iage = Date.Now.Year - Me.DateTimePicker2.Value.Year
-        If Date.Now.DayOfYear < (Me.DateTimePicker2.Value.DayOfYear) Then iage -= 1
+        If Date.Today < Me.DateTimePicker2.Value.Date.AddYears(iage) Then iage -= 1
         TextBox15.Text = iage.ToString
     End Sub
 
