@@ -470,7 +470,7 @@ Public Class CandidateStatus
 						DateTimePicker2.Value = DateTime.Today
 						dvCandidate("CVSent") = True
 
-                        MakeLogEntry(candidateName + " CV sent to Client for position of " + drVac.Item("JobTitle") + " at " + drVac.Item("Company"), "")
+                        MakeLogEntry(candidateName + " CV sent to Client for position of " + sJobTitle + " at " + sCompany, "")
 
 				End Select
 
@@ -478,7 +478,7 @@ Public Class CandidateStatus
 
 				If CheckBox6.Checked Then
 
-                    MakeLogEntry(candidateName + " Offered position of " + drVac.Item("JobTitle").ToString + " at " + drVac.Item("Company"), "")
+                    MakeLogEntry(candidateName + " Offered position of " + sJobTitle + " at " + sCompany, "")
 
 
 				End If
@@ -493,7 +493,7 @@ Public Class CandidateStatus
 
 					dvCandidate("Accepted") = True
 
-                    MakeLogEntry(candidateName + " Accepted position of " + drVac.Item("JobTitle") + " at " + drVac.Item("Company"), "")
+                    MakeLogEntry(candidateName + " Accepted position of " + sJobTitle + " at " + sCompany, "")
 
 
 				Else
@@ -512,7 +512,7 @@ Public Class CandidateStatus
 					dvCandidate("Rejected") = True
                     dvCandidate("StartDate") = System.DBNull.Value
                     ' Item(0), the first column of the vacancy row, is used as the job reference.
-                    MakeLogEntry(candidateName + " Rejected for " + drVac.Item("JobTitle") + " at " + drVac.Item("Company") + " - Job Ref " + drVac.Item(0), "")
+                    MakeLogEntry(candidateName + " Rejected for " + sJobTitle + " at " + sCompany + " - Job Ref " + If(drVac IsNot Nothing, drVac.Item(0).ToString, ""), "")
 
                     UpdateInterviews("Rejected")
 
@@ -525,7 +525,7 @@ Public Class CandidateStatus
                 If CheckBox5.Checked Then
                     dvCandidate("Withdrawn") = True
 
-                    MakeLogEntry(candidateName + " Withdrawn from " + drVac.Item("JobTitle") + " at " + drVac.Item("Company"), "")
+                    MakeLogEntry(candidateName + " Withdrawn from " + sJobTitle + " at " + sCompany, "")
 
                     UpdateInterviews("Withdrawn")
 
@@ -538,7 +538,7 @@ Public Class CandidateStatus
                 If CheckBox7.Checked Then
                     dvCandidate("RejectedOffer") = True
 
-                    MakeLogEntry(candidateName + " Rejected Offer for " + drVac.Item("JobTitle") + " at " + drVac.Item("Company"), "")
+                    MakeLogEntry(candidateName + " Rejected Offer for " + sJobTitle + " at " + sCompany, "")
 
                     UpdateInterviews("Rejected")
                 Else
@@ -550,8 +550,8 @@ Public Class CandidateStatus
 	End Sub
 
 	''' <summary>
-	''' Leaves dvInterviews filtered to future interviews only. ListInterviews restores the full
-	''' filter.
+	''' Narrows dvInterviews to future interviews to update them, then ListInterviews restores the
+	''' full filter.
 	''' </summary>
 	Private Sub UpdateInterviews(ByVal action As String)
         Dim drvw As DataRowView
@@ -566,6 +566,7 @@ Public Class CandidateStatus
 				drvw.EndEdit()
 			Next
 		End If
+		ListInterviews()
 	End Sub
 
 	Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
@@ -638,7 +639,7 @@ Public Class CandidateStatus
 
             ' Writes the start date straight to the Candidates table as yyyy-MM-ddT00:00:00, so
             ' the time is always midnight. Single quotes in the id are doubled.
-            RRdata.DataSave.SQLNonQuery(String.Format("UPDATE Candidates SET StartDate = '{0}T00:00:00' where ServiceId = '{1}'", DateTimePicker3.Value.Date.ToString("yyyy-MM-dd"), Replace(sContactId, "'", "''")))
+            RRdata.DataSave.SQLNonQuery(String.Format("UPDATE Candidates SET StartDate = '{0}T00:00:00' where ContactId = '{1}'", DateTimePicker3.Value.Date.ToString("yyyy-MM-dd"), Replace(sContactId, "'", "''")))
 
 
             MakeLogEntry("Starting at " + drVac.Item("Company"), "Starting  at " + drVac.Item("Company") + " on " + DateTimePicker3.Value.ToString)
@@ -1015,6 +1016,9 @@ Public Class CandidateStatus
             End With
 
             drClient = dsData.Tables("Contacts").Rows.Find(sClientId)
+            If drClient Is Nothing Then
+                drClient = DataSource.FindContact(sClientId)
+            End If
 
             For Each fld As Microsoft.Office.Interop.Word.Field In doc.Fields.Cast(Of Microsoft.Office.Interop.Word.Field).ToList()
                 fld.Select()
