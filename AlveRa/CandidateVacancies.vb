@@ -205,6 +205,7 @@ Public Class CandidateVacancies
                         AddRecord(data(1)) 'Vacancyid is second item
 
                 End Select
+                BindingSource1.ResumeBinding()
 
 
             End If
@@ -275,7 +276,7 @@ Public Class CandidateVacancies
             For Each dgr As DataGridViewRow In DataGridView1.SelectedRows
                 RRdata.DataSave.SQLNonQuery(String.Format("Update Collections Set ListName='{1}' Where ListItemId='{0}'", SqlText(BindingSource1(dgr.Index)("ListItemId").ToString()), SqlText(status)))
 
-                BindingSource1(dgr.Index)("ListItemId") = status
+                BindingSource1(dgr.Index)("Status") = status
 
 
                 row = Datasource.FindVacancy(BindingSource1(dgr.Index)("VacancyId").ToString)
@@ -339,9 +340,11 @@ Public Class CandidateVacancies
 
         Dim listItemId As String = BindingSource1(RowIndex)("ListItemId").ToString
 
-        ' The vacancy of the first selected row is added to the client list before the status
+        ' The vacancy of each selected row is added to the client list before the status
         ' changes.
-        Datasource.AddVacancyToClientList(vacancyId)
+        For Each dgr As DataGridViewRow In DataGridView1.SelectedRows
+            Datasource.AddVacancyToClientList(BindingSource1(dgr.Index)("VacancyId").ToString)
+        Next
 
         UpdateStatus("Added to Client List")
 
@@ -362,6 +365,7 @@ Public Class CandidateVacancies
         If RRdata.DataSave.SQLNonQuery(String.Format(sql, SqlText(listItemId))) Then
             MessageBox.Show("Candidate added to LongListed")
         End If
+        GetData()
 
     End Sub
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
