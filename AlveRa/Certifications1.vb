@@ -306,6 +306,7 @@ Public Class Certifications1
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         TextBox6.Text = ""
+        If BindingSource1.Current Is Nothing Then Exit Sub
         ' DBNull is written straight to the column instead of relying on the binding to parse the
         ' empty text.
         BindingSource1.Current("AppliedForDate") = DBNull.Value
@@ -313,21 +314,25 @@ Public Class Certifications1
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         TextBox7.Text = ""
+        If BindingSource1.Current Is Nothing Then Exit Sub
         BindingSource1.Current("IssueDate") = DBNull.Value
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         TextBox8.Text = ""
+        If BindingSource1.Current Is Nothing Then Exit Sub
         BindingSource1.Current("ExpiryDate") = DBNull.Value
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         TextBox9.Text = ""
+        If BindingSource1.Current Is Nothing Then Exit Sub
         BindingSource1.Current("ValidFromDate") = DBNull.Value
     End Sub
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         TextBox10.Text = ""
+        If BindingSource1.Current Is Nothing Then Exit Sub
         BindingSource1.Current("CheckedDate") = DBNull.Value
     End Sub
 
@@ -340,8 +345,8 @@ Public Class Certifications1
             TextBox6.Text = ds.DaySelected.ToString("dd MMM yyyy")
             BindingSource1.EndEdit()
         End If
-        ds.Dispose()
 Closing:
+        ds.Dispose()
     End Sub
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
@@ -352,8 +357,8 @@ Closing:
             TextBox7.Text = ds.DaySelected.ToString("dd MMM yyyy")
             BindingSource1.EndEdit()
         End If
-        ds.Dispose()
 Closing:
+        ds.Dispose()
     End Sub
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
@@ -364,8 +369,8 @@ Closing:
             TextBox8.Text = ds.DaySelected.ToString("dd MMM yyyy")
             BindingSource1.EndEdit()
         End If
-        ds.Dispose()
 Closing:
+        ds.Dispose()
     End Sub
 
     Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
@@ -376,8 +381,8 @@ Closing:
             TextBox9.Text = ds.DaySelected.ToString("dd MMM yyyy")
             BindingSource1.EndEdit()
         End If
-        ds.Dispose()
 Closing:
+        ds.Dispose()
     End Sub
 
     Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
@@ -388,8 +393,8 @@ Closing:
             TextBox10.Text = ds.DaySelected.ToString("dd MMM yyyy")
             BindingSource1.EndEdit()
         End If
-        ds.Dispose()
 Closing:
+        ds.Dispose()
     End Sub
 
     Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
@@ -404,12 +409,13 @@ Closing:
             ' does not remove it.
             RRdata.DiaryData.AddToOutlook(ds.DaySelected.AddHours(9), drContact("DisplayName").ToString + ": " + currentClearance + " expiry reminder", "", 1)
         End If
-        ds.Dispose()
 Closing:
+        ds.Dispose()
     End Sub
 
     Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
         TextBox4.Text = ""
+        If BindingSource1.Current Is Nothing Then Exit Sub
         BindingSource1.Current("ReminderDate") = DBNull.Value
     End Sub
 End Class
