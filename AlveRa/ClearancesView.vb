@@ -4,7 +4,7 @@ Public Class ClearancesView
 
 
     ''' <summary>
-    ''' Only SetData assigns this, and the lookups by index assume it is the grid's current data
+    ''' The constructor and SetData assign this, and the lookups by index assume it is the grid's current data
     ''' source.
     ''' </summary>
     Dim Certifications1 As List(Of Certification)
@@ -12,6 +12,7 @@ Public Class ClearancesView
         ' This call is required by the designer.
         InitializeComponent()
 
+        Certifications1 = certs
         GridControl1.DataSource = certs
 
         GridControl1.Show()
