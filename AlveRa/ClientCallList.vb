@@ -407,7 +407,8 @@ Public Class ClientCallList
         ' as a contact.
         If doa.GetDataPresent(DataFormats.CommaSeparatedValue, False) Then
             Dim data() As String = doa.GetData(DataFormats.CommaSeparatedValue, False).split(",")
-            If CInt(data(0)) <> 0 Then Exit Sub
+            Dim kind As Integer
+            If data.Length < 2 OrElse Not Integer.TryParse(data(0), kind) OrElse kind <> 0 Then Exit Sub
             Dim getClients As DataTable = RSObjectModel.Application.DataService.DataServer.SQLQuery(String.Format(getClientById, SqlText(data(1))))
             If getClients Is Nothing Then Exit Sub
             If getClients.Rows.Count = 0 Then Exit Sub
@@ -417,6 +418,8 @@ Public Class ClientCallList
             ' The dropped contact joins the list as not yet called.
             getClients.Rows(0)("Check1") = False
 
+            ' Hot-list rows name the id column ObjectId, so the dropped row must use the same name.
+            If dtList.Columns.Contains("ObjectId") Then getClients.Columns("ContactId").ColumnName = "ObjectId"
             dtList.Merge(getClients, True)
             getClients.Dispose()
             DataGridView1.Refresh()

@@ -259,7 +259,9 @@ Public Class CompanyLists
             ' The payload is "type,id": splits(0) is the object type number and splits(1) the
             ' company id. The list is reloaded only when AddCompanyToList reports success.
             Dim splits As String() = data.GetData(DataFormats.CommaSeparatedValue, False).split(",")
-            Select Case CInt(splits(0))
+            Dim kind As Integer
+            If splits.Length < 2 OrElse Not Integer.TryParse(splits(0), kind) Then Exit Sub
+            Select Case kind
                 Case ObjectType.Company
                     If Model.AddCompanyToList(splits(1), Model.CurrentListName, Model.CurrentListId) Then
                         Model.GetCompaniesList(Model.CurrentListId)

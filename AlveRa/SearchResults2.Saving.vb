@@ -733,7 +733,9 @@ Partial Public Class SearchResults2
         If das.GetDataPresent(DataFormats.CommaSeparatedValue, False) Then
             textarray = das.GetData(DataFormats.CommaSeparatedValue, False).split(",")
 
-            Select Case CInt(textarray(0))
+            Dim kind As Integer
+            If textarray.Length < 2 OrElse Not Integer.TryParse(textarray(0), kind) Then Exit Sub
+            Select Case kind
                 Case 0 'candidate
                     If Controller.ActiveSearch.SearchTable <> "Contacts" Then Exit Sub
                     dataRow = Datasource.FindContact(textarray(1))

@@ -109,9 +109,8 @@ Public Class ShortList
             ' The dropped text is split on commas. Only a payload whose first field is 0 is
             ' handled, and its second field is taken as the contact id.
             Dim vs As String() = data.GetData(DataFormats.CommaSeparatedValue, False).split(",")
-            If CInt(vs(0)) <> 0 Then
-                Exit Sub
-            End If
+            Dim kind As Integer
+            If vs.Length < 2 OrElse Not Integer.TryParse(vs(0), kind) OrElse kind <> 0 Then Exit Sub
 
             Id = vs(1)
 
