@@ -77,6 +77,7 @@ Public Class ClientClickController
       For i = 0 To urlSplit.Length - 1
          Select Case urlSplit(i).ToLower
             Case "http:" : statsUrl.Append("http:/")
+            Case "https:" : statsUrl.Append("https:/")
             Case "share" : statsUrl.Append("/share/stats/aggregate/") : sharePos = i + 1 : Exit For
             Case Else : statsUrl.Append("/" & urlSplit(i))
          End Select
@@ -169,6 +170,7 @@ Public Class ClientClickController
       ' Create an HMACSHA1 hash object
       Dim sha As New HMACSHA1(enc)
       Dim hash_bytes As Byte() = sha.ComputeHash(msg)
+      sha.Clear()
       Dim encoded As New System.Text.StringBuilder
       For Each b As Byte In hash_bytes
          ' Reference: b.ToString("x2") will produce the same result as the next line
