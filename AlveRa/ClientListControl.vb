@@ -373,7 +373,7 @@ Public Class ClientListControl
                     ' server columns missing locally are dropped.
                     dsData.Merge(dtOffers, True, MissingSchemaAction.Ignore)
 
-                    Dim drOffer As DataRow = dsData.Tables("Offers").Rows.Find(dtOffers(0).Item("OfferId").ToString)
+                    Dim drOffer As DataRow = dsData.Tables("Offers").Rows.Find(dtOffers.Rows(0).Item("OfferId").ToString)
                     ' Only the local copy is edited here; this method makes no direct server
                     ' write.
                     drOffer.Item("OfferStatus") = status        'Update local table
@@ -708,7 +708,7 @@ Public Class ClientListControl
 
                         ' Any failure earlier in this Try leaves the client out of the recipients,
                         ' but Notified is still set below.
-                        emailer.Recipient(drCandL.Item("ClientId").ToString)
+                        emailer.Recipient(drInt.Item("ClientId").ToString)
                     Catch ex As Exception
                         MessageBox.Show("Cannot find client" & ex.ToString)
                     End Try
@@ -871,11 +871,11 @@ Public Class ClientListControl
                 If Not drVac Is Nothing Then VacancyId = CStr(drVac.Item(0))
                 Dim dlg As New Placed(drCandList.Item("ContactId").ToString, VacancyId)
 
-                Dim dr As DialogResult = dlg.ShowDialog
-
                 If Not drCandList.IsNull("StartDate") Then
                     dlg.StartDate = CDate(drCandList("StartDate"))
                 End If
+
+                Dim dr As DialogResult = dlg.ShowDialog
 
                 If dr = DialogResult.OK Then
                     Dim salary As Integer = dlg.StartSalary
@@ -1000,7 +1000,7 @@ Public Class ClientListControl
 
         dtPlacements.Rows.Add(drNew)
         RSObjectModel.Application.ShowStatus(Me, drCandList.Item("DisplayName") + " added to Placements list")
-        Datasource.CreateLog(0, CStr(drCandList.Item("ContactId")), "Added to Placements List", "", 1, Date.Now, drCl("CompanyId").ToString)
+        Datasource.CreateLog(0, CStr(drCandList.Item("ContactId")), "Added to Placements List", "", 1, Date.Now, If(drCl Is Nothing, "", drCl("CompanyId").ToString))
 
         ' These two updates go straight to the server, separately from the new Placements row in
         ' the local table.
