@@ -688,7 +688,14 @@ Public Class ClientListForm
 
                 End If
                 ' Find returns -1 when the NotesId is still not in the table.
-                BindingSource3.Position = BindingSource3.Find("NotesId", BindingSource1.Current("NotesId").ToString)
+                Dim notesIndex As Integer = BindingSource3.Find("NotesId", BindingSource1.Current("NotesId").ToString)
+                RichTextBox1.Enabled = notesIndex >= 0
+                If notesIndex >= 0 Then
+                    BindingSource3.Position = notesIndex
+                    BindingSource3.ResetCurrentItem()
+                Else
+                    RichTextBox1.Clear()
+                End If
 
             End If
 
@@ -743,7 +750,8 @@ Public Class ClientListForm
 
                 RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1.Item(currentMouseOverRow)("ClientName").ToString, BindingSource1.Item(currentMouseOverRow)("ClientId"), 1)
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
@@ -824,7 +832,7 @@ Public Class ClientListForm
     Private Sub DataGridView1_RowPostPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles DataGridView1.RowPostPaint
         Try
             If e.RowIndex = -1 Then Exit Sub
-            Dim r As New SolidBrush(Color.Transparent)
+            Dim r As SolidBrush = CType(Brushes.Transparent, SolidBrush)
             Dim rowView As DataRowView = BindingSource1.Item(e.RowIndex)
             'set all bool columns so there is no null which would give rise to three state checkboxes
             For Each dColumn As DataColumn In dsData.Tables("CandidatesList2").Columns
@@ -838,7 +846,7 @@ Public Class ClientListForm
             ' These values are never DBNull here, because the loop above has just replaced any
             ' nulls with False.
             If BindingSource1.Item(e.RowIndex)("Rejected") Or BindingSource1.Item(e.RowIndex)("RejectedOffer") Or BindingSource1.Item(e.RowIndex)("Withdrawn") Or BindingSource1.Item(e.RowIndex)("NotInterested") Then
-                r = New SolidBrush(Color.Red)
+                r = CType(Brushes.Red, SolidBrush)
                 e.Graphics.FillEllipse(r, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10)
             Else
                 ' CheckBox1 is enabled only when the OnHold column exists, so its Enabled state
@@ -846,20 +854,20 @@ Public Class ClientListForm
                 If CheckBox1.Enabled Then
 
                     If BindingSource1.Item(e.RowIndex)("OnHold") Then
-                        r = New SolidBrush(Color.Pink)
+                        r = CType(Brushes.Pink, SolidBrush)
                     End If
                 End If
 
                 If BindingSource1.Item(e.RowIndex)("Offered") Then
-                    r = New SolidBrush(Color.Orange)
+                    r = CType(Brushes.Orange, SolidBrush)
                 End If
                 If BindingSource1.Item(e.RowIndex)("Accepted") Then
-                    r = New SolidBrush(Color.LawnGreen)
+                    r = CType(Brushes.LawnGreen, SolidBrush)
                 End If
 
                 If r.Color = Color.Transparent Then
                     If BindingSource1.Item(e.RowIndex)("Interested") Then
-                        r = New SolidBrush(Color.LightBlue)
+                        r = CType(Brushes.LightBlue, SolidBrush)
                     End If
                 End If
                 ' With no status set the brush stays Transparent, so the ellipse is drawn but not

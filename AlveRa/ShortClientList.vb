@@ -217,20 +217,20 @@ Public Class ShortClientList
                     view.EndEdit()
                 End If
             Next
-            Dim pen As New SolidBrush(Color.Transparent)
+            Dim pen As SolidBrush = CType(Brushes.Transparent, SolidBrush)
             ' A negative flag always wins and paints red. Otherwise Accepted overrides Offered,
             ' and light blue appears only when neither is set. For example, Offered plus Accepted
             ' paints green.
             If CBool(view("Rejected") Or view("RejectedOffer") Or view("Withdrawn") Or view("NotInterested")) Then
-                pen = New SolidBrush(Color.Red)
+                pen = CType(Brushes.Red, SolidBrush)
                 ' The dot is 10x10 pixels, drawn 20 pixels in and 4 pixels down from the row's
                 ' top-left.
                 e.Graphics.FillEllipse(pen, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10)
                 Exit Sub
             End If
-            If CBool(view("Offered")) Then pen = New SolidBrush(Color.Orange)
-            If CBool(view("Accepted")) Then pen = New SolidBrush(Color.LawnGreen)
-            If pen.Color = Color.Transparent AndAlso CBool(view("Interested")) Then pen = New SolidBrush(Color.LightBlue)
+            If CBool(view("Offered")) Then pen = CType(Brushes.Orange, SolidBrush)
+            If CBool(view("Accepted")) Then pen = CType(Brushes.LawnGreen, SolidBrush)
+            If pen.Color = Color.Transparent AndAlso CBool(view("Interested")) Then pen = CType(Brushes.LightBlue, SolidBrush)
             e.Graphics.FillEllipse(pen, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10)
         Catch ex As Exception
             MessageBox.Show(ex.ToString)

@@ -251,21 +251,21 @@ Public Class ShortList
                 End If
             Next
 
-            Dim bs As New SolidBrush(Color.Transparent)
+            Dim bs As SolidBrush = CType(Brushes.Transparent, SolidBrush)
 
             ' Any negative outcome wins and draws a red dot. Otherwise Accepted (green) overrides
             ' Offered (orange), and light blue shows only when neither applies. With no flag set
             ' the dot is transparent. The dot is 10 by 10 pixels, 20 pixels in from the row's left
             ' edge and 4 down.
             If dr("Rejected") Or dr("RejectedOffer") Or dr("Withdrawn") Or dr("NotInterested") Then
-                bs = New SolidBrush(Color.Red)
+                bs = CType(Brushes.Red, SolidBrush)
                 e.Graphics.FillEllipse(bs, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10)
                 Exit Sub
             End If
-            If dr("Offered") Then bs = New SolidBrush(Color.Orange)
-            If dr("Accepted") Then bs = New SolidBrush(Color.LawnGreen)
+            If dr("Offered") Then bs = CType(Brushes.Orange, SolidBrush)
+            If dr("Accepted") Then bs = CType(Brushes.LawnGreen, SolidBrush)
             If bs.Color = Color.Transparent Then
-                If dr("Interested") Then bs = New SolidBrush(Color.LightBlue)
+                If dr("Interested") Then bs = CType(Brushes.LightBlue, SolidBrush)
             End If
 
             e.Graphics.FillEllipse(bs, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10)
