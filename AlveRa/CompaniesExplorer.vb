@@ -425,8 +425,8 @@ Public Class CompaniesExplorer
         TextBox1.Visible = False
         RRdata.dtCompaniesIndex.Clear()
         Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
-        ' The Lastupdate filters end at 23:59:00, while the RegDate filters end at 23:59:59.
-        ShowCompanies(String.Format("Lastupdate >= '{0}T00:00:00' AND Lastupdate <= '{0}T23:59:00'", Date.Today.ToString("yyyy-MM-dd")))
+        ' The Lastupdate filters end at 23:59:59, like the RegDate filters.
+        ShowCompanies(String.Format("Lastupdate >= '{0}T00:00:00' AND Lastupdate <= '{0}T23:59:59'", Date.Today.ToString("yyyy-MM-dd")))
         Threading.Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
     End Sub
 
@@ -435,7 +435,7 @@ Public Class CompaniesExplorer
         TextBox1.Visible = False
         RRdata.dtCompaniesIndex.Clear()
         Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
-        ShowCompanies(String.Format("Lastupdate >= '{1}T00:00:00' AND Lastupdate <= '{0}T23:59:00'", Date.Today.ToString("yyyy-MM-dd"), Date.Today.Date.AddDays(-7).ToString("yyyy-MM-dd")))
+        ShowCompanies(String.Format("Lastupdate >= '{1}T00:00:00' AND Lastupdate <= '{0}T23:59:59'", Date.Today.ToString("yyyy-MM-dd"), Date.Today.Date.AddDays(-7).ToString("yyyy-MM-dd")))
         Threading.Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
     End Sub
 
