@@ -299,6 +299,7 @@ System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
             dtClientLogs.TableName = "LogItems"
 
         Catch ex As Exception
+            dtClientLogs = Nothing
         Finally
             System.Threading.Thread.CurrentThread.CurrentCulture = currentCulture
         End Try
@@ -585,7 +586,7 @@ System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
             Dim Update = "Update Interviews Set Address1='{0}', Address2='{1}', Address3='{2}', City='{3}', Postcode='{4}' Where InterviewId='{5}'"
 
             If MessageBox.Show("Do you want to update the Client's addresses in the Interviews ?", "Change of Interview Address", MessageBoxButtons.YesNo) = DialogResult.Yes Then
-                For Each coInterview As DataRow In dt.Rows
+                For Each coInterview As DataRow In dt.Select(If(dt Is dsData.Tables("Interviews"), String.Format("Company='{0}'", SqlText(sCompanyName)), ""))
                     ' Each interview is updated directly in the database and also in the local
                     ' row, so the two stay the same without a separate save.
                     RRdata.DataSave.SQLNonQuery(String.Format(Update, SqlText(dr("Address1").ToString), SqlText(dr("Address2").ToString), SqlText(dr("Address3").ToString), SqlText(dr("City").ToString), SqlText(dr("Postcode").ToString), SqlText(coInterview(0).ToString)))
@@ -1273,6 +1274,7 @@ System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
         Dim dr As DataRow
 
         Try
+            sNewClientId = Nothing
             drCompany = DataSource.CompaniesTable.Rows.Find(companyId)
             If drCompany Is Nothing Then Return Nothing
             dr = DataSource.GetNewContact
@@ -1746,7 +1748,7 @@ System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
             RemoveHandler companyForm.ShowMap, AddressOf OnShowMap
             RemoveHandler VacancyForm.ClientAssignedToVacancy, AddressOf ResetTree
             RemoveHandler VacancyForm.PositionEntered, AddressOf ResetTree
-            RemoveHandler coPeople.ContactNameChanged, AddressOf ResetTree
+            If coPeople IsNot Nothing Then RemoveHandler coPeople.ContactNameChanged, AddressOf ResetTree
             RemoveHandler DataSource.OnOpenContact, AddressOf OnOpenContact
             RemoveHandler DataSource.OnOpenCompany, AddressOf OnOpenCompany
             RemoveHandler DataSource.OnOpenVacancy, AddressOf OnOpenVacancy
@@ -1756,7 +1758,7 @@ System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
             RemoveHandler DataSource.OnShowItem, AddressOf ShowItem
 
 
-            RemoveHandler coPeople.ContactDetailsClosed, AddressOf CoPeopleClosed
+            If coPeople IsNot Nothing Then RemoveHandler coPeople.ContactDetailsClosed, AddressOf CoPeopleClosed
             RemoveHandler TabControl1.SelectionChanged, AddressOf TabControl1_SelectionChanged
             RemoveHandler TabControl1.ClosePressed, AddressOf TabControl1_ClosePressed
             RemoveHandler Me.SizeChanged, AddressOf Company2_SizeChanged
@@ -1768,8 +1770,8 @@ System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
             End If
 
             If backThreadLogs IsNot Nothing Then
-                RemoveHandler backThreadLogs.DoWork, AddressOf OnGetBranchCompanies
-                RemoveHandler backThreadLogs.RunWorkerCompleted, AddressOf OnGotBranchCompanies
+                RemoveHandler backThreadLogs.DoWork, AddressOf OnGetClientLogs
+                RemoveHandler backThreadLogs.RunWorkerCompleted, AddressOf OnGotClientLogs
                 backThreadLogs.Dispose()
             End If
 
