@@ -29,6 +29,10 @@ Public Class CompanyBanner
 
         ' Commit pending text to the current row before the filter changes which row is bound.
         BindingSource1.EndEdit()
+        If Not String.IsNullOrEmpty(newRecord) AndAlso Not TextBox1.Modified Then
+            Dim oldRow As DataRow = dsData.Tables("Attachments").Rows.Find(newRecord)
+            If oldRow IsNot Nothing Then dsData.Tables("Attachments").Rows.Remove(oldRow)
+        End If
         BindingSource1.Filter = String.Format("AttachmentType = 44 AND Id = '{0}'", Id)
         ' Cleared on each open; it holds a key only when this open created the blank row, and
         ' SetAdded and EndEdit act on no other row.
