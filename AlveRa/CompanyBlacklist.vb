@@ -79,7 +79,7 @@ Public Class CompanyBlacklist
         ' The grid row index is used on BindingSource1, which relies on both being bound to dtList
         ' in the same order.
         Dim index As Integer = DataGridView1.SelectedRows(0).Index
-        If Not String.IsNullOrEmpty(BindingSource1.Item(index).Item("Notes")) Then
+        If Not String.IsNullOrEmpty(BindingSource1.Item(index).Item("Notes").ToString) Then
             Dim getNotes As New GetNotes
             getNotes.notesString = BindingSource1.Item(index).Item("Notes")
             getNotes.ShowDialog()
@@ -95,6 +95,7 @@ Public Class CompanyBlacklist
 
     Private Sub DataGridView1_DragDrop(sender As Object, e As DragEventArgs) Handles DataGridView1.DragDrop
 
+        If dtList Is Nothing Then Exit Sub
         Dim DO1 As DataObject = e.Data
         If DO1.GetDataPresent(DataFormats.CommaSeparatedValue, False) Then
             ' The payload is comma separated: item type, contact Id, display name. Only type "0"
@@ -161,6 +162,9 @@ Public Class CompanyBlacklist
         End If
         ' The database delete runs first, so if it throws, the row stays in the grid.
         RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format("Delete From Blacklists Where BlacklistId = '{0}'", Replace(BindingSource1.Item(index).Item(0).ToString, "'", "''")))
+        For Each dsRow As DataRow In dsData.Tables("Blacklists").Select(String.Format("BlacklistId = '{0}'", Replace(BindingSource1.Item(index).Item(0).ToString, "'", "''")))
+            If dsRow.RowState = DataRowState.Added Then dsRow.Delete()
+        Next
         BindingSource1.RemoveAt(index)
     End Sub
 
