@@ -115,8 +115,8 @@ Public Class CompanyBody2
             AddHandler Datasource.OnContactClicked, AddressOf OnContactSelected
             bAlreadySetup = True
 
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
@@ -177,10 +177,10 @@ Public Class CompanyBody2
 
     Sub CloseDown()
         Try
-            RemoveHandler Datasource.OnOpenContact, AddressOf ShowLogs
+            RemoveHandler Datasource.OnOpenContact, AddressOf OnContactSelected
             RemoveHandler Datasource.OnOpenCompany, AddressOf OnOpen
             RemoveHandler Datasource.OnCompanyClicked, AddressOf OnOpen
-            RemoveHandler Datasource.OnContactClicked, AddressOf ShowLogs
+            RemoveHandler Datasource.OnContactClicked, AddressOf OnContactSelected
             RemoveHandler RSApp.OnSetStyle, AddressOf OnUIStyleSelected
             RemoveHandler Datasource.OnOpenCompany, AddressOf OnOpen
             RemoveHandler Datasource.OnCompanyClicked, AddressOf OnOpen
@@ -215,6 +215,7 @@ Public Class CompanyBody2
         ' Find gives a position in the filtered binding list, and that list's order matches the
         ' grid's rows because the grid is bound to BindingSource1.
         Index = BindingSource1.Find("ContactId", Id)
+        If Index < 0 Then Exit Sub
         DataGridView1.Rows(Index).Selected = True
 
         ' The grid scrolls only when the selected row is off screen, so the view does not jump
@@ -271,8 +272,8 @@ Public Class CompanyBody2
             Select Case arr(0)
                 Case "0"
                     Dim dr As System.Data.DataRow = company.DataSource.FindContact(arr(1))
-                    dr.EndEdit()
                     If dr Is Nothing Then Exit Sub
+                    dr.EndEdit()
 
                     company.DataSource.GetContactLogs(arr(1))
                 Case "9"
@@ -300,7 +301,8 @@ Public Class CompanyBody2
 
                     Catch ex As System.Net.Sockets.SocketException
                         MessageBox.Show("Data service unavailable")
-                    Catch
+                    Catch ex As Exception
+                        MessageBox.Show(ex.ToString)
                     End Try
             End Select
 
