@@ -222,7 +222,7 @@ Public Class CompanyLists
         If CType(RSObjectModel.Application.Settings, Settings).TruncateEmailAddresses Then
             If String.Equals(DataGridview1.Columns(e.ColumnIndex).HeaderText, "Email") Then
                 Dim col As String = e.Value.ToString
-                If Not String.IsNullOrWhiteSpace(col) And Not col.Contains("....") Then
+                If Not String.IsNullOrWhiteSpace(col) And Not col.Contains("....") And col.Length >= 5 Then
                     e.Value = col.Substring(0, 5) & "...."
                 End If
             End If
