@@ -74,7 +74,8 @@ Public Class CompanyName
         Catch ex As System.Net.Sockets.SocketException
             MessageBox.Show("Data Service not available")
             Exit Sub
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Unable to load companies: " & ex.Message)
             Exit Sub
         End Try
 
