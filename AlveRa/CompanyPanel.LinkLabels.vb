@@ -39,7 +39,7 @@ Partial Public Class CompanyPanel
                     If Not sectorRow.RowState = DataRowState.Deleted Then
                         ' The sector is already linked to this company, so the handler leaves
                         ' without adding a row, prompting or refreshing segments.
-                        If sectorRow("SectorId").ToString.Equals(objSector.SelectedSectorId) Then Exit Sub
+                        If sectorRow("SectorId").ToString.Equals(objSector.SelectedSectorId) Then objSector.Dispose() : Exit Sub
                     End If
                 Next
                 ' Instance of this particular sector does not exist and so lets add it for this company.-----------
@@ -58,10 +58,12 @@ Partial Public Class CompanyPanel
                     If MessageBox.Show("Do you want to update all the Client/candidate Sectors ?", "Sector Changed", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                         ' we want to add a sector instance for each contact
                         For Each row As DataRow In DataSource.ContactsTable.Rows
-                            ' Each contact gets its instance through a direct database insert. The
+                            ' Each contact of this company gets its instance through a direct database insert. The
                             ' company's own instance stays as a pending row in the dataset.
-                            CreateSectorInstance(row.Item("ContactId").ToString, objSector.SelectedSectorId)
-                            If objSector.PrimeSector Then row.Item("Sector") = objSector.SelectedSector
+                            If row.Item("CompanyId").ToString = companyId Then
+                                CreateSectorInstance(row.Item("ContactId").ToString, objSector.SelectedSectorId)
+                                If objSector.PrimeSector Then row.Item("Sector") = objSector.SelectedSector
+                            End If
                             row.EndEdit()
                         Next
                     End If
@@ -97,6 +99,8 @@ Partial Public Class CompanyPanel
             ' This writes straight to the database at once. It does not wait for the dataset to be
             ' saved.
             Application.DataService.Datasave.SQLNonQuery(String.Format(strSQL, Replace(sectorId, "'", "''"), Replace(key, "'", "''"), Replace(objId, "'", "''")))
+            Dim dtStored As DataTable = Application.DataService.DataServer.SQLQuery(String.Format("Select * From SectorInstances where SectorId='{0}' AND ObjectId='{1}'", Replace(sectorId, "'", "''"), Replace(objId, "'", "''")))
+            If dtStored.Rows.Count = 0 OrElse Not dtStored.Rows(0).Item(0).ToString.Equals(key) Then Exit Sub
 
             Dim NewRow As DataRow = dvSector.NewRow
             NewRow.Item(0) = key
@@ -226,6 +230,10 @@ Partial Public Class CompanyPanel
             ' With no accounts contact linked there is nothing to show.
             If BindingSource1.Current("AccountsId").ToString = "" Then Exit Sub
             drFields = objParent.DataSource.FindContact(BindingSource1.Current("AccountsId"))
+            If drFields Is Nothing Then
+                MessageBox.Show("The accounts contact could not be found")
+                Exit Sub
+            End If
             ContextMenu1.MenuItems.Clear()
             ContextMenu1.MenuItems.Add(drFields.Item("DisplayName"))
             ContextMenu1.MenuItems.Add("DirectTel: " & drFields.Item("DirectTel").ToString)
