@@ -150,7 +150,7 @@ Partial Public Class CompanyPanel
             CheckBox1.Enabled = False
         End If
         TextBox1.ReadOnly = True
-        LinkLabel11.Enabled = True
+        LinkLabel11.Enabled = Not ReadOnlyUser AndAlso (CType(RSObjectModel.Application.Settings, Settings).IsCoreCompany Or CType(RSObjectModel.Application.Settings, Settings).IsDradeLioGroup Or RRdata.dtSettings.Select.Count(Function(p) p("Id") = 165) > 0)
     End Sub
     Private Sub OnOpenCompany(ByVal Id As String)
         Try
@@ -213,10 +213,11 @@ Partial Public Class CompanyPanel
                 Try
                     If dsData.Tables("Companies").Columns.Contains("CompanyStatus") Then
                         ComboBox1.DataBindings.Add(New Binding("Text", BindingSource1, "CompanyStatus"))
-                        ' Substring(0, 3) needs sSecurityCode to be at least three characters. A
-                        ' shorter code throws into the empty Catch below.
-                        If RRdata.sSecurityCode.Substring(0, 3) = "149" Then
-                            If Not CType(RSObjectModel.Application.CustomTables, DataSet).Tables("Users").Rows.Find(RRdata.userId).Item("AllowMenuAccess") Then
+                        ' Only a security code starting with 149 applies the menu access rule. A
+                        ' shorter code does not match.
+                        If RRdata.sSecurityCode.StartsWith("149") Then
+                            Dim menuUserRow As DataRow = CType(RSObjectModel.Application.CustomTables, DataSet).Tables("Users").Rows.Find(RRdata.userId)
+                            If menuUserRow IsNot Nothing AndAlso Not menuUserRow.Item("AllowMenuAccess") Then
                                 ComboBox1.Enabled = False
                             End If
                         End If
@@ -289,9 +290,9 @@ Partial Public Class CompanyPanel
 
             If DataSource.CompaniesTable.Columns.Contains("LastUser") Then
                 ' ToString turns a null LastUser into an empty key. If no user is found, TextBox13
-                ' keeps the previous company's text.
+                ' is cleared.
                 Dim dr2 As DataRow = RRdata.dtUsers.Rows.Find(BindingSource1.Current("LastUser").ToString)
-                If dr2 IsNot Nothing Then TextBox13.Text = dr2.Item("Username").ToString
+                If dr2 IsNot Nothing Then TextBox13.Text = dr2.Item("Username").ToString Else TextBox13.Text = ""
             End If
 
             ShowAddress()
@@ -309,6 +310,7 @@ Partial Public Class CompanyPanel
                 dr.AcceptChanges()
             End If
             UserControl(Me)
+            RemoveHandler CheckBox5.CheckedChanged, AddressOf CheckBox5_CheckedChanged
             AddHandler CheckBox5.CheckedChanged, AddressOf CheckBox5_CheckedChanged
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
