@@ -181,7 +181,7 @@ Partial Public Class CompanyPanel
     ''' </summary>
     Private Function GetSectorId(ByVal sector As String) As String
         Dim rows() As DataRow
-        rows = RRdata.dtSectors.Select($"Sector = '{sector}'")
+        rows = RRdata.dtSectors.Select($"Sector = '{sector.Replace("'", "''")}'")
         If rows.Length Then
             Return rows(0)(0).ToString
         End If
@@ -299,11 +299,15 @@ Partial Public Class CompanyPanel
             ' Unchecking removes the agreed terms both locally and in the database. Checking the
             ' box, as OnTermsAgreed does, changes no data.
             If Not CheckBox1.Checked Then
+                If Not RRdata.DataSave.SQLNonQuery(String.Format("Delete From ClientTerms Where ContactId = '{0}'", If(companyId, "").Replace("'", "''"))) Then
+                    MessageBox.Show("The Agreed Terms record could not be deleted")
+                    Exit Sub
+                End If
                 dsData.Tables("ClientTerms").Clear()
-                RRdata.DataSave.SQLNonQuery(String.Format("Delete From ClientTerms Where ContactId = '{0}'", If(companyId, "").Replace("'", "''")))
                 RSObjectModel.Application.ShowStatus(Me, "Agreed Terms record deleted")
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
@@ -480,10 +484,12 @@ Partial Public Class CompanyPanel
             Dim result As DialogResult = MessageBox.Show("Do you also want to change the owner of the clients and candidates in this company ?", "Owner Change", MessageBoxButtons.YesNo)
 
             If result = DialogResult.Yes Then
-                ' Every row in ContactsTable is given the new owner.
+                ' Every row in ContactsTable for this company is given the new owner.
                 For Each crow As DataRow In DataSource.ContactsTable.Rows
-                    crow("Username") = TextBox5.Text
-                    crow.EndEdit()
+                    If crow("CompanyId").ToString = companyId Then
+                        crow("Username") = TextBox5.Text
+                        crow.EndEdit()
+                    End If
                 Next
             End If
             DataSource.CreateLog(2, BindingSource1.Current(0), "User changed from " & name & " to " & TextBox5.Text & " by " & RRdata.sLogInName, "", 1, DateTime.Now, "")
