@@ -82,9 +82,11 @@ Public Class CompanyPlacePresenter
     End Sub
 
     Private Sub OnCompanyOpened(Id As String)
-        ' Only stores the id, with no read; a later click on this same company is then skipped by
-        ' OnCompanyClicked.
+        ' Stores the id and re-reads when the view is already loaded.
         currentCompany = Id
+        If View IsNot Nothing AndAlso View.IsLoaded Then
+            ReadData()
+        End If
 
     End Sub
 End Class
