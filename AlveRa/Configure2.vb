@@ -259,6 +259,10 @@ Public Class Configure2
             Exit Sub
         End If
         Dim Credentials() As String = txt.Substring(1).Split(",")
+        If Credentials.Length < 3 Then
+            MessageBox.Show("Please copy the RS config credentials to Clipboard")
+            Exit Sub
+        End If
         TextBox2.Text = Credentials(0)
         ComboBox1.Text = Credentials(1)
         TextBox1.Text = Credentials(2)
