@@ -62,9 +62,9 @@ Public Class ContactAddress
             ' The comparison ignores case.
             If addressType.ToLower = "contact" Then
                 drAddr = Datasource.ContactsTable.Rows.Find(Id)
-                contactId = drAddr(1)
+                If Not drAddr Is Nothing Then contactId = drAddr(1)
                 If Datasource.ContactsTable.Columns.Contains("IsHomeAddress") Then
-                    If Not drAddr.IsNull("IsHomeAddress") Then
+                    If Not drAddr Is Nothing AndAlso Not drAddr.IsNull("IsHomeAddress") Then
                         If CType(drAddr("IsHomeAddress"), Boolean) Then
                             RadioButton1.Checked = True
                         Else
@@ -310,7 +310,6 @@ Public Class ContactAddress
         If drAddr.Table.Columns.Contains("TelNo") Then
             drAddr("TelNo") = ""
         End If
-        drAddr.EndEdit()
     End Sub
 
 #Region "Postcode Service"
@@ -352,7 +351,8 @@ Public Class ContactAddress
                 ComboBox8.Items.Add(dr(1))
             Next
             ComboBox8.DroppedDown = True
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         Finally
             Cursor.Current = Cursors.Default
         End Try
@@ -391,17 +391,17 @@ Public Class ContactAddress
                     'Fill in address fields using dataset
                     Me.RichTextBox1.Clear()
                     Dim dt As DataTable = dsAddress.Tables("Data")
-                    Me.ComboBox1.Text = dt.Rows(0).Item("Line1")
+                    Me.ComboBox1.Text = dt.Rows(0).Item("Line1").ToString
                     RichTextBox1.AppendText(Me.ComboBox1.Text & vbNewLine)
-                    Me.ComboBox4.Text = dt.Rows(0).Item("Line2")
+                    Me.ComboBox4.Text = dt.Rows(0).Item("Line2").ToString
                     RichTextBox1.AppendText(Me.ComboBox4.Text & vbNewLine)
-                    Me.ComboBox5.Text = dt.Rows(0).Item("Line3")
+                    Me.ComboBox5.Text = dt.Rows(0).Item("Line3").ToString
                     RichTextBox1.AppendText(Me.ComboBox5.Text & vbNewLine)
-                    Me.ComboBox6.Text = dt.Rows(0).Item("PostTown")
+                    Me.ComboBox6.Text = dt.Rows(0).Item("PostTown").ToString
                     RichTextBox1.AppendText(Me.ComboBox6.Text & vbNewLine)
-                    Me.ComboBox7.Text = dt.Rows(0).Item("Postcode")
+                    Me.ComboBox7.Text = dt.Rows(0).Item("Postcode").ToString
                     RichTextBox1.AppendText(Me.ComboBox7.Text & vbNewLine)
-                    Me.ComboBox2.Text = dt.Rows(0).Item("County")
+                    Me.ComboBox2.Text = dt.Rows(0).Item("County").ToString
                     RichTextBox1.AppendText(Me.ComboBox2.Text & vbNewLine)
                     ' A non-residential address is only warned about. The fields are still filled.
                     If Not dt.Rows(0).Item("IsResidential") Then
@@ -411,7 +411,9 @@ Public Class ContactAddress
                     dsAddress.Dispose()
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            Cursor.Current = Cursors.Default
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
