@@ -84,7 +84,7 @@ Public Class ContactBlackList
         ' MultiSelect is off, so at most one row is selected.
         Dim index As Integer = Me.DataGridView1.SelectedRows(0).Index
         ' Rows with empty notes open no dialog.
-        If Not String.IsNullOrEmpty(Me.BindingSource1(index).Item("Notes")) Then
+        If Not String.IsNullOrEmpty(Me.BindingSource1(index).Item("Notes").ToString) Then
             Dim notesform As New GetNotes
             notesform.notesString = Me.BindingSource1(index).item("Notes")
             notesform.ShowDialog()
@@ -106,6 +106,7 @@ Public Class ContactBlackList
             Select Case sp(0)
                 Case "9"
                     'Drag a Company in the Blacklist Grid
+                    If dtList Is Nothing Then Exit Sub
                     Dim row = dsData.Tables("Blacklists").NewRow
                     row(0) = RSObjectModel.Application.Factory.GetStringKey
                     row("CompanyId") = sp(1)
@@ -162,6 +163,9 @@ Public Class ContactBlackList
 
         ' The delete goes straight to the database by BlacklistId.
         RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format("Delete From Blacklists Where BlacklistId = '{0}'", Replace(Me.BindingSource1(index).item(0).ToString, "'", "''")))
+        For Each dsRow As DataRow In dsData.Tables("Blacklists").Select(String.Format("BlacklistId = '{0}'", Replace(Me.BindingSource1(index).item(0).ToString, "'", "''")))
+            If dsRow.RowState = DataRowState.Added Then dsRow.Delete()
+        Next
 
         Me.BindingSource1.RemoveAt(index)
     End Sub
