@@ -294,7 +294,7 @@ Public Class CandidateStatus
 
 	''' <summary>
 	''' fillBrush is created only when UIStyle is set. Otherwise it stays Nothing, FillRectangle
-	''' throws, and the empty Catch leaves the background unpainted.
+	''' throws, and the Catch paints the default background.
 	''' </summary>
 	Protected Overrides Sub OnPaintBackground(ByVal pevent As System.Windows.Forms.PaintEventArgs)
 
@@ -305,6 +305,7 @@ Public Class CandidateStatus
 			g.FillRectangle(fillBrush, 0, 0, ClientSize.Width, ClientSize.Height)
 
 		Catch
+			MyBase.OnPaintBackground(pevent)
 
 		End Try
 	End Sub

@@ -60,7 +60,7 @@ Public Class ContactCalls
     Private Sub ContactCalls_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         e.Cancel = True ' Stops form being disposed by Screens.ShowDialog and crashing
-        dvCallBacks.Dispose()
+        If dvCallBacks IsNot Nothing Then dvCallBacks.Dispose()
         Datasource = Nothing
         e.Cancel = False
 
@@ -181,39 +181,51 @@ Public Class ContactCalls
         Dim p As New Pen(Color.DimGray)
 
         Try
-            g.FillRectangle(fillBrush, 0, 0, ClientSize.Width, ClientSize.Height)
+            If fillBrush IsNot Nothing Then g.FillRectangle(fillBrush, 0, 0, ClientSize.Width, ClientSize.Height) Else MyBase.OnPaintBackground(pevent)
             ' Fills the background in the theme color
 
             Dim rec1 As New Rectangle
             rec1 = NewRectangle(3, 3, ClientSize.Width - 6, 75)
             Dim oval As GraphicsPath = Utils.CreateRoundedRectPath(rec1, 15)
-            fillBrush = New LinearGradientBrush(rec1, Color.LightSteelBlue, System.Drawing.Color.Lavender, LinearGradientMode.Horizontal)
-            g.FillPath(fillBrush, oval)
+            Dim panelBrush As New LinearGradientBrush(rec1, Color.LightSteelBlue, System.Drawing.Color.Lavender, LinearGradientMode.Horizontal)
+            g.FillPath(panelBrush, oval)
+            panelBrush.Dispose()
+            oval.Dispose()
 
             Dim rec2 As New Rectangle
             rec2 = NewRectangle(28, 107, 286, 298)
             Dim oval2 As GraphicsPath = Utils.CreateRoundedRectPath(rec2, 15)
-            fillBrush = New LinearGradientBrush(rec2, Color.GhostWhite, System.Drawing.Color.GhostWhite, LinearGradientMode.Horizontal)
-            g.FillPath(fillBrush, oval2)
+            panelBrush = New LinearGradientBrush(rec2, Color.GhostWhite, System.Drawing.Color.GhostWhite, LinearGradientMode.Horizontal)
+            g.FillPath(panelBrush, oval2)
+            panelBrush.Dispose()
+            oval2.Dispose()
 
             Dim rec3 As New Rectangle
             rec3 = NewRectangle(355, 106, 346, 100)
             Dim oval3 As GraphicsPath = Utils.CreateRoundedRectPath(rec3, 15)
-            fillBrush = New LinearGradientBrush(rec3, Color.GhostWhite, System.Drawing.Color.GhostWhite, LinearGradientMode.Horizontal)
-            g.FillPath(fillBrush, oval3)
+            panelBrush = New LinearGradientBrush(rec3, Color.GhostWhite, System.Drawing.Color.GhostWhite, LinearGradientMode.Horizontal)
+            g.FillPath(panelBrush, oval3)
+            panelBrush.Dispose()
+            oval3.Dispose()
 
             Dim rec4 As New Rectangle
             rec4 = NewRectangle(355, 236, 346, 170)
             Dim oval4 As GraphicsPath = Utils.CreateRoundedRectPath(rec4, 15)
-            fillBrush = New LinearGradientBrush(rec4, Color.GhostWhite, System.Drawing.Color.GhostWhite, LinearGradientMode.Horizontal)
-            g.FillPath(fillBrush, oval4)
+            panelBrush = New LinearGradientBrush(rec4, Color.GhostWhite, System.Drawing.Color.GhostWhite, LinearGradientMode.Horizontal)
+            g.FillPath(panelBrush, oval4)
+            panelBrush.Dispose()
+            oval4.Dispose()
 
             Dim font1 As New Font("Microsoft Sans Serif", 11, FontStyle.Bold, GraphicsUnit.Point, 0)
             Dim font2 As New Font("Microsoft Sans Serif", 18, FontStyle.Regular, GraphicsUnit.Point, 0)
             g.DrawString(sName, font1, Brushes.DimGray, 20, 20)
             g.DrawString("All recent/future Call Backs", font2, Brushes.Red, 120, 30)
+            font1.Dispose()
+            font2.Dispose()
 
         Catch
+        Finally
+            p.Dispose()
         End Try
 
     End Sub
