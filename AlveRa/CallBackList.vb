@@ -1365,8 +1365,8 @@ Public Class CallBackList
     End Sub
     ''' <summary>
     ''' Non-digits are stripped first, e.g. "07123 456789" becomes "07123456789" and then
-    ''' "447123456789". A leading 7 also gets "44" prepended, while "00" and other prefixes are
-    ''' passed on unchanged.
+    ''' "447123456789". A leading 7 also gets "44" prepended, a leading "00" is dropped, and other
+    ''' prefixes are passed on unchanged.
     ''' </summary>
     Private Function MobileTelConditioning(ByVal rawNumber As String) As String
         ' remove any white space or non digits characters
@@ -1376,7 +1376,7 @@ Public Class CallBackList
         If String.IsNullOrEmpty(rawNumber) Then Return Nothing
         If Not IsNumeric(rawNumber) Then Return Nothing
         If rawNumber.StartsWith("00") Then
-            Return MobileTelCheck(rawNumber)
+            Return MobileTelCheck(rawNumber.Substring(2))
         ElseIf rawNumber.StartsWith("0") Then
             Return MobileTelCheck("44" & rawNumber.Substring(1))
         ElseIf rawNumber.StartsWith("+") Then

@@ -228,7 +228,7 @@ Public Class ContactModel
         If String.IsNullOrEmpty(rawNumber) Then Return Nothing 
         If Not IsNumeric(rawNumber) Then Return Nothing
         '0044.... and +44.... format
-        If rawNumber.StartsWith("00") Then Return MobileTelCheck(rawNumber)
+        If rawNumber.StartsWith("00") Then Return MobileTelCheck(rawNumber.Substring(2))
         If rawNumber.StartsWith("0") Then Return MobileTelCheck("44" & rawNumber.Substring(1))
         If rawNumber.StartsWith("+") Then Return MobileTelCheck(rawNumber.Substring(1))
         If rawNumber.StartsWith("7") Then Return MobileTelCheck("44" & rawNumber)

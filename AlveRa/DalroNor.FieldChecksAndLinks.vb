@@ -479,7 +479,7 @@ Partial Public Class DalroNor
         ElseIf Not IsNumeric(rawNumber) Then
             Return Nothing
         ElseIf rawNumber.StartsWith("00") Then
-            Return MobileTelCheck(rawNumber)
+            Return MobileTelCheck(rawNumber.Substring(2))
         ElseIf rawNumber.StartsWith("0") Then
             Return MobileTelCheck("44" & rawNumber.Substring(1))
         ElseIf rawNumber.StartsWith("+") Then

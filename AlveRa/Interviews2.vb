@@ -1253,7 +1253,7 @@ Public Class Interviews2
 
 
         If rawNumber.StartsWith("00") Then
-            Return MobileTelCheck(rawNumber)
+            Return MobileTelCheck(rawNumber.Substring(2))
         ElseIf rawNumber.StartsWith("0") Then
             Return MobileTelCheck("44" + rawNumber.Substring(1))
         ElseIf rawNumber.StartsWith("+") Then

@@ -78,7 +78,7 @@ Partial Public Class ListCandidates3
         ElseIf Not IsNumeric(rawNumber) Then
             Return Nothing
         ElseIf rawNumber.StartsWith("00") Then
-            Return MobileTelCheck(rawNumber)
+            Return MobileTelCheck(rawNumber.Substring(2))
         ElseIf rawNumber.StartsWith("0") Then
             ' A leading 0 is replaced by 44: "07700900123" becomes "447700900123".
             Return MobileTelCheck("44" + rawNumber.Substring(1))

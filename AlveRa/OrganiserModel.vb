@@ -412,7 +412,7 @@ Public Class OrganiserModel
             Return Nothing
         ElseIf rawNumber.StartsWith("00") Then
             ' Overseas.  Valid if long enough
-            Return MobileTelCheck(rawNumber)
+            Return MobileTelCheck(rawNumber.Substring(2))
         ElseIf rawNumber.StartsWith("0") Then
             ' UK 07 number.  Convert to 447
             Return MobileTelCheck("44" + rawNumber.Substring(1))

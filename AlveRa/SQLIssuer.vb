@@ -730,8 +730,8 @@ Public Class SQLIssuer
         If Not IsNumeric(rawNumber) Then Return Nothing
 
         If rawNumber.StartsWith("00") Then
-            ' Appears to be in international format so pass it on
-            Return MobileTelCheck(rawNumber)
+            ' International format: the 00 is dropped
+            Return MobileTelCheck(rawNumber.Substring(2))
         ElseIf rawNumber.StartsWith("0") Then
             ' UK Number - add 44
             Return MobileTelCheck("44" & rawNumber.Substring(1))

@@ -199,12 +199,12 @@ Partial Public Class SearchResults2
         rawNumber = rawNumber.Trim
         ' Every non-digit is removed first, so "07700 900123" becomes "07700900123" and then
         ' "447700900123": a leading 0 is replaced by 44, a leading 7 gets 44 in front, and a
-        ' leading 00 is kept as it is.
+        ' leading 00 is dropped.
         rawNumber = New String(rawNumber.Where(Function(c) Char.IsDigit(c)).ToArray)
         If String.IsNullOrEmpty(rawNumber) Then Return Nothing
         If IsNumeric(rawNumber) = False Then Return Nothing
         If rawNumber.StartsWith("00") Then
-            Return MobileTelCheck(rawNumber)
+            Return MobileTelCheck(rawNumber.Substring(2))
         ElseIf rawNumber.StartsWith("0") Then
             Return MobileTelCheck("44" & rawNumber.Substring(1))
         ElseIf rawNumber.StartsWith("+") Then

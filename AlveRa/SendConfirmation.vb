@@ -103,7 +103,7 @@ Public Class SendConfirmation
         If Not IsNumeric(rawNumber) Then Return Nothing
 
         If rawNumber.StartsWith("00") Then
-            MobileTelConditioning = MobileTelCheck(rawNumber)
+            MobileTelConditioning = MobileTelCheck(rawNumber.Substring(2))
         ElseIf rawNumber.StartsWith("0") Then
             'UK number
             MobileTelConditioning = MobileTelCheck("44" & rawNumber.Substring(1))
