@@ -69,20 +69,20 @@ Public Class ContactView
             Populate()
 
             Dim dtable2 As DataTable = DataServer.SQLQuery(strSql1)
-            If dtable2.Rows.Count = 0 Then Exit Sub
             BindingSource1.DataSource = dtable2
             DataGridView1.DataSource = BindingSource1
-            With DataGridView1
-                .Columns("LogItemId").Visible = False
-                .ColumnHeadersVisible = False
-                .Columns("LogDate").DefaultCellStyle.Format = "dd MMM yyyy"
-                .SelectionMode = DataGridViewSelectionMode.FullRowSelect
-                .MultiSelect = False
-            End With
+            If dtable2.Rows.Count > 0 Then
+                With DataGridView1
+                    .Columns("LogItemId").Visible = False
+                    .ColumnHeadersVisible = False
+                    .Columns("LogDate").DefaultCellStyle.Format = "dd MMM yyyy"
+                    .SelectionMode = DataGridViewSelectionMode.FullRowSelect
+                    .MultiSelect = False
+                End With
+            End If
 
             ' The placeholder goes in before GetPhoto, so a failed lookup never leaves the
-            ' previous contact's photo showing. This and the lines below run only when the contact
-            ' has at least one log item.
+            ' previous contact's photo showing.
             PictureBox2.Image = My.Resources.No_Picture1
             GetPhoto(contactId, contactObj.Descriptor)
 
@@ -111,7 +111,7 @@ Public Class ContactView
         Label2.Text = contactObj.WorkTel
         Label3.Text = contactObj.MobileTelTemplate
         If RSObjectModel.Application.Settings.TruncateEmailAddresses And Not String.IsNullOrEmpty(contactObj.Email) Then
-            LinkLabel2.Text = contactObj.Email.Substring(0, 5) & "...."
+            LinkLabel2.Text = contactObj.Email.Substring(0, Math.Min(5, contactObj.Email.Length)) & "...."
         Else
             LinkLabel2.Text = contactObj.Email
         End If
@@ -232,7 +232,8 @@ Public Class ContactView
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
-        Finally : contactForm.Dispose()
+        Finally
+            If contactForm IsNot Nothing Then contactForm.Dispose()
         End Try
     End Sub
     Private Sub LinkLabel5_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel5.LinkClicked

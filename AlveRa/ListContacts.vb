@@ -442,7 +442,7 @@ Public Class ListContacts
                 Dim email As String = e.Value.ToString()
 
                 If String.IsNullOrWhiteSpace(email) = False And Not email.Contains("....") Then
-                    email = email.Substring(0, 5) & "...."
+                    email = email.Substring(0, Math.Min(5, email.Length)) & "...."
                     e.Value = email
                 End If
             End If
