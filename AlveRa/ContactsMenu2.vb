@@ -99,6 +99,7 @@ Public Class ContactsMenu2
             ' The dropped text is split on commas. Field 0 is a kind, where only "0" is handled.
             ' Field 1 is the contact id and field 2 the name shown in the confirmation.
             Dim dataIds As String() = dataObj.GetData(DataFormats.CommaSeparatedValue, False).Split(",")
+            If dataIds.Length < 2 Then Exit Sub
             Dim contactId As String = dataIds(1)
             Select Case dataIds(0)
                 Case "0"

@@ -1011,6 +1011,7 @@ Public Class Interviews2
             ' The drop payload is "type,id" text: type 0 is a contact and type 1 is a vacancy.
             ' Other types are ignored.
             values = dso.GetData(DataFormats.CommaSeparatedValue, False).split(",")
+            If values.Length < 2 Then Exit Sub
             type = values(0)
             Id = values(1)
             Select Case type
