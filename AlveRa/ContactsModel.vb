@@ -277,7 +277,7 @@ Public Class ContactsModel
 				Dim user = RSObjectModel.Application.LoginName.Trim
 				Dim removeList As New List(Of DataRow)
 				For Each [dRow] As DataRow In dtContacts.Rows
-					If Not dRow("LastName").ToString.Trim.Equals(user) Then removeList.Add(dRow)
+					If Not dRow("UserName").ToString.Trim.Equals(user) Then removeList.Add(dRow)
 				Next
 				If removeList.Count > 0 Then
 					For Each [dRow] As DataRow In removeList
@@ -338,17 +338,19 @@ Public Class ContactsModel
 			sWhere = sWhere & " AND (Candidates.SalaryWanted<>0)"
 		End If
 
-		dtContacts.Merge(RRdata.DataServer.SQLQuery(sBase & sWhere))
+		dtContacts.Merge(RRdata.DataServer.SQLQuery(sBase.Replace(" From ", ", Contacts.Location" & If(RSObjectModel.Application.Settings.ApplyTeamRules, ", Contacts.AccessList", "") & " From ") & sWhere))
+		ApplyRestrictions()
 		RaiseEvent QuickSearchComplete()
 	End Sub
 
 	Public Sub ShowShortList(jobNumber As String)
 		Dim query As String = "SELECT Contacts.ContactId, Contacts.Descriptor, Contacts.DisplayName, Contacts.Type, Contacts.LastName, Contacts.UserName, Contacts.Company, Contacts.JobTitle, Contacts.PostCode, Contacts.Restricted, " + vbCrLf +
-							  "                                         Contacts.AccessList FROM CandidatesList2 INNER JOIN " + vbCrLf +
+							  "                                         Contacts.AccessList, Contacts.Location FROM CandidatesList2 INNER JOIN " + vbCrLf +
 							  "                                         Contacts ON CandidatesList2.ContactId = Contacts.ContactId  Where JobNumber='{0}'"
 		Form1.FormObj.ShowForm(6)
 		dtContacts.Clear()
 		dtContacts.Merge(RRdata.DataServer.SQLQuery(String.Format(query, If(jobNumber, "").Replace("'", "''"))))
+		ApplyRestrictions()
 	End Sub
 
 End Class
