@@ -293,6 +293,8 @@ Public Class ContactsView
                 ElseIf DragRectangle <> Nothing And Not DragRectangle.Contains(e.X, e.Y) Then
                     iRowShown = -1
                 Else
+                    ' A release after a press on a header or on an empty grid opens nothing.
+                    If iGridRow < 0 OrElse iGridRow >= BindingSource1.Count Then Exit Sub
 
                     ' Grid row indexes are used directly as BindingSource positions. That works
                     ' because the grid's only data source is BindingSource1, and it must stay that
@@ -306,7 +308,10 @@ Public Class ContactsView
             End If
             ToolStripTextBox1.Text = ""
             DragRectangle = Nothing
-        Catch
+        Catch ex As Exception
+            ToolStripTextBox1.Text = ""
+            DragRectangle = Nothing
+            MessageBox.Show(ex.ToString)
         Finally
             Cursor.Current = Cursors.Default
         End Try
@@ -377,13 +382,14 @@ Public Class ContactsView
         Try
             Dim contactid As String = BindingSource1.Item(DataGridView1.SelectedRows(0).Index).Item("ContactId")
             ' Only the first Email field is checked. Any error in lookup or opening the mailer is
-            ' swallowed.
+            ' shown in a message box.
             If RRdata.DataServer.GetItem("Contacts", contactid, "Email").ToString = "" Then
                 MessageBox.Show("Contact has no Email address")
             Else
                 Dim frm As Emailer2 = DisplayForms.ShowForm(GetType(Emailer2), "E-Mailer") : frm.Recipient(contactid)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
@@ -409,6 +415,7 @@ Public Class ContactsView
             End If
             frm.Dispose()
         Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
 
     End Sub
@@ -582,16 +589,19 @@ Public Class ContactsView
         Dim rsds As DataSet = bcc.GetDataSet
         '-----------------------CultureInfo-------------------------------
         System.Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.CreateSpecificCulture("en-US")
-        ' This runs while the thread culture is en-US, so the yyyy-MM-dd text is built with the
-        ' Gregorian calendar whatever the user's culture. Doubling single quotes keeps an id that
-        ' contains a quote inside its SQL string literal.
-        rsds.Tables("Availability").Merge(RRdata.DataServer.SQLQuery(String.Format(Query, BindingSource1.Item(i).Item("ContactId").ToString.Replace("'", "''"), Date.Today.ToString("yyyy-MM-dd"))))
-        ' Merged rows keep the row state they had in the query result. Accepting changes here
-        ' marks them unchanged, so Save writes only the row edited or added below and does not
-        ' insert the fetched rows again.
-        rsds.AcceptChanges()
-        ' Puts back the application culture, so only the query above runs under en-US.
-        System.Threading.Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
+        Try
+            ' This runs while the thread culture is en-US, so the yyyy-MM-dd text is built with the
+            ' Gregorian calendar whatever the user's culture. Doubling single quotes keeps an id that
+            ' contains a quote inside its SQL string literal.
+            rsds.Tables("Availability").Merge(RRdata.DataServer.SQLQuery(String.Format(Query, BindingSource1.Item(i).Item("ContactId").ToString.Replace("'", "''"), Date.Today.ToString("yyyy-MM-dd"))))
+            ' Merged rows keep the row state they had in the query result. Accepting changes here
+            ' marks them unchanged, so Save writes only the row edited or added below and does not
+            ' insert the fetched rows again.
+            rsds.AcceptChanges()
+        Finally
+            ' Puts back the application culture, so only the query above runs under en-US.
+            System.Threading.Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
+        End Try
         '-----------------------------------------------------------------------
 
         Dim rsdr As DataRow
@@ -626,9 +636,12 @@ Public Class ContactsView
         Dim rsds As DataSet = bcc.GetDataSet
         '-----------------------CultureInfo-------------------------------
         System.Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.CreateSpecificCulture("en-US")
-        rsds.Tables("Availability").Merge(RRdata.DataServer.SQLQuery(String.Format(Query, BindingSource1.Item(i).Item("ContactId").ToString.Replace("'", "''"), Date.Today.ToString("yyyy-MM-dd"))))
-        rsds.AcceptChanges()
-        System.Threading.Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
+        Try
+            rsds.Tables("Availability").Merge(RRdata.DataServer.SQLQuery(String.Format(Query, BindingSource1.Item(i).Item("ContactId").ToString.Replace("'", "''"), Date.Today.ToString("yyyy-MM-dd"))))
+            rsds.AcceptChanges()
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
+        End Try
         '-----------------------------------------------------------------------
 
         Dim rsdr As DataRow
@@ -676,7 +689,7 @@ Public Class ContactsView
             ' ContactId. For example, "Sales Lead" with "AB12CD99" gives "sales leadab12cd". An id
             ' shorter than six characters makes Substring throw here. Each tab is shown in turn
             ' while searching.
-            If String.Equals(objtab.Name.ToLower, ContactText.ToString.ToLower + ContactID.Substring(0, 6)) Then Exit Sub
+            If String.Equals(objtab.Name.ToLower, ContactText.ToString.ToLower + ContactID.Substring(0, 6).ToLower) Then Exit Sub
 
         Next
 
@@ -698,7 +711,7 @@ Public Class ContactsView
             objtab.Show()
             ' Same open-tab test as the contractor form: a matching tab stays shown and no new
             ' form opens.
-            If String.Equals(objtab.Name.ToLower, ContactText.ToString.ToLower + ContactID.Substring(0, 6)) Then Exit Sub
+            If String.Equals(objtab.Name.ToLower, ContactText.ToString.ToLower + ContactID.Substring(0, 6).ToLower) Then Exit Sub
 
         Next
         ' A new form opens only when no open tab matched.
