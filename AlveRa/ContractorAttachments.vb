@@ -460,6 +460,7 @@ Public Class ContractorAttachments
                             attachmentType = CStr(62)
                         Case Else
                             MessageBox.Show("File type is not supported in Contractor Docs")
+                            Return
                     End Select
 
                     SaveAttachment(fileName, attachmentType)
@@ -599,6 +600,7 @@ Public Class ContractorAttachments
 
                     If newFileName Is Nothing Then
                         MessageBox.Show("File not found on server", "Download File to PC")
+                        saveFileDialog.Dispose()
                         Return
                     End If
 
