@@ -38,12 +38,12 @@ Public Class DBFiles
             Catch
                 Errored = True
             Finally
-                bwNew.Flush()
-                fsNew.Close()
+                If bwNew IsNot Nothing Then bwNew.Flush()
+                If fsNew IsNot Nothing Then fsNew.Close()
 
-                bwNew.Close()
-                bwNew.Dispose()
-                fsNew.Dispose()
+                If bwNew IsNot Nothing Then bwNew.Close()
+                If bwNew IsNot Nothing Then bwNew.Dispose()
+                If fsNew IsNot Nothing Then fsNew.Dispose()
             End Try
         Catch ex As Net.Sockets.SocketException
             RSObjectModel.Application.ShowStatus(Me, "File Service not available")
@@ -90,7 +90,7 @@ Public Class DBFiles
         End Try
     End Function
     Public Function ToByteArray(ByVal FileName As String) As Byte()
-        Dim fs As New IO.FileStream(FileName, IO.FileMode.Open)
+        Dim fs As New IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
         Dim br As New IO.BinaryReader(fs)
         Dim byteArray As Byte()
         Try
