@@ -101,9 +101,10 @@ Partial Public Class DalroNor
             If DirectCast(sender, TextBox).Modified Then
                 BindingSource1.Current.Item("Lastupdate") = Date.Now
                 DirectCast(sender, TextBox).BackColor = SystemColors.Window
+                DirectCast(sender, TextBox).Modified = False
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
@@ -187,14 +188,17 @@ Partial Public Class DalroNor
     Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox2.CheckedChanged
         Try
             ' Unchecking removes the agreed terms both from the local table and from the database.
-            ' The local table is cleared first. Any error is ignored.
+            ' The local table is cleared only after the database delete succeeds. Any error is shown.
             If Not CheckBox2.Checked Then
+                If Not RRdata.DataSave.SQLNonQuery(String.Format("Delete From ClientTerms Where ContactId = '{0}'", sContactId.Replace("'", "''"))) Then
+                    MessageBox.Show("The Agreed Terms record could not be deleted")
+                    Exit Sub
+                End If
                 ds.Tables("ClientTerms").Clear()
-                RRdata.DataSave.SQLNonQuery(String.Format("Delete From ClientTerms Where ContactId = '{0}'", sContactId.Replace("'", "''")))
                 ShowStatus(Me, "Agreed Terms record deleted")
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
