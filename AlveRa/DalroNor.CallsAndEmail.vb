@@ -351,7 +351,7 @@ Private Sub LinkLabel13_LinkClicked(ByVal sender As System.Object, ByVal e As Sy
     Catch ex As Exception
         MessageBox.Show("DalroNor " & ex.ToString)
     Finally
-        sSector.Dispose()
+        If Not sSector Is Nothing Then sSector.Dispose()
         If Not dvSectorInstances Is Nothing Then dvSectorInstances.Dispose()
 
     End Try
@@ -448,11 +448,11 @@ End Function
 
 Private Function FindNode(name As String, ByRef node As TreeNode) As TreeNode
 
-    ' Searches depth first. A deeper match returns n, the direct child of node that contains it,
-    ' rather than the matching node.
+    ' Searches depth first. A deeper match returns the matching node itself.
     If node.Name = name Then Return node
     For Each n As TreeNode In node.Nodes
-        If Not FindNode(name, n) Is Nothing Then Return n
+        Dim found As TreeNode = FindNode(name, n)
+        If Not found Is Nothing Then Return found
     Next
 
     Return Nothing
