@@ -74,8 +74,8 @@ Partial Public Class DalroNor
                     ' segmentLength stays 0 when no Segment column is reported.
                     segmentLength = dt.Rows(0).Item(0)
                 End If
+                dt.Dispose()
             End If
-            dt.Dispose()
 
             If ds.Tables("Contacts").Columns.Contains("CurrentSalary") Then
 				hasCurrentSalary = True
@@ -244,7 +244,6 @@ Partial Public Class DalroNor
                 Return
             End If
 
-			includesSectorInstances = True
 			' Handlers come off before the buttons are reset and SetGender runs, so loading a
 			' record does not fire RadioButton4_CheckedChanged as a user edit. They are added back
 			' after.
@@ -273,6 +272,7 @@ Partial Public Class DalroNor
 			' backgrounds and the hot-list handler.
 			If Not bAlreadySetup Then
 
+				includesSectorInstances = True
 				Try
 					If Not ds.Tables.Contains("SectorInstances") Then
 						includesSectorInstances = False
@@ -388,6 +388,7 @@ Partial Public Class DalroNor
 				AddHandler RadioButton2.CheckedChanged, AddressOf RadioButton4_CheckedChanged
 				AddHandler RadioButton5.CheckedChanged, AddressOf RadioButton4_CheckedChanged
 
+				RemoveHandler Datasource.OnContactRefreshed, AddressOf OnContactRefreshed
 				AddHandler Datasource.OnContactRefreshed, AddressOf OnContactRefreshed
 
 			Catch ex As Exception
@@ -458,7 +459,7 @@ Partial Public Class DalroNor
 
                 ' When no local Companies row is found, the status is read from the server
                 ' instead.
-                Dim drTarget As DataRow = ds.Tables("Companies").Rows.Find(Id)
+                Dim drTarget As DataRow = ds.Tables("Companies").Rows.Find(BindingSource1.Current("CompanyId").ToString)
                 If Not drTarget Is Nothing Then
                     TextBox19.Text = drTarget.Item("CompanyStatus").ToString
                 Else
