@@ -133,7 +133,7 @@ Partial Public Class DalroNor
                 CheckBox7.DataBindings.Add(pLinkedInConnected)
                 CheckBox7.Visible = True
             Else
-                CheckBox4.Enabled = False
+                CheckBox7.Enabled = False
             End If
 
             TextBox21.DataBindings.Add(New Binding("Text", BindingSource1, "StartYear"))
