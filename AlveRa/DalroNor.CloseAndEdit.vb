@@ -207,9 +207,11 @@ Partial Public Class DalroNor
             If Not BindingSource1.Current.Row.IsNull("DateLastCalled") Then
                 TextBox17.ForeColor = Color.Red
                 TextBox17.Text = CDate(BindingSource1.Current("DateLastCalled")).ToString("dd MMM yyyy HH:mm")
+            Else
+                TextBox17.Clear()
             End If
         Else
-            ' TextBox17 is cleared only when the contacts table has no DateLastCalled column.
+            ' TextBox17 is also cleared when the contacts table has no DateLastCalled column.
             TextBox17.Clear()
         End If
         dt.Dispose()
