@@ -358,8 +358,8 @@ Partial Public Class DalroNor
                         BindingSource1.Current("TelTemplate") = RRdata.DataServer.GetItem("Companies", se(1), "TelNo")
                         BindingSource1.Current("WorkTel") = RemoveSpaces(BindingSource1.Current("TelTemplate"))
                         TextBox4.Text = BindingSource1.Current("TelTemplate")
-                        BindingSource1.EndEdit()
                         BindingSource1.Current("Sector") = RRdata.DataServer.GetItem("Companies", se(1), "Sector")
+                        BindingSource1.EndEdit()
 
                         ShowTreePanel(sContactId)
                         Datasource.CreateLog(0, sContactId, "Moved company to " & BindingSource1.Current("Company").ToString.Replace("'", "''") & " from " & sOldCompany, "", 1, Date.Now, "")
