@@ -167,8 +167,8 @@ Public Class CompanyController
                     dsComp = RRdata.DataProperties.GetSubDataSet(params)
                     dsComp.Tables(0).ImportRow(incomingCompany)
                     ' Before the row is deleted, a copy is saved as XML under Deleted\, named
-                    ' after the company with slashes removed so the name cannot add folders.
-                    RRdata.DataFiles.SaveDataSet("Deleted\" & incomingCompany("CompanyName").ToString.Replace("\", "").Replace("/", "") & ".xml", dsComp)
+                    ' after the company and its id with slashes removed so the name cannot add folders.
+                    RRdata.DataFiles.SaveDataSet("Deleted\" & incomingCompany("CompanyName").ToString.Replace("\", "").Replace("/", "") & " " & currentId.Replace("\", "").Replace("/", "") & ".xml", dsComp)
                     Dim Query As String = "Delete From Companies Where CompanyId = '{0}'"
                     RRdata.DataSave.SQLNonQuery(String.Format(Query, currentId.Replace("'", "''")))
                     Datasource.CreateLog(LogType.Company, companyId1, incomingCompany("CompanyName").ToString & " deleted", "", 1, Date.Now, "")

@@ -196,7 +196,7 @@ Partial Public Class CompanyPanel
                 If HotListCheck() Then
                     Dim rowHotList() As DataRow
                     rowHotList = dtHotLists.Select _
-                        (String.Format("Type = 1 AND ObjectId = '{0}' AND Username = '{1}'", companyId, RRdata.sLogInName))
+                        (String.Format("Type = 1 AND ObjectId = '{0}' AND Username = '{1}'", companyId, RRdata.sLogInName.Replace("'", "''")))
                     If rowHotList.Length = 0 Then Exit Sub
 
                     For Each row In rowHotList
@@ -218,7 +218,7 @@ Partial Public Class CompanyPanel
         Try
             Dim rowHotList() As DataRow
             rowHotList = dsData.Tables("HotLists").Select _
-                (String.Format("Type = 1 AND ObjectID = '{0}' AND Username = '{1}'", companyId, RRdata.sLogInName))
+                (String.Format("Type = 1 AND ObjectID = '{0}' AND Username = '{1}'", companyId, RRdata.sLogInName.Replace("'", "''")))
             If rowHotList.Length = 0 Then
                 HotListCheck = False
                 Exit Try

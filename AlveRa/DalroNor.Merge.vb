@@ -198,7 +198,7 @@ Partial Public Class DalroNor
             ' Add Log to retained contact
             Datasource.CreateLog(0, drContact.Item(0).ToString, drMerge.Item("DisplayName").ToString & " was merged", "", 1, DateTime.Now, "")
             'Save a copy to re-populate
-            RRdata.DataFiles.SaveDataSet("Deleted\" & drMerge.Item("DisplayName").ToString.Replace("\", "").Replace("/", "") & ".xml", dsMerge)
+            RRdata.DataFiles.SaveDataSet("Deleted\" & drMerge.Item("DisplayName").ToString.Replace("\", "").Replace("/", "") & " " & drMerge.Item(0).ToString.Replace("\", "").Replace("/", "") & ".xml", dsMerge)
             Datasource.DeleteContact(drMerge.Item(0))
             Delete(Me, args)
 
@@ -358,7 +358,7 @@ Partial Public Class DalroNor
             'remove any Rows for user with same sContactId
             If HotListCheck() Then
                 ' This filter matches the one in HotListCheck, so every row it found is removed.
-                Dim drs() As DataRow = dtHot.Select(String.Format("Type = 0 AND ObjectId = '{0}' AND Username = '{1}'", sContactId, sLogInName))
+                Dim drs() As DataRow = dtHot.Select(String.Format("Type = 0 AND ObjectId = '{0}' AND Username = '{1}'", EscapeSqlText(sContactId), EscapeSqlText(sLogInName)))
                 If drs.Length <> 0 Then
                     For Each rw As DataRow In drs
                         rw.Delete()
@@ -375,7 +375,7 @@ Partial Public Class DalroNor
     Private Function HotListCheck() As Boolean
         Try
             If ds.Tables("HotLists").Select(String.Format("Type = 0 AND ObjectID = '{0}' AND Username = '{1}'", _
-                                                           sContactId, sLogInName)).Length = 0 Then
+                                                           EscapeSqlText(sContactId), EscapeSqlText(sLogInName))).Length = 0 Then
                 Return False
             Else
                 Return True
