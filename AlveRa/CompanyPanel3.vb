@@ -80,7 +80,7 @@ Partial Public Class CompanyPanel
 
             ' Lists only Type 1 hotlists for this company made by other users. The logged-in
             ' user's own entry is excluded.
-            Dim hotlists() As DataRow = dsData.Tables("HotLists").Select($"Type = 1 AND ObjectID = '{companyId}' AND Username <> '{RRdata.sLogInName}'")
+            Dim hotlists() As DataRow = dsData.Tables("HotLists").Select($"Type = 1 AND ObjectID = '{companyId}' AND Username <> '{RRdata.sLogInName.Replace("'", "''")}'")
             If hotlists.Length > 0 Then
                 Dim node, hotListNode As TreeNode
                 node = New TreeNode

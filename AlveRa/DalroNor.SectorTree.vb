@@ -89,6 +89,8 @@ Partial Public Class DalroNor
 							'get parent sector name
 							drSector = oSectors.Rows.Find(drSegment(2)) 'no sector Id column in Sector Membership table
 							If drSector IsNot Nothing Then
+								' Prime-sector segments are added by the loop below.
+								If String.Equals(drSector(1).ToString, BindingSource1.Current("Sector").ToString, StringComparison.OrdinalIgnoreCase) Then Continue For
 
 								'Group by sector add a sector node and add segment as its child.
 								If Not parentNode.Nodes.ContainsKey(drSector(1)) Then
@@ -126,7 +128,8 @@ Partial Public Class DalroNor
 									childNode = New TreeNode()
 									childNode.Text = drSegment("Segment")
 									childNode.Tag = row(0)
-									tn.Nodes.Add(childNode)
+									childNode.Name = "SgmtInstances"
+									parentNode.Nodes(0).Nodes.Add(childNode)
 								End If
 							End If
 						Next row
@@ -237,7 +240,7 @@ Partial Public Class DalroNor
 			drView.Dispose()
 
 			'users that have hotlisted the candidate
-			Dim drowRows() As DataRow = ds.Tables("HotLists").Select(String.Format("Type = 0 AND ObjectID = '{0}' AND Username <> '{1}'", sContactId, RRdata.sLogInName))
+			Dim drowRows() As DataRow = ds.Tables("HotLists").Select(String.Format("Type = 0 AND ObjectID = '{0}' AND Username <> '{1}'", sContactId, Replace(RRdata.sLogInName, "'", "''")))
 			If drowRows.Length > 0 Then
 				Dim node As New TreeNode
 				node.Text = "Hotlisted By"
@@ -479,7 +482,7 @@ Partial Public Class DalroNor
 				If Me.TreeView1.SelectedNode.Name.ToString.Equals("SectorInstances") Then
 
 					'sector instance row
-					Dim drSectorInstance As DataRow = ds.Tables("SectorInstances").Rows.Find(Me.TreeView1.SelectedNode.Tag) 'sector Id passed in as tag
+					Dim drSectorInstance As DataRow = ds.Tables("SectorInstances").Select(String.Format("SectorId='{0}' AND ObjectId='{1}'", Me.TreeView1.SelectedNode.Tag, sContactId)).FirstOrDefault() 'sector Id passed in as tag
 					If drSectorInstance IsNot Nothing Then
 						Dim drSector As DataRow = RRdata.dtSectors.Rows.Find(drSectorInstance("SectorId").ToString)
 						If drSector IsNot Nothing Then
