@@ -24,7 +24,7 @@ Public Class DataEditor
         SaveFileDialog1.RestoreDirectory = True
         SaveFileDialog1.DefaultExt = ".xml"
         SaveFileDialog1.Title = "Select a data file"
-        If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
+        If dsData IsNot Nothing AndAlso SaveFileDialog1.ShowDialog() = DialogResult.OK Then
             ' IgnoreSchema writes only the rows, with no inline schema.
             dsData.WriteXml(SaveFileDialog1.FileName, System.Data.XmlWriteMode.IgnoreSchema)
         End If
@@ -35,7 +35,7 @@ Public Class DataEditor
         Try
             ' Only the first selected row's state is shown; any error is swallowed and nothing
             ' appears.
-            For i = 0 To dsData.Tables(DataGrid1.DataMember).Rows.Count
+            For i = 0 To dsData.Tables(DataGrid1.DataMember).Rows.Count - 1
                 If DataGrid1.IsSelected(i) Then
                     MessageBox.Show(dsData.Tables(DataGrid1.DataMember).Rows(i).RowState.ToString())
                     Exit Sub
