@@ -13,8 +13,8 @@ Public Class DataManager
 
     Dim ds As DataSet
     ''' <summary>
-    ''' Set from ComboBox1.SelectedIndex and used only to pick the key column and key kind from the
-    ''' parallel arrays.
+    ''' Set from ComboBox1.SelectedIndex. Find Key takes the key column and key kind of the loaded
+    ''' table, sCurrentTable, instead.
     ''' </summary>
     Dim Index As Integer
     Dim dvList As DataView
@@ -160,16 +160,16 @@ Public Class DataManager
 
             For Each dvr In dvList
                 'ok let's do the files
-                If dvr("AttachmentType") IsNot Nothing And dvr("Ref") IsNot Nothing AndAlso (dvr("AttachmentType") = 4 Or dvr("AttachmentType") = 12 Or dvr("AttachmentType") = 2 Or dvr("AttachmentType") = 16) Then
+                If Not IsDBNull(dvr("AttachmentType")) AndAlso dvr("Ref") IsNot Nothing AndAlso (dvr("AttachmentType") = 4 Or dvr("AttachmentType") = 12 Or dvr("AttachmentType") = 2 Or dvr("AttachmentType") = 16) Then
                     sb.Length = 0
                     sb.Append(dvr("Ref").ToString.ToLower)
 
-                    ' For "\\OldPC\share\f.doc", s(0) is "oldpc", and every occurrence of it in
-                    ' the lowercased path is replaced with the name entered.
+                    ' For "\\OldPC\share\f.doc", s(0) is "oldpc", and the host part of the
+                    ' lowercased path is replaced with the name entered.
                     If dvr("Ref").ToString.StartsWith("\\") Then
                         'ok we do have network locations
                         Dim s() As String = dvr("Ref").ToString.Substring(2).ToLower.Split("\")
-                        sb.Replace(s(0), sNewPC)
+                        sb.Replace(s(0), sNewPC, 2, s(0).Length)
                         ' Only the in-memory row changes here, and nothing reaches the database
                         ' until Save Changes.
                         dvr("Ref") = sb.ToString
@@ -263,6 +263,7 @@ Public Class DataManager
             ' Rows are copied into the matching dsExtract table, so the export uses the selected
             ' table's name.
             dt = dsExtract.Tables(ComboBox1.Text)
+            dsExtract.Clear()
 
             For Each dr In a
                 dt.ImportRow(dr)
@@ -284,8 +285,8 @@ Public Class DataManager
 
             Me.SaveFileDialog1.Dispose()
 
-        Catch
-
+        Catch err As Exception
+            MessageBox.Show(err.ToString)
         Finally
             Form1.FormObj.ToolStripProgressBar1.Visible = False
         End Try
@@ -297,7 +298,7 @@ Public Class DataManager
         Try
             If dvList.Count = 0 Then Exit Sub
 
-            For i = 0 To dvList.Count
+            For i = 0 To dvList.Count - 1
                 If DataGrid1.IsSelected(i) Then
                     ' These changes stay in the view until Save Changes is used.
                     dvList(i).Item("Descriptor") = 1
@@ -478,7 +479,8 @@ Public Class DataManager
             Me.MenuItem10.Enabled = True
 
         Catch er As Exception
-
+            If sender Is Me Then Throw
+            MessageBox.Show(er.ToString)
         Finally
             System.Windows.Forms.Cursor.Current = Cursors.Default
         End Try
@@ -515,20 +517,22 @@ Public Class DataManager
 
         Try
             If ds Is Nothing Then Exit Sub
+            Dim iKey As Integer = Array.IndexOf(sTables, sCurrentTable)
 
             sKey = InputBox("Enter key", "Find Key in Table")
 
             ' A key of O'Neil becomes "ContactId LIKE 'O''Neil*'". Any filter set here replaces
             ' the previous RowFilter on the view.
-            If sKeyType(Index) Then
+            If sKeyType(iKey) Then
                 'ok it's a string key so find the beginning of it
-                dvList.RowFilter = String.Format("{0} LIKE '{1}*'", sKeys(Index), sKey.Replace("'", "''"))
+                dvList.RowFilter = String.Format("{0} LIKE '{1}*'", sKeys(iKey), sKey.Replace("'", "''"))
 
             Else
-                dvList.RowFilter = String.Format("{0} = {1}", sKeys(Index), sKey)
+                dvList.RowFilter = String.Format("{0} = {1}", sKeys(iKey), sKey)
             End If
 
-        Catch
+        Catch er As Exception
+            MessageBox.Show(er.ToString)
         End Try
     End Sub
 
