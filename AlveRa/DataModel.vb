@@ -46,7 +46,7 @@ Public Class DataModel
         Try
             Cursor.Current = Cursors.WaitCursor
             Dim qText As String
-            qText = $"Select * from SkillInstances Where ObjectId='{SqlText(contactId)}'"
+            qText = $"Select * from SkillInstances Where ObjectId='{SqlText(Id)}'"
             Dim dt As DataTable = RRdata.DataServer.SQLQuery(qText)
             dt.TableName = "SkillInstances"
             dsData.Tables("SkillInstances").Merge(dt)
@@ -253,16 +253,15 @@ Public Class DataModel
             Dim fileLocation As String = ddItems(1)
             Dim completeFileName As String = fileLocation & ddItems(2)
 
-            ' Existing type 45 rows are removed before the upload, so a contact keeps at most one
-            ' of them.
-            If attachmentType = 45 Then
-                Dim query As String = $"Delete From Attachments where AttachmentType=45 and Id='{SqlText(contactId)}'"
-                RRdata.DataSave.SQLNonQuery(query)
-            End If
-
             Cursor.Current = Cursors.WaitCursor
             ' The Attachments row is inserted only when the file server reports success.
             If RRdata.FileServer.SaveToFileServer(fileName, fileLocation & Path.GetFileName(fileName)) Then
+                ' Existing type 45 rows are removed after a successful upload, so a contact keeps
+                ' at most one of them.
+                If attachmentType = 45 Then
+                    Dim query As String = $"Delete From Attachments where AttachmentType=45 and Id='{SqlText(contactId)}'"
+                    RRdata.DataSave.SQLNonQuery(query)
+                End If
                 ddItems(0) = completeFileName
                 AddAttachment(contactId, ddItems, attachmentType)
             End If

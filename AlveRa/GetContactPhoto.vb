@@ -94,15 +94,14 @@ Public Class GetContactPhoto
         qVal(2) = strShortFilename
 
         Try
-            ' Earlier photo rows are removed before the upload, whatever its result.
-            If attachmentType = 45 Then
-                Dim sql0 As String = String.Format("Delete From Attachments where AttachmentType=45 and Id='{0}'",
-                                                    SqlEscape(contactId))
-                RRdata.DataSave.SQLNonQuery(sql0)
-            End If
-
             Cursor.Current = Cursors.WaitCursor
             If RRdata.FileServer.SaveToFileServer(fileName, strDir + Path.GetFileName(fileName)) Then
+                ' Earlier photo rows are removed after a successful upload.
+                If attachmentType = 45 Then
+                    Dim sql0 As String = String.Format("Delete From Attachments where AttachmentType=45 and Id='{0}'",
+                                                        SqlEscape(contactId))
+                    RRdata.DataSave.SQLNonQuery(sql0)
+                End If
                 qVal(0) = strFullFilePath
                 AddAttachment(contactId, qVal, attachmentType)
             End If
