@@ -28,6 +28,7 @@ Public Class DeletedItems
             Return
         Else
             Dim rsDataset As DataSet = Nothing
+            Dim localfilepath As String = Nothing
             Try
                 ' The list shows names without extension, so the path is rebuilt here and assumes
                 ' every recovery file is "Deleted\<name>.xml".
@@ -36,7 +37,7 @@ Public Class DeletedItems
                     MessageBox.Show("Item not found - please check the name")
                     Return
                 End If
-                Dim localfilepath As String = RRdata.FileServer.ToTempFile(filepath)
+                localfilepath = RRdata.FileServer.ToTempFile(filepath)
                 If String.IsNullOrEmpty(localfilepath) Then
                     MessageBox.Show("Error reading recovery file")
                     Return
@@ -51,17 +52,19 @@ Public Class DeletedItems
                     rsDataset.ReadXml(localfilepath, XmlReadMode.IgnoreSchema)
                     Dim msg As String = RRdata.DataSave.SaveData(rsDataset.GetChanges)
                     MessageBox.Show("Item Recovered " + msg)
-                    ' The temp copy is removed only after SaveData returns; an exception skips
-                    ' this line.
-                    File.Delete(localfilepath)
-                    rsDataset.Dispose()
                 End If
             Catch ex As Exception
                 MessageBox.Show(ex.ToString)
             Finally
                 ' Runs on every exit, including the early returns, so the wait cursor never
-                ' sticks.
+                ' sticks; the temp copy and the dataset are released here as well.
                 Windows.Forms.Cursor.Current = Cursors.Default
+                If rsDataset IsNot Nothing Then
+                    rsDataset.Dispose()
+                End If
+                If Not String.IsNullOrEmpty(localfilepath) Then
+                    File.Delete(localfilepath)
+                End If
             End Try
         End If
     End Sub
