@@ -321,9 +321,9 @@ Public Class DiaryBEDO
             ' of the claimed block must set syncPoint back to 0 or later updates never run.
             If Interlocked.CompareExchange(Me.syncPoint, 1, 0) = 0 Then
 
-                ' Only the time of day is compared, not the date. Example: last update 09:00, now
+                ' The full date and time are compared. Example: last update 09:00, now
                 ' 09:02 gives 2 minutes, which passes the one-minute check.
-                tSpan = DateTime.Now.TimeOfDay.Subtract(Me.lastDiaryUpdate.TimeOfDay)
+                tSpan = DateTime.Now.Subtract(Me.lastDiaryUpdate)
 
                 If updateNow Or tSpan.TotalMinutes > 1 Then
 
@@ -333,10 +333,12 @@ Public Class DiaryBEDO
 
                     ' Saving runs before the diary reload, so local edits reach the data service
                     ' before the merge can replace them.
-                    Me.Save()
+                    If Me.Save() Then
 
-                    UpdateDiary()
-                    Me.lastDiaryUpdate = DateTime.Now
+                        UpdateDiary()
+                        Me.lastDiaryUpdate = DateTime.Now
+
+                    End If
 
                     Dim i As New RemoteActions
 
