@@ -40,7 +40,12 @@ Public Class DiaryEntry
         bNewRow = NewRow
 
         fillBrush = New LinearGradientBrush(ClientRectangle, SystemColors.Control, SystemColors.ControlLight, LinearGradientMode.Vertical)
+        AddHandler Me.Disposed, AddressOf DiaryEntry_Disposed
 
+    End Sub
+
+    Private Sub DiaryEntry_Disposed(ByVal sender As Object, ByVal e As System.EventArgs)
+        fillBrush.Dispose()
     End Sub
 
     Private Sub DiaryEntry_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -126,6 +131,7 @@ Public Class DiaryEntry
     End Sub
 
     Private Sub Style(ByVal Style As String)
+        fillBrush.Dispose()
         If Style.StartsWith("O") Then
             fillBrush = New LinearGradientBrush(ClientRectangle, Color.FromArgb(-4665867), SystemColors.ControlLightLight, LinearGradientMode.Vertical)
         Else
