@@ -3,7 +3,7 @@ Public Class DocsExplorer
     Private dragsize As Size
     Private DragRectangle As Rectangle
     Private iGridRow As Integer
-    Private iCurrentClick As Integer
+    Private iCurrentClick As Integer = -1
     Private dtDocs As DataTable
     Private docsList As ArrayList
 
@@ -44,6 +44,10 @@ Public Class DocsExplorer
 
         AddHandler RSObjectModel.Application.OnSetStyle, AddressOf OnUIStyleSelected
 
+    End Sub
+
+    Private Sub DocsExplorer_Disposed(sender As Object, e As EventArgs) Handles MyBase.Disposed
+        RemoveHandler RSObjectModel.Application.OnSetStyle, AddressOf OnUIStyleSelected
     End Sub
 
     Private Sub OnUIStyleSelected(ByVal source As Object, e As RSObjectModel.StringArgs)
