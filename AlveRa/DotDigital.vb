@@ -70,9 +70,9 @@ Public Class DotDigital
     Public Function CreateAddressBook(name As String) As Integer
         If Not hasAccount Then Return 0
         Dim content As StringBuilder = New StringBuilder()
-        ' The '#' marks become double quotes, so a '#' inside the name also turns into a quote.
-        content.Append("{ name: #" & name & "#, visibility: #Public# }")
-        Dim input As String = content.ToString().Replace("#", """")
+        ' The '#' marks become double quotes; the name is written as a JSON string.
+        content.Append(", visibility: #Public# }")
+        Dim input As String = "{ name: " & JsonConvert.ToString(name) & content.ToString().Replace("#", """")
         Dim path As String = "/v2/address-books"
         Using client = New HttpClient()
             Dim byteArray = Encoding.ASCII.GetBytes(username + ":" + password)
@@ -91,6 +91,7 @@ Public Class DotDigital
     End Function
 
     Public Function GetAddressBooks() As List(Of ResponseModel)
+        If Not hasAccount Then Return Nothing
         ' Only the first 500 address books are requested.
         Dim path As String = "/v2/address-books?select=500&skip=0"
         Using client = New HttpClient()
@@ -98,6 +99,10 @@ Public Class DotDigital
             client.BaseAddress = New Uri(endPoint)
             client.DefaultRequestHeaders.Authorization = New AuthenticationHeaderValue("Basic", Convert.ToBase64String(byteArray))
             Dim result As HttpResponseMessage = client.GetAsync(path).Result
+            If Not result.IsSuccessStatusCode Then
+                MessageBox.Show(result.ReasonPhrase)
+                Return Nothing
+            End If
             Dim resultContent As String = result.Content.ReadAsStringAsync().Result
             Dim lst As List(Of ResponseModel) = TryCast(JsonConvert.DeserializeObject(resultContent, GetType(List(Of ResponseModel))), List(Of ResponseModel))
             Return lst
