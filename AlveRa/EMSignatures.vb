@@ -108,7 +108,7 @@ Public Class EMSignatures
                 For Each templateFile As String In templatesList
                     ' Names containing ".txt" anywhere are skipped. The label is the text before
                     ' the first dot, so "Main.v2.html" lists as "Main".
-                    If templateFile.Contains(".txt") = False Then
+                    If templateFile.Contains(".txt") = False AndAlso templateFile.IndexOf(".") > 0 Then
                         templateName = templateFile.Substring(0, templateFile.IndexOf("."))
                         signaturesList.Add(templateName)
                         isThereTemplates = True

@@ -72,7 +72,7 @@ Public Class Signatures
             For Each fi As String In fileList
                 ' Entries starting with "DefaultF" are skipped so that DefaultFile.txt, kept in
                 ' the same folder, is not listed as a signature.
-                If Not fi.StartsWith("DefaultF") Then
+                If Not fi.StartsWith("DefaultF") AndAlso fi.IndexOf(".") > 0 Then
                     ListBox1.Items.Add(fi.Substring(0, fi.IndexOf(".")))
                     ComboBox1.Items.Add(fi.Substring(0, fi.IndexOf(".")))
                 End If
