@@ -70,6 +70,12 @@ Public Class EMailLogger
             Dim sentFile As String
             Dim sentitem As EmailerDetails
 
+            dsData.Tables("LogItems").Rows.Clear()
+            If dsData.Tables.Contains("LogsArchive") Then
+                dsData.Tables("LogsArchive").Rows.Clear()
+            End If
+            dsData.Tables("Contacts").Rows.Clear()
+
             For Each dra In diar1
                 sentFile = dra.FullName
                 If File.Exists(sentFile) Then
@@ -130,7 +136,6 @@ Public Class EMailLogger
 
     Private Sub SetEmailDates(details As EmailerDetails)
         Dim dt = dsData.Tables("Contacts")
-        dt.Rows.Clear()
 
         Dim largeCampaign As Boolean
         ' More than four recipients counts as a large campaign; for example, 5 recipients also
@@ -175,11 +180,6 @@ Public Class EMailLogger
                 dt = dsData.Tables("LogsArchive")
             Else
                 dt = dsData.Tables("LogItems")
-            End If
-
-            dsData.Tables("LogItems").Rows.Clear()
-            If dsData.Tables.Contains("LogsArchive") Then
-                dsData.Tables("LogsArchive").Rows.Clear()
             End If
 
             ' The text content is stored once and its id is shared by every log row. Empty or
