@@ -40,6 +40,10 @@ Public Class EditClearance
         Bindings()
     End Sub
 
+    Private Sub EditClearance_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        RemoveHandler Certification1.PropertyChanged, AddressOf OnPropertyChanged
+    End Sub
+
     Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
 
     Private stringChanges As New Dictionary(Of String, String)
@@ -226,6 +230,9 @@ Public Class EditClearance
 
             Catch ex As Exception
                 MessageBox.Show(ex.ToString)
+                Me.DialogResult = DialogResult.Abort
+                Me.Close()
+                Return
             Finally
                 Cursor.Current = Cursors.Default
             End Try
