@@ -140,7 +140,8 @@ Public Class EmailDocments
         wordDoc.Activate()
         Dim oRange As Word.Range
         oRange = wordDoc.Application.Selection.Range
-        oRange.InsertFile(FileName, , , , False)
+        oRange.InsertFile(tempFileName, , , , False)
+        IO.File.Delete(tempFileName)
         ' With no domain set, the links are built on the default consent portal.
         If String.IsNullOrEmpty(Domain) Then
             Domain = "https://www.consent-portal.example"
@@ -153,6 +154,7 @@ Public Class EmailDocments
 
         ' Word collections start at 1. Image links are matched on their lower-cased address.
         For t As Integer = 1 To wordDoc.InlineShapes.Count
+            If wordDoc.InlineShapes(t).Hyperlink Is Nothing Then Continue For
             If LCase(wordDoc.InlineShapes(t).Hyperlink.Address) = "https://www.accept-marker.example/" Then
                 wordDoc.InlineShapes(t).Hyperlink.Address = acceptLink
             ElseIf LCase(wordDoc.InlineShapes(t).Hyperlink.Address) = "https://www.decline-marker.example/" Then
@@ -175,7 +177,7 @@ Public Class EmailDocments
         val1 = ""
         If wordDoc.Fields.Count > 0 Then
             ' Each field is selected so that typing replaces its displayed result.
-            For Each fld As Word.Field In wordDoc.Fields
+            For Each fld As Word.Field In wordDoc.Fields.Cast(Of Word.Field).ToList()
                 fld.Select()
                 sel = wordDoc.Application.Selection
                 If Not String.IsNullOrEmpty(sel.Text) Then
@@ -288,8 +290,10 @@ Public Class EmailDocments
         For Each vw As DataRowView In view1
             If Not String.IsNullOrEmpty(vw("StrValue1").ToString) Then
                 fileName = RRdata.FileServer.ToTempFile("Templates\Documents\" & vw("StrValue1").ToString)
-                objItem.Attachments.Add(fileName)
-                IO.File.Delete(fileName)
+                If Not fileName Is Nothing Then
+                    objItem.Attachments.Add(fileName)
+                    IO.File.Delete(fileName)
+                End If
             End If
         Next
         view1.Dispose()
