@@ -83,9 +83,8 @@ Public Class GetCandidateStatus
             If CBool(dr("CVSent")) Then Return $"{candidateName} - CV sent {CDate(dr("DateCVSent")).ToString("dd MMM yyyy")}"
             Return $"{candidateName} - Awaiting CV"
         Else
-            ' Date.Compare includes the time of day. An interview today at 14:00 is later than
-            ' Today's midnight and reads "pending". Only a midnight value reads "today".
-            Dim offset = Date.Compare(CDate(tblInt(0)("InterviewDate")), Date.Today)
+            ' Only the date part is compared, so any interview held today reads "today".
+            Dim offset = Date.Compare(CDate(tblInt(0)("InterviewDate")).Date, Date.Today)
             If offset < 0 Then Return $"{candidateName} - Interviewed on {CDate(tblInt(0)("InterviewDate")).ToString("dd MMM yyyy")}"
             If offset = 0 Then Return $"{candidateName} - Interviewing today"
             If offset > 0 Then Return $"{candidateName} - Interview pending - {CDate(tblInt(0)("InterviewDate")).ToString("dd MMM yyyy")}"
