@@ -161,7 +161,7 @@ Partial Public Class Emailer2
             RSObjectModel.Application.ShowStatus(Me, "Default salutation is now '" & CType(RSObjectModel.Application.Settings, Settings).MySalutation & "'")
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
         End Try
 
     End Sub
@@ -188,6 +188,8 @@ Partial Public Class Emailer2
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+        Finally
+            sb?.Dispose()
         End Try
     End Sub
 
@@ -265,6 +267,7 @@ Partial Public Class Emailer2
             Dim tname As String = RRdata.FileServer.ToTempFile(fileName)
             ' Exit Function returns False here, as if no file name had been given.
             If tname Is Nothing Then Exit Function
+            Datasource.AddToDeleteList(tname)
             WinFormHtmlEditor1.Content.LoadBodyHtmlFromFile(tname, unicode)
 
         Else
@@ -328,6 +331,7 @@ Partial Public Class Emailer2
             BarEditItem4.EditValue = BindingSource1.Item(ri).EmailAddr.ToString
 
         Catch ex As Exception             ' this error message is too generic
+            MessageBox.Show(ex.ToString)
         End Try
 
     End Sub
@@ -688,6 +692,7 @@ Partial Public Class Emailer2
         Dim formerdata As IDataObject = Clipboard.GetDataObject
 
         Clipboard.SetDataObject(item)
+        WinFormHtmlEditor1.Content.InsertText(item)
         Clipboard.SetDataObject(formerdata)
 
         ' Name placeholders differ per recipient, so individual emails are switched on.
