@@ -95,7 +95,7 @@ Partial Public Class Emailer2
             Case "richtext"
                 TabControl1.SelectedTab = TabPage2
             Case "wordfile"
-                TabControl1.SelectedTab = TabPage2
+                TabControl1.SelectedTab = TabPage3
         End Select
 
     End Sub
@@ -124,8 +124,8 @@ Partial Public Class Emailer2
                 Exit Sub
             End If
 
-            ' GetExcelData2 catches every error and returns False, so a bad file ends the import
-            ' without a message.
+            ' GetExcelData2 catches every error, shows it and returns False, so a bad file ends
+            ' the import.
             If GetExcelData2(OpenFileDialog1.FileName) = False Then
                 OpenFileDialog1.Dispose()
                 Exit Sub
@@ -181,7 +181,7 @@ Partial Public Class Emailer2
             Cursor.Current = Cursors.WaitCursor
 
             ' With no FileShare given, sharing is None, so a file held open elsewhere fails and
-            ' the import ends quietly.
+            ' the import ends after the error is shown.
             Using stream = File.Open(filename, FileMode.Open, FileAccess.Read)
                 Using reader As IExcelDataReader = ExcelReaderFactory.CreateReader(stream)
                     ' UseHeaderRow makes the first row of each sheet column names, not a
@@ -193,6 +193,7 @@ Partial Public Class Emailer2
 
             Return True
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
             Return False
         Finally
             ' This is in Finally so the cursor is also restored on failure.
