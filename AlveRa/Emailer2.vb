@@ -198,12 +198,12 @@ Partial Public Class Emailer2
     End Sub
 
     ''' <summary>
-    ''' TextBox1 gets the whole subject appended rather than replaced, so each added note repeats
-    ''' the full subject there.
+    ''' TextBox1 is replaced with the whole subject, so it mirrors the subject after each added
+    ''' note.
     ''' </summary>
     Private Sub OnAddNote(sender As Object, e As EventArgs)
         ComboBox1.Text += " " + sender.text
-        TextBox1.Text &= ComboBox1.Text
+        TextBox1.Text = ComboBox1.Text
     End Sub
 
     ''' <summary>
@@ -649,6 +649,7 @@ Partial Public Class Emailer2
                     recipient2.CCItem = BarCheckItem17.Checked
                     recipient2.BCCItem = BarCheckItem4.Checked
                     recipient2.Send = True
+                    Exit Sub
 
                 Case 9
                     Dim row As DataRow = Datasource.FindCompany(iArr(1).ToString)
