@@ -160,6 +160,7 @@ Public Class Emailer3
             ToolStripButton6.Checked = True
             ToolStripButton7.Checked = False
         Else
+            ToolStripButton7.PerformClick()
             ToolStripButton6.Checked = False
             ToolStripButton7.Checked = True
         End If
@@ -450,9 +451,10 @@ Public Class Emailer3
     Private Sub ToolStripMenuItem5_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem5.Click
         ''Get recipients from Named List
         Dim sql As String = "SELECT Contacts.DisplayName, Contacts.FirstName, Contacts.LastName, Contacts.Email, Contacts.ContactId FROM Contacts INNER JOIN Collections ON Contacts.ContactId = Collections.ObjectId Where (Contacts.Embargoed is null or Contacts.Embargoed='false') AND Collections.ListId = '{0}'"
+        Dim selector As ListSelection = Nothing
         Try
             Windows.Forms.Cursor.Current = Cursors.WaitCursor
-            Dim selector As New ListSelection(2)
+            selector = New ListSelection(2)
             ' Cancel leaves from inside the Try, so Finally still restores the cursor.
             If selector.ShowDialog() = DialogResult.Cancel Then Exit Sub
             If String.IsNullOrEmpty(selector.SelectedListId) Then Exit Sub
@@ -475,6 +477,7 @@ Public Class Emailer3
             MessageBox.Show("You need RS version 5.19.245.17 or later to use Named Lists")
         Finally
             Windows.Forms.Cursor.Current = Cursors.Default
+            If selector IsNot Nothing Then selector.Dispose()
         End Try
 
     End Sub
@@ -657,6 +660,7 @@ Public Class Emailer3
             End If
 
             e.Graphics.FillEllipse(brush, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10)
+            brush.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
@@ -685,8 +689,12 @@ Public Class Emailer3
         ' Binding is suspended so the grid does not rebuild its rows while items leave the list.
         ' Refresh shows the result afterwards.
         BindingSource1.SuspendBinding()
+        Dim selectedRecips As New List(Of Recipient)
         For Each row As DataGridViewRow In DataGridView1.SelectedRows
-            RecipObj.RecipientsList.Remove(RecipObj.RecipientsList(row.Index))
+            selectedRecips.Add(RecipObj.RecipientsList(row.Index))
+        Next
+        For Each recip As Recipient In selectedRecips
+            RecipObj.RecipientsList.Remove(recip)
         Next
         BindingSource1.ResumeBinding()
         DataGridView1.Refresh()
@@ -1038,7 +1046,7 @@ Public Class Emailer3
     Private Sub ToolStripButton11_Click(sender As Object, e As EventArgs) Handles ToolStripButton11.Click
         Try
             contentView = "doc"
-            ToolStripButton6.Checked = True
+            ToolStripButton6.Checked = preview
             ToolStripButton5.Enabled = True
             If HTMLContent1 IsNot Nothing Then
                 If SplitContainer1.Panel1.Controls.Contains(HTMLContent1) Then
