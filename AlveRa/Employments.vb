@@ -55,6 +55,7 @@ Public Class Employments
     Private Sub GetData()
 
         EmploymentsVModel.GetEmployments(contactId)
+        If EmploymentsVModel.EmploymentData Is Nothing Then Exit Sub
         BindingSource1.DataSource = EmploymentsVModel.EmploymentData
         DataGridView1.DataSource = BindingSource1
         With DataGridView1
