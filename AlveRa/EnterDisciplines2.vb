@@ -371,9 +371,9 @@ Public Class EnterDisciplines2
             Dim point As Point = CType(sender, TreeView).PointToClient(New Point(e.X, e.Y))
             Dim targetNode As TreeNode = CType(sender, TreeView).GetNodeAt(point)
             If Not targetNode Is Nothing Then
-                ' Only disciplines can be moved, and never onto the Discipline Lists heading.
+                ' Only disciplines can be moved, and never onto the Discipline Lists heading or a discipline.
                 If sourceNode.Tag <> 0 Then Exit Sub
-                If targetNode.Tag = -1 Then Exit Sub
+                If targetNode.Tag = -1 OrElse targetNode.Tag = 0 Then Exit Sub
                 BindingSource1(BindingSource1.Find("DisciplineId", sourceNode.Name))("ParentId") = targetNode.Name
                 ' On the Non Listed heading, the ParentId set just above is replaced by Nothing.
                 If targetNode.Tag = -2 Then BindingSource1(BindingSource1.Find("DisciplineId", sourceNode.Name))("ParentId") = Nothing
