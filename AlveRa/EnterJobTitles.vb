@@ -39,6 +39,17 @@ Public Class EnterJobTitles
         topNode.Expand()
     End Sub
 
+    Private Sub EnterJobTitles_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        If itemFont IsNot Nothing Then
+            itemFont.Dispose()
+            itemFont = Nothing
+        End If
+        If labelFont IsNot Nothing Then
+            labelFont.Dispose()
+            labelFont = Nothing
+        End If
+    End Sub
+
 
     Private Sub PopulateTree()
         Try
