@@ -119,7 +119,7 @@ Public Class EnterLocations
                 Dim nds() As TreeNode
                 LocationID = TreeView1.SelectedNode.Tag
                 SubLocation = InputBox("Please enter a Sub Location for " & TreeView1.SelectedNode.Text & " or Cancel")
-                If Not String.IsNullOrEmpty(SubLocation) Then
+                If hasSubLocations AndAlso Not String.IsNullOrEmpty(SubLocation) Then
                     drv = CType(BindingSource2.AddNew, DataRowView)
                     drv(0) = RSObjectModel.Application.Factory.GetStringKey 'Sublocation ID
                     drv(1) = SubLocation
