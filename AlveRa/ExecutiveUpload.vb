@@ -201,7 +201,7 @@ Public Class ExecutiveUpload
 
         data.title = TextBox1.Text
         data.job_description = TextBox2.Text
-        data.employment_type_cd = CInt(Not RadioButton1.Checked)
+        data.employment_type_cd = If(RadioButton1.Checked, 0, 1)
         data.industry_id = CInt(industryId)
         data.specialization_ids = specialisations
         data.salary_from = salaryFrom
@@ -301,8 +301,10 @@ Public Class ExecutiveUpload
     End Sub
 
     Private Sub ListView4_DoubleClick(sender As Object, e As EventArgs) Handles ListView4.DoubleClick
-        TextBox6.Text = ListView4.SelectedItems(0).Text
-        languageId = ListView4.SelectedItems(0).Tag
+        If ListView4.SelectedItems.Count <> 0 Then
+            TextBox6.Text = ListView4.SelectedItems(0).Text
+            languageId = ListView4.SelectedItems(0).Tag
+        End If
     End Sub
 
     Public Sub CloseDown()
