@@ -27,6 +27,6 @@ Public Class FailedToConnect
     Private Sub FailedToConnect_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.BackColor = Drawing.Color.FromArgb(216, 228, 248)
         TextBox1.Select(0, 0)
-        Button1.Focus()
+        Me.ActiveControl = Button1
     End Sub
 End Class
