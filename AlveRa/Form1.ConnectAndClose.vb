@@ -171,9 +171,11 @@ Partial Public Class Form1
             TabbedGroups1.Style = CType(0, VisualStyle)
         End If
 
-        ToolStripManager.Renderer = New ToolStripProfessionalRenderer(silverStyle)
-        MenuStrip1.Renderer = New ToolStripProfessionalRenderer(silverStyle)
-        ToolStripManager.Renderer = New ToolStripProfessionalRenderer(silverStyle)
+        If Not (e.Data.StartsWith("Of") OrElse e.Data.StartsWith("ID")) Then
+            ToolStripManager.Renderer = New ToolStripProfessionalRenderer(silverStyle)
+            MenuStrip1.Renderer = New ToolStripProfessionalRenderer(silverStyle)
+            ToolStripManager.Renderer = New ToolStripProfessionalRenderer(silverStyle)
+        End If
         StatusStrip1.RenderMode = ToolStripRenderMode.System
         ToolStrip1.Invalidate()
         MenuStrip1.Invalidate()
