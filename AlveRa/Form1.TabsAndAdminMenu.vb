@@ -40,6 +40,7 @@ Partial Public Class Form1
             Dim LeadsGroup As Explorer = New Explorer("Leads", leadsAction, Me)
             Application.Explorers.Add(LeadsGroup)
             Dim BasicContactsGroup As Explorer = New Explorer("BasicContacts", basicContactsList, Me)
+            Application.Explorers.Add(BasicContactsGroup)
 
             RRdata.allContactsList = New AllContacts
             Dim AllContactsGroup As Explorer = New Explorer("AllContacts", RRdata.allContactsList, Me)
@@ -361,7 +362,8 @@ Partial Public Class Form1
             contactData.Dispose()
         Catch ex As Net.Sockets.SocketException
             MessageBox.Show("Data Service not available")
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
 
     End Sub
@@ -437,9 +439,10 @@ Partial Public Class Form1
             Application.Settings.SetTeamSectors()
 
             ToolStripStatusLabel7.Text = RRdata.sLogInName
-            loginform.Dispose()
             RRdata.frmDeskTop.SetDeskTop()
         Catch
+        Finally
+            loginform.Dispose()
         End Try
 
     End Sub
