@@ -480,8 +480,8 @@ Partial Public Class Form1
                     End Select
                 End If
             Next
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
