@@ -99,7 +99,7 @@ Public Class CallBackDiary2
         ' the label has to be set after it.
         ClearButtons(sender)
         ToolStripLabel1.Text = dt.ToString("dd MMM yyyy")
-        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{1}T23:59:59' )", sCurrentDiary, dt.ToString("yyyy-MM-dd"))
+        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{1}T23:59:59' )", Replace(sCurrentDiary, "'", "''"), dt.ToString("yyyy-MM-dd"))
         ShowList()
     End Sub
 
@@ -352,7 +352,7 @@ Public Class CallBackDiary2
         ClearButtons(sender)
         ToolStripLabel1.Text = Date.Today.ToString("dd MMM yyyy")
         ' A day is matched from T00:00:00 to T23:59:59 inclusive of that date.
-        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{1}T23:59:59' )", sCurrentDiary, Date.Today.ToString("yyyy-MM-dd"))
+        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{1}T23:59:59' )", Replace(sCurrentDiary, "'", "''"), Date.Today.ToString("yyyy-MM-dd"))
         ShowList()
     End Sub
 
@@ -388,7 +388,7 @@ Public Class CallBackDiary2
         End Select
         ' The upper bound is T00:00:00 of EndDate, not T23:59:59. Only items at midnight on
         ' EndDate fall inside it.
-        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{2}T00:00:00')", sCurrentDiary, StartDate.ToString("yyyy-MM-dd"), EndDate.ToString("yyyy-MM-dd"))
+        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{2}T00:00:00')", Replace(sCurrentDiary, "'", "''"), StartDate.ToString("yyyy-MM-dd"), EndDate.ToString("yyyy-MM-dd"))
         ToolStripLabel1.Text = "Week Commencing " & StartDate.ToString("dd MMM yyyy")
         ShowList()
     End Sub
@@ -397,7 +397,7 @@ Public Class CallBackDiary2
         ClearButtons(sender)
         Dim StartDate = Date.Today
         Dim EndDate = Date.Today.AddDays(10)
-        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{2}T00:00:00')", sCurrentDiary, StartDate.ToString("yyyy-MM-dd"), EndDate.ToString("yyyy-MM-dd"))
+        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{2}T00:00:00')", Replace(sCurrentDiary, "'", "''"), StartDate.ToString("yyyy-MM-dd"), EndDate.ToString("yyyy-MM-dd"))
         ShowList()
     End Sub
 
@@ -405,14 +405,14 @@ Public Class CallBackDiary2
         ClearButtons(sender)
         Dim StartDate = Date.Today
         Dim EndDate = Date.Today.AddDays(30)
-        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{2}T00:00:00')", sCurrentDiary, StartDate.ToString("yyyy-MM-dd"), EndDate.ToString("yyyy-MM-dd"))
+        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{2}T00:00:00')", Replace(sCurrentDiary, "'", "''"), StartDate.ToString("yyyy-MM-dd"), EndDate.ToString("yyyy-MM-dd"))
         ShowList()
     End Sub
 
     Private Sub ToolStripButton5_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton5.Click
         ClearButtons(sender)
         ' No date limit: every Type 3 or 4 item for this user.
-        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' ", sCurrentDiary)
+        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' ", Replace(sCurrentDiary, "'", "''"))
         ShowList()
     End Sub
 
@@ -500,7 +500,7 @@ Public Class CallBackDiary2
         ' Worked example: if today is Wednesday, going back 7 days lands on last Wednesday.
         ' Stepping back 2 more days reaches Monday, and EndDate is the Sunday after it. If today
         ' is Monday, the loop does not run.
-        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{2}T23:59:59')", sCurrentDiary, StartDate.ToString("yyyy-MM-dd"), EndDate.ToString("yyyy-MM-dd"))
+        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{2}T23:59:59')", Replace(sCurrentDiary, "'", "''"), StartDate.ToString("yyyy-MM-dd"), EndDate.ToString("yyyy-MM-dd"))
         ShowList()
     End Sub
 
@@ -513,7 +513,7 @@ Public Class CallBackDiary2
         ' yesterday, before StartDate, and the filter matches nothing.
         Dim StartDate As Date = New Date(ThisYear, ThisMonth, 1)
         Dim EndDate As Date = Date.Today.AddDays(-1)
-        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{2}T23:59:59')", sCurrentDiary, StartDate.ToString("yyyy-MM-dd"), EndDate.ToString("yyyy-MM-dd"))
+        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{2}T23:59:59')", Replace(sCurrentDiary, "'", "''"), StartDate.ToString("yyyy-MM-dd"), EndDate.ToString("yyyy-MM-dd"))
         ShowList()
     End Sub
 
@@ -532,7 +532,7 @@ Public Class CallBackDiary2
         ' 2024.
         Dim LastDayOfLastMonth As Integer = Date.DaysInMonth(LastMonthYear, LastMonth)
         Dim EndDate As Date = New Date(LastMonthYear, LastMonth, LastDayOfLastMonth)
-        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{2}T23:59:59')", sCurrentDiary, StartDate.ToString("yyyy-MM-dd"), EndDate.ToString("yyyy-MM-dd"))
+        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate >= '{1}T00:00:00' AND ItemDate <= '{2}T23:59:59')", Replace(sCurrentDiary, "'", "''"), StartDate.ToString("yyyy-MM-dd"), EndDate.ToString("yyyy-MM-dd"))
         ShowList()
     End Sub
 
@@ -540,7 +540,7 @@ Public Class CallBackDiary2
         ClearButtons(ToolStripDropDownButton1)
         ToolStripLabel1.Text = "All Previous"
         ' Strictly before midnight today, so nothing from today is included.
-        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate < '{1}T00:00:00')", sCurrentDiary, Date.Today.ToString("yyyy-MM-dd"))
+        dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4) AND Username = '{0}' AND (ItemDate < '{1}T00:00:00')", Replace(sCurrentDiary, "'", "''"), Date.Today.ToString("yyyy-MM-dd"))
         ShowList()
     End Sub
 

@@ -147,7 +147,7 @@ Public Class CallBackList
             Dim tmpFilter = BindingSource1.Filter
             BindingSource1.Filter = String.Format("(ItemDate < '{0}T00:00:00' AND Username = '{1}' AND {2})",
                                                   Date.Today.ToString("yyyy-MM-dd"),
-                                                  currentUser,
+                                                  SqlEscape(currentUser),
                                                   contactFilter)
             DataGridView1.SelectAll()
             ' The menu handler works on SelectedRows, so SelectAll must run after the temporary
@@ -800,7 +800,7 @@ Public Class CallBackList
         End If
         BindingSource1.Filter = String.Format("(ItemDate >= '{0}T00:00:00' AND ItemDate <= '{0}T23:59:59' AND Username = '{1}' AND {2})",
                                                callDate.Date.ToString("yyyy-MM-dd"),
-                                               currentUser,
+                                               SqlEscape(currentUser),
                                                contactFilter)
         ShowCurrentContact()
         Controller.ClearCallBackSelections()

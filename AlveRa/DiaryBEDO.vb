@@ -449,7 +449,7 @@ Public Class DiaryBEDO
 
             ' Keeps call-back types 3, 4 and 13 for the logged-in user dated today. Example: on
             ' 2024-03-05 the range is 2024-03-05T00:00:00 to 2024-03-05T23:59:59.
-            dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4 OR Type = 13) AND Username = '{0}' AND ItemDate >= '{1}T00:00:00' AND ItemDate <= '{1}T23:59:59'", RRdata.sLogInName, DateTime.Today.ToString("yyyy-MM-dd"))
+            dvCallBacks.RowFilter = String.Format("(Type = 3 OR Type = 4 OR Type = 13) AND Username = '{0}' AND ItemDate >= '{1}T00:00:00' AND ItemDate <= '{1}T23:59:59'", Replace(RRdata.sLogInName, "'", "''"), DateTime.Today.ToString("yyyy-MM-dd"))
 
             If dvCallBacks.Count = 0 Then
 

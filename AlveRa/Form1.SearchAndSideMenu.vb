@@ -13,7 +13,7 @@ Partial Public Class Form1
     Public Delegate Sub WizardPanelCreatedEventHandler()
 
     ''' <summary>
-    ''' Runs only on Enter. Any exception is swallowed without a message, and Finally always
+    ''' Runs only on Enter. Any exception is reported in the status bar, and Finally always
     ''' restores the cursor.
     ''' </summary>
     Private Sub ToolStripTextBox1_KeyUp(sender As Object, e As KeyEventArgs) Handles ToolStripTextBox1.KeyUp
@@ -116,8 +116,8 @@ Partial Public Class Form1
                 Id_Table.Dispose()
 
             End If
-        Catch
-            ' do nothing
+        Catch ex As Exception
+            Application.ShowStatus(Me, ex.Message)
         Finally
             Cursor.Current = Cursors.Default
         End Try
@@ -211,6 +211,7 @@ Partial Public Class Form1
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         Finally
+            CurrentThread.CurrentCulture = RRdata.currentCulture
             Cursor.Current = Cursors.Default
         End Try
 
@@ -220,7 +221,7 @@ Partial Public Class Form1
             Dim diaryTable = RRdata.dsDataSet1.Tables("DiaryTable")
 
             ' Only types 0, 3, 4, 8, 9 and 13 for the current login, with ItemDate falling today.
-            Items = diaryTable.[Select](String.Format("(Type = 0 OR Type= 3 OR Type = 4 OR Type = 9 OR Type = 13 OR Type=8) AND Username = '{0}' AND ItemDate >= '{1}T00:00:00' AND ItemDate < '{1}T23:59:59'", RRdata.sLogInName, Now.Date.ToString("yyyy-MM-dd")))
+            Items = diaryTable.[Select](String.Format("(Type = 0 OR Type= 3 OR Type = 4 OR Type = 9 OR Type = 13 OR Type=8) AND Username = '{0}' AND ItemDate >= '{1}T00:00:00' AND ItemDate < '{1}T23:59:59'", If(RRdata.sLogInName, "").Replace("'", "''"), Now.Date.ToString("yyyy-MM-dd")))
             If Items.Length = 0 Then
                 ' This parses as (WindowState = Minimized) = False, meaning "not minimized". With
                 ' no reminders the Sub returns before "Clear All Items" is added.
@@ -342,7 +343,7 @@ Partial Public Class Form1
         ' Word count picks the split. 2 words give first and last. 3 words put the last two into
         ' the last name. 4 words make two-word first and last names. More than 4 use only the
         ' first two. 1 word opens the SearchBox dialog.
-        Dim str() As String = TextBox1.Text.Trim.Split(" ")
+        Dim str() As String = TextBox1.Text.Trim.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
 
         Select Case str.Length
             Case 0

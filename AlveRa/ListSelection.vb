@@ -112,7 +112,7 @@ Public Class ListSelection
             ElseIf isCore Then
                 dv.RowFilter = "AccessModifier = 'Private'"
             Else
-                dv.RowFilter = String.Format("AccessModifier = 'Private' AND Username='{0}'", Application.LoginName)
+                dv.RowFilter = String.Format("AccessModifier = 'Private' AND Username='{0}'", Replace(Application.LoginName, "'", "''"))
             End If
 
             ' Group header nodes keep Tag as Nothing. The selection and menu handlers rely on this

@@ -385,7 +385,7 @@ Public Class Controller
     Public Function IsLoggerAvail() As Boolean
 
         'Check user version of RS Booker
-        Dim row() As DataRow = CType(RSObjectModel.Application.CustomTables, DataSet).Tables("Users").Select(String.Format("Username='{0}'", RSObjectModel.Application.LoginName))
+        Dim row() As DataRow = CType(RSObjectModel.Application.CustomTables, DataSet).Tables("Users").Select(String.Format("Username='{0}'", Replace(RSObjectModel.Application.LoginName, "'", "''")))
 
         If row(0).IsNull("RSClientVersion") Then Return False
 
