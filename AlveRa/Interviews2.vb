@@ -36,6 +36,7 @@ Public Class Interviews2
     Private newInterviewClientId, newInterviewCandidateId, newInterviewVacancyId As String
     Private newInterviewDate As Date = Nothing
     Private UserTeams As Dictionary(Of String, String)
+    Private saveFailed As Boolean = False
 
     Public Sub New()
 
@@ -113,13 +114,13 @@ Public Class Interviews2
 
         ' Walks back to the latest Sunday (today if it is Sunday), then one day forward. A
         ' Wednesday gives the Monday of that week, and a Sunday gives the next day. The editor is
-        ' given one day after startDate.
+        ' given startDate.
         startDate = Date.Today
         While startDate.DayOfWeek <> DayOfWeek.Sunday
             startDate = startDate.AddDays(-1)
         End While
         startDate = startDate.AddDays(1)
-        BarEditItem1.EditValue = startDate.AddDays(1)
+        BarEditItem1.EditValue = startDate
 
         endDate = Date.Today.AddDays(100)
         BarEditItem2.EditValue = endDate.AddDays(1)
@@ -385,9 +386,11 @@ Public Class Interviews2
                 MessageBox.Show("You do not have permission to delete this Interview")
                 Exit Sub
             End If
-            ' contactId holds column 0, the InterviewId. Diary rows are matched on ContactId
-            ' against it, and only the first non-deleted match is deleted.
-            Dim contactId = BindingSource1.Item(index)(0).ToString
+            ' contactId holds the CandidateId. Diary rows are matched on ContactId against it,
+            ' on the interview type (5) and on the interview's day, and only the first
+            ' non-deleted match is deleted.
+            Dim contactId = BindingSource1.Item(index)("CandidateId").ToString
+            Dim interviewDate = BindingSource1.Item(index)("InterviewDate")
             Id = BindingSource1.Item(index)(0)
             Dim status As String
             If MessageBox.Show("Are you sure you want to delete the selected Interview ?", "Delete Interview", MessageBoxButtons.YesNo) = DialogResult.Yes Then
@@ -411,7 +414,7 @@ Public Class Interviews2
                 Dim row As DataRow = Nothing
                 For Each drDiaryEntry As DataRow In RRdata.DiaryData.DiaryTable.Rows
                     If drDiaryEntry.RowState <> DataRowState.Deleted Then
-                        If String.Equals(drDiaryEntry("ContactId").ToString, contactId) Then
+                        If String.Equals(drDiaryEntry("ContactId").ToString, contactId) AndAlso drDiaryEntry("Type").ToString = "5" AndAlso Not IsDBNull(interviewDate) AndAlso Not drDiaryEntry.IsNull("ItemDate") AndAlso CDate(drDiaryEntry("ItemDate")).Date = CDate(interviewDate).Date Then
                             row = drDiaryEntry
                             Exit For
                         End If
@@ -549,7 +552,7 @@ Public Class Interviews2
     End Sub
 
     ''' <summary>
-    ''' Returns False only when the user cancels. An exception shows the message and still returns
+    ''' Returns False when the user cancels or the save fails. An exception shows the message and still returns
     ''' True.
     ''' </summary>
     Public Function CloseQuery() As Boolean
@@ -560,6 +563,7 @@ Public Class Interviews2
                                      MessageBoxButtons.YesNoCancel)
                     Case DialogResult.Yes
                         SaveChanges()
+                        If saveFailed Then Return False
                         CloseDown()
                         Return True
                     Case DialogResult.No
@@ -598,6 +602,7 @@ Public Class Interviews2
         dvInterviews = New DataView(dsData.Tables("Interviews"))
         dvInterviews.RowStateFilter = DataViewRowState.OriginalRows
 
+        saveFailed = False
         Try
             ' Row states are read here, so this loop has to run while the edits are still pending.
             For Each row In dsData.Tables("Interviews").Rows
@@ -620,6 +625,7 @@ Public Class Interviews2
             MakeEntries()
             DataSource.Save()
         Catch ex As Exception
+            saveFailed = True
             MessageBox.Show(ex.ToString)
         End Try
 
@@ -747,13 +753,13 @@ Public Class Interviews2
 
         Try
 
-            ' SelectAll needs MultiSelect. It is left False afterwards, so later selections are
-            ' single rows until the form is reopened.
+            ' SelectAll needs MultiSelect. The previous setting is put back afterwards.
+            Dim wasMultiSelect As Boolean = DataGridView2.MultiSelect
             DataGridView2.MultiSelect = True
             DataGridView2.SelectAll()
             DataGridView2.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText
             Clipboard.SetDataObject(DataGridView2.GetClipboardContent)
-            DataGridView2.MultiSelect = False
+            DataGridView2.MultiSelect = wasMultiSelect
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
@@ -811,6 +817,11 @@ Public Class Interviews2
                                             Where Interviews.InterviewDate >= '{0}T00:00:00' AND Interviews.InterviewDate <= '{1}T23:59:59' 
                                             Order by Interviews.Username, Interviews.InterviewDate"
             dtInterviews.Merge(RRdata.DataServer.SQLQuery(String.Format(sql, startDate.ToString("yyyy-MM-dd"), endDate.ToString("yyyy-MM-dd"))))
+            Dim sql2 As String = "SELECT Interviews.*, Contacts.MobileTel, Contacts.JobTitle FROM Interviews INNER JOIN 
+                                            Contacts ON Interviews.CandidateId = Contacts.ContactId 
+                                            Where Interviews.VacancyId is null AND Interviews.InterviewDate >= '{0}T00:00:00' AND Interviews.InterviewDate <= '{1}T23:59:59' 
+                                            Order by Interviews.Username, Interviews.InterviewDate"
+            dtInterviews.Merge(RRdata.DataServer.SQLQuery(String.Format(sql2, startDate.ToString("yyyy-MM-dd"), endDate.ToString("yyyy-MM-dd"))))
             BindingSource1.ResumeBinding()
             BindingSource1.ResetBindings(False)
 
@@ -1133,13 +1144,17 @@ Public Class Interviews2
     End Sub
 
     Private Sub DataGridView2_RowPostPaint(sender As Object, e As DataGridViewRowPostPaintEventArgs) Handles DataGridView2.RowPostPaint
-        If UserTeams IsNot Nothing Then
+        ' The team prefix is applied when the Username cell is formatted.
+    End Sub
+
+    Private Sub DataGridView2_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView2.CellFormatting
+        If UserTeams IsNot Nothing AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso DataGridView2.Columns(e.ColumnIndex).Name = "Username" Then
             Dim Team As String = Nothing
-            ' Rewriting the cell turns "user" into "Team/user". On later paints the lookup fails
-            ' on the new value, so the prefix is added only once. Users without a team keep the
-            ' bare name.
-            If UserTeams.TryGetValue(DataGridView2.Rows(e.RowIndex).Cells("Username").Value, Team) Then
-                DataGridView2.Rows(e.RowIndex).Cells("Username").Value = Team + "/" + DataGridView2.Rows(e.RowIndex).Cells("Username").Value
+            ' Only the shown text becomes "Team/user"; the bound value keeps the bare name.
+            ' Users without a team keep the bare name.
+            If e.Value IsNot Nothing AndAlso UserTeams.TryGetValue(e.Value.ToString, Team) Then
+                e.Value = Team + "/" + e.Value.ToString
+                e.FormattingApplied = True
             End If
         End If
     End Sub
@@ -1210,7 +1225,7 @@ Public Class Interviews2
                             numbers.Append("|" + names(0))
                         End If
                         numbers.Append(",")
-                        phoneNumbers.Add(BindingSource1.Item(rowIndex.Index)(0))
+                        phoneNumbers.Add(candidateId)
                         count += 1
                     End If
                 End If
