@@ -236,7 +236,7 @@ Public Class InterviewsPending
         Dim rowItem As DataRow = dsData.Tables("Interviews").Rows.Find(interviewId)
         If rowItem Is Nothing Then
             Dim itemData As DataTable = RSObjectModel.Application.DataService.DataServer.SQLQuery($"Select * from Interviews Where InterviewId = '{Replace(interviewId, "'", "''")}'")
-            If itemData Is Nothing Then Exit Sub
+            If itemData Is Nothing OrElse itemData.Rows.Count = 0 Then Exit Sub
             ' AcceptChanges makes the imported row Unchanged, so it is not treated as a new row.
             itemData.Rows(0).AcceptChanges()
             dsData.Tables("Interviews").ImportRow(itemData.Rows(0))
