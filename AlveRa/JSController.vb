@@ -214,9 +214,11 @@ Public Class JSController
                 Case Else
                     Return Nothing
             End Select
-            ' The output keeps the input's base name in the shared temp folder, so "spec.docx"
-            ' becomes "%TEMP%\spec.rtf" and overwrites any earlier file of that name.
-            Dim output As String = IO.Path.GetTempPath & IO.Path.GetFileNameWithoutExtension(input) & ".rtf"
+            ' The output keeps the input's base name in its own new folder under the temp folder, so
+            ' "spec.docx" becomes "%TEMP%\<new folder>\spec.rtf".
+            Dim outDir As String = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N"))
+            IO.Directory.CreateDirectory(outDir)
+            Dim output As String = IO.Path.Combine(outDir, IO.Path.GetFileNameWithoutExtension(input) & ".rtf")
             srv.Document.LoadDocument(input, format)
             srv.Document.SaveDocument(output, DocumentFormat.Rtf)
             Return output
