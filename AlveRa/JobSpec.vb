@@ -23,7 +23,7 @@ Public Class JobSpec
     Private _internalImages As ImageList
     Private LastOccurrence As Integer
     Private bFoundText As Boolean
-    Private skillsCount As Integer = 0, currentSector As String
+    Private skillsCount As Integer = 0, currentSector As String = "*"
     Private SkillsTray As PreviewSkills
     Private skillHits As Integer, wc As WindowContent
     Private JobSpecControl As JSController = Nothing
@@ -67,7 +67,7 @@ Public Class JobSpec
             ' the cursor.
             If drSelect.Length = 0 Then Exit Sub
 
-            If String.IsNullOrEmpty(drSelect(0)("Ref")) Then Exit Sub
+            If String.IsNullOrEmpty(drSelect(0)("Ref").ToString()) Then Exit Sub
 
             RichTextBox1.Text = "Retrieving Job Spec from database......."
             Cursor.Current = Cursors.WaitCursor
@@ -168,7 +168,7 @@ Public Class JobSpec
 
             Dim dvAliases As New DataView(RSObjectModel.Application.CustomTables.Tables.Item("SkillAliases"))
 
-            For Each row As DataRowView In menuSource.Skills(0, "*")
+            For Each row As DataRowView In menuSource.Skills(0, currentSector)
                 ' Reset per skill. skillHits is not reset per alias, so alias hits add to the
                 ' owning skill's count.
                 bFoundText = False
@@ -199,6 +199,7 @@ Public Class JobSpec
         Catch ex As Exception
             MessageBox.Show("Error in skills capture " + ex.ToString())
         Finally
+            RichTextBox1.Enabled = True
             Cursor.Current = Cursors.Default
         End Try
     End Sub
@@ -255,8 +256,13 @@ Public Class JobSpec
 
             If JobSpecControl IsNot Nothing Then
                 If RichTextBox1.Modified And Not String.IsNullOrEmpty(JobSpecControl.ServerFile) = True Then
-                    ' Content is always written back as RTF, however it was loaded.
-                    DataFiles.SaveStringToFile(RichTextBox1.Rtf, JobSpecControl.ServerFile)
+                    ' Content is written back as RTF only when the stored file is an ".rtf" file,
+                    ' matching how it was loaded.
+                    If JobSpecControl.ServerFile.Trim().ToLower().EndsWith(".rtf") Then
+                        DataFiles.SaveStringToFile(RichTextBox1.Rtf, JobSpecControl.ServerFile)
+                    Else
+                        DataFiles.SaveStringToFile(RichTextBox1.Text, JobSpecControl.ServerFile)
+                    End If
                 End If
             End If
         Catch ex As Exception
