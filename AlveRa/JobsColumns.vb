@@ -96,6 +96,7 @@ Public Class JobsColumns
 
     Protected Overrides Sub OnPaintBackground(pevent As PaintEventArgs)
         Dim g As Graphics = pevent.Graphics
+        If Me.fillBrush IsNot Nothing Then Me.fillBrush.Dispose()
         Me.fillBrush = New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, Color.Gainsboro, Color.WhiteSmoke, System.Drawing.Drawing2D.LinearGradientMode.Vertical)
         g.FillRectangle(Me.fillBrush, 0, 0, ClientSize.Width, ClientSize.Height)
     End Sub
