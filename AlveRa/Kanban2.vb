@@ -287,12 +287,13 @@ Public Class Kanban2
             End If
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+            dtKanbanData.Clear()
+            Return Nothing
         Finally
             Cursor.Current = Cursors.Default
         End Try
 
-        ' Every path except an empty longlist returns the shared table, even after an exception,
-        ' when it may be only partly filled.
+        ' Every path except an empty longlist or an exception returns the shared table.
         Return dtKanbanData
 
     End Function
