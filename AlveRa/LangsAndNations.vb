@@ -135,11 +135,13 @@ Public Class LangsAndNations
     Private Sub OnLanguageSelected(sender As Object, e As EventArgs)
         TextBox9.Text = sender.text
         ' Clearing the field makes the next button click build a new menu.
+        Dim usedMenu As ContextMenu = ContextMenu1
         ContextMenu1 = Nothing
         If Not ListBox1.Items.Contains(sender.text) Then
             ListBox1.Items.Add(sender.text)
             TextBox9.Text = String.Empty
         End If
+        If usedMenu IsNot Nothing Then usedMenu.Dispose()
     End Sub
 
     Private Sub TextBox9_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox9.KeyDown
