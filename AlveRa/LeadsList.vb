@@ -74,6 +74,7 @@ Public Class LeadsList
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+            Return Nothing
         Finally
             Cursor.Current = Cursors.Default
         End Try
@@ -187,10 +188,11 @@ Public Class LeadsList
         Else
             ToolStripLabel1.Text = String.Format("Leads - {0}", user)
         End If
-        ' A Nothing result also leaves LeadsListing as Nothing, so later GetData and ListAllLeads
-        ' calls stop at their guard.
-        LeadsListing = GetData(start1, enddate1, user, closed)
-        If LeadsListing Is Nothing Then Return False
+        ' A Nothing result leaves LeadsListing in place, so later GetData and ListAllLeads
+        ' calls can still load.
+        Dim loaded As BindingList(Of LeadObj) = GetData(start1, enddate1, user, closed)
+        If loaded Is Nothing Then Return False
+        LeadsListing = loaded
 
         ' The grid is bound to a DataTable copy rather than to LeadsListing, because BindingSource
         ' Filter and Sort need a list that supports them, and a DataTable's view does. Grid
@@ -322,6 +324,8 @@ Public Class LeadsList
                 For Each row As DataGridViewRow In DataGridView1.SelectedRows
                     id = BindingSource1(row.Index)("LeadId")
                     RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format("Delete From Leads where LeadId='{0}'", Replace(id, "'", "''")))
+                    Dim deleted As LeadObj = LeadsListing.FirstOrDefault(Function(p) p.LeadId = id)
+                    If deleted IsNot Nothing Then LeadsListing.Remove(deleted)
                     rv.Add(CType(BindingSource1(row.Index), DataRowView))
                 Next
                 For Each rec As DataRowView In rv
@@ -349,7 +353,9 @@ Public Class LeadsList
             MessageBox.Show("You do not have permission to export to the Clipboard")
             Return
         End If
-        Clipboard.SetDataObject(DataGridView1.GetClipboardContent)
+        Dim content As DataObject = DataGridView1.GetClipboardContent
+        If content Is Nothing Then Return
+        Clipboard.SetDataObject(content)
         DataGridView1.ClearSelection()
     End Sub
     Private Sub DataGridView1_DoubleClick(sender As Object, e As EventArgs) Handles DataGridView1.DoubleClick
@@ -453,8 +459,8 @@ Public Class LeadsList
         clickedColumnIndex = e.ColumnIndex
     End Sub
     Private Sub DataGridView1_ColumnHeaderMouseClick2(sender As Object, e As DataGridViewCellMouseEventArgs)
-        ' The header text is used as the sort column name.
-        BindingSource1.Sort = DataGridView1.Columns(e.ColumnIndex).HeaderText
+        ' The bound data column name is used as the sort column name.
+        BindingSource1.Sort = DataGridView1.Columns(e.ColumnIndex).DataPropertyName
         clickedColumnIndex = e.ColumnIndex
     End Sub
 

@@ -946,7 +946,9 @@ Public Class SQLIssuer
             MessageBox.Show("You do not have permission to export to the Clipboard")
             Exit Sub
         End If
-        Clipboard.SetDataObject(DataGridView1.GetClipboardContent())
+        Dim content As DataObject = DataGridView1.GetClipboardContent()
+        If content Is Nothing Then Exit Sub
+        Clipboard.SetDataObject(content)
         ' Cleared so the copied rows are not acted on by mistake.
         DataGridView1.ClearSelection()
     End Sub
