@@ -211,6 +211,7 @@ Partial Public Class ListCandidates3
                 If Not drT.IsNull("IsSource") Then
                     If CBool(drT.Item("IsSource")) Then
                         DataGridView1.Rows(e.RowIndex).DefaultCellStyle.BackColor = Color.LightYellow
+                        brush.Dispose()
                         Exit Sub
                     Else
                         DataGridView1.Rows(e.RowIndex).DefaultCellStyle.BackColor = Color.White
@@ -228,7 +229,7 @@ Partial Public Class ListCandidates3
             If drT.Item("Rejected") Or _
                 drT.Item("RejectedOffer") Or _
                 drT.Item("Withdrawn") Or drT.Item("NotInterested") Then
-                brush = New SolidBrush(Color.Red) : e.Graphics.FillEllipse(brush, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10) : Exit Sub
+                brush.Color = Color.Red : e.Graphics.FillEllipse(brush, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10) : brush.Dispose() : Exit Sub
             End If
             If drT.IsNull("OnHold") Then drT.Item("OnHold") = False
             If drT.IsNull("Offered") Then drT.Item("Offered") = False
@@ -238,14 +239,15 @@ Partial Public Class ListCandidates3
 
             ' OnHold shows pink only while CheckBox1 is enabled. Offered and Accepted below still
             ' override it.
-            If CheckBox1.Enabled Then If CBool(drT.Item("OnHold")) Then brush = New SolidBrush(Color.Pink)
+            If CheckBox1.Enabled Then If CBool(drT.Item("OnHold")) Then brush.Color = Color.Pink
 
-            If CBool(drT.Item("Offered")) Then brush = New SolidBrush(Color.Orange)
-            If CBool(drT.Item("Accepted")) Then brush = New SolidBrush(Color.LawnGreen)
+            If CBool(drT.Item("Offered")) Then brush.Color = Color.Orange
+            If CBool(drT.Item("Accepted")) Then brush.Color = Color.LawnGreen
             ' Transparent means no earlier rule picked a colour. An Interested dot therefore never
             ' hides OnHold, Offered or Accepted.
-            If brush.Color = Color.Transparent Then If CBool(drT.Item("Interested")) Then brush = New SolidBrush(Color.LightBlue)
+            If brush.Color = Color.Transparent Then If CBool(drT.Item("Interested")) Then brush.Color = Color.LightBlue
             e.Graphics.FillEllipse(brush, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10)
+            brush.Dispose()
         Catch ex As Exception
 
         End Try
@@ -259,7 +261,7 @@ Partial Public Class ListCandidates3
 
         ' The text of the chosen menu item is passed as the template name.
         ListControl.SendInterviewEmail(Me.interviewEmailRecipient, Me.BindingSource2.Item(row).Item(0), sender.text)
-        DataGridView1.Rows(row).Selected = True
+        DataGridView2.Rows(row).Selected = True
     End Sub
 
     Private Sub EMailClientToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles EMailClientToolStripMenuItem.Click
@@ -373,11 +375,12 @@ Partial Public Class ListCandidates3
                     Case "0"
 
                         ' A contact already on the list is not added twice.
-                        If Me.BindingSource1.Find("ContactId", arguments(1)) >= 0 Then Exit Sub
+                        If Me.BindingSource1.Find("ContactId", arguments(1)) >= 0 Then BindingSource1.ResumeBinding() : Exit Sub
 
                         If ListControl.AddCandidate(arguments(1)) Then
                             RefreshShortListToolStripMenuItem.PerformClick()
                         Else
+                            BindingSource1.ResumeBinding()
                             Exit Sub
                         End If
 
@@ -399,6 +402,7 @@ Partial Public Class ListCandidates3
                         ' The shortlist table is saved before the summary export is built from
                         ' Datasource.
                         Datasource.SaveTable("CandidatesList2")
+                        BindingSource1.ResumeBinding()
                         Dim tmp As String = RRdata.FileServer.ToTempFile(arguments(1))
                         If tmp Is Nothing Then Exit Sub
                         Dim ex As New ShortlistExport(Datasource)
@@ -406,6 +410,7 @@ Partial Public Class ListCandidates3
                         Exit Sub
 
                     Case Else
+                        BindingSource1.ResumeBinding()
                         Exit Sub
 
                 End Select
@@ -438,6 +443,7 @@ Partial Public Class ListCandidates3
 
             BindingSource4.EndEdit()
         End If
+        If BindingSource1.Current Is Nothing Then Exit Sub
         ListControl.NewInterview(BindingSource1.Current.item("ContactId"))
     End Sub
 
