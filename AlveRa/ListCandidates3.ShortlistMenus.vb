@@ -63,7 +63,7 @@ Partial Public Class ListCandidates3
             ' Rows.Find needs a primary key on Vacancies and returns Nothing when no row matches.
             Dim row As DataRow = dsData.Tables("Vacancies").Rows.Find(ListControl.JobNumber)
             If row Is Nothing Then Exit Sub
-            Dim _report As New vbReport.ReportDocument
+            Using _report As New vbReport.ReportDocument
             With _report
                 .DefaultPageSettings.Landscape = True
                 .SubTitleRight = ""
@@ -84,14 +84,15 @@ Partial Public Class ListCandidates3
                 .Columns.Add("Rejected", 750)
                 .Columns.Add("Accepted", 850)
             End With
-            Dim printPreview As New PrintPreviewDialog
+            Using printPreview As New PrintPreviewDialog
             With printPreview
                 .Document = _report
                 .WindowState = FormWindowState.Maximized
                 .ShowDialog()
             End With
+            End Using
             ' The report is disposed only after the preview dialog has closed.
-            _report.Dispose()
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
@@ -264,7 +265,7 @@ Partial Public Class ListCandidates3
         Clipboard.SetDataObject(Date.Today.ToString("dd MMM yyyy") + " " + DateTime.Now.ToShortTimeString + " " + RRdata.sShortUser + ":" + Environment.NewLine + Environment.NewLine)
         RichTextBox1.Paste()
         RichTextBox1.Modified = True
-        RichTextBox1.Select(24, 0)
+        RichTextBox1.Select(RichTextBox1.SelectionStart, 0)
         RichTextBox1.ScrollToCaret()
     End Sub
 
@@ -280,6 +281,8 @@ Partial Public Class ListCandidates3
         Me.WorkNoToolStripMenuItem.Text = ""
         Me.MobileNoToolStripMenuItem.Text = ""
         Me.SubLocationToolStripMenuItem.Text = ""
+        Me.mobileTel = ""
+        Me.workTel = ""
         Me.ContextMenuStrip1.Refresh()
         Me.ContextMenuStrip1.Update()
         If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
@@ -291,8 +294,8 @@ Partial Public Class ListCandidates3
         Me.WorkNoToolStripMenuItem.Text = "WorkTel: " + dtable.Rows(0).Item(0).ToString
         Me.MobileNoToolStripMenuItem.Text = "MobileTel: " + dtable.Rows(0).Item(1).ToString
         Me.SubLocationToolStripMenuItem.Text = "Sub Location: " + dtable.Rows(0).Item(2).ToString
-        ' These copies back the copy-to-clipboard items, which still hold the values from the last
-        ' time the menu opened.
+        ' These copies back the copy-to-clipboard items, which hold the values found when the menu
+        ' last opened.
         Me.mobileTel = dtable.Rows(0).Item(1).ToString
         Me.workTel = dtable.Rows(0).Item(0).ToString
         Me.ContextMenuStrip1.Refresh()
@@ -363,6 +366,7 @@ Partial Public Class ListCandidates3
 
     Private Sub ShowConsolidatedNotesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ShowConsolidatedNotesToolStripMenuItem.Click
         'Consolidate all the notes for this candidate
+        If BindingSource1.Current Is Nothing Then Exit Sub
         Dim listid As String = BindingSource1.Current("ShortlistId")
         If String.IsNullOrEmpty(listid) Then Exit Sub
         Dim sql As String = "SELECT Notes.Text FROM CandidatesList2 INNER JOIN Notes ON CandidatesList2.NotesId = Notes.NotesId Where ShortlistId='{0}' AND Text<>''"
@@ -371,7 +375,7 @@ Partial Public Class ListCandidates3
         Dim dt As DataTable = RRdata.DataServer.SQLQuery(sql)
         ' Only the first matching note is shown.
         If dt.Rows.Count = 0 Then Exit Sub
-        Dim dialog As New ShowNotes(dt(0)("Text").ToString)
+        Dim dialog As New ShowNotes(dt.Rows(0)("Text").ToString)
         dialog.ShowDialog()
         dialog.Dispose()
 
@@ -426,9 +430,10 @@ Partial Public Class ListCandidates3
         ' Contacts whose Embargoed value is null or 'false' are fetched; all others are left out.
         Dim sql As String = "SELECT Contacts.ContactId FROM Contacts INNER JOIN Collections ON Contacts.ContactId = Collections.ObjectId Where (Contacts.Embargoed is null or Contacts.Embargoed='false') AND Collections.ListId = '{0}'"
         'Choose List from which to fetch candidates
+        Dim ListDialog As ListSelection = Nothing
         Try
             Cursor.Current = Cursors.WaitCursor
-            Dim ListDialog As New ListSelection(OfficeObjectType.Contact)
+            ListDialog = New ListSelection(OfficeObjectType.Contact)
             ' Exit Sub inside the Try still runs Finally, so the cursor is reset.
             If ListDialog.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
             If String.IsNullOrEmpty(ListDialog.SelectedListId) Then Exit Sub
@@ -447,6 +452,7 @@ Partial Public Class ListCandidates3
             MessageBox.Show(ex.ToString)
         Finally
             Cursor.Current = Cursors.Default
+            If ListDialog IsNot Nothing Then ListDialog.Dispose()
         End Try
 
     End Sub
