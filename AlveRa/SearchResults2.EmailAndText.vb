@@ -184,7 +184,7 @@ Partial Public Class SearchResults2
                         ' once the dialog closes without Cancel. The ISO format with a literal T
                         ' keeps the date string independent of the local culture.
                         Datasource.CreateLog(0, id, "Text Message Sent: " & messageText.Replace("'", "''"), messageText.Replace("'", "''"), CInt(ActionType.SMS), DateTime.Now, "")
-                        RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contacts Set LastUpdate = '{0}' Where ContactId ='{1}'", Date.Now.ToString("yyyy-MM-ddTHH:mm:ss"), id.Replace("'", "''")))
+                        RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contacts Set LastUpdate = '{0}' Where ContactId ='{1}'", Date.Now.ToString("yyyy-MM-ddTHH:mm:ss", System.Globalization.CultureInfo.InvariantCulture), id.Replace("'", "''")))
                     Next
                 Catch socketEx As Sockets.SocketException
                     MessageBox.Show(My.Resources.Resources.NoDataService)
