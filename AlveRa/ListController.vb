@@ -310,7 +310,7 @@ Public Class ListController
 					' Columns not in the dataset table are ignored. Rows.Find below relies on
 					' OfferId being the primary key.
 					dsData.Merge(dt, True, MissingSchemaAction.Ignore)
-					Dim dr As DataRow = dsData.Tables("Offers").Rows.Find(dt(0)("OfferId").ToString)
+					Dim dr As DataRow = dsData.Tables("Offers").Rows.Find(dt.Rows(0)("OfferId").ToString)
 					dr("OfferStatus") = status
 					dr.EndEdit()
 				End If
@@ -352,12 +352,12 @@ Public Class ListController
 		Dim d As DialogResult = f.ShowDialog
 		f.Dispose()
 		If d = DialogResult.Cancel Then
+			drow.Delete()
 			dr("OfferId") = ""
 			dr.EndEdit()
 		Else
 			dr("OfferId") = drow(0).ToString
 		End If
-		dr("OfferId") = drow(0).ToString
 	End Sub
 
 	''' <summary>
@@ -702,6 +702,7 @@ Public Class ListController
 
 			If Not AddNewRecordToDB(drow) Then
 				MessageBox.Show("Error In saving New shortlisted candidate")
+				drow.AcceptChanges()
 				drow.SetAdded()
 			End If
 
@@ -889,9 +890,9 @@ Public Class ListController
 					Yes = "ja"
 					No = "nein"
 				Case "fr"
-					CVSent = "in Process"
-					Yes = "yes"
-					No = "no"
+					CVSent = "en cours"
+					Yes = "oui"
+					No = "non"
 			End Select
 			' Excel interop calls are made under en-US. The user's culture is restored in Finally,
 			' even when an error is shown.
@@ -1030,6 +1031,9 @@ Public Class ListController
 					' The row index i advances only on a "shortlist" field. Each candidate's block
 					' of fields in the template must therefore end with a shortlist field, or the
 					' next fields repeat the same candidate.
+					Do While i < CandL2.Rows.Count AndAlso CandL2.Rows(i).RowState = DataRowState.Deleted
+						i += 1
+					Loop
 					If i > CandL2.Rows.Count - 1 Then
 						' Once the rows run out, each further field is deleted along with the
 						' character before it, which removes unused template slots.
@@ -1564,13 +1568,16 @@ Public Class ListController
 						Dim dv As DataView = New DataView(dt)
 
 						' A CV is attached only if its file exists. The sent flag is then set on
-						' the dtShortlist row.
+						' the dtShortlist row and the CandidatesList2 row.
 						If RRdata.DataFiles.FileExists(dv(0)("Ref")) Then
 							emailer.AddAttachment(dv(0)("Ref").ToString, dr("ContactId").ToString, 27, jobId)
 							emailer.LogRecipient(dr("ContactId").ToString, "Candidate")
 							emailer.VacancyRef = jobId
 							Dim dr2 As DataRow = dsData.Tables("CandidatesList2").Rows.Find(dr("ShortListId"))
 							If dr2 Is Nothing Then Exit Sub
+							dr2("CVSent") = True
+							dr2("DateCVSent") = DateTime.Today
+							dr2.EndEdit()
 							dr("CVSent") = True
 							dr("DateCVSent") = DateTime.Today
 							Datasource.CreateLog(1, drVacancy(0), "CV of " + dr("DisplayName").ToString + " sent to Attached Client(s)", "", 0, DateTime.Now, "")
