@@ -48,7 +48,7 @@ Public Class ListVacancies
         Try
             ' Pending edits are offered for saving before the table is cleared and reloaded, since
             ' the reload throws away any unsaved row changes.
-            SaveChanges()
+            If Not SaveChanges() Then Exit Sub
 
             If bSaveChanges Then Datasource.Save()
 
@@ -110,6 +110,7 @@ Public Class ListVacancies
 
                 Me_row.Item("Segment") = s
                 Me_row.EndEdit()
+                Me_row.AcceptChanges()
             Next
 
             ' The handlers below index dvVacancies by grid row index, so the grid rows must keep
@@ -166,6 +167,8 @@ Public Class ListVacancies
                 Return False
 
             Case DialogResult.Yes
+                bSaveChanges = True
+                Return True
 
             Case DialogResult.No
                 bSaveChanges = False
@@ -349,7 +352,7 @@ Public Class ListVacancies
             RRdata.DisplayForms.ShowForm(GetType(Vacancy3), dvVacancies(iRow).Item("Company").ToString, dvVacancies(iRow).Item("JobNumber").ToString)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
         End Try
 
     End Sub
@@ -404,6 +407,7 @@ Public Class ListVacancies
                                     "Change User Name", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                     Dim dsSave As DataSet = dsData.GetChanges
                     RRdata.DataSave.SaveData(dsSave)
+                    dsData.AcceptChanges()
                     dsSave.Dispose()
                 End If
                 ' The list is reloaded whether or not the user saved. After a No, ShowListing's
@@ -541,8 +545,9 @@ Public Class ListVacancies
             Exit Sub
         End If
 
+        Dim rpt As vbReport.ReportDocument = Nothing
         Try
-            Dim rpt As New vbReport.ReportDocument
+            rpt = New vbReport.ReportDocument
             With rpt
 
                 .DefaultPageSettings.Landscape = True
@@ -578,14 +583,15 @@ Public Class ListVacancies
             End With
 
 
-            Dim dlg As New PrintPreviewDialog
-            dlg.Document = rpt
-            dlg.WindowState = FormWindowState.Maximized
-            dlg.ShowDialog()
+            Using dlg As New PrintPreviewDialog
+                dlg.Document = rpt
+                dlg.WindowState = FormWindowState.Maximized
+                dlg.ShowDialog()
+            End Using
             rpt.Dispose()
 
         Catch
-
+            If rpt IsNot Nothing Then rpt.Dispose()
             System.Windows.Forms.MessageBox.Show("Error in printing")
         End Try
     End Sub
