@@ -447,12 +447,13 @@ Public Class Listing2
 
             TabbedGroups1.Dispose()
 
-            ' Any exception earlier in this method skips the Close, since the outer catch ignores
-            ' it.
+            ' An exception earlier in this method skips this Close; the outer catch reports it
+            ' and closes the form.
             Me.Close()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
+            Me.Close()
         End Try
 
     End Sub
