@@ -566,9 +566,9 @@ Public Class ListSelection
         If Not String.IsNullOrEmpty(name) Then
             TreeView1.SelectedNode.Text = name
             selectedListName1 = name
-            ' The update matches on the old name alone, so every Collections row carrying that
-            ' name is renamed, whatever its ListId or item type.
-            Application.DataService.Datasave.SQLNonQuery(String.Format("Update Collections Set ListName = N'{0}' Where ListName = N'{1}'", SqlText(name), SqlText(oldName)))
+            ' The update matches on the old name and the list id, so only this list's rows are
+            ' renamed.
+            Application.DataService.Datasave.SQLNonQuery(String.Format("Update Collections Set ListName = N'{0}' Where ListName = N'{1}' AND ListId = '{2}'", SqlText(name), SqlText(oldName), SqlText(TreeView1.SelectedNode.Tag)))
             ShowListsInTree()
         End If
     End Sub

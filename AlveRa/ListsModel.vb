@@ -15,17 +15,21 @@ Public Class ListsModel
         ' The contact query is adjusted to the columns the Contacts table actually has. This runs
         ' once per instance, before any list is loaded.
         Dim dtChecks = RRdata.DataServer.SQLQuery("select Column_name from information_schema.COLUMNS where table_name ='Contacts' AND (Column_name='Embargoed' or Column_name='GDPRStatus')")
+        Dim hasEmbargoed As Boolean = False
         For Each dr As DataRow In dtChecks.Rows
             If String.Equals(dr(0).ToString, "Embargoed") Then
-                ' This Replace only takes effect if the search text matches the query text
-                ' exactly, spacing included. Editing the WHERE clause of getContactsList without
-                ' editing this string makes the Replace do nothing.
-                getContactsList = getContactsList.Replace("(Contacts.Embargoed is null or Contacts.Embargoed='false') AND", "")
+                hasEmbargoed = True
             End If
             ' Replace changes every occurrence of ContactStatus in the query text. The query holds
             ' it once, in the select list.
             If String.Equals(dr(0).ToString, "GDPRStatus") Then getContactsList = getContactsList.Replace("ContactStatus", "ContactStatus, GDPRStatus")
         Next
+        If Not hasEmbargoed Then
+            ' This Replace only takes effect if the search text matches the query text
+            ' exactly, spacing included. Editing the WHERE clause of getContactsList without
+            ' editing this string makes the Replace do nothing.
+            getContactsList = getContactsList.Replace("(Contacts.Embargoed is null or Contacts.Embargoed='false') AND", "")
+        End If
         Datasource = RSObjectModel.Application.ActiveDocument.DataObject
     End Sub
 
@@ -78,22 +82,22 @@ Public Class ListsModel
     End Property
 
     ''' <summary>
-    ''' The {0} placeholder takes the list name, not the list id. The ListItemId column must stay
+    ''' The {0} placeholder takes the list name and {1} the list id. The ListItemId column must stay
     ''' first because it becomes the primary key. AddLogsData writes into columns named by the
     ''' Id=240 settings rows, and a missing column throws, so each of those names must appear among
     ''' the aliased Check1 columns.
     ''' </summary>
     Private getContactsList As String = "SELECT Collections.ListItemId, Contacts.DisplayName, Contacts.FirstName, Contacts.LastName, Contacts.Company,Contacts.JobTitle, Contacts.Type, Contacts.Email, Contacts.Location, Contacts.SubLocation, Contacts.Sector, Contacts.City, Contacts.UserName, Contacts.CurrentSalary, Contacts.ContactId, Contacts.Descriptor, Address1, Address2, Address3,Postcode, Contacts.Newsletter, Contacts.Check1, Contacts.MobileTel, Department, DirectTel, WorkTel, HomeTel, ContactStatus, ContactSource, DateLastCalled, StarRating, CandidateRef, Discipline, LastMailShot, Collections.RegDate as DateAdded,
                                     Check1 as Spec, Check1 as 'Re-Contact', Check1 as 'Referral Call', Check1 as 'Account Development', Check1 as 'New Contact', Check1 as 'Reverse Recruit'
-                                    FROM Contacts INNER JOIN Collections ON Contacts.ContactId = Collections.ObjectId Where Collections.ItemType=0 AND (Contacts.Embargoed is null or Contacts.Embargoed='false') AND Collections.ListName = '{0}' Order By LastName"
+                                    FROM Contacts INNER JOIN Collections ON Contacts.ContactId = Collections.ObjectId Where Collections.ItemType=0 AND (Contacts.Embargoed is null or Contacts.Embargoed='false') AND Collections.ListName = '{0}' AND Collections.ListId = '{1}' Order By LastName"
     ''' <summary>
-    ''' The query is built from CurrentListName, so that property must be set before this is called.
+    ''' The query is built from CurrentListName and listId, so that property must be set before this is called.
     ''' </summary>
     Public Sub GetListContacts(ByVal listId As String, ByVal getLogsData As Boolean)
         Try
             Cursor.Current = Cursors.WaitCursor
             If dtList Is Nothing Then
-                Me.dtList = RSObjectModel.Application.DataService.DataServer.SQLQuery(String.Format(getContactsList, SqlText(CurrentListName)))
+                Me.dtList = RSObjectModel.Application.DataService.DataServer.SQLQuery(String.Format(getContactsList, SqlText(CurrentListName), SqlText(listId)))
                 ' The ListItemId key lets the Merge calls below and in Refresh update rows that
                 ' match instead of adding duplicates.
                 dtList.PrimaryKey = New DataColumn() {dtList.Columns(0)}
@@ -101,7 +105,7 @@ Public Class ListsModel
                 ' Clearing and merging keeps the same DataTable instance, so bindings and any
                 ' columns added by AddCoreCols survive a reload.
                 dtList.Rows.Clear()
-                dtList.Merge(RSObjectModel.Application.DataService.DataServer.SQLQuery(String.Format(getContactsList, SqlText(CurrentListName))))
+                dtList.Merge(RSObjectModel.Application.DataService.DataServer.SQLQuery(String.Format(getContactsList, SqlText(CurrentListName), SqlText(listId))))
             End If
             currentType1 = 0
             For Each dr As DataRow In dtList.Rows
@@ -247,7 +251,7 @@ Public Class ListsModel
 
     End Sub
     ''' <summary>
-    ''' Company lists are selected by ListId, while contact lists are selected by ListName.
+    ''' Company lists are selected by ListId, while contact lists are selected by ListName and ListId.
     ''' </summary>
     Private getCompanies As String = "SELECT Companies.CompanyId, Companies.CompanyName, Companies.Sector, Companies.CompanyStatus,Companies.Owner, Companies.RegDate, Companies.Country, Companies.Location, Companies.SubLocation,   Companies.Postcode,  Companies.Email, Companies.WebSite, Companies.TelNo, Collections.ListItemId, Collections.RegDate as DateAdded FROM Companies INNER JOIN Collections ON Companies.CompanyId = Collections.ObjectId Where Collections.ListId = '{0}' Order By CompanyName"
     Public Sub GetCompaniesList(ByVal listId As String)
@@ -328,6 +332,7 @@ Public Class ListsModel
             End If
             Return key
         Catch ex As Exception
+            Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
             MessageBox.Show(ex.ToString)
         End Try
         Return ""
@@ -400,6 +405,7 @@ Public Class ListsModel
             End Using
             Return True
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
             Return False
         Finally
             Cursor.Current = Cursors.Default
@@ -429,6 +435,7 @@ Public Class ListsModel
             Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
             Return True
         Catch ex As Exception
+            Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
             MessageBox.Show(ex.ToString)
             Return False
         Finally
@@ -451,6 +458,7 @@ Public Class ListsModel
             Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
             Return True
         Catch ex As Exception
+            Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
             MessageBox.Show(ex.ToString)
             Return False
         Finally
