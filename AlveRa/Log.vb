@@ -274,6 +274,7 @@ Public Class Log
                 hasLogdata = True
             End If
             Try
+                originalCulture = Threading.Thread.CurrentThread.CurrentCulture
                 Cursor.Current = (Cursors.WaitCursor)
                 Dim sql As String = "Insert Into LogItems(LogItemId, ItemId, LogDate, Subject, Type, ShortUser, " & _
                     "Icon, HasLogData, UserId, CompanyId) Values('{0}','{1}','{2}',N'{3}',{4},'{5}',{6},'{7}','{8}','{9}')"
@@ -300,17 +301,16 @@ Public Class Log
                     If Not RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format(sql, SqlText(itm.LogItemId), SqlText(itm.ItemId), _
                             Me.LogDate.ToString("yyyy-MM-ddTHH:mm:00"), _
                             Me.Subject.Replace("'", "''"), itm.LogType.ToString, SqlText(Me.ShortUser), Me.Icon.ToString, hasLogdata.ToString, _
-                            SqlText(Me.UserId), SqlText(Me.CompanyId.ToString), SqlText(logDataRef.ToString))) Then
+                            SqlText(Me.UserId), SqlText(Me.CompanyId), SqlText(logDataRef.ToString))) Then
 
                         MessageBox.Show("Error saving log")
                     End If
                 Next
 
-                Threading.Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
-
             Catch ex As Exception
                 MessageBox.Show(ex.ToString)
             Finally
+                Threading.Thread.CurrentThread.CurrentCulture = originalCulture
                 Cursor.Current = (Cursors.Default)
             End Try
         End If
