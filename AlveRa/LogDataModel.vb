@@ -100,6 +100,7 @@ Public Class LogDataModel
         drLog = dsData.Tables("LogItems").Rows.Find(logId)
         If drLog Is Nothing Then
             MessageBox.Show("Log not found")
+            Exit Sub
         End If
         itemId1 = drLog.Item("ItemId").ToString
         thisThread = Thread.CurrentThread
@@ -291,8 +292,6 @@ Public Class LogDataModel
                 Clipboard.SetText(logData1)
             End If
             DataSave.SQLNonQuery(String.Format("Update LogItems Set LogDataPath= N'{1}', HasLogData='true' Where LogItemId ='{0}'", logId.Replace("'", "''"), filepath.Replace("'", "''")))
-            Dim safeText As String = logData1.Replace("'", "''")
-            DataSave.SQLNonQuery(String.Format("Insert Into LogData (LogDataId, Text) Values('{0}', '{1}')", logId.Replace("'", "''"), safeText))
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         Finally
