@@ -69,7 +69,7 @@ Public Class Logger
         row(0) = key
         row("ItemId") = Id
         row("LogDate") = Now
-        row("Subject") = StringLimit(Subject, 500).Replace("'", "''")
+        row("Subject") = StringLimit(Subject, 500)
         row("Type") = iType
         row("ShortUser") = Application.ShortUser
         row("Icon") = icon
@@ -202,7 +202,7 @@ Public Class Logger
         Try
             Dim row As DataRow = table.NewRow
             row(0) = key
-            row("Text") = Datasource.StringLimit(logData.Replace("'", "''"), 3000)
+            row("Text") = Datasource.StringLimit(logData, 3000)
             row("SeqNo") = 0
             table.Rows.Add(row)
             Return key
