@@ -127,7 +127,7 @@ Public Class LoginForm1
                     'This ShortUser stuff can be deleted when all user passwords are in force.
                     'The first thing they will do is set a good password, and that will set their ShortUser
                     If sShortUser = "" Then
-                        Dim strUser() As String = row1("UserName").ToString.Trim.Split(" "c)
+                        Dim strUser() As String = row1("UserName").ToString.Trim.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
                         If strUser.Length = 1 Then
                             row1("ShortUser") = strUser(0).PadRight(5).Substring(0, 5).Trim
                         Else
@@ -136,9 +136,8 @@ Public Class LoginForm1
                         sShortUser = row1("ShortUser").ToString.Trim
                         row1.EndEdit()
                     End If
-                    RSObjectModel.Application.ShortUser = sShortUser
                     Dim currentVersion = "RS " & Application.ProductVersion.ToString
-                    If Not Equals(currentVersion, row1("RSClientVersion").ToString) Then
+                    If Not Equals(currentVersion, If(dtUsers.Columns.Contains("RSClientVersion"), row1("RSClientVersion").ToString, "")) Then
                         Dim s As String = $"Update Users Set RSClientVersion='{currentVersion.ToString.Replace("'", "''")}' where UserId='{userId.Replace("'", "''")}'"
                         DataSave.SQLNonQuery(s)
                     End If
@@ -146,6 +145,7 @@ Public Class LoginForm1
                 Catch
 
                 End Try
+                RSObjectModel.Application.ShortUser = sShortUser
 
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
@@ -155,7 +155,7 @@ Public Class LoginForm1
     Private Sub CreatePassword(userId As String)
         If dtServices.Select.Count(Function(p) p("ServiceType") = ServiceTypes.GetTempInvoice) = 0 Then Return
         Dim urow As DataRow = dtUsers.Rows.Find(userId)
-        urow("Password") = Date.Today.ToString("MMMyyyy").ToLower
+        urow("Password") = MakeTempPassword()
         urow.EndEdit()
         Try
             Cursor.Current = Cursors.WaitCursor
@@ -172,6 +172,18 @@ Public Class LoginForm1
                          urow("Password").ToString & Environment.NewLine &
                          Environment.NewLine & "Change it to a password of your choice from the Edit menu", "Mandatory Password Setting")
     End Sub
+    Private Function MakeTempPassword() As String
+        Const chars As String = "abcdefghjkmnpqrstuvwxyz23456789"
+        Dim bytes(9) As Byte
+        Using rng As System.Security.Cryptography.RandomNumberGenerator = System.Security.Cryptography.RandomNumberGenerator.Create()
+            rng.GetBytes(bytes)
+        End Using
+        Dim sb As New System.Text.StringBuilder
+        For Each b As Byte In bytes
+            sb.Append(chars(b Mod chars.Length))
+        Next
+        Return sb.ToString
+    End Function
     Private Function GetUserId(loginName As String) As String
         Dim dr As DataRow
 
