@@ -306,7 +306,6 @@ Public Class CandidateStatus
 
 		Catch
 			MyBase.OnPaintBackground(pevent)
-
 		End Try
 	End Sub
 
@@ -922,8 +921,13 @@ Public Class CandidateStatus
             app = CType(CreateObject("Word.Application", ""), Microsoft.Office.Interop.Word.Application)
 
             With app
-                doc = app.Documents.Open(letterList)
-                doc.Select()
+                Try
+                    doc = app.Documents.Open(letterList)
+                    doc.Select()
+                Catch
+                    CType(app, Microsoft.Office.Interop.Word._Application).Quit()
+                    Throw
+                End Try
                 app.Visible = True
             End With
 

@@ -1004,11 +1004,17 @@ Public Class ListController
 
 		Dim app As Microsoft.Office.Interop.Word.Application = CreateObject("Word.Application")
 
-		Dim doc As Microsoft.Office.Interop.Word.Document = app.Documents.Open(templatePath)
+		Dim doc As Microsoft.Office.Interop.Word.Document
+		Try
+			doc = app.Documents.Open(templatePath)
+			doc.Select()
+		Catch
+			CType(app, Microsoft.Office.Interop.Word._Application).Quit()
+			Throw
+		End Try
 
 		Dim selection As Microsoft.Office.Interop.Word.Selection
 
-		doc.Select()
 		app.Visible = True
 		Try
 

@@ -35,7 +35,9 @@ Public Class Mailer
         Try
             alTemplateList = RRdata.DataFiles.GetTemplatesList("Letters")
             If (alTemplateList Is Nothing) Then 'Then there is some problem with data service base path
+                MessageBox.Show("Data Service not available")
                 Me.Close()
+                Exit Sub
             End If
 
             dsData = DataSource.GetDataSet
@@ -49,7 +51,8 @@ Public Class Mailer
                 End If
             Next
 
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
             Close()
         End Try
 
@@ -97,10 +100,16 @@ Public Class Mailer
             Wd = CreateObject("Word.Application")
             Dim objDocs As Documents = Wd.Documents
 
-            Dim docRR = objDocs.Open(TempFilePath)
+            Dim docRR As Word.Document = Nothing
+            Try
+                docRR = objDocs.Open(TempFilePath)
 
-            Dd = docRR
-            Dd.Select()
+                Dd = docRR
+                Dd.Select()
+            Catch
+                CType(Wd, Word._Application).Quit()
+                Throw
+            End Try
             ' Word is shown before the fields are filled. This code never closes the document or
             ' quits Word, so the user keeps both afterwards.
             Wd.Visible = True
@@ -144,7 +153,8 @@ Public Class Mailer
             ' stays open.
             If (Dd.Fields.Count = 0) Then Exit Sub
 
-            For Each oField As Field In Dd.Fields
+            ' The fields are listed first, since typing over a field removes it from Dd.Fields.
+            For Each oField As Field In Dd.Fields.Cast(Of Field).ToList()
 
                 oField.Select()
                 Dim Selection As Selection = Wd.Selection
@@ -190,7 +200,7 @@ Public Class Mailer
                             End If
 
                         Case "NINumber", "CSCSNo", "PayRollNo", "Nationality" 'Candidates
-                            If ContactAccountsRow(ObjectToReplace).ToString <> "" Then
+                            If ContactAccountsRow IsNot Nothing AndAlso ContactAccountsRow(ObjectToReplace).ToString <> "" Then
                                 Selection.TypeText(ContactAccountsRow(ObjectToReplace).ToString)
                             Else
                                 Selection.Delete()
@@ -198,7 +208,7 @@ Public Class Mailer
                             End If
 
                         Case "StartDate", "DoB"
-                            If Not ContactAccountsRow.IsNull(ObjectToReplace) Then
+                            If ContactAccountsRow IsNot Nothing AndAlso Not ContactAccountsRow.IsNull(ObjectToReplace) Then
                                 ' Formatted as a two-digit day, short month name and four-digit
                                 ' year, independent of Word's own formatting.
                                 Selection.TypeText(CDate(ContactAccountsRow(ObjectToReplace)).ToString("dd MMM yyyy"))
@@ -305,11 +315,12 @@ Public Class Mailer
 
     Protected Overrides Sub OnPaintBackground(ByVal pevent As PaintEventArgs)
         Dim graph As Graphics = pevent.Graphics
-        ' Errors while painting, including a Nothing brush, are swallowed so that painting never
-        ' throws.
+        ' Errors while painting, including a Nothing brush, fall back to the default background
+        ' painting.
         Try
             graph.FillRectangle(fillBrush, 0, 0, Me.ClientSize.Width, Me.ClientSize.Height)
         Catch
+            MyBase.OnPaintBackground(pevent)
         End Try
     End Sub
 End Class
