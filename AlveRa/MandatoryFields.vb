@@ -101,6 +101,8 @@ Public Class MandatoryFields
             If dvMandatory.Count = 0 Then Return
 
             For Each drRow As DataRow In Datasource.ContactsTable.Rows
+                dr = Nothing
+                If drRow.RowState = DataRowState.Deleted Then Continue For
                 If drRow("Username").ToString = RSObjectModel.Application.LoginName OrElse RSObjectModel.Application.Settings.MandatoryToAll Then
                     ' When a MandatoryStatus is set, candidate contacts (type 2) are checked only
                     ' if their status matches it, while clients are always checked. If the setting
@@ -180,6 +182,7 @@ Public Class MandatoryFields
             If dvMandatory.Count = 0 Then Return
 
             For Each drCandidates In dsData.Tables("Candidates").Rows
+                If drCandidates.RowState = DataRowState.Deleted Then Continue For
                 ' Candidate rows are joined to contacts by primary key, and the name, status and
                 ' owner come from the contact row. A candidate with no matching contact is
                 ' skipped.
