@@ -34,6 +34,12 @@ Public Class MeetingEdit
         Else
             localDiaryRecord = True
         End If
+        If drItem Is Nothing Then
+            DialogResult = DialogResult.Cancel
+            Datasource = Nothing
+            Close()
+            Return
+        End If
         drContact = Datasource.ContactsTable.Rows.Find(drItem("ContactId").ToString)
         If drContact IsNot Nothing Then
             TextBox1.Text = drContact("DisplayName").ToString
