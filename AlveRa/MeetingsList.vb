@@ -57,7 +57,7 @@ Public Class MeetingsList
         RRdata.DiaryData.UpdateTables(True)
         ' This must run before the row count check, because the first call creates meetsTable.
         OnUserChanged(RSObjectModel.Application.LoginName)
-        If meetsTable.Rows.Count > 0 Then
+        If meetsTable IsNot Nothing AndAlso meetsTable.Rows.Count > 0 Then
             OnThisWeekClicked()
         End If
         AddHandler Datasource.OnCloseForms, AddressOf OnCloseForms
@@ -117,10 +117,11 @@ Public Class MeetingsList
                 ' The same meetsTable instance is cleared and refilled so the grid columns and the
                 ' TextBox binding made in SetCols stay attached to it. AcceptChanges leaves the
                 ' merged rows Unchanged.
+                Dim dt As DataTable = RRdata.DataServer.SQLQuery(String.Format(meetingRecords, date1.ToString("yyyy-MM-ddT00:00:00"), Replace(currentUser, "'", "''")))
+                BindingSource1.RemoveFilter()
                 meetsTable.Clear()
                 BindingSource1.ResetBindings(False)
                 BindingSource1.SuspendBinding()
-                Dim dt As DataTable = RRdata.DataServer.SQLQuery(String.Format(meetingRecords, date1.ToString("yyyy-MM-ddT00:00:00"), Replace(currentUser, "'", "''")))
                 dt.AcceptChanges()
                 meetsTable.Merge(dt)
                 dt.Dispose()
@@ -134,23 +135,23 @@ Public Class MeetingsList
     End Sub
     Private Sub OnTodayClicked()
         ' With no rows loaded, the current filter is left as it is.
-        If meetsTable.Rows.Count = 0 Then Exit Sub
+        If meetsTable Is Nothing OrElse meetsTable.Rows.Count = 0 Then Exit Sub
         ' DataView filters use * as the LIKE wildcard where the SQL query uses %. The day ends at
         ' 23:59:59 inclusive.
-        BindingSource1.Filter = String.Format("(ItemDate >= '{0}T00:00:00' AND ItemDate <= '{0}T23:59:59' AND Username like '{1}*')", Date.Today.ToString("yyyy-MM-dd"), currentUser)
+        BindingSource1.Filter = String.Format("(ItemDate >= '{0}T00:00:00' AND ItemDate <= '{0}T23:59:59' AND Username like '{1}*')", Date.Today.ToString("yyyy-MM-dd"), Replace(currentUser, "'", "''"))
         RSObjectModel.Application.ShowStatus(Me, BindingSource1.Count.ToString & " Meetings today")
         DataGridView1.Focus()
     End Sub
     Private Sub OnListAllClicked()
-        If meetsTable.Rows.Count = 0 Then Exit Sub
-        BindingSource1.Filter = String.Format("Username Like '{0}*'", currentUser)
+        If meetsTable Is Nothing OrElse meetsTable.Rows.Count = 0 Then Exit Sub
+        BindingSource1.Filter = String.Format("Username Like '{0}*'", Replace(currentUser, "'", "''"))
         RSObjectModel.Application.ShowStatus(Me, BindingSource1.Count.ToString & " All Meetings")
         DataGridView1.Focus()
     End Sub
     Private Sub OnThisWeekClicked()
         Dim start As Date
         Dim finish As Date
-        If meetsTable.Rows.Count = 0 Then Exit Sub
+        If meetsTable Is Nothing OrElse meetsTable.Rows.Count = 0 Then Exit Sub
         ' Every day but Sunday gives Monday to Saturday of the current week. On Sunday the range
         ' is today through the coming Saturday, seven days.
         Select Case Date.Today.DayOfWeek
@@ -177,23 +178,23 @@ Public Class MeetingsList
                 finish = Date.Today
         End Select
 
-        BindingSource1.Filter = String.Format("(ItemDate >= '{0}T00:00:00' AND ItemDate <= '{2}T23:59:59' AND Username like '{1}*')", start.ToString("yyyy-MM-dd"), currentUser, finish.ToString("yyyy-MM-dd"))
+        BindingSource1.Filter = String.Format("(ItemDate >= '{0}T00:00:00' AND ItemDate <= '{2}T23:59:59' AND Username like '{1}*')", start.ToString("yyyy-MM-dd"), Replace(currentUser, "'", "''"), finish.ToString("yyyy-MM-dd"))
         RSObjectModel.Application.ShowStatus(Me, BindingSource1.Count.ToString & " Meetings this week")
         DataGridView1.Focus()
     End Sub
     Private Sub OnThirtyClicked()
-        If meetsTable.Rows.Count = 0 Then Exit Sub
+        If meetsTable Is Nothing OrElse meetsTable.Rows.Count = 0 Then Exit Sub
         ' The range runs from today 00:00 to the end of day 30, which covers 31 calendar days
         ' including today.
         Dim finish As Date = Date.Today.Date.AddDays(30)
-        BindingSource1.Filter = String.Format("(ItemDate >= '{0}T00:00:00' AND ItemDate <= '{2}T23:59:59' AND Username like '{1}*')", Date.Today.ToString("yyyy-MM-dd"), currentUser, finish.ToString("yyyy-MM-dd"))
+        BindingSource1.Filter = String.Format("(ItemDate >= '{0}T00:00:00' AND ItemDate <= '{2}T23:59:59' AND Username like '{1}*')", Date.Today.ToString("yyyy-MM-dd"), Replace(currentUser, "'", "''"), finish.ToString("yyyy-MM-dd"))
         RSObjectModel.Application.ShowStatus(Me, BindingSource1.Count.ToString & " Meetings in the next 30 days")
         DataGridView1.Focus()
     End Sub
     Private Sub OnPreviousClicked()
-        If meetsTable.Rows.Count = 0 Then Exit Sub
+        If meetsTable Is Nothing OrElse meetsTable.Rows.Count = 0 Then Exit Sub
         ' Only meetings before today are listed, back to the 400 day cutoff applied by the query.
-        BindingSource1.Filter = String.Format("(ItemDate <= '{0}T00:00:00' AND Username like '{1}*')", Date.Today.ToString("yyyy-MM-dd"), currentUser)
+        BindingSource1.Filter = String.Format("(ItemDate <= '{0}T00:00:00' AND Username like '{1}*')", Date.Today.ToString("yyyy-MM-dd"), Replace(currentUser, "'", "''"))
         RSObjectModel.Application.ShowStatus(Me, BindingSource1.Count.ToString & " Meetings in the last 400 days")
         DataGridView1.Focus()
     End Sub
@@ -252,6 +253,7 @@ Public Class MeetingsList
             ' before hit testing.
             ht = MonthCalendar1.HitTest(MonthCalendar1.PointToClient(returnPoint).X, MonthCalendar1.PointToClient(returnPoint).Y)
             If ht.HitArea = System.Windows.Forms.MonthCalendar.HitArea.Date Then
+                If e.Data.GetData(DataFormats.CommaSeparatedValue) Is Nothing Then Exit Sub
                 Dim dropParams() As String = e.Data.GetData(DataFormats.CommaSeparatedValue).ToString.Split(","c)
                 ' Only payloads built by DataGridView1_MouseMove, which start with 5, are
                 ' accepted. Anything else dropped on a date is ignored.
@@ -262,12 +264,12 @@ Public Class MeetingsList
                 ' new date. If the id is not in the list, Find returns -1 and the indexer throws
                 ' into the Catch.
                 If Not drow Is Nothing Then
-                    drow.Item("ItemDate") = ht.Time
+                    drow.Item("ItemDate") = ht.Time.Date.Add(CDate(drow.Item("ItemDate")).TimeOfDay)
                     drow.Item("TaskCompleted") = False
                     drow.EndEdit()
                 End If
                 Dim index As Integer = BindingSource1.Find("DiaryItemId", DiaryItemId)
-                BindingSource1.Item(index).Item("ItemDate") = ht.Time
+                BindingSource1.Item(index).Item("ItemDate") = ht.Time.Date.Add(CDate(BindingSource1.Item(index).Item("ItemDate")).TimeOfDay)
                 BindingSource1.Item(index).Item("TaskCompleted") = False
                 BindingSource1.EndEdit()
             End If
