@@ -27,6 +27,24 @@ Public Class ExplorerSearchTests
     End Sub
 
     <Fact>
+    Public Sub WithPersonalViewsOnlyTheUsersOwnClientsAreListed()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Username) Values ('PV-1', 1, 'Ownview', 'Pat Ownview', 'Admin'), ('PV-2', 1, 'Ownview', 'Olly Ownview', 'Other')")
+        Dim view = Workspace.Contacts
+        RRdata.PersonalViewsOnly = True
+        Try
+            Assert.Empty(Workspace.Answering(Sub()
+                                                 view.ClientSelect()
+                                                 Workspace.Raise(view, "ToolStripMenuItem15_Click")
+                                                 view.ToolStripTextBox1.Text = "Ownview"
+                                                 Workspace.Raise(view, "Textbox1_KeyUp", Workspace.Enter())
+                                             End Sub))
+        Finally
+            RRdata.PersonalViewsOnly = False
+        End Try
+        Assert.Equal({"Pat Ownview"}, view.DataGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DisplayName").Value.ToString()))
+    End Sub
+
+    <Fact>
     Public Sub AllHotListsListsTheHotListedCompanies()
         RRdata.DataSave.SQLNonQuery("Insert Into Companies (CompanyId, CompanyName) Values ('HOT-C1', 'Hot One Ltd'), ('HOT-C2', 'Cold Ltd')")
         RRdata.DataSave.SQLNonQuery("Insert Into HotLists (HotListId, ObjectId, Username, Type) Values ('HC1', 'HOT-C1', 'Admin', 1)")
