@@ -162,6 +162,27 @@ Public Class EmailTests
         Assert.Equal({4}, Journal(Id(record)))
     End Sub
 
+    ' Outlook's sender leaves a result file per job in RSEmailer\Sent; the logger's pass logs and
+    ' stamps the recipients of every file it finds, not only of the last one.
+    <Fact>
+    Public Sub EveryOutlookResultFileOfAPassIsLogged()
+        RRdata.RSEmailerFolder = Path.Combine(Path.GetTempPath(), "Email.Tests.RSEmailer." & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(RRdata.RSEmailerFolder, "Sent"))
+        Dim people = {Candidate("Kit", "kit@example.com"), Candidate("Lou", "lou@example.com")}
+        For Each p In people
+            Dim details As New EmailerDetails With {.Subject = "Open day", .EMailsSent = 1}
+            details.Recipients.Add(New RSAddIn.Recipient With {.ContactId = Id(p), .Email = p.ContactsTable.Rows(0)("Email").ToString, .Descriptor = 2, .Send = True, .EmailSent = True})
+            File.WriteAllText(Path.Combine(RRdata.RSEmailerFolder, "Sent", Id(p) & ".json"), Newtonsoft.Json.JsonConvert.SerializeObject(details))
+        Next
+        Dim logger As New EMailLogger
+        Assert.Equal({"1 EMails with subject <Open day> sent via Outlook", "1 EMails with subject <Open day> sent via Outlook"}, Dialogs.Answering(Sub() logger.Process()))
+        For Each p In people
+            Assert.Single(RRdata.DataServer.SQLQuery(String.Format("Select * From LogItems Where ItemId = '{0}' And Type = 10", Id(p))).Rows)
+            Assert.False(IsDBNull(RRdata.DataServer.SQLQuery(String.Format("Select DateEmailed From Contacts Where ContactId = '{0}'", Id(p))).Rows(0)(0)))
+        Next
+        Assert.Empty(Directory.GetFiles(Path.Combine(RRdata.RSEmailerFolder, "Sent")))
+    End Sub
+
     ' SMTP Settings > OK keeps SMTP as the user's service (Settings row 50): the E-Mailer opened
     ' again is on SMTP and sends through the SMTP server.
     <Fact>
