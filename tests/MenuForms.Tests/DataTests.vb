@@ -117,6 +117,24 @@ Public Class DataTests
                        End Sub)
     End Sub
 
+    ' Two users may each keep a named list of the same name; opening one lists only its own contacts.
+    <Fact>
+    Public Sub ANamedListSharingAnotherUsersNameShowsOnlyItsOwnContacts()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName) Values ('HB1', 2, 'Hal Best', 'Best')")
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName) Values ('HB2', 2, 'Hope Bell', 'Bell')")
+        InDocumentArea(Sub()
+                           RSObjectModel.Application.LoginName = "Sue"
+                           Dim model As New ListsModel
+                           model.AddContactToList("HB2", "Hull buyers", model.CreateList("Hull buyers", "Private", "", 2))
+                           RSObjectModel.Application.LoginName = "Admin"
+                           model = New ListsModel
+                           Dim listId = model.CreateList("Hull buyers", "Private", "", 2)
+                           model.AddContactToList("HB1", "Hull buyers", listId)
+                           Assert.Empty(Dialogs.Answering(Sub() model.GetListContacts(listId, False)))
+                           Assert.Equal({"Hal Best"}, model.ListTable.Rows.Cast(Of DataRow).Select(Function(r) r("DisplayName").ToString))
+                       End Sub)
+    End Sub
+
     ' Named Lists' Transfer List to other Consultant on a company list gives it to the user chosen.
     <Fact>
     Public Sub ACompanyListIsTransferredToTheUserChosen()
