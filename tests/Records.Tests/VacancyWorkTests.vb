@@ -160,6 +160,21 @@ Public Class VacancyWorkTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
+    ' Switching My Vacancies to the closed ones and back saves nothing: the salary range that the
+    ' list shows in its Segment column is not written to the stored vacancy.
+    <Fact>
+    Public Sub SwitchingMyVacanciesToClosedAndBackLeavesTheVacanciesAsStored()
+        Dim job = Workspace.NewVacancy("Segment Sails", "Sailmaker", "30000")
+        RRdata.DisplayForms.ShowForm(GetType(Listing2), "My Vacancies", 3)
+        Dim vacancies = Shown(Of ListVacancies)(Workspace.Active(Of Listing2)())
+        Assert.Empty(Workspace.Answering(Sub()
+                                             vacancies.ToolStripButton4.PerformClick()
+                                             vacancies.ToolStripButton3.PerformClick()
+                                         End Sub))
+        Assert.Equal("", Workspace.Stored("Vacancies", $"JobNumber = '{job}'").Single()("Segment").ToString)
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
     ' The About page (setting 404, ShowWebNotesInTab) is saved as About.txt and read as about.txt.
     <Fact>
     Public Sub AVacancysWebNotesAboutPageShowsWhatWasSavedWhenReopened()
