@@ -34,6 +34,18 @@ Public Class SessionTests
         Assert.Equal(adminId, RRdata.userId)
     End Sub
 
+    ' A user with no short name yet, whose name holds a double space, logs in with its initials.
+    <Fact>
+    Public Sub ALogInGivesAUserWithoutAShortNameTheInitialsOfTheName()
+        RRdata.DataSave.SQLNonQuery("Insert Into Users (UserId, UserName, Password) Values ('U-JO', 'Jo  Stone', 'jopass')")
+        Try
+            Assert.Equal(DialogResult.OK, Dialogs.LogIn("Jo  Stone", "jopass").Result)
+            Assert.Equal("JS", RSObjectModel.Application.ShortUser)
+        Finally
+            Dialogs.LogIn("Admin", "admin")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub WhatsNewShowsTheNotesShippedWithTheProgram()
         Dim shown As String = Nothing
