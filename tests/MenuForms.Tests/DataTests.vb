@@ -96,6 +96,28 @@ Public Class DataTests
         RRdata.DiaryData.Save()
     End Sub
 
+    ' A login name with a quote in it still finds its due reminders.
+    <Fact>
+    Public Sub ADueReminderIsShownForALoginNameWithAQuote()
+        NewDiary()
+        RRdata.sLogInName = "Dan O'Neil"
+        Dim note As DataRow = RRdata.DiaryData.GetNewEntry
+        note("Type") = 0
+        note("Username") = "Dan O'Neil"
+        note("ItemDate") = Date.Now
+        note("Time") = "10:15"
+        note("Subject") = "Call Eve"
+        note("Reminder") = Date.Now.AddMinutes(-1)
+        RRdata.DiaryData.DiaryTable.Rows.Add(note)
+        Using main As New Form1
+            Assert.Empty(Dialogs.Answering(Sub() GetType(Form1).GetMethod("OnDiaryUpdate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, Nothing)))
+            Assert.Contains(main.ToolStripDropDownButton3.DropDownItems.Cast(Of ToolStripItem), Function(i) i.Text.StartsWith("Call Eve"))
+            main.ToolStripDropDownButton3.HideDropDown()
+        End Using
+        note.Delete()
+        RRdata.sLogInName = "Admin"
+    End Sub
+
     <Fact>
     Public Sub ANamedListIsMadeAndTakesContacts()
         RSObjectModel.Application.LoginName = "Admin"
