@@ -35,6 +35,20 @@ Public Class InterviewListTests
         Return seen
     End Function
 
+    ' The list opened on any day lists the interviews from the Monday it starts on (tomorrow on a Sunday).
+    <Fact>
+    Public Sub TheListShowsTheInterviewOnTheMondayItStartsOn()
+        Dim monday = Date.Today.AddDays(If(Date.Today.DayOfWeek = DayOfWeek.Sunday, 1, 1 - CInt(Date.Today.DayOfWeek)))
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName) Values ('CIL4', 2, 'Mona Day', 'Day')")
+        RRdata.DataSave.SQLNonQuery("Insert Into Vacancies (JobNumber, VacancyId, Status, Company, JobTitle) Values ('VIL4', 0, 0, 'Acme Ltd', 'Fitter')")
+        RRdata.DataSave.SQLNonQuery(String.Format("Insert Into Interviews (InterviewId, VacancyId, CandidateId, CandidateName, Company, Username, InterviewNo, InterviewDate) Values ('IL4', 'VIL4', 'CIL4', 'Mona Day', 'Acme Ltd', 'Admin', 1, '{0:yyyy-MM-dd} 09:00:00')", monday))
+        InDocumentArea(Sub()
+                           Dim list = CType(RRdata.DisplayForms.ShowForm(GetType(Interviews2), "Interview List"), Interviews2)
+                           list.BarButtonItem10.PerformClick()
+                           Assert.Contains("IL4", list.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("InterviewId").Value.ToString))
+                       End Sub)
+    End Sub
+
     ' 2nd+ Interview, its dialog OK'd: a second interview of the candidate for the vacancy, numbered 2, beside the first.
     <Fact>
     Public Sub SecondInterviewStoresTheNextInterviewOfTheCandidateForTheVacancy()
@@ -45,6 +59,28 @@ Public Class InterviewListTests
         Dim saved = RRdata.DataServer.SQLQuery("Select VacancyId, InterviewNo From Interviews Where CandidateId = 'CIL2' Order By InterviewNo").Rows
         Assert.Equal({"VIL2 1", "VIL2 2"}, saved.Cast(Of DataRow).Select(Function(r) r(0).ToString & " " & r(1).ToString))
         Assert.Equal("1", RRdata.DataServer.GetItem("Interviews", "IL2", "InterviewNo").ToString)
+    End Sub
+
+    ' Delete Interview, answered Yes, on a candidate with a call back and the interview's diary entry: the interview's entry goes, the call back stays.
+    <Fact>
+    Public Sub DeleteRemovesTheInterviewsDiaryEntryAndKeepsTheCallBack()
+        InDocumentArea(Sub()
+                           Dim list = Selected("IL5")
+                           Dim entry = Function(type As Integer, subject As String)
+                                           Dim d As DataRow = RRdata.DiaryData.GetNewEntry
+                                           d("Type") = type : d("Username") = "Admin" : d("ContactId") = "CIL5" : d("ItemDate") = Date.Today.AddDays(1) : d("Time") = "10:00" : d("Subject") = subject
+                                           RRdata.DiaryData.DiaryTable.Rows.Add(d)
+                                           Return d
+                                       End Function
+                           Dim callBack = entry(3, "Call Ian")
+                           Dim interview = entry(5, "Interview for Ian Terview at Acme Ltd")
+                           Dialogs.Handling(Sub(f) If Dialogs.MessageText(f) IsNot Nothing Then f.DialogResult = DialogResult.Yes, Sub() list.BarButtonItem8.PerformClick())
+                           Dim gone = Function(r As DataRow) r.RowState = DataRowState.Deleted OrElse r.RowState = DataRowState.Detached
+                           Dim removed = {gone(callBack), gone(interview)}
+                           If Not gone(callBack) Then callBack.Delete()
+                           If Not gone(interview) Then interview.Delete()
+                           Assert.Equal({False, True}, removed)
+                       End Sub)
     End Sub
 
     ' Show/Change Status on the interview's candidate, Offered ticked and OK'd: the candidate's shortlist row is offered.
