@@ -28,6 +28,24 @@ Public Class SalesTests
         Assert.Equal("3", RRdata.DataServer.SQLQuery("Select Type From HotLists Where ObjectId = 'SC1' And Username = 'Admin'").Rows.Cast(Of DataRow).Single()(0).ToString)
     End Sub
 
+    ' Sales Calls: Hot List shows the user's hot list; a client dragged onto it is saved with the
+    ' list under its own id when the tab is closed.
+    <Fact>
+    Public Sub AClientDroppedOnTheHotListIsSavedInTheCallListUnderItsId()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, FirstName, LastName) Values ('HL1', 1, 'Hal Hot', 'Hal', 'Hot'), ('HL2', 1, 'Dot Drop', 'Dot', 'Drop')")
+        RRdata.DataSave.SQLNonQuery("Insert Into HotLists (HotListId, ObjectId, Username, UserId, Type) Values ('HLK1', 'HL1', 'Admin', 'U1', 0)")
+        InDocumentArea(Sub()
+                           Dim calls = SalesCalls()
+                           calls.Controller.GetHotList()
+                           Dim onDragDrop = GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                           onDragDrop.Invoke(Grid(calls), {New DragEventArgs(New DataObject(DataFormats.CommaSeparatedValue, "0,HL2"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
+                           Dim page = CType(calls.Parent, Crownwood.DotNetMagic.Controls.TabPage)
+                           Assert.Equal({"Do you want to save the current call list ?"}, Dialogs.Answering(Sub() Assert.True(Workspace.Controller.CloseTabPage(page))))
+                           page.Dispose()
+                       End Sub)
+        Assert.Equal({"HL1", "HL2"}, RRdata.DataServer.SQLQuery("Select ObjectId From HotLists Where Type = 2 And Username = 'Admin' Order By ObjectId").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+    End Sub
+
     ' Organiser, as its drop handlers call the board's model (OrganiserMain's Load reaches the main
     ' window's default instance, so the form itself is not built here): a candidate dragged in joins
     ' the board unassigned, and its tile dropped on the Available stage is saved there.
