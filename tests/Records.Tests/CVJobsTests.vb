@@ -47,6 +47,15 @@ Public Class CVJobsTests
     End Sub
 
     <Fact>
+    Public Sub ACVOfAnotherTypeTheFileServerRefusesStaysInNewCVs()
+        ' a folder of the CV's name where the file server would put it
+        RRdata.DataFiles.SaveStringToFile("", $"CVDatabase\{Date.Today:MMyyyy}\lena_lost.ppt\taken")
+        Dim made = CreateCandidate("lena_lost.ppt", "Lena Lost")
+        Assert.True(File.Exists(made.File))
+        Assert.DoesNotContain("Cannot create candidate from CV from this file type - file transfered to CV database", made.Seen)
+    End Sub
+
+    <Fact>
     Public Sub ACVInTheDatabaseIsFoundByItsText()
         Parser(Date.Today.AddDays(-1))
         CreateCandidate("sid_searcher.txt", "Sid Searcher" & vbLf & "Crane driver, Xylophonist")

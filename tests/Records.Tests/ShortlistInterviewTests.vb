@@ -26,4 +26,19 @@ Public Class ShortlistInterviewTests
         Assert.Equal("Meet at the yard", opened)
         Assert.True(Workspace.CloseActive())
     End Sub
+
+    <Fact>
+    Public Sub AVacancyDroppedOnACandidateLogsTheCandidatesName()
+        Dim candidate = Workspace.NewContact(2, "Owen", "O'Hara")
+        Workspace.CloseActive()
+        Dim job = Workspace.NewVacancy("Quay Bakery", "Baker")
+        RRdata.DisplayForms.ShowForm(GetType(Contact2), "Owen O'Hara", candidate.Id, 2)
+        candidate = Workspace.Active(Of Contact2)()
+        ' a vacancy dragged onto the candidate's Personal panel, and Yes to adding to its shortlist
+        Dim drop As New DataObject(DataFormats.CommaSeparatedValue, $"1,{job}")
+        Workspace.Answering(Sub() Workspace.Raise(candidate.PersonalPanel, "Panel1_DragDrop", New DragEventArgs(drop, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy), Workspace.Part(Of Panel)(candidate.PersonalPanel, "Panel1")))
+        Assert.Contains("Owen O'Hara added to candidates short list", Workspace.Stored("LogItems", $"ItemId = '{job}'").Select(Function(r) r("Subject").ToString))
+        Assert.Equal("Owen O'Hara", Workspace.Stored("CandidatesList2", $"JobNumber = '{job}'").Single()("DisplayName"))
+        Workspace.Answering(Sub() Workspace.CloseActive())
+    End Sub
 End Class
