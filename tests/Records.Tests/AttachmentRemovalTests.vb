@@ -33,6 +33,18 @@ Public Class AttachmentRemovalTests
         Assert.Empty(Workspace.Stored("Attachments", $"Id = '{window.Id}'"))
     End Sub
 
+    ' A plain file attachment (type 1) dragged from another record's Attachments tab and dropped on this one.
+    <Fact>
+    Public Sub APlainFileDroppedFromAnotherAttachmentListStaysAPlainFile()
+        Dim window = Workspace.NewContact(2, "Drew", "Dropped")
+        window.TabControl1.TabPages.Item("Attachments").Selected = True
+        Dim attachments = CType(window.TabControl1.TabPages.Item("Attachments").Control, C3Attachment)
+        Dim dragged As New DataObject(DataFormats.CommaSeparatedValue, "3,Vacancies\Files\X1\drew_note.txt,,drew_note.txt")
+        Assert.Empty(Workspace.Answering(Sub() Workspace.Raise(attachments, "DataGridView1_DragDrop", New DragEventArgs(dragged, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))))
+        Assert.True(Workspace.CloseActive())
+        Assert.Equal({"1"}, Workspace.Stored("Attachments", $"Id = '{window.Id}'").Select(Function(r) r("AttachmentType").ToString))
+    End Sub
+
     <Fact>
     Public Sub MakeCVPublicFromTheOverflowClosesIt()
         Dim attachments = AttachedOne(Workspace.NewContact(2, "Olive", "Overflow"), "olive_cv.txt")
