@@ -432,13 +432,12 @@ Public Class ListsModel
                 Dim text As String = String.Format("Update Contacts Set AgreedToEmail='false' Where ContactId='{0}'", SqlText(contactId))
                 RRdata.DataSave.SQLNonQuery(text)
             End If
-            Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
             Return True
         Catch ex As Exception
-            Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
             MessageBox.Show(ex.ToString)
             Return False
         Finally
+            Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
             Cursor.Current = Cursors.Default
         End Try
     End Function
@@ -455,13 +454,12 @@ Public Class ListsModel
             End If
             Thread.CurrentThread.CurrentCulture = CultureInfo.CreateSpecificCulture("en-US")
             RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format(insertTxt, RSObjectModel.Application.Factory.GetStringKey, SqlText(RSObjectModel.Application.LoginName), SqlText(TeamId), "Private", SqlText(listName), Date.Today.ToString("yyyy-MM-ddT00:00:00"), SqlText(companyId), SqlText(listId)))
-            Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
             Return True
         Catch ex As Exception
-            Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
             MessageBox.Show(ex.ToString)
             Return False
         Finally
+            Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
             Cursor.Current = Cursors.Default
         End Try
     End Function
