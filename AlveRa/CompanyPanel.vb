@@ -79,7 +79,7 @@ Partial Public Class CompanyPanel
 
         ' LinkLabel11 is disabled and TextBox6 gets location autocomplete only when none of these
         ' three conditions holds.
-        If CType(RSObjectModel.Application.Settings, Settings).IsCoreCompany Or CType(RSObjectModel.Application.Settings, Settings).IsDradeLioGroup Or RRdata.dtSettings.Select.Count(Function(p) p("Id") = 165) > 0 Then
+        If LocationLinkAllowed() Then
             LinkLabel11.Enabled = True
         Else
             LinkLabel11.Enabled = False
@@ -150,8 +150,15 @@ Partial Public Class CompanyPanel
             CheckBox1.Enabled = False
         End If
         TextBox1.ReadOnly = True
-        LinkLabel11.Enabled = Not ReadOnlyUser AndAlso (CType(RSObjectModel.Application.Settings, Settings).IsCoreCompany Or CType(RSObjectModel.Application.Settings, Settings).IsDradeLioGroup Or RRdata.dtSettings.Select.Count(Function(p) p("Id") = 165) > 0)
+        LinkLabel11.Enabled = Not ReadOnlyUser AndAlso LocationLinkAllowed()
     End Sub
+
+    ''' <summary>
+    ''' The Location link is offered when any of these three conditions holds.
+    ''' </summary>
+    Private Function LocationLinkAllowed() As Boolean
+        Return CType(RSObjectModel.Application.Settings, Settings).IsCoreCompany Or CType(RSObjectModel.Application.Settings, Settings).IsDradeLioGroup Or RRdata.dtSettings.Select.Count(Function(p) p("Id") = 165) > 0
+    End Function
     Private Sub OnOpenCompany(ByVal Id As String)
         Try
             Dim dr As DataRow
