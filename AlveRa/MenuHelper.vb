@@ -131,8 +131,8 @@ Public Class MenuHelper
             SectorID = ""
         End If
 
-        ' The trailing * makes this a prefix match: an id of 1 would also match 10 and 12.
-        dv.RowFilter = String.Format("SectorId LIKE '{0}*'", SectorID)
+        ' A known id is matched exactly; an empty id keeps the LIKE '*' filter.
+        dv.RowFilter = If(SectorID = "", "SectorId LIKE '*'", String.Format("SectorId = '{0}'", SectorID))
         dv.RowStateFilter = DataViewRowState.CurrentRows
         dv.Sort = "JobTitle ASC"
         Return dv
@@ -149,9 +149,9 @@ Public Class MenuHelper
             SectorID = ""
         End If
 
-        ' Same prefix match as JobTitles; an unknown sector leaves every row with a SectorId
-        ' visible.
-        dv.RowFilter = String.Format("SectorId LIKE '{0}*'", SectorID)
+        ' As in JobTitles, a known id is matched exactly; an unknown sector leaves every row with a
+        ' SectorId visible.
+        dv.RowFilter = If(SectorID = "", "SectorId LIKE '*'", String.Format("SectorId = '{0}'", SectorID))
         dv.Sort = "Segment ASC"
         Return dv
     End Function
