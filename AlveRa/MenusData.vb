@@ -278,9 +278,6 @@ Public Class MenusData
                 filter = ""
 
             Case 38 'Disciplines
-                currentTable = "Skills"
-                showColumn = "Skill"
-                skillType = 2
 
                 'parentName contains Employee work titles. Need to get the Discipline.
                 Dim dicView As DataView = RRdata.menuSource.Disciplines
@@ -293,6 +290,9 @@ Public Class MenusData
                 If dicView.Count = 0 Then Exit Sub
                 sectorId = dicView.Item(0).Item(0)
                 filter = String.Format("SkillType=2 AND SectorId = '{0}'", sectorId)
+                currentTable = "Skills"
+                showColumn = "Skill"
+                skillType = 2
 
 
             Case 39 'Job titles
@@ -627,6 +627,15 @@ Public Class MenusData
                 Select Case currentTable
                     Case "Titles", "Locations", "Counties", "Countries"
                         dr(1) = i
+                    Case "Disciplines", "Sectors"
+                        dr(1) = i
+                    Case "LogNotes2"
+                        dr(1) = i
+                        dr(2) = itemType
+                    Case "SkillAliases"
+                        dr("SkillId") = currentSkillId
+                        dr("SkillAlias") = i
+                        dr("CaseSensitive") = False
                     Case "Status", "Types"
                         dr(1) = itemType
                         dr(2) = i
@@ -646,8 +655,8 @@ Public Class MenusData
             ' stops the loop, but rows already added stay.
             MenusController1.ResetMenusTree(currentTable)
 
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
 
     End Sub
@@ -703,12 +712,13 @@ Public Class MenusData
 
             If OpenFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
             ' ReadXml merges the file's tables and rows into the existing CustomTables dataset.
-            ' Read errors are swallowed by the empty Catch.
+            ' Read errors are reported by the Catch.
             CType(RSObjectModel.Application.CustomTables, DataSet).ReadXml(OpenFileDialog1.FileName)
 
             MenusController1.ResetMenusTree("")
 
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         Finally
             OpenFileDialog1.Dispose()
         End Try
