@@ -209,6 +209,7 @@ Public Class MenusMain
                         CloseDown()
                         Return True
                     Case DialogResult.Cancel
+                        AddHandler RSObjectModel.Application.OnSetStyle, AddressOf Me.OnUIStyleSelected
                         Return False
                 End Select
             Else
