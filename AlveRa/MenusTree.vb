@@ -256,6 +256,7 @@ Public Class MenusTree
             Dim n As TreeNode = TreeView1.SelectedNode
             If CInt(n.Tag) <> -1 Then
                 MessageBox.Show("Please select a Sector to delete")
+                Exit Sub
             End If
             If MessageBox.Show(String.Format("Are you sure you want to delete the '{0}' Sector", n.Text), "Delete Sector", MessageBoxButtons.YesNo) = DialogResult.Yes Then
                 MenusController1.DeleteSector(n.Text)
@@ -469,7 +470,6 @@ Public Class MenusTree
     End Sub
 
     Private Sub OutputDiaryTableToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OutputDiaryTableToolStripMenuItem.Click
-        RemoveHandler OutputDiaryTableToolStripMenuItem.Click, AddressOf OutputDiaryTableToolStripMenuItem_Click
         Try
             If Not RSObjectModel.Application.Settings.IsAdministrator Then Exit Sub
 
