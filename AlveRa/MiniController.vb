@@ -69,10 +69,13 @@ Public Class MiniController
     ''' </summary>
     Public Sub SearchItem(ByVal field As String, ByVal oper As String, ByVal value As String, ByVal searchType As String)
 
-        If searchNames.Contains(field) Then
-            searchNames(field) += 1
+        Dim nameKey As String = field
+        If searchType = "Proximity" Then nameKey = "Proximity"
+        If searchType = "CVText" Then nameKey = "CVSearch"
+        If searchNames.Contains(nameKey) Then
+            searchNames(nameKey) += 1
         Else
-            searchNames.Add(field, 1)
+            searchNames.Add(nameKey, 1)
 
         End If
 
@@ -142,9 +145,9 @@ Public Class MiniController
             Case "Proximity"
                 item = New SearchItem2
                 With item
-                    ' The name is built from "Proximity" rather than field, but the counter is
-                    ' still keyed by field.
-                    .Name = "Proximity" & searchNames(field).ToString
+                    ' The name is built from "Proximity" rather than field, and the counter is
+                    ' keyed the same way.
+                    .Name = "Proximity" & searchNames("Proximity").ToString
                     .SearchItemId = RSObjectModel.Application.Factory.GetStringKey
                     .SearchId = search1.SearchId
                     .SearchType = "Proximity"
@@ -179,7 +182,7 @@ Public Class MiniController
 
                 item = New SearchItem2
                 With item
-                    .Name = "CVSearch" & searchNames(field).ToString
+                    .Name = "CVSearch" & searchNames("CVSearch").ToString
                     .SearchItemId = RSObjectModel.Application.Factory.GetStringKey
                     .SearchId = search1.SearchId
                     .SearchType = "CVs"
@@ -193,9 +196,8 @@ Public Class MiniController
                 End With
                 newSearch.Controller.SearchItems.Add(item)
                 If search1.SearchString = "" Then
-                    ' The first term is written as the literal CVSearch1. This matches item.Name
-                    ' only while this field's count is 1.
-                    search1.SearchString = "CVSearch1"
+                    ' The first term is the item's own name.
+                    search1.SearchString = item.Name
                 Else
                     If isANDSet Then
                         search1.SearchString &= " AND " & item.Name
