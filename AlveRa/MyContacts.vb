@@ -75,7 +75,7 @@ Public Class MyContacts
         personalTab = leaf1.TabPages.Add(New Crownwood.DotNetMagic.Controls.TabPage("Personal", Personal))
 
         seq2.Space = 29
-        TabbedGroups1.RootSequence.Space = 71
+        seq1.Space = 71
         ' Applies the Space values only after every page has been added.
         TabbedGroups1.RootSequence.Reposition()
 
@@ -211,6 +211,8 @@ Public Class MyContacts
             End If
 
         Catch ex As Exception
+
+            MessageBox.Show(ex.ToString)
 
         Finally
             Cursor.Current = Cursors.Default
