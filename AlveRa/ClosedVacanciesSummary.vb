@@ -75,8 +75,8 @@ Public Class ClosedVacanciesSummary
                     ' still the user's own at this point.
                     .RegDate = CDate(row("RegDate").ToString())
                     .Currency = row("Currency2").ToString()
-                    ' A null fee is written as 0.00.
-                    If row.IsNull("PaymentTerms") Then
+                    ' A null or non-numeric fee is written as 0.00.
+                    If row.IsNull("PaymentTerms") OrElse Not IsNumeric(row("PaymentTerms")) Then
                         .FeeAmount = 0
                     Else
                         .FeeAmount = CDec(row("PaymentTerms"))

@@ -100,8 +100,8 @@ Public Class OpenVacanciesSummary
                     .Currency = row("Currency2").ToString
                     .JobStatus = row("JobStatus").ToString
 
-                    ' The fee shown comes from PaymentTerms, and a null value counts as 0.
-                    If row.IsNull("PaymentTerms") Then
+                    ' The fee shown comes from PaymentTerms, and a null or non-numeric value counts as 0.
+                    If row.IsNull("PaymentTerms") OrElse Not IsNumeric(row("PaymentTerms")) Then
                         .FeeAmount = 0D
                     Else
                         .FeeAmount = CDec(row("PaymentTerms"))

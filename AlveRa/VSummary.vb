@@ -119,8 +119,8 @@ Public Class VSummary
     End Property
     Private feeAmount1 As Decimal
     ''' <summary>
-    ''' This is filled from the PaymentTerms column and is 0 when that column is null. It is written
-    ''' with two decimals.
+    ''' This is filled from the PaymentTerms column and is 0 when that column is null or not a
+    ''' number. It is written with two decimals.
     ''' </summary>
     Public Property FeeAmount() As Decimal
 
