@@ -94,13 +94,15 @@ Public Class OrgChart
         End If
         ShowChart()
 
-        ' Read-only users get the whole toolbar disabled, and drops are refused.
+        ' Read-only users get the whole toolbar and the context menu disabled, and drops are refused.
         If Datasource.IsReadOnlyUser(Id) Then
             ToolStrip1.Enabled = False
             PictureBox1.AllowDrop = False
+            ContextMenuStrip1.Enabled = False
         Else
             ToolStrip1.Enabled = True
             PictureBox1.AllowDrop = True
+            ContextMenuStrip1.Enabled = True
         End If
     End Sub
 
@@ -125,7 +127,11 @@ Public Class OrgChart
             Dim row As DataRow
 
             topContact = ""
+            Dim oldImage As System.Drawing.Image = PictureBox1.Image
             PictureBox1.Image = Nothing
+            If oldImage IsNot Nothing Then oldImage.Dispose()
+            If myTree IsNot Nothing Then myTree.Dispose()
+            myTree = Nothing
 
             ' The tree data is rebuilt from scratch on every redraw.
             If dtTree IsNot Nothing Then dtTree.Dispose()
@@ -180,6 +186,7 @@ Public Class OrgChart
 
             For Each row In Datasource.ContactsTable.Rows
                 If row.RowState = DataRowState.Deleted Then Continue For
+                If row.Item("CompanyId").ToString <> currentCompany Then Continue For
                 row.Item("ChartParent") = Nothing
                 row.EndEdit()
             Next
@@ -236,6 +243,7 @@ Public Class OrgChart
 
                     If mode = 0 Then
                         ' add mode - add the contact below the Node
+                        If IsInSubtree(parent, Vars(1).ToString) Then Exit Sub
                         Row("ChartParent") = parent
                         If Row("CompanyId").ToString = "" Then
                             Row("CompanyId") = currentCompany
@@ -288,6 +296,17 @@ Public Class OrgChart
             MessageBox.Show(ex.ToString)
         End Try
     End Sub
+
+    Private Function IsInSubtree(ByVal id As String, ByVal rootId As String) As Boolean
+        Dim row As DataRow
+        Do While Not String.IsNullOrEmpty(id) AndAlso id <> "XXX"
+            If id = rootId Then Return True
+            row = Datasource.FindContact(id)
+            If row Is Nothing Then Return False
+            id = row("ChartParent").ToString
+        Loop
+        Return False
+    End Function
 
     Private Function GetSelectedId(ByVal point As Point) As String
         Dim node As XmlNode
@@ -356,6 +375,13 @@ Public Class OrgChart
 
         Dim row As DataRow = Datasource.FindContact(node)
         If row IsNot Nothing Then
+            If topContact <> "" AndAlso topContact <> node Then
+                Dim oldTop As DataRow = Datasource.FindContact(topContact)
+                If oldTop IsNot Nothing Then
+                    oldTop("ChartParent") = node
+                    oldTop.EndEdit()
+                End If
+            End If
             row("ChartParent") = "XXX"
             row.EndEdit()
             ShowChart()
