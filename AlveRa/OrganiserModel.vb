@@ -312,6 +312,7 @@ Public Class OrganiserModel
         Finally
             Cursor.Current = Cursors.Default
         End Try
+        Return status
     End Function
 
 #End Region
@@ -321,9 +322,9 @@ Public Class OrganiserModel
     Public Sub UpdateCollectionsStatus(index As Integer, status As String)
         Try
             Cursor.Current = Cursors.WaitCursor
-            ' index is a position in CandidateList, placeholders included. The update is not
+            ' index is a position in CandidateList, placeholders included. The update is
             ' limited to the current login.
-            Dim sqlUpdate = $"Update Collections Set Status='{SqlText(status)}' Where ObjectId= '{SqlText(CandidateData(index).ContactId)}' AND ItemType=5"
+            Dim sqlUpdate = $"Update Collections Set Status='{SqlText(status)}' Where ObjectId= '{SqlText(CandidateData(index).ContactId)}' AND ItemType=5 AND Username='{SqlText(Application.LoginName)}'"
             RRdata.DataSave.SQLNonQuery(sqlUpdate)
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
@@ -357,10 +358,11 @@ Public Class OrganiserModel
 
     Public Sub RemoveCandidate(ByVal contactId As String)
         Dim str As String
-        ' This is not limited to the current login, so the contact leaves every user's board.
-        ' CandidateData is not changed here.
-        str = $"Delete From Collections Where ItemType=5 AND ObjectId='{SqlText(contactId)}'"
+        ' This is limited to the current login, so the contact leaves only this user's board.
+        ' The contact is also taken out of CandidateData.
+        str = $"Delete From Collections Where ItemType=5 AND ObjectId='{SqlText(contactId)}' AND Username='{SqlText(Application.LoginName)}'"
         RRdata.DataSave.SQLNonQuery(str)
+        CandidateData.RemoveAll(Function(x) x.ContactId = contactId)
     End Sub
 
     Public Sub SendText(contactId As String, index As Integer)
