@@ -56,7 +56,7 @@ Public Class OutLookInterface
                 ' The grid is read-only, so row values change only through the menus and code in
                 ' this form.
                 .ReadOnly = True
-                .AllowUserToDeleteRows = True
+                .AllowUserToDeleteRows = False
                 .AllowUserToAddRows = False
                 .AllowDrop = True
                 .AutoResizeColumns()
@@ -299,7 +299,8 @@ Public Class OutLookInterface
                 RSObjectModel.Application.ShowStatus(Me, dtEntries.Rows.Count.ToString & " Attachments in " & Folder.Name)
                 ShowAttachments(Folder)
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         Finally
             Cursor.Current = Cursors.Default
         End Try
@@ -394,7 +395,9 @@ Public Class OutLookInterface
 
         dtEntries.Clear()
         Try
-            For Each mItem In Folder.Items
+            For Each oItem As Object In Folder.Items
+                If Not TypeOf oItem Is Outlook.MailItem Then Continue For
+                mItem = CType(oItem, Outlook.MailItem)
                 If mItem.Attachments.Count > 0 Then
                     For AttCount = 1 To mItem.Attachments.Count
                         ' An attachment that cannot be read is skipped, and the rest of the
@@ -440,7 +443,9 @@ Public Class OutLookInterface
             End If
             ' Mail items are matched by sender name and attachment file name. Every match is saved
             ' under the same saveName, so a later match overwrites an earlier file.
-            For Each mItem In Folder.Items
+            For Each oItem As Object In Folder.Items
+                If Not TypeOf oItem Is Outlook.MailItem Then Continue For
+                mItem = CType(oItem, Outlook.MailItem)
                 If (mItem.SenderName IsNot System.DBNull.Value AndAlso
                     mItem.SenderName = dv("SenderName")) Then
                     If mItem.Attachments.Count > 0 Then
@@ -682,20 +687,20 @@ Public Class OutLookInterface
     Public Function CloseQuery() As Boolean
         Dim d As DialogResult
         Try
+            ' AddContact only adds rows to dsData. Nothing is written until the user answers Yes
+            ' here.
+            If dsData.HasChanges Then
+                d = MessageBox.Show("Do you want to save the imported contacts to database ?", "Outlook Import", MessageBoxButtons.YesNoCancel)
+                If d = Windows.Forms.DialogResult.Cancel Then Return False
+                If d = Windows.Forms.DialogResult.Yes Then
+                    DataSource.Save()
+                End If
+            End If
             ' Unhooking stops the application-wide style event from calling this form after it
             ' closes.
             RemoveHandler RSObjectModel.Application.OnSetStyle, AddressOf OnUIStyleSelected
             If Folders IsNot Nothing Then Folders.Close()
             If wiz IsNot Nothing Then wiz.Close()
-            ' AddContact only adds rows to dsData. Nothing is written until the user answers Yes
-            ' here.
-            If dsData.HasChanges Then
-                d = MessageBox.Show("Do you want to save the imported contacts to database ?", "Outlook Import", MessageBoxButtons.YesNoCancel)
-                If d = Windows.Forms.DialogResult.Cancel Then Return True
-                If d = Windows.Forms.DialogResult.Yes Then
-                    DataSource.Save()
-                End If
-            End If
             ' DataSource is disposed after both Yes and No, so answering No drops the pending
             ' rows.
             DataSource.Dispose()
