@@ -146,11 +146,11 @@ Public Class EmailDocments
         If String.IsNullOrEmpty(Domain) Then
             Domain = "https://www.consent-portal.example"
         End If
-        ' Slashes in the id and spaces in the company name are replaced, and the contact name is
-        ' URL-encoded. For example, AcceptUrl "accept", SiteCode "S1", ContactId "A/12" and company
+        ' Slashes in the id are replaced, and the company and contact names are URL-encoded.
+        ' For example, AcceptUrl "accept", SiteCode "S1", ContactId "A/12" and company
         ' "Acme Ltd" give {Domain}/accept.html?site=S1&id=AQ12&company=Acme%20Ltd&contact={ContactName}.
-        Dim acceptLink As String = String.Format("{5}/{0}.html?site={1}&id={2}&company={3}&contact={4}", Me.AcceptUrl, SiteCode, ContactId.Replace("/", "Q"), Me.CompanyName.Replace(" ", "%20"), Uri.EscapeDataString(If(Me.ContactName, "")), Domain)
-        Dim declineLink As String = String.Format("{5}/{0}.html?site={1}&id={2}&company={3}&contact={4}", Me.DeclineUrl, SiteCode, ContactId.Replace("/", "Q"), Me.CompanyName.Replace(" ", "%20"), Uri.EscapeDataString(If(Me.ContactName, "")), Domain)
+        Dim acceptLink As String = String.Format("{5}/{0}.html?site={1}&id={2}&company={3}&contact={4}", Me.AcceptUrl, SiteCode, ContactId.Replace("/", "Q"), Uri.EscapeDataString(Me.CompanyName), Uri.EscapeDataString(If(Me.ContactName, "")), Domain)
+        Dim declineLink As String = String.Format("{5}/{0}.html?site={1}&id={2}&company={3}&contact={4}", Me.DeclineUrl, SiteCode, ContactId.Replace("/", "Q"), Uri.EscapeDataString(Me.CompanyName), Uri.EscapeDataString(If(Me.ContactName, "")), Domain)
 
         ' Word collections start at 1. Image links are matched on their lower-cased address.
         For t As Integer = 1 To wordDoc.InlineShapes.Count

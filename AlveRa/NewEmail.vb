@@ -90,13 +90,13 @@ Public Class NewEmail
         If GDPRObj IsNot Nothing AndAlso Not String.IsNullOrEmpty(recip.ItemId) Then
             If String.IsNullOrEmpty(GDPRObj.Domain) Then GDPRObj.Domain = "https://www.gdprsite.example"
             AcceptAddress = String.Format("{5}/{0}.html?site={1}&id={2}&company={3}&contact={4}",
-                                                 GDPRObj.AcceptUrl, GDPRObj.SiteCode, recip.ItemId.Replace("/", "Q"), GDPRObj.CompanyName.Replace(" ", "%20"), Uri.EscapeDataString(If(recip.ItemName, "")), GDPRObj.Domain)
+                                                 GDPRObj.AcceptUrl, GDPRObj.SiteCode, recip.ItemId.Replace("/", "Q"), Uri.EscapeDataString(GDPRObj.CompanyName), Uri.EscapeDataString(If(recip.ItemName, "")), GDPRObj.Domain)
             DeclineAddress = String.Format("{5}/{0}.html?site={1}&id={2}&company={3}&contact={4}",
-                                                 GDPRObj.DeclineUrl, GDPRObj.SiteCode, recip.ItemId.Replace("/", "Q"), GDPRObj.CompanyName.Replace(" ", "%20"), Uri.EscapeDataString(If(recip.ItemName, "")), GDPRObj.Domain)
+                                                 GDPRObj.DeclineUrl, GDPRObj.SiteCode, recip.ItemId.Replace("/", "Q"), Uri.EscapeDataString(GDPRObj.CompanyName), Uri.EscapeDataString(If(recip.ItemName, "")), GDPRObj.Domain)
             ' With no UnsubscribeUrl, the unsubscribe placeholder is set to an empty address.
             If Not String.IsNullOrEmpty(GDPRObj.UnsubscribeUrl) Then
                 UnsubscribeAddress = String.Format("{5}/{0}.html?site={1}&id={2}&company={3}&contact={4}",
-                                                 GDPRObj.UnsubscribeUrl, GDPRObj.SiteCode, recip.ItemId.Replace("/", "Q"), GDPRObj.CompanyName.Replace(" ", "%20"), Uri.EscapeDataString(If(recip.ItemName, "")), GDPRObj.Domain)
+                                                 GDPRObj.UnsubscribeUrl, GDPRObj.SiteCode, recip.ItemId.Replace("/", "Q"), Uri.EscapeDataString(GDPRObj.CompanyName), Uri.EscapeDataString(If(recip.ItemName, "")), GDPRObj.Domain)
             End If
             Try
                 ' Linked images are compared without regard to case. An error on one shape is

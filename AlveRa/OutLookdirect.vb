@@ -217,13 +217,13 @@ Public Class OutlookDirect
                 Domain = "https://www.drameno.co.uk"
             End If
             Dim goodlink As String = String.Format("{5}/{0}.html?site={1}&id={2}&company={3}&contact={4}", _
-              AcceptUrl, SiteCode, ContactId.Replace("/", "Q"), CompanyName.Replace(" ", "%20"), ContactName, Domain)
-            Dim badLink As String = String.Format("{5}/{0}.html?site={1}&id={2}&company={3}&contact={4}", DeclineUrl, SiteCode, ContactId.Replace("/", "Q"), CompanyName.Replace(" ", "%20"), ContactName, Domain)
+              AcceptUrl, SiteCode, ContactId.Replace("/", "Q"), Uri.EscapeDataString(CompanyName), Uri.EscapeDataString(If(ContactName, "")), Domain)
+            Dim badLink As String = String.Format("{5}/{0}.html?site={1}&id={2}&company={3}&contact={4}", DeclineUrl, SiteCode, ContactId.Replace("/", "Q"), Uri.EscapeDataString(CompanyName), Uri.EscapeDataString(If(ContactName, "")), Domain)
             ' With no UnsubscribeUrl this stays empty, so a matching unsubscribe link in the
             ' template gets an empty address.
             Dim unsublink As String = ""
             If Not String.IsNullOrEmpty(UnsubscribeUrl) Then
-                unsublink = String.Format("{5}/{0}.html?site={1}&id={2}&company={3}&contact={4}", UnsubscribeUrl, SiteCode, ContactId.Replace("/", "Q"), CompanyName.Replace(" ", "%20"), ContactName, Domain)
+                unsublink = String.Format("{5}/{0}.html?site={1}&id={2}&company={3}&contact={4}", UnsubscribeUrl, SiteCode, ContactId.Replace("/", "Q"), Uri.EscapeDataString(CompanyName), Uri.EscapeDataString(If(ContactName, "")), Domain)
             End If
             ' GetInspector gives access to the item's Word document. InsertFile puts the template
             ' in at the current selection.

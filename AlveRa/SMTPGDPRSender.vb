@@ -82,7 +82,7 @@ Public Class SMTPGDPRSender
     Private Function PersonalBody(recip As Recipient) As String
         Dim domain As String = If(String.IsNullOrEmpty(EmailItem1.Domain), "https://www.gdprsite.example", EmailItem1.Domain)
         Dim link = Function(page As String) String.Format("{5}/{0}.html?site={1}&id={2}&company={3}&contact={4}",
-                                                         page, EmailItem1.SiteCode, If(recip.ItemId, "").Replace("/", "Q"), If(EmailItem1.CompanyName, "").Replace(" ", "%20"), Uri.EscapeDataString(If(recip.ItemName, "")), domain)
+                                                         page, EmailItem1.SiteCode, If(recip.ItemId, "").Replace("/", "Q"), Uri.EscapeDataString(If(EmailItem1.CompanyName, "")), Uri.EscapeDataString(If(recip.ItemName, "")), domain)
         Dim sb As New StringBuilder(template)
         sb.Replace("https://www.gdprlink1.example/", link(EmailItem1.AcceptUrl))
         sb.Replace("https://www.gdprlink2.example/", link(EmailItem1.DeclineUrl))

@@ -233,9 +233,9 @@ Public Class SendGridEmailer
         End If
         ' The links depend only on the GDPR settings, not on the recipient, so every message gets
         ' the same three.
-        l.Add(String.Format("{0}/{1}.html?site={2}&company={3}", EmailItem1.Domain, EmailItem1.AcceptUrl, EmailItem1.SiteCode, EmailItem1.CompanyName))
-        l.Add(String.Format("{0}/{1}.html?site={2}&company={3}", EmailItem1.Domain, EmailItem1.DeclineUrl, EmailItem1.SiteCode, EmailItem1.CompanyName))
-        l.Add(String.Format("{0}/{1}.html?site={2}&company={3}", EmailItem1.Domain, EmailItem1.UnsubscribeUrl, EmailItem1.SiteCode, EmailItem1.CompanyName))
+        l.Add(String.Format("{0}/{1}.html?site={2}&company={3}", EmailItem1.Domain, EmailItem1.AcceptUrl, EmailItem1.SiteCode, Uri.EscapeDataString(If(EmailItem1.CompanyName, ""))))
+        l.Add(String.Format("{0}/{1}.html?site={2}&company={3}", EmailItem1.Domain, EmailItem1.DeclineUrl, EmailItem1.SiteCode, Uri.EscapeDataString(If(EmailItem1.CompanyName, ""))))
+        l.Add(String.Format("{0}/{1}.html?site={2}&company={3}", EmailItem1.Domain, EmailItem1.UnsubscribeUrl, EmailItem1.SiteCode, Uri.EscapeDataString(If(EmailItem1.CompanyName, ""))))
         Return l
     End Function
     Private Sub Logging()
