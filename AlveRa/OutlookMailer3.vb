@@ -44,6 +44,8 @@ Public Class OutlookMailer3
                         If rec.Resolve = False Then
                             recip.EmailSent = False
                             recip.SentStatus = "Invalid E-Mail Adddress"
+                            TryCast(ObjItem, _MailItem).Close(OlInspectorClose.olDiscard)
+                            If System.Runtime.InteropServices.Marshal.IsComObject(ObjItem) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(ObjItem)
                             ObjItem = Nothing
 
                         Else
