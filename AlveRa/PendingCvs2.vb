@@ -266,6 +266,7 @@ Public Class PendingCvs2
         Dim idList As New List(Of String)
         Dim user As DataRow = RRdata.dtUsers.Rows.Find(RRdata.userId)
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.CreateSpecificCulture("en-US")
+        Try
         Dim logText As String
         ' Grid row indexes are read here while the table is still unchanged. Removing rows first
         ' would shift the indexes.
@@ -295,6 +296,9 @@ Public Class PendingCvs2
             dtShortList.Rows.Remove(row)
 
         Next
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = RRdata.currentCulture
+        End Try
 
     End Sub
 
