@@ -514,7 +514,7 @@ Public Class Placed
 
         For Each mi In ContextMenu1.MenuItems
 
-            RemoveHandler mi.Click, AddressOf Users3_Click
+            RemoveHandler mi.Click, AddressOf Users4_Click
 
         Next
 
