@@ -113,7 +113,7 @@ Public Class Placements2
         BindingSource1.DataMember = "Placements"
         ' The first load filters by consultant only. The date range is applied only by the filter
         ' buttons and the consultant combo.
-        BindingSource1.Filter = $"Username = '{ToolStripComboBox1.Text}'"
+        BindingSource1.Filter = $"Username = '{ToolStripComboBox1.Text.Replace("'", "''")}'"
         DataGridView1.DataSource = BindingSource1
         BindingSource1.Sort = "RegDate DESC"
         If BindingSource1.Count > 0 Then DataGridView1.Rows(0).Selected = True
@@ -250,7 +250,7 @@ Public Class Placements2
 
         ' The end bound gets T23:59:59 so the whole last day is included. For example, toDate at
         ' the end of December becomes "...-12-31T23:59:59".
-        BindingSource1.Filter = $"Username = '{ToolStripComboBox1.Text}' and RegDate>='{sFromDate}' and RegDate<= '{sToDate}'"
+        BindingSource1.Filter = $"Username = '{ToolStripComboBox1.Text.Replace("'", "''")}' and RegDate>='{sFromDate}' and RegDate<= '{sToDate}'"
         DataGridView1.Focus()
         RSObjectModel.Application.ShowStatus(Me, DataGridView1.Rows.Count.ToString + " Placements. Double click a row to show details")
     End Sub
@@ -325,8 +325,8 @@ Public Class Placements2
                             BindingSource1.EndEdit()
                         End If
                         If dsData.Tables("Placements").Columns.Contains("BillableSalary") Then
-                            If BindingSource1.Item(rowid).Item("BillableSalary") = Nothing Then BindingSource1.Item(rowid).Item("BillableSalary") = 0.0
-                            If BindingSource1.Item(rowid).Item("InvoiceTotal") = Nothing Then BindingSource1.Item(rowid).Item("InvoiceTotal") = 0.0
+                            If IsDBNull(BindingSource1.Item(rowid).Item("BillableSalary")) Then BindingSource1.Item(rowid).Item("BillableSalary") = 0.0
+                            If IsDBNull(BindingSource1.Item(rowid).Item("InvoiceTotal")) Then BindingSource1.Item(rowid).Item("InvoiceTotal") = 0.0
                             Dim sql As String = "Update Placements Set Salary = '{0}', InvoiceAmount='{1}' Where PlacementId='{2}'"
                             ' The "N2" format uses the current culture and adds group separators.
                             ' For example, 45000 becomes "45,000.00".
@@ -548,7 +548,7 @@ Public Class Placements2
                 If Not dr Is Nothing Then
                     drv.Item("VacancyId") = dr.Item(0).ToString
                     jobId = dr.Item(0).ToString
-                    If Not String.IsNullOrEmpty(TextBox5.Text) Then
+                    If String.IsNullOrEmpty(TextBox5.Text) Then
                         drv.Item("Position") = dr.Item("JobTitle").ToString
                     End If
                     drv.Item("PaymentTerms") = dr.Item("PaymentTerms")
@@ -582,6 +582,7 @@ Public Class Placements2
             ' This is needed because the grid position of the new row depends on the sort and
             ' filter.
             Datasource.SaveChanges()
+            If startDate <> Nothing Then RRdata.DiaryData.AddToOutlook(startDate.Date.AddHours(10), "Starting today - " + TextBox1.Text, "Placement to be billed!", 0.5)
             RefreshPlacement(newId, candId)
             DataGridView1.ClearSelection()
             DataGridView1.Refresh()
@@ -640,9 +641,7 @@ Public Class Placements2
     Private Sub DateTimePicker2_ValueChanged(sender As Object, e As EventArgs) Handles DateTimePicker2.ValueChanged
         startDate = DateTimePicker2.Value
         TextBox17.Text = DateTimePicker2.Value.ToString("dd MMM yyyy")
-        ' This runs on every change of the picker, so each new start date makes another
-        ' AddToOutlook call, at 10:00 on that date.
-        RRdata.DiaryData.AddToOutlook(startDate.Date.AddHours(10), "Starting today - " + TextBox1.Text, "Placement to be billed!", 0.5)
+        ' The diary entry at 10:00 on the start date is made when the placement is saved.
     End Sub
 
     Private Sub DataGridView1_Click(sender As Object, e As EventArgs) Handles DataGridView1.Click
@@ -910,8 +909,8 @@ Public Class Placements2
     End Sub
 
     ''' <summary>
-    ''' Removes the combo handler and saves pending changes before releasing the data. It returns
-    ''' True even when saving fails, and the error is only shown.
+    ''' Removes the combo handler and saves pending changes before releasing the data. When saving
+    ''' fails, the error is shown, the handler is restored and it returns False.
     ''' </summary>
     Function CloseQuery() As Boolean
         RemoveHandler ToolStripComboBox1.SelectedIndexChanged, AddressOf ToolStripComboBox1_SelectedIndexChanged
@@ -925,6 +924,8 @@ Public Class Placements2
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+            AddHandler ToolStripComboBox1.SelectedIndexChanged, AddressOf ToolStripComboBox1_SelectedIndexChanged
+            Return False
         Finally
             Cursor.Current = Cursors.Default
         End Try
@@ -982,7 +983,7 @@ Public Class Placements2
         Dim sToDate As String = toDate.ToString("yyyy-MM-ddT23:59:59")
 
         ' "like" with a trailing * makes an empty consultant match every username.
-        BindingSource1.Filter = $"Username like '{u}*' and RegDate>='{sFromDate}' and RegDate<= '{sToDate}'"
+        BindingSource1.Filter = $"Username like '{u.Replace("'", "''")}*' and RegDate>='{sFromDate}' and RegDate<= '{sToDate}'"
         DataGridView1.Focus()
         RSObjectModel.Application.ShowStatus(Me, DataGridView1.Rows.Count.ToString + " Placements. Double click a row to show details")
 
@@ -1102,7 +1103,7 @@ Public Class Placements2
         ToolStripTextBox1.Clear()
         ToolStripTextBox2.Clear()
         ' Clearing resets the date range but keeps the consultant filter.
-        BindingSource1.Filter = $"Username = '{ToolStripComboBox1.Text}'"
+        BindingSource1.Filter = $"Username = '{ToolStripComboBox1.Text.Replace("'", "''")}'"
         DataGridView1.Focus()
         RSObjectModel.Application.ShowStatus(Me, DataGridView1.Rows.Count.ToString + " Placements. Double click a row to show details")
 
