@@ -57,6 +57,7 @@ Public Class PreferredCompanies
             If dtCompanies.Rows.Count = 0 Then Exit Sub
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+            Exit Sub
         Finally
             Cursor.Current = Cursors.Default
         End Try
