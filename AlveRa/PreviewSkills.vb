@@ -104,14 +104,14 @@ Public Class PreviewSkills
         Try
             Cursor.Current = Cursors.WaitCursor
             For Each dr In dtSkills.Rows
-                If CheckDuplicate(dr) Then Continue For
+                If CheckDuplicate(dr) Then blnUpdated = True : Continue For
                 drNewSkillInstance = dtSkillInstances.NewRow
                 ' Column 0 of SkillInstances takes a newly generated key.
                 drNewSkillInstance(0) = RSObjectModel.Application.Factory.GetStringKey
                 drNewSkillInstance.Item("ObjectId") = Datasource.ActiveObject
                 drNewSkillInstance.Item("SkillId") = dr(1)
                 drNewSkillInstance.Item("HitsCount") = dr(2)
-                If dtSkills.Columns.Contains("UserId") Then drNewSkillInstance.Item("UserId") = RRdata.userId
+                If dtSkillInstances.Columns.Contains("UserId") Then drNewSkillInstance.Item("UserId") = RRdata.userId
                 drNewSkillInstance.EndEdit()
                 dtSkillInstances.Rows.Add(drNewSkillInstance)
                 blnUpdated = True
