@@ -114,11 +114,11 @@ Partial Public Class ProfilesTab
             Return True
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
         Finally
             Cursor.Current = Cursors.Default
         End Try
-        ' Any exception during the query or grid setup is swallowed and reported as False.
+        ' Any exception during the query or grid setup is shown and reported as False.
         Return False
     End Function
 
@@ -192,6 +192,7 @@ Partial Public Class ProfilesTab
 
     Private Sub DataGridView1_KeyUp(sender As Object, e As KeyEventArgs) Handles DataGridView1.KeyUp
         Dim field As String = "HasItem"
+        If DataGridView1.ReadOnly OrElse DataGridView1.SelectedCells.Count = 0 Then Exit Sub
         ' The grid is bound to BindingSource1, so the grid row index is also the BindingSource
         ' position. Insert sets the flag and Delete clears it.
         Dim bdsIndex As Integer = DataGridView1.SelectedCells(0).RowIndex
@@ -221,11 +222,12 @@ Partial Public Class ProfilesTab
             ' A red 10x10 dot goes in the row header, 20 px in and 4 px down, when neither flag is
             ' set. New items always start this way.
             If Not drv("HasItem") And Not drv("NotApplicable") Then
-                b = New SolidBrush(Color.Red)
+                b.Color = Color.Red
                 e.Graphics.FillEllipse(b, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10)
             Else
                 e.Graphics.FillEllipse(b, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10)
             End If
+            b.Dispose()
 
 
         Catch ex As Exception
