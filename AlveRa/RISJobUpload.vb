@@ -55,7 +55,7 @@ Public Class RISJobUpload
             Dim request = New RestRequest(Method.POST)
             request.AddParameter("application/json", json, ParameterType.RequestBody)
             Dim response As IRestResponse = client.Execute(request)
-            Return True
+            Return IsSuccess(response)
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
             Return False
@@ -75,13 +75,18 @@ Public Class RISJobUpload
             Dim request = New RestRequest(Method.POST)
             request.AddParameter("application/json", json, ParameterType.RequestBody)
             Dim response As IRestResponse = client.Execute(request)
-            Return True
+            Return IsSuccess(response)
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
             Return False
         Finally
             Cursor.Current = Cursors.Default
         End Try
+    End Function
+    Private Function IsSuccess(response As IRestResponse) As Boolean
+        If response Is Nothing OrElse response.ResponseStatus <> ResponseStatus.Completed Then Return False
+        Dim code As Integer = CInt(response.StatusCode)
+        Return code >= 200 AndAlso code < 300
     End Function
     ''' <summary>
     ''' Delete only needs the vacancy row to exist. Unlike add, it never looks up the contact.
