@@ -83,6 +83,7 @@ Public Class RSConfiguration
                 Else
                     ' Legacy rows were imported but not saved here; they reach the XML file on the
                     ' next SaveToFile.
+                    firstrow = RRdata.connectionTable.Rows(0)
                     isConfig = True
                 End If
             Else
@@ -95,11 +96,13 @@ Public Class RSConfiguration
                 isConfig = True
             End If
         Catch ex As Exception
-            ' Any failure in loading, importing or first save lands here. The settings file is
-            ' deleted and the process ends, so the next start rebuilds it from the legacy list or
-            ' from defaults.
+            ' Any failure in loading, importing or first save lands here. The settings file, or
+            ' failing that the legacy list, is deleted and the process ends, so the next start
+            ' rebuilds it from the legacy list or from defaults.
             If IO.File.Exists(configFilename) Then
                 IO.File.Delete(configFilename)
+            ElseIf IO.File.Exists(RRdata.connectionsfile) Then
+                IO.File.Delete(RRdata.connectionsfile)
             End If
             MessageBox.Show("RS connections data file is corrupt. RS will close. Please re-open.")
             End
@@ -107,8 +110,8 @@ Public Class RSConfiguration
         ' Two or more stored connections mean the user picks from the table rather than using the
         ' first row alone.
         If RRdata.connectionTable.Rows.Count > 1 Then useConnectionTable = True
-        ' firstrow stays Nothing when an existing file has no connections or when rows came from
-        ' the legacy import. The host then keeps the folder-based value, the protocol stays
+        ' firstrow stays Nothing when an existing file has no connections. The host then keeps
+        ' the folder-based value, the protocol stays
         ' Nothing and the channel stays empty.
         If firstrow IsNot Nothing Then
             dataServiceHost = firstrow("Connection").ToString
