@@ -79,6 +79,7 @@ Public Class Rating
             End If
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+            Exit Sub
         Finally
             Cursor.Current = Cursors.Default
         End Try
