@@ -167,11 +167,11 @@ Public Class ListContacts
                 Case 0, 1
                     ' An empty sUser gives "Like '%'", which matches every user. Types 0 and 1
                     ' both load Descriptor 1 rows.
-                    SQL = String.Format("SELECT * From Contacts Where Contacts.Descriptor=1 AND Contacts.Username Like '{0}%' {1}", SqlText(sUser), filter)
+                    SQL = String.Format("SELECT * From Contacts Where Contacts.Descriptor=1 AND Contacts.Username Like '{0}' {1}", If(sUser = "", "%", SqlText(sUser)), filter)
 
                     dt = RRdata.DataServer.SQLQuery(SQL)
                 Case 2
-                    SQL = String.Format("SELECT * FROM Contacts Where Descriptor=2 AND Username like '{0}%' {1}", SqlText(sUser), filter)
+                    SQL = String.Format("SELECT * FROM Contacts Where Descriptor=2 AND Username like '{0}' {1}", If(sUser = "", "%", SqlText(sUser)), filter)
 
                     dt = RRdata.DataServer.SQLQuery(SQL)
 
@@ -551,7 +551,7 @@ Public Class ListContacts
         Try
             ' BindingSource filters use DataView syntax, where the LIKE wildcard is '*' rather
             ' than the SQL '%'. This filter replaces the Descriptor filter set by ShowListing.
-            BindingSource1.Filter = String.Format("RegDate >= '{1}T00:00:00' AND RegDate <= '{1}T23:59:59' AND UserName LIKE '{0}*'", sUser, System.DateTime.Today.ToString("yyyy-MM-dd"))
+            BindingSource1.Filter = String.Format("RegDate >= '{1}T00:00:00' AND RegDate <= '{1}T23:59:59' AND UserName LIKE '{0}'", If(sUser = "", "*", sUser), System.DateTime.Today.ToString("yyyy-MM-dd"))
 
             RSObjectModel.Application.ShowStatus(Me, "New " & contactDescrip & " today for user " & sUser)
 
@@ -564,7 +564,7 @@ Public Class ListContacts
         Try
             ' {1} is today formatted as yyyy-MM-dd. {2} is the date ten days back in its default
             ' ToString form, which depends on the current culture.
-            BindingSource1.Filter = String.Format("RegDate >= '{2}' AND RegDate <= '{1}T23:59:59' AND UserName LIKE '{0}*' ", sUser, System.DateTime.Today.ToString("yyyy-MM-dd"),
+            BindingSource1.Filter = String.Format("RegDate >= '{2}' AND RegDate <= '{1}T23:59:59' AND UserName LIKE '{0}' ", If(sUser = "", "*", sUser), System.DateTime.Today.ToString("yyyy-MM-dd"),
                 System.DateTime.Today.Subtract(New System.TimeSpan(10, 0, 0, 0)))
 
             RSObjectModel.Application.ShowStatus(Me, "New " & contactDescrip & " in last 10 days for user " & sUser)

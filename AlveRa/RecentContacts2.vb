@@ -69,7 +69,7 @@ Public Class RecentContacts2
         Catch exc As Net.Sockets.SocketException
             MessageBox.Show("Data service not available")
         Catch exc As Exception
-
+            MessageBox.Show("Error loading contacts " & exc.ToString)
         End Try
     End Sub
 
@@ -89,7 +89,7 @@ Public Class RecentContacts2
     End Sub
 
     Protected Sub RSUsers1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ' With "%" the filter becomes LIKE '%%', which matches every user.
+        ' With "%" the filter becomes LIKE '%', which matches every user.
         sUser = "%"
         ToolStripStatusLabel2.Text = "All Users"
         selectedUserId = "%"
@@ -104,12 +104,12 @@ Public Class RecentContacts2
         Try
             If RSObjectModel.Application.Settings.UserNameInTodayPage Then
                 ' Each day is taken whole, e.g. SetDate on one day gives 00:00:00 to 23:59:59 of
-                ' that day. The trailing % makes a prefix match; doubled quotes keep a name with
+                ' that day. Doubled quotes keep a name with
                 ' an apostrophe from ending the string literal.
-                sFilter = "Descriptor = " & iType & " AND (" & sCurrentCol & " >= '" & dStart.ToString("yyyy-MM-dd") & "T00:00:00' AND " & sCurrentCol & " <= '" & dEnd.ToString("yyyy-MM-dd") & "T23:59:59') AND Username LIKE '" & Replace(sUser, "'", "''") & "%'"
+                sFilter = "Descriptor = " & iType & " AND (" & sCurrentCol & " >= '" & dStart.ToString("yyyy-MM-dd") & "T00:00:00' AND " & sCurrentCol & " <= '" & dEnd.ToString("yyyy-MM-dd") & "T23:59:59') AND Username LIKE '" & Replace(sUser, "'", "''") & "'"
             Else
                 ' Same filter, but matched on the stored user id instead of the user name.
-                sFilter = "Descriptor = " & iType & " AND (" & sCurrentCol & " >= '" & dStart.ToString("yyyy-MM-dd") & "T00:00:00' AND " & sCurrentCol & " <= '" & dEnd.ToString("yyyy-MM-dd") & "T23:59:59') AND Lastuser LIKE '" & Replace(selectedUserId, "'", "''") & "%'"
+                sFilter = "Descriptor = " & iType & " AND (" & sCurrentCol & " >= '" & dStart.ToString("yyyy-MM-dd") & "T00:00:00' AND " & sCurrentCol & " <= '" & dEnd.ToString("yyyy-MM-dd") & "T23:59:59') AND Lastuser LIKE '" & Replace(selectedUserId, "'", "''") & "'"
             End If
 
             ' The view over this table is what the list shows, so clearing first keeps only rows
