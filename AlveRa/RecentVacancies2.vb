@@ -102,9 +102,10 @@ Public Class RecentVacancies2
             'Merge updates into vacancies
             dsData.Merge(RRdata.DataServer.SelectFromTable("Vacancies", Filter))
         Catch SocketEx As System.Net.Sockets.SocketException
-            ' Other errors are swallowed, so a failed fetch leaves the list empty.
+            ' Other errors are reported too, so a failed fetch is not shown as an empty list.
             MessageBox.Show("Data service not available")
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
 
     End Sub
