@@ -506,7 +506,11 @@ Public Class Recipients
                 Dim jj As Journal = j.NewJournalEntry(35)
                 ' Single quotes are doubled because the text ends up in SQL.
                 jj.Text = EmailItem1.Subject.Replace("'", "''")
-                jj.Value = n
+                Dim sentCount As Integer = 0
+                For Each sr As Recipient In RecipientsList
+                    If sr.EmailSent Then sentCount += 1
+                Next
+                jj.Value = sentCount
             End If
 
             ' one Journal item for each contact that has been e-mailed
@@ -552,7 +556,7 @@ Public Class Recipients
             Dim n As Integer = 0
             For Each rr As Recipient In recipientsList1
                 ' Tasks are created for people with EmailItem set, whether or not they were sent.
-                If rr.TypeValue = 0 And rr.EmailItem Then
+                If rr.TypeValue = 0 And rr.EmailItem AndAlso Not String.IsNullOrEmpty(rr.ItemId) Then
                     R = ds.Tables("DiaryTable").NewRow
                     R(0) = RSObjectModel.Application.Factory.GetStringKey
                     R("ItemDate") = callBackDate
@@ -614,8 +618,8 @@ Public Class Recipients
         End If
         ' en-US is applied while dates are formatted for SQL. The Finally block puts the user's
         ' culture back.
-        System.Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.CreateSpecificCulture("en-US")
         If recipientsList1.Count = 0 Then Return
+        System.Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.CreateSpecificCulture("en-US")
         Dim r As DataRow
         Cursor.Current = Cursors.WaitCursor
         Try
@@ -753,7 +757,7 @@ Public Class Recipients
         bd.Replace("«", "&#171;")
         bd.Replace("»", "&#187;")
         bd.Replace("„", "&#132;")
-        bd.Replace("°", "&#148;")
+        bd.Replace("°", "&#176;")
         bd.Replace("Ü", "&Uuml;")
         bd.Replace("ß", "&szlig;")
         bd.Replace("ä", "&auml;")
