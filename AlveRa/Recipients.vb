@@ -549,10 +549,10 @@ Public Class Recipients
             B = Nothing
             Dim dt As DateTime = DateTime.Now
             Dim R As DataRow
-            ' Follow-ups are due the next day, and a Saturday is moved to Monday. Only Saturday is
-            ' moved.
+            ' Follow-ups are due the next day, and a Saturday or Sunday is moved to Monday.
             Dim callBackDate As Date = dt.AddDays(1)
             If callBackDate.DayOfWeek = DayOfWeek.Saturday Then callBackDate = callBackDate.AddDays(2)
+            If callBackDate.DayOfWeek = DayOfWeek.Sunday Then callBackDate = callBackDate.AddDays(1)
             Dim n As Integer = 0
             For Each rr As Recipient In recipientsList1
                 ' Tasks are created for people with EmailItem set, whether or not they were sent.

@@ -35,7 +35,7 @@ Public Class Recipients3
         '' return null if already in list
         For Each _Recipient In RecipientsList
 
-            If String.Equals(_Recipient.EmailAddr.ToLower, newRecipient.EmailAddr.ToLower) Then
+            If Not String.IsNullOrEmpty(newRecipient.EmailAddr) AndAlso String.Equals(_Recipient.EmailAddr.ToLower, newRecipient.EmailAddr.ToLower) Then
                 Return Nothing
             End If
         Next
@@ -81,6 +81,7 @@ Public Class Recipients3
             If DT.Rows.Count > 0 Then
                 ContactRow = DT.Rows(0)
             Else
+                recipientsList1.Remove(newRecipient)
                 Return Nothing
             End If
 
@@ -98,6 +99,7 @@ Public Class Recipients3
             Return newRecipient
 
         Catch ex As Exception
+            recipientsList1.Remove(newRecipient)
             MessageBox.Show(ex.ToString())
         Finally
             ' The Finally block also runs after the Return above. The row values are copied into
@@ -350,10 +352,12 @@ Public Class Recipients3
             Dim counter As Integer = 0
             Dim nextday As Date = Date.Now.AddDays(1)
 
-            ' The follow-up goes on the next day, moved to Monday when that day is a Saturday. Run
-            ' on a Friday, the call is booked for the Monday three days later.
+            ' The follow-up goes on the next day, moved to Monday when that day is a Saturday or
+            ' Sunday. Run on a Friday, the call is booked for the Monday three days later.
             If nextday.DayOfWeek = DayOfWeek.Saturday Then
                 nextday = nextday.AddDays(2)
+            ElseIf nextday.DayOfWeek = DayOfWeek.Sunday Then
+                nextday = nextday.AddDays(1)
             End If
 
             For Each recipient In recipientsList1
@@ -570,7 +574,7 @@ Public Class Recipients3
         sb.Replace("«", "&#171;")
         sb.Replace("»", "&#187;")
         sb.Replace("„", "&#132;")
-        sb.Replace("°", "&#148;")
+        sb.Replace("°", "&#176;")
         sb.Replace("Ü", "&Uuml;")
         sb.Replace("ß", "&szlig;")
         sb.Replace("ä", "&auml;")
