@@ -146,7 +146,7 @@ Public Class Recovery
 
         ' Empty backup values never clear existing contact data.
         If Not String.IsNullOrEmpty(val) Then
-            If Not String.Equals(dr([field]).ToString().ToLower.Trim(), val) Then
+            If Not String.Equals(dr([field]).ToString(), val) Then
                 dr([field]) = val
             End If
         End If
