@@ -7,6 +7,7 @@ Public Class References
     Dim Items As List(Of RefItems)
     Dim IsNew As Boolean
     Dim contactId As String
+    Dim prevValues As Dictionary(Of DataGridViewCell, Object)
 
     ''' <summary>
     ''' When GetRefs returns Nothing a new board is built; otherwise Years and Items use the saved
@@ -114,6 +115,10 @@ Public Class References
         If DataGridView1.SelectedCells.Count = 0 Then Exit Sub
         ' Codes: 2 obtained, 3 chasing, 4 no reference. The cells are marked before the dialog so
         ' that Cancel can revert them.
+        prevValues = New Dictionary(Of DataGridViewCell, Object)
+        For Each S As DataGridViewCell In DataGridView1.SelectedCells
+            If S.ColumnIndex > 0 Then prevValues(S) = S.Value
+        Next
         SetSelected(2)
         GetDetails()
 
@@ -131,11 +136,17 @@ Public Class References
         DataGridView1.ClearSelection()
     End Sub
     Private Sub GetDetails()
-        ' Only the first and last selected cells set the range, and SelectedCells need not follow
+        ' Only the first and last selected month cells set the range, and SelectedCells need not follow
         ' screen order, so the dates are swapped below if reversed.
-        Dim startCell As DataGridViewCell = DataGridView1.SelectedCells(0)
-        Dim lastCount As Integer = DataGridView1.SelectedCells.Count - 1
-        Dim endCell As DataGridViewCell = DataGridView1.SelectedCells(lastCount)
+        Dim startCell As DataGridViewCell = Nothing
+        Dim endCell As DataGridViewCell = Nothing
+        For Each c As DataGridViewCell In DataGridView1.SelectedCells
+            If c.ColumnIndex > 0 Then
+                If startCell Is Nothing Then startCell = c
+                endCell = c
+            End If
+        Next
+        If startCell Is Nothing Then Exit Sub
 
         Dim intStartYear As Integer = DataGridView1.Rows(startCell.RowIndex).Cells(0).Value
         Dim intEndYear As Integer = DataGridView1.Rows(endCell.RowIndex).Cells(0).Value
@@ -152,8 +163,11 @@ Public Class References
         Dim GetInfo As New RefDetails(start, finish)
         If GetInfo.ShowDialog() = DialogResult.Cancel Then
             GetInfo.Dispose()
-            ' Cancel clears the cells just marked as obtained.
-            Button5.PerformClick()
+            ' Cancel restores the cells just marked as obtained.
+            For Each kv As KeyValuePair(Of DataGridViewCell, Object) In prevValues
+                kv.Key.Value = kv.Value
+            Next
+            DataGridView1.ClearSelection()
             Exit Sub
         End If
 
@@ -205,7 +219,7 @@ Public Class References
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         For Each S As DataGridViewCell In DataGridView1.SelectedCells
             ' -1 matches no colour in CellFormatting, so the month shows empty.
-            S.Value = -1
+            If S.ColumnIndex > 0 Then S.Value = -1
         Next
         DataGridView1.ClearSelection()
     End Sub
