@@ -37,7 +37,7 @@ Public Class RemoteActions
     End Sub
 
     Private Sub CloseRS(ByRef dr As DataRow)
-        If Not String.IsNullOrEmpty(dr("StrValue1")) Then
+        If Not String.IsNullOrEmpty(dr("StrValue1").ToString()) Then
             MessageBox.Show(dr("StrValue1").ToString())
         Else
             MessageBox.Show("RS will now close")
@@ -57,7 +57,7 @@ Public Class RemoteActions
         Dim suspended As String = $"Update Users Set Suspended='true' where Username= '{SqlText(RSObjectModel.Application.LoginName)}'"
         RRdata.DataSave.SQLNonQuery(suspended)
         DeleteSetting(dr)
-        If Not String.IsNullOrEmpty(dr("StrValue1")) Then
+        If Not String.IsNullOrEmpty(dr("StrValue1").ToString()) Then
             MessageBox.Show(dr("StrValue1").ToString())
         Else
             MessageBox.Show("RS will now close")
