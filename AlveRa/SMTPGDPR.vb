@@ -33,6 +33,7 @@ Public Class SMTPGDPR
     Private company As String = "DrameNo"
     Private subject1 As String
     Private emailBody As String
+    Private sendGridSent As Boolean = False
 
     ''' <summary>
     ''' SMTP mode for a single recipient, with the body and subject prefilled.
@@ -178,6 +179,7 @@ Public Class SMTPGDPR
 
         If useSendGrid Then
             SendGridSendEmail()
+            If Not sendGridSent Then Return
             Datasource = Nothing
             DialogResult = DialogResult.OK
             Me.Close()
@@ -202,6 +204,7 @@ Public Class SMTPGDPR
             SMTPClient.Send(mailMessage)
 
             MessageBox.Show("E-Mail sent")
+            SMTPClient.Dispose()
             SMTPClient = Nothing
             RecipientObj = Nothing
             WinFormHtmlEditor1 = Nothing
@@ -210,12 +213,22 @@ Public Class SMTPGDPR
         Catch exc As Exception
             MessageBox.Show(exc.ToString)
             DialogResult = DialogResult.Abort
+        Finally
+            If mailMessage IsNot Nothing Then
+                mailMessage.Dispose()
+                mailMessage = Nothing
+            End If
+            If SMTPClient IsNot Nothing Then
+                SMTPClient.Dispose()
+                SMTPClient = Nothing
+            End If
         End Try
 
     End Sub
 
     Private Sub SendGridSendEmail()
         ' An empty subject returns without sending anything.
+        sendGridSent = False
         If String.IsNullOrEmpty(TextBox1.Text) Then
             MessageBox.Show("Please enter a Subject for the E-Mail")
             Return
@@ -231,13 +244,20 @@ Public Class SMTPGDPR
         ' Sends on a thread-pool thread and blocks on Result. The await then has no UI context to
         ' resume on, so the wait cannot deadlock the form, but the UI freezes until SendGrid
         ' answers.
-        Dim response As SendGrid.Response = Task.Run(Async Function() Await client.SendEmailAsync(singleEmail)).Result
+        Dim response As SendGrid.Response
+        Try
+            response = Task.Run(Async Function() Await client.SendEmailAsync(singleEmail)).Result
+        Catch exc As Exception
+            MessageBox.Show(exc.ToString)
+            Return
+        End Try
 
         ' The status is compared by its enum name in lower case. Only Accepted (HTTP 202) counts
         ' as sent and writes the contact history entry. BadRequest shows an error, and any other
         ' status returns with no message.
         If String.Equals(response.StatusCode.ToString.ToLower, "accepted") Then
             MessageBox.Show("Email Sent")
+            sendGridSent = True
             ' The history entry stores the plain-text body, while the message itself went out as
             ' HTML.
             Datasource.CreateLog(0, Datasource.ActiveContact, TextBox1.Text, WinFormHtmlEditor1.Content.GetBodyText, 3, Date.Now, "")
