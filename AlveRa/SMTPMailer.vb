@@ -190,19 +190,21 @@ Public Class SMTPMailer
             For i As Integer = 0 To ex.InnerExceptions.Length - 1
                 Dim status As SmtpStatusCode = ex.InnerExceptions(i).StatusCode
 
-                ' Only busy or unavailable mailboxes show a message. Other failed-recipient codes
-                ' exit silently, and no recipient is marked.
+                ' Busy or unavailable mailboxes show a retry-shortly message. Other failed-recipient
+                ' codes show a general failure message after the loop. No recipient is marked.
                 If status = SmtpStatusCode.MailboxBusy Or status = SmtpStatusCode.MailboxUnavailable Then
                     MessageBox.Show(ex.ToString & "Mail delivery failed - please try again shortly")
                     Exit Sub
                 End If
             Next
+            MessageBox.Show("Mail delivery failed - please try again " & ex.ToString)
             Exit Sub
         Catch ex As Exception
             MessageBox.Show("Mail delivery failed - please try again " & ex.ToString)
             Exit Sub
         Finally
             Cursor.Current = Cursors.Default
+            If message IsNot Nothing Then message.Dispose()
             CloseDown()
         End Try
     End Sub
@@ -244,17 +246,19 @@ Public Class SMTPMailer
             ' A single LinkedResource is shared by every per-recipient view.
             resource = New LinkedResource(signatureImageTempFile)
             resource.ContentId = "sigImage"
-        Else
+        ElseIf EmailItem1.HTMLEditor IsNot Nothing Then
             message.Body = RecipientObj.BodyPlusEscapeChars(EmailItem1.HTMLEditor.BodyHtml)
         End If
 
-        With EmailItem1.AttachmentsObj
-            For Each item As EmailAttachment In .AttachedFiles
-                Dim attachObj As System.Net.Mail.Attachment
-                attachObj = New System.Net.Mail.Attachment(item.Filename)
-                message.Attachments.Add(attachObj)
-            Next item
-        End With
+        If EmailItem1.AttachmentsObj IsNot Nothing Then
+            With EmailItem1.AttachmentsObj
+                For Each item As EmailAttachment In .AttachedFiles
+                    Dim attachObj As System.Net.Mail.Attachment
+                    attachObj = New System.Net.Mail.Attachment(item.Filename)
+                    message.Attachments.Add(attachObj)
+                Next item
+            End With
+        End If
 
         bccEmailAddress = String.Empty
 
@@ -293,6 +297,7 @@ Public Class SMTPMailer
     Private Sub SendMessage()
         ' The message is reused, so the previous recipient's To and views are cleared first.
         message.To.Clear()
+        message.Bcc.Clear()
         message.AlternateViews.Clear()
         Try
             While index < RecipientObj.RecipientsList.Count 'get next non-send email
@@ -312,7 +317,10 @@ Public Class SMTPMailer
                                            = System.Windows.Forms.DialogResult.Cancel Then
                             ' Cancel stops the run and reports emailCount, the number of sends
                             ' started, not the number confirmed.
+                            message.Dispose()
+                            RemoveHandler SmtpClient.SendCompleted, AddressOf OnSendCompleted
                             RaiseEvent MailComplete(emailCount)
+                            CloseDown()
                             Exit Sub
                         Else
                             index += 1
@@ -324,6 +332,8 @@ Public Class SMTPMailer
 
                     ' A recipient with no salutated body is skipped and left without a status.
                     If String.IsNullOrEmpty(body) Then
+                        message.To.Clear()
+                        message.Bcc.Clear()
                         index += 1
                         Continue While
                     End If
@@ -370,6 +380,9 @@ Public Class SMTPMailer
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
             MessageBox.Show("Mail delivery failed to " & RecipientObj.RecipientsList(index).EmailAddr)
+            If message IsNot Nothing Then message.Dispose()
+            If SmtpClient IsNot Nothing Then RemoveHandler SmtpClient.SendCompleted, AddressOf OnSendCompleted
+            CloseDown()
             Exit Sub
         Finally
             RSObjectModel.Application.ShowStatus(Me, "Ready")
