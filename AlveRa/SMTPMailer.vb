@@ -362,8 +362,8 @@ Public Class SMTPMailer
                     emailCount += 1
 
                     Form1.FormObj.ToolStripProgressBar1.PerformStep()
-                    ' Returns here and waits for OnSendCompleted. The Finally block still sets the
-                    ' status to "Ready" after each dispatch.
+                    ' Returns here and waits for OnSendCompleted. The message is still set, so the
+                    ' Finally block leaves the status as it is.
                     Exit Sub
                 End If
             End While
@@ -385,7 +385,7 @@ Public Class SMTPMailer
             CloseDown()
             Exit Sub
         Finally
-            RSObjectModel.Application.ShowStatus(Me, "Ready")
+            If message Is Nothing Then RSObjectModel.Application.ShowStatus(Me, "Ready")
         End Try
     End Sub
 

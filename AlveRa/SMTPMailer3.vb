@@ -55,7 +55,11 @@ Public Class SMTPMailer3
             SmtpClient.EnableSsl = True
             ' Send e-mail to user specified email address - CC or BCC
             Dim datarow = dtUsers.Rows.Find(userId)
-            usersEmailAddr = datarow.Item("Email").ToString
+            If datarow IsNot Nothing Then
+                usersEmailAddr = datarow.Item("Email").ToString
+            Else
+                usersEmailAddr = myEMailAddr
+            End If
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
@@ -169,6 +173,8 @@ Public Class SMTPMailer3
             End If
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+            message.Dispose()
+            Exit Sub
         End Try
         Try
             Cursor.Current = Cursors.WaitCursor
@@ -199,10 +205,12 @@ Public Class SMTPMailer3
                     Exit Try
                 End If
             Next
+            MessageBox.Show("Mail delivery failed - please try again " + ex.ToString)
         Catch ex As Exception
             MessageBox.Show("Mail delivery failed - please try again " + ex.ToString)
             Exit Sub
         Finally
+            If message IsNot Nothing Then message.Dispose()
             Cursor.Current = Cursors.Default
         End Try
 
@@ -254,12 +262,12 @@ Public Class SMTPMailer3
     Private Sub SendMessage()
         ' One MailMessage is reused for every recipient, so addresses and views from the previous
         ' send must be cleared first.
-        message.To.Clear()
-        message.CC.Clear()
-        message.Bcc.Clear()
-        message.AlternateViews.Clear()
         Try
             While index < mailInfo.RecipientsObj.RecipientsList.Count
+                message.To.Clear()
+                message.CC.Clear()
+                message.Bcc.Clear()
+                message.AlternateViews.Clear()
                 Dim user = mailInfo.RecipientsObj.RecipientsList(index)
                 If Not user.Send Then
                     index += 1
@@ -288,7 +296,10 @@ Public Class SMTPMailer3
                     ' OK skips this address and carries on; Cancel ends the run and reports what
                     ' has been sent so far.
                     If MessageBox.Show("Email address " + mailInfo.RecipientsObj.RecipientsList(index).EmailAddr + " is not in correct format - OK to continue emailing", "Invalid EMail Address", MessageBoxButtons.OKCancel) = DialogResult.Cancel Then
-                        RaiseEvent MailComplete(emailCount, mailInfo)
+                        message.Dispose()
+                        message = Nothing
+                        RemoveHandler SmtpClient.SendCompleted, AddressOf OnSendCompleted
+                        RaiseEvent MailComplete(countEMails, mailInfo)
                         Exit Sub
                     End If
                     index += 1
@@ -329,10 +340,13 @@ Public Class SMTPMailer3
             ' Disposes the client, so this instance cannot send again after a multi-email run.
             CloseDown()
         Catch ex As Exception
+            If message IsNot Nothing Then message.Dispose()
+            message = Nothing
+            If SmtpClient IsNot Nothing Then RemoveHandler SmtpClient.SendCompleted, AddressOf OnSendCompleted
             MessageBox.Show(ex.ToString)
             MessageBox.Show("Mail delivery failed to " + mailInfo.RecipientsObj.RecipientsList(index).EmailAddr)
         Finally
-            RSObjectModel.Application.ShowStatus(Me, "Ready")
+            If message Is Nothing Then RSObjectModel.Application.ShowStatus(Me, "Ready")
         End Try
 
     End Sub
