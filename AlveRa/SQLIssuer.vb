@@ -123,7 +123,7 @@ Public Class SQLIssuer
         ' Make each group a different relative size, 
         ' eg seq1 takes 71% and seq2 takes 29% of the available space
         seq2.Space = 29
-        TabbedGroups1.RootSequence.Space = 71
+        seq1.Space = 71
         ' Applies the Space values set above.
         TabbedGroups1.RootSequence.Reposition()
 
@@ -871,6 +871,7 @@ Public Class SQLIssuer
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         Finally
+            form.Dispose()
             Cursor.Current = Cursors.Default
         End Try
     End Sub
@@ -1002,8 +1003,10 @@ Public Class SQLIssuer
             End If
 
             Cursor.Current = Cursors.WaitCursor
-            If dt Is Nothing Then dt = New DataTable
-            ' When dt is new, the schema in the file defines its columns.
+            DataGridView1.DataSource = Nothing
+            If dt IsNot Nothing Then dt.Dispose()
+            dt = New DataTable
+            ' The schema in the file defines the columns of the new table.
             dt.ReadXml(OpenFileDialog1.FileName)
             DataGridView1.DataSource = dt
             Application.ShowStatus(Me, DataGridView1.Rows.Count.ToString & " rows " & DataGridView1.SelectedRows.Count.ToString & " selected")
