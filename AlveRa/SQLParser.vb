@@ -8,6 +8,7 @@ Public Class SQLParser
     Dim results As New Queue(Of String)
 
     Public Function ParseString(inputString As String) As Integer
+        If inputString.IndexOf("[") < 0 Then Return indexes.Count
         indexes.Add(inputString.IndexOf("["))
         Dim i = indexes(0) + 1
         For Each c As Char In inputString.Substring(indexes(0) + 1)
