@@ -341,18 +341,20 @@ Public Class SQLSearch
     End Sub
     Private Sub Clearances(ByVal item As SearchItem2)
         Dim sb As New Text.StringBuilder
+        Dim sfield As String = ""
+        Dim field As String = ""
+        Dim swapped As Boolean = False
         Try
             For Each st As String In ClearancesSQL
                 sb.Append(st)
             Next
             If item.SearchObject.IncludePlaced Then sb.Replace("(Candidates.Placed = 0) AND", "")
-            Dim sfield As String = ""
-            Dim field As String = ""
             ' When a certificate id is set, the item is pointed at CertificateId for the query,
             ' and its field and value are put back afterwards.
             If Not item.CertificateId = "" Then
                 field = item.SearchField
                 sfield = item.StringValue
+                swapped = True
                 item.StringValue = item.CertificateId
                 item.SearchField = "CertificateId"
             End If
@@ -387,14 +389,14 @@ Public Class SQLSearch
             Cursor.Current = Cursors.WaitCursor
             dtResults = RRdata.DataServer.SQLQuery(tableName, sb.ToString)
             item.ResultsCount = dtResults.Rows.Count
-            If Not item.CertificateId = "" Then
-                item.SearchField = field
-                item.StringValue = sfield
-            End If
         Catch e As Exception
             MessageBox.Show(e.ToString)
         Finally
             Cursor.Current = Cursors.Default
+            If swapped Then
+                item.SearchField = field
+                item.StringValue = sfield
+            End If
         End Try
 
     End Sub
