@@ -150,16 +150,16 @@ Public Class SearchAssistant
                 ' EditedFormattedValue picks up text still being typed in the current cell.
                 If DGVR.Cells(2).EditedFormattedValue.ToString <> "" Or DGVR.Cells(4).EditedFormattedValue.ToString <> "" Or DGVR.Cells(6).EditedFormattedValue.ToString <> "" Then
                     If DGVR.Index <> 0 Then
-                        Stack.Push(" " & DGVR.Cells(1).Value.ToString & " ")
+                        Stack.Push(" " & DGVR.Cells(1).Value.ToString.Replace("NOT", "AND NOT") & " ")
                     End If
                     Stack.Push("(")
                     For i As Integer = 2 To 6
                         Select Case i
                             Case 2, 4, 6
                                 If DGVR.Cells(i).EditedFormattedValue.ToString <> "" Then
-                                    Stack.Push("""" + DGVR.Cells(i).FormattedValue + """")
+                                    Stack.Push("""" + DGVR.Cells(i).EditedFormattedValue.ToString + """")
                                     'do string manipulation to create query string
-                                    CVSControl.SearchItems.Add(DGVR.Cells(i).FormattedValue)
+                                    CVSControl.SearchItems.Add(DGVR.Cells(i).EditedFormattedValue.ToString)
                                 Else
 
                                     ' An empty term drops the operator pushed just before it, so
@@ -200,9 +200,8 @@ Public Class SearchAssistant
         For Each item As String In Stack
             sb.Insert(0, item)
         Next
-        ' The order matters. A query such as " NOT (...)" becomes " AND NOT (...)", and the
-        ' 4-character window below then trims it to "  NOT (...)".
-        sb.Replace("NOT", "AND NOT")
+        ' A NOT link is pushed as " AND NOT ", so a query such as " AND NOT (...)" is trimmed by
+        ' the 4-character window below to "  NOT (...)".
         ' Only the first 3 or 4 characters are searched, so only a leading operator is stripped.
         ' This happens when row 0 is empty.
         sb.Replace(" OR", " ", 0, 3)
@@ -267,6 +266,7 @@ Public Class SearchAssistant
                 End Select
             Next
         Next
+        DataGridView1.RefreshEdit()
         DataGridView1.Refresh()
     End Sub
 
