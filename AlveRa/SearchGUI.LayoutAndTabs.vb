@@ -306,7 +306,7 @@ Partial Public Class SearchGUI
                 RSObjectModel.Application.ShowStatus(Me, "Layout will be default when form re-opened")
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -317,6 +317,7 @@ Partial Public Class SearchGUI
             TabbedGroups1.SaveConfigToFile(RRdata.ConfigObject.DataFolder & "\SMLayout3.xml")
             RSObjectModel.Application.ShowStatus(Me, "Layout details saved to file")
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -499,6 +500,7 @@ Partial Public Class SearchGUI
             group = TabbedGroups1.FirstLeaf()
 
             For i As Integer = 0 To 4
+                If group Is Nothing Then Exit For
                 For Each tp As Crownwood.DotNetMagic.Controls.TabPage In group.TabPages
                     tp.Control = Nothing
                     tp.Dispose()
