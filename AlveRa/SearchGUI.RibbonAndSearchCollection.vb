@@ -20,7 +20,8 @@ Partial Public Class SearchGUI
 
         If data.GetDataPresent(DataFormats.CommaSeparatedValue, False) Then
             Dim input As String() = data.GetData(DataFormats.CommaSeparatedValue, False).split(",")
-            If CInt(input(0)) = "1" Then
+            Dim firstField As Integer
+            If Integer.TryParse(input(0), firstField) AndAlso firstField = 1 Then
                 Dim row As DataRow
 
                 row = DataSource.FindVacancy(input(1))
@@ -213,17 +214,18 @@ Partial Public Class SearchGUI
         ' A new address book is created only when the entered name differs, ignoring case, from
         ' the last one created or used. Otherwise the stored id is reused, so repeated exports go
         ' to the same book.
-        If Not String.Equals(addressBookName.ToLower(), BarEditItem7.EditValue.ToString().ToLower()) Then
+        If addressBookName Is Nothing OrElse Not String.Equals(addressBookName.ToLower(), BarEditItem7.EditValue.ToString().ToLower()) Then
             Dim dotdigital As New DotDigital(currentAccount)
-            addressBookId = dotdigital.CreateAddressBook(BarEditItem7.EditValue.ToString())
+            Dim newId As Integer = dotdigital.CreateAddressBook(BarEditItem7.EditValue.ToString())
 
             ' Any negative id is treated as a failed create, and the remembered name and id are
             ' left as they were.
-            If addressBookId < 0 Then
+            If newId < 0 Then
                 MessageBox.Show("Error creating address book - it may already exist")
                 Return
             Else
                 addressBookName = BarEditItem7.EditValue.ToString()
+                addressBookId = newId
             End If
         End If
 
@@ -252,6 +254,9 @@ Partial Public Class SearchGUI
 
             ' A new book is added to the cached list and to the combo, then selected. The next
             ' export therefore finds the name and the id together.
+            addressBookName = name
+            addressBookId = id
+
             Dim response As New ResponseModel()
             response.Id = id
             response.Name = name
@@ -266,10 +271,12 @@ Partial Public Class SearchGUI
         ' Apostrophes are doubled so the name can sit inside the quoted DataTable.Select filter,
         ' e.g. Smith's becomes ServiceName='Smith''s'. A name with no matching row leaves the
         ' current account and the address book list unchanged.
-        Dim result = RRdata.dtServices.Select($"ServiceName='{BarEditItem6.EditValue.ToString.Replace("'", "''")}'")
+        Dim result = RRdata.dtServices.Select($"ServiceName='{Convert.ToString(BarEditItem6.EditValue).Replace("'", "''")}'")
 
         If result.Length <> 0 Then
             currentAccount = result(0)("ServiceName").ToString
+            addressBookName = Nothing
+            addressBookId = 0
 
             BarEditItem7.Enabled = True
             ' The combo is emptied on an account change, so it only offers books added after the

@@ -132,6 +132,8 @@ Public Class ShortClientList
         dtCand = Datasource.GetDataSet.Tables("CandidatesList2")
         If dropObject.GetDataPresent(DataFormats.CommaSeparatedValue, False) Then
             Dim myArray As String() = dropObject.GetData(DataFormats.CommaSeparatedValue, False).split(",")
+            Dim kind As Integer
+            If Not Integer.TryParse(myArray(0), kind) Then Exit Sub
             ' foundclient first holds the candidate for DisplayName. Case 0 reuses it for the
             ' dropped client.
             foundclient = Datasource.FindContact(contactId)
@@ -157,7 +159,7 @@ Public Class ShortClientList
             row("InterviewNumber") = ""
             row("StartDate") = DBNull.Value
             row("Notes") = ""
-            Select Case CType(myArray(0), Integer)
+            Select Case kind
                 Case 0
                     foundclient = Datasource.FindContact(myArray(1))
                     ' A dropped contact whose second column is not 1 is ignored. The row is

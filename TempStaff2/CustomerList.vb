@@ -118,7 +118,8 @@ Public Class CustomerList
         If dat.GetDataPresent(DataFormats.CommaSeparatedValue, False) Then
             Dim values As String() = dat.GetData(DataFormats.CommaSeparatedValue, False).split(",")
             ' Drops whose leading value is not 0 are ignored.
-            If CInt(values(0)) = 0 Then 'genmailinstance
+            Dim kind As Integer
+            If Integer.TryParse(values(0), kind) AndAlso kind = 0 Then 'genmailinstance
                 Controller.custModel.OnDraggedClient(values(1))
             End If
         End If
