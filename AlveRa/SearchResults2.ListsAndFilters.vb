@@ -282,11 +282,11 @@ Partial Public Class SearchResults2
                 End If
             Else
                 If ticked Then
-                    BindingSource1.Filter = "(" & BindingSource1.Filter & ") AND GDPRStatus ='' OR GDPRStatus is null"
+                    BindingSource1.Filter = "(" & BindingSource1.Filter & ") AND (GDPRStatus ='' OR GDPRStatus is null)"
                 Else
                     ' The search text must match the suffix appended above character for
                     ' character; the parentheses placed around the earlier filter stay in place.
-                    BindingSource1.Filter = BindingSource1.Filter.Replace("AND GDPRStatus ='' OR GDPRStatus is null", "")
+                    BindingSource1.Filter = If(BindingSource1.Filter = "GDPRStatus ='' OR GDPRStatus is null", "", BindingSource1.Filter.Replace("AND (GDPRStatus ='' OR GDPRStatus is null)", ""))
                 End If
             End If
         End If
@@ -351,6 +351,7 @@ Partial Public Class SearchResults2
                     Exit Sub
                 End If
                 Dim aUser As String = user.SelectedUser
+                user.Dispose()
                 Dim companyId As String
                 Dim count As Integer = 0
                 ' A Nothing user becomes an empty owner in the SQL, while the grid row receives
@@ -562,7 +563,7 @@ Partial Public Class SearchResults2
             ' is disabled and no log data is saved.
             If dsData.Tables("LogItems").Columns.Contains("LogDataId") = False Then logControl.DisableDataPanel()
             If logControl.ShowDialog = DialogResult.Cancel Then logControl.Dispose() : Exit Sub
-            Dim logMessage As String = logControl.Subject.Replace("'", "''")
+            Dim logMessage As String = logControl.Subject
             Dim logData As String = logControl.LogData
             logControl.Dispose()
             Dim logDataId As String = String.Empty
