@@ -35,6 +35,7 @@ Partial Public Class SearchResults2
         Dim user = RRdata.dtUsers.Rows.Find(RRdata.userId)
 
         Dim OverwriteExistingDataWithImport As Boolean = True
+        Dim sent As Boolean = False
 
         If user IsNot Nothing Then
             Email = user("Email").ToString
@@ -66,9 +67,8 @@ Partial Public Class SearchResults2
                 MPFD.Add(notificationContent, "EnableEmailNotifications")
             End If
 
-            ' Encoding.ASCII turns each non-ASCII character into "?", so such characters in data
-            ' reach the service as "?".
-            Dim byteData = New ByteArrayContent(Encoding.ASCII.GetBytes(data))
+            ' Encoding.UTF8 keeps non-ASCII characters in data intact when they reach the service.
+            Dim byteData = New ByteArrayContent(Encoding.UTF8.GetBytes(data))
             byteData.Headers.ContentType = New MediaTypeHeaderValue("text/csv")
 
             MPFD.Add(byteData, "FileImport", "File.csv")
@@ -77,7 +77,7 @@ Partial Public Class SearchResults2
             Dim bearer As String = "Token " + apiKey
 
 
-            Using client As Object = New HttpClient()
+            Using client As HttpClient = New HttpClient()
                 Dim requestJob As New HttpRequestMessage(HttpMethod.Post, uploadUri)
 
                 requestJob.Headers.Add("Authorization", bearer)
@@ -89,6 +89,7 @@ Partial Public Class SearchResults2
                 ' count; any other status shows "Not Sent" with the reason phrase.
                 If String.Equals(responseJob.StatusCode.ToString.ToLower, "ok") Or String.Equals(responseJob.StatusCode.ToString, "Accepted") Then
                     MessageBox.Show("Uploaded " + responseJob.ReasonPhrase)
+                    sent = True
                 Else
                     MessageBox.Show("Not Sent: " + responseJob.ReasonPhrase)
                 End If
@@ -98,7 +99,7 @@ Partial Public Class SearchResults2
 
         End Using
 
-        Return False
+        Return sent
 
     End Function
 
