@@ -68,13 +68,13 @@ Partial Public Class SearchResults2
                         e.Graphics.FillEllipse(myBrush, e.RowBounds.Location.X + 45, e.RowBounds.Y + 4, 10, 10)
                     End If
                     If emailCheck Then
-                        ' A null LastMailShot is written back into the bound row as historicDate,
-                        ' so painting changes the data as well as reading it.
-                        If BindingSource1(e.RowIndex)("LastMailShot") Is DBNull.Value Then BindingSource1(e.RowIndex)("LastMailShot") = historicDate
+                        ' A null LastMailShot is compared as historicDate, without changing the row.
+                        Dim lastMailShot As Object = BindingSource1(e.RowIndex)("LastMailShot")
+                        If lastMailShot Is DBNull.Value Then lastMailShot = historicDate
                         ' The cutoff is today minus BulkEMailRuleDays. With 30 days, a mail shot
                         ' dated on the cutoff day or later paints the orange dot, and anything
                         ' older does not.
-                        If BindingSource1(e.RowIndex)("LastMailShot") >= Date.Today.Date.AddDays(-CType(RSObjectModel.Application.Settings, AlveRa.Settings).BulkEMailRuleDays) Then
+                        If lastMailShot >= Date.Today.Date.AddDays(-CType(RSObjectModel.Application.Settings, AlveRa.Settings).BulkEMailRuleDays) Then
                             myBrush = New SolidBrush(Color.Orange)
                             e.Graphics.FillEllipse(myBrush, e.RowBounds.Location.X + 30, e.RowBounds.Y + 4, 10, 10)
                         End If

@@ -427,14 +427,14 @@ Partial Public Class SearchResults2
                         Me.DataGridView1(e.ColumnIndex, e.RowIndex).ToolTipText = "Invalid EMail Address"
                     End If
                     If Me.emailCheck = True Then
-                        If BindingSource1(e.RowIndex)("LastMailShot") Is DBNull.Value Then
-                            ' This writes historicDate into the row itself, not just into the
-                            ' display, so formatting changes the data.
-                            BindingSource1(e.RowIndex)("LastMailShot") = historicDate
+                        Dim lastMailShot As Object = BindingSource1(e.RowIndex)("LastMailShot")
+                        If lastMailShot Is DBNull.Value Then
+                            ' A missing date is compared as historicDate, without changing the row.
+                            lastMailShot = historicDate
                         End If
                         ' With BulkEMailRuleDays = 7, any mail shot on or after the date seven
                         ' days before today counts as recent.
-                        If BindingSource1(e.RowIndex)("LastMailShot") >= Date.Today.Date.AddDays(-CType(RSObjectModel.Application.Settings, Settings).BulkEMailRuleDays) Then
+                        If lastMailShot >= Date.Today.Date.AddDays(-CType(RSObjectModel.Application.Settings, Settings).BulkEMailRuleDays) Then
                             Me.DataGridView1(e.ColumnIndex, e.RowIndex).ToolTipText = "EMailed in last " & CType(RSObjectModel.Application.Settings, Settings).BulkEMailRuleDays.ToString & " days"
                         End If
 
