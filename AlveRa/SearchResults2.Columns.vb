@@ -57,6 +57,7 @@ Partial Public Class SearchResults2
                         ' BackColour is read as an ARGB integer.
                         myBrush = New SolidBrush(Color.FromArgb(dvStatus(0)("BackColour")))
                         e.Graphics.FillEllipse(myBrush, e.RowBounds.Location.X + 40, e.RowBounds.Y + 4, 10, 10)
+                        myBrush.Dispose()
                     End If
                 End If
             Else
@@ -66,6 +67,7 @@ Partial Public Class SearchResults2
                     If newsletterCheck AndAlso Not BindingSource1(e.RowIndex)("Newsletter") Then
                         myBrush = New SolidBrush(Color.Blue)
                         e.Graphics.FillEllipse(myBrush, e.RowBounds.Location.X + 45, e.RowBounds.Y + 4, 10, 10)
+                        myBrush.Dispose()
                     End If
                     If emailCheck Then
                         ' A null LastMailShot is compared as historicDate, without changing the row.
@@ -77,16 +79,19 @@ Partial Public Class SearchResults2
                         If lastMailShot >= Date.Today.Date.AddDays(-CType(RSObjectModel.Application.Settings, AlveRa.Settings).BulkEMailRuleDays) Then
                             myBrush = New SolidBrush(Color.Orange)
                             e.Graphics.FillEllipse(myBrush, e.RowBounds.Location.X + 30, e.RowBounds.Y + 4, 10, 10)
+                            myBrush.Dispose()
                         End If
                     End If
                     If BindingSource1(e.RowIndex)("Email").ToString.StartsWith("?") Or BindingSource1(e.RowIndex)("Email").ToString.StartsWith("!") Then
                         myBrush = New SolidBrush(Color.Gray)
                         e.Graphics.FillEllipse(myBrush, e.RowBounds.Location.X + 5, e.RowBounds.Y + 4, 10, 10)
+                        myBrush.Dispose()
                     End If
                     If embargoCheck AndAlso BindingSource1(e.RowIndex)("Embargoed") IsNot DBNull.Value Then
                         If BindingSource1(e.RowIndex)("Embargoed") Then
                             myBrush = New SolidBrush(Color.Purple)
                             e.Graphics.FillEllipse(myBrush, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10)
+                            myBrush.Dispose()
                         End If
                     End If
                     ' The Check1 dot is drawn only for Candidates searches with a non-null Check1.
@@ -99,6 +104,7 @@ Partial Public Class SearchResults2
                         myBrush = New SolidBrush(Color.Red)
                     End If
                     e.Graphics.FillEllipse(myBrush, e.RowBounds.Location.X + 35, e.RowBounds.Y + 4, 10, 10)
+                    myBrush.Dispose()
                 End If
             End If
         Catch ex As System.Exception
@@ -256,15 +262,16 @@ Partial Public Class SearchResults2
                     settingsFile = "VacanciesColumns.txt"
             End Select
             Dim fileName As String = RRdata.sMyDocs & "\RSFormSettings\" & settingsFile
-            ' The snapshot is taken only on first use. Later calls keep whatever an earlier call
-            ' or default layout stored.
+            ' The snapshot is retaken from the current grid on every call.
             If listOfColumns Is Nothing Then
                 'save existing columns
                 listOfColumns = New Dictionary(Of String, Boolean)
-                For Each column As DataGridViewColumn In DataGridView1.Columns
-                    listOfColumns.Add(column.Name, column.Visible)
-                Next
+            Else
+                listOfColumns.Clear()
             End If
+            For Each column As DataGridViewColumn In DataGridView1.Columns
+                listOfColumns.Add(column.Name, column.Visible)
+            Next
             ' An unmatched SearchFor leaves settingsFile empty, so fileName names the folder
             ' itself. File.Exists is False for a folder, so the defaults are used.
             If File.Exists(fileName) Then
