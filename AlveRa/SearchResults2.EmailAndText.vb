@@ -148,10 +148,11 @@ Partial Public Class SearchResults2
                                 txtBuilder.Append(resultText)
                                 ' When RRdata.SMS is set, each entry becomes
                                 ' number|DisplayName|FirstName, with apostrophes in the display
-                                ' name turned into underscores. Entries are separated by commas.
+                                ' name and commas or pipes in either name turned into
+                                ' underscores. Entries are separated by commas.
                                 If RRdata.SMS IsNot Nothing Then
-                                    txtBuilder.Append("|" & BindingSource1.Item(row.Index)("DisplayName").ToString.Replace("'", "_"))
-                                    txtBuilder.Append("|" & BindingSource1.Item(row.Index)("FirstName").ToString)
+                                    txtBuilder.Append("|" & BindingSource1.Item(row.Index)("DisplayName").ToString.Replace("'", "_").Replace(",", "_").Replace("|", "_"))
+                                    txtBuilder.Append("|" & BindingSource1.Item(row.Index)("FirstName").ToString.Replace(",", "_").Replace("|", "_"))
                                 End If
                                 txtBuilder.Append(",")
                                 smsList.Add(BindingSource1.Item(row.Index)(0))
@@ -365,6 +366,9 @@ Partial Public Class SearchResults2
                 BindingSource1.Filter = "Descriptor=1"
                 Controller.ActiveSearch.SearchFor = "Clients"
             End If
+            If CType(RSObjectModel.Application.Settings, Settings).AllowRestrictedAccess() = False Then
+                BindingSource1.Filter = BindingSource1.Filter & " AND (Restricted is null or Restricted = 'false')"
+            End If
             Controller.ActiveSearch.SearchTable = "Contacts"
             ContactsCols()
             ' When no contacts are found, the current contacts, companies and search items stay
@@ -381,7 +385,7 @@ Partial Public Class SearchResults2
                     .Visible = True
                     .Minimum = 0
                     .Maximum = Datasource.ContactsTable.Rows.Count
-                    .Value = 1
+                    .Value = Math.Min(1, .Maximum)
                     .Step = 1
                 End With
                 RSObjectModel.Application.ShowStatus(Me, "Getting company sub sectors for each contact")
