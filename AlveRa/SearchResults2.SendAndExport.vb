@@ -109,10 +109,13 @@ Partial Public Class SearchResults2
                 Return
             End If
             ' Only the first selected row becomes the interview candidate.
+            If DataGridView1.SelectedRows.Count = 0 Then Return
             Dim recNo As Integer = DataGridView1.SelectedRows(0).Index
 
             Dim row As DataRow = Datasource.FindVacancy(Me.Controller.CurrentVacancy)
+            If row Is Nothing Then Return
             Dim Rowc As DataRow = Datasource.FindContact(row("ContactId"))
+            If Rowc Is Nothing Then Return
 
             Dim newRow As DataRow = dsData.Tables("Interviews").NewRow()
             newRow(0) = RSObjectModel.Application.Factory.GetStringKey()
@@ -229,7 +232,7 @@ Partial Public Class SearchResults2
         Try
             If Me.Controller.ActiveSearch Is Nothing Then Return
             If Me.BindingSource1.Count = 0 Then Return
-            Dim report As New ReportDocument
+            Using report As New ReportDocument
             With report
                 .DefaultPageSettings.Landscape = True
                 .SubTitleRight = ""
@@ -274,7 +277,7 @@ Partial Public Class SearchResults2
                 ppdlg.WindowState = FormWindowState.Maximized
                 ppdlg.ShowDialog()
             End Using
-            report.Dispose()
+            End Using
 
         Catch ex As Exception
             MessageBox.Show("Error in printing " & ex.ToString)
@@ -345,7 +348,7 @@ Partial Public Class SearchResults2
             ' GetFile returns Nothing when the dialog is cancelled, and then no file is written.
             If fileOUT Is Nothing Then Exit Sub
 
-            Dim SW As StreamWriter = New StreamWriter(fileOUT)
+            Using SW As StreamWriter = New StreamWriter(fileOUT)
             SW.WriteLine(HeadOfFile)
             For Each rowGr As DataGridViewRow In DataGridView1.SelectedRows
                 row = BindingSource1(rowGr.Index)
@@ -366,12 +369,14 @@ Partial Public Class SearchResults2
             Next
             SW.Flush()
             SW.Close()
+            End Using
             ' Logged only after the file is closed. The logged count is the number of selected
             ' rows.
             Me.JournalExport("Export to Word")
             Me.MailListFinish(logText)
             MessageBox.Show("Contacts exported to " & Me.SaveFileDialog1.FileName)
         Catch ex As Exception
+            MessageBox.Show("Error in exporting " & ex.ToString)
         End Try
     End Sub
 
