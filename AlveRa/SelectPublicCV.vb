@@ -28,6 +28,7 @@ Public Class SelectPublicCV
         TreeView1.Nodes.Add(topNode)
         For Each id In shortlist
             Dim cand As DataRow = FindRecord("ShortListId", id)
+            If cand Is Nothing Then Continue For
             Dim candNode As New TreeNode(cand("FirstName").ToString & " " & cand("LastName").ToString)
             candNode.Tag = ""
             topNode.Nodes.Add(candNode)
