@@ -36,8 +36,10 @@ Public Class SendCV
       .SelectionMode = DataGridViewSelectionMode.FullRowSelect
     End With
 
-    ' contactId may still be Nothing here; SqlText turns it into an empty string.
-    GetAttachedCV()
+    ' contactId may still be Nothing here; Setup runs the lookup once it is assigned.
+    If Not String.IsNullOrEmpty(contactId) Then
+      GetAttachedCV()
+    End If
 
   End Sub
 
