@@ -5,8 +5,8 @@ Public Class SendConfirmation
     End Sub
     Private ContactObj As Contact, Booking1 As Booking
     ''' <summary>
-    ''' Filled by Add on each send and never cleared, so a second send on the same instance throws
-    ''' on a duplicate key and ends in the catch.
+    ''' Replaced with a new dictionary and filled by Add on each send, so repeat sends on the same
+    ''' instance start from empty.
     ''' </summary>
     Dim stringItems1 As New Generic.Dictionary(Of String, String)
 
@@ -25,6 +25,7 @@ Public Class SendConfirmation
             Dim enddate = "Open Ended"
             ' An end date in year 2000 or earlier counts as unset and shows as "Open Ended".
             If Booking1.EndDate.Year > 2000 Then enddate = Booking1.EndDate.ToString("dd MMM yyyy")
+            stringItems1 = New Generic.Dictionary(Of String, String)
             With stringItems1
                 .Add("FirstName", ContactObj.FirstName)
                 .Add("DisplayName", ContactObj.DisplayName)
