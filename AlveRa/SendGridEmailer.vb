@@ -63,6 +63,7 @@ Public Class SendGridEmailer
             Dim GDPR As New GetGDPRCredentials(EmailItem1)
             If Not EmailItem1.GotGDPRCredentials Then
                 MessageBox.Show("GDPR credentials not present or incomplete")
+                SG.Dispose()
                 Return False
             End If
             SG.Dispose()
@@ -196,7 +197,7 @@ Public Class SendGridEmailer
             sb.Replace(",###", "],")
 
             sb.Append("'from':{'email':'" & EmailItem1.FromAddress & "'},")
-            sb.Append("'subject':'" & EmailItem1.Subject & "',")
+            sb.Append("'subject':'" & EmailItem1.Subject.Replace("'", "!!") & "',")
             sb.Append("'template_id':'" & EmailItem1.ContentFile & "'")
             sb.Append("}")
 
