@@ -120,7 +120,7 @@ Public Class SendGridMailer
     End Sub
 
     Public Async Sub SendEmails()
-        If Not credentials Then
+        If Not credentials Or Not goodToGo Then
             MessageBox.Show("Emails cannot be sent")
             Return
         End If
@@ -133,6 +133,7 @@ Public Class SendGridMailer
             Dim personalization As Personalization
             Dim count As Integer = 0
             emailsSent = 0
+            Dim queued As New List(Of Recipient)
             Dim msg As SendGridMessage
             ' MinValue turns the recency filter off.
             Dim earliest As Date = Date.MinValue
@@ -177,31 +178,37 @@ Public Class SendGridMailer
                         {"[JobTitle]", recip.JobTitle}
                     }
                 msg.Personalizations.Add(personalization)
-                ' The flag is set when the contact is queued, before Send reports success.
-                recip.EmailSent = True
+                ' The flag is set once Send reports success for the contact's batch.
+                queued.Add(recip)
                 ' SendGrid accepts at most 1000 personalizations per request, so batches hold 999.
                 ' Clearing msg makes the next recipient start a new message.
                 If count = 999 Then
                     If Not Await Me.Send(client, msg, count) Then
                         MessageBox.Show("Error in Send")
-                        ' Reports 0 even when earlier batches went out. emailsSent still holds
-                        ' their total.
-                        RaiseEvent MailComplete(0)
+                        ' Reports the total of the earlier batches that went out.
+                        RaiseEvent MailComplete(emailsSent)
                         Return
                     End If
+                    For Each r As Recipient In queued
+                        r.EmailSent = True
+                    Next
+                    queued.Clear()
                     msg = Nothing
                     count = 0
-                    Thread.Sleep(15000)
+                    Await Threading.Tasks.Task.Delay(15000)
                 End If
             Next
-            ' Zero means there were no eligible contacts or the last batch was already sent. In
-            ' that case MailComplete is not raised.
-            If count = 0 Then Return
-            If Not Await Me.Send(client, msg, count) Then
+            ' Zero means there were no eligible contacts or the last batch was already sent. With
+            ' no eligible contacts MailComplete is not raised.
+            If count = 0 AndAlso emailsSent = 0 Then Return
+            If count > 0 AndAlso Not Await Me.Send(client, msg, count) Then
                 MessageBox.Show("Error in Send")
-                RaiseEvent MailComplete(0)
+                RaiseEvent MailComplete(emailsSent)
                 Return
             End If
+            For Each r As Recipient In queued
+                r.EmailSent = True
+            Next
             MessageBox.Show("E-Mails have been forwarded to SendGrid for emailing")
             RaiseEvent MailComplete(emailsSent)
         Catch ex As Exception
