@@ -98,7 +98,7 @@ Public Class SendSMS
     Private Function GetEscapedContent(content As String) As String
         Dim sb As New StringBuilder()
         sb.Append(content)
-        Return sb.Replace("&", "%26").Replace("<", "%3C").Replace(">", "%3E").Replace("'", "%60").Replace("#", "%23") _
+        Return sb.Replace("&", "%26").Replace("<", "%3C").Replace(">", "%3E").Replace("'", "%27").Replace("#", "%23") _
         .Replace("/", "%2F").Replace("@", "%40").Replace("=", "%3D").Replace("$", "%24").Replace("?", "%3F").Replace("\", "%5C") _
         .Replace(";", "%3B").Replace(":", "%3A").Replace("[", "%5B").Replace("]", "%5D").Replace("{", "%7B").Replace("}", "%7D").ToString()
     End Function
