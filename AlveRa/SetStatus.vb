@@ -23,15 +23,26 @@ Public Class SetStatus
             BindingSource1.DataSource = dsData
             BindingSource1.DataMember = "CandidatesList2"
             ' Find returns -1 when the id is not in CandidatesList2.
-            BindingSource1.Position = BindingSource1.Find("ShortListId", shortListId)
+            Dim pos As Integer = BindingSource1.Find("ShortListId", shortListId)
+            If pos < 0 Then
+                Me.Close()
+                Return
+            End If
+            BindingSource1.Position = pos
         Else
             ' Single quotes are doubled so the id stays one literal in the filter. A null id
             ' becomes an empty string.
             dt = RRdata.DataServer.SelectFromTable("CandidatesList2", $"ShortlistId = '{If(shortListId, "").Replace("'", "''")}'")
             BindingSource1.DataSource = dt
             BindingSource1.Position = 0
-            If dt Is Nothing Then Me.Close()
-            If dt.Rows.Count = 0 Then Me.Close()
+            If dt Is Nothing Then
+                Me.Close()
+                Return
+            End If
+            If dt.Rows.Count = 0 Then
+                Me.Close()
+                Return
+            End If
         End If
         TextBox1.Text = BindingSource1.Current("DisplayName").ToString
         ' Nulls must become False before binding, because Checked cannot bind to DBNull.
