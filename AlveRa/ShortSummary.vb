@@ -154,7 +154,9 @@ Public Class ShortSummary
         DataGridView1.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText
         Clipboard.Clear()
         DataGridView1.SelectAll()
-        Clipboard.SetDataObject(DataGridView1.GetClipboardContent)
+        Dim content As DataObject = DataGridView1.GetClipboardContent
+        If content Is Nothing Then Return
+        Clipboard.SetDataObject(content)
 
         MessageBox.Show("Please Paste data into Excel")
 
@@ -428,6 +430,14 @@ Public Class ShortSummary
                 ' This relies on each grid row index matching the BindingSource position of the
                 ' same record.
                 If BindingSource1(drD.Index)("Id") = "dup" Then
+                    If drD.Index = BindingSource1.Position Then
+                        For i As Integer = 0 To BindingSource1.Count - 1
+                            If BindingSource1(i)("Id") <> "dup" Then
+                                BindingSource1.Position = i
+                                Exit For
+                            End If
+                        Next
+                    End If
                     drD.Visible = False
                 End If
 
