@@ -87,6 +87,9 @@ Public Class ShowCVPanel
             CVSControl.AddToDeleteList(tempFile)
             ShowFile(tempFile)
         Catch ex As Exception
+            tempFile = Nothing
+            selectedCVFilename = Nothing
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
     Private Sub ShowFile(ByVal filename As String)
@@ -248,15 +251,13 @@ Public Class ShowCVPanel
                 summaryFile = SaveCVSummary(tempFile)
             ElseIf ext = ".doc" Or ext = ".docx" Or ext = ".txt" Or ext = ".htm" Then
                 rtfFile = ConvertToRTF(tempFile)
-                If rtfFile Is Nothing Then
-                    Exit Sub
+                If rtfFile Is Nothing = False Then
+                    summaryFile = SaveCVSummary(rtfFile)
                 End If
-
-                summaryFile = SaveCVSummary(rtfFile)
             Else
                 inspector.CVSummary.RichTextBox1.Text = "The CV file cannot be shown in this panel. Go to Attachments tab, right click CV and 'Show in Browser'"
             End If
-            If summaryFile Is Nothing = False Then
+            If String.IsNullOrEmpty(summaryFile) = False Then
                 inspector.CVSummary.RichTextBox1.LoadFile(rtfFile)
             End If
             ' The summary is read-only unless the settings allow editing CVs.
@@ -270,6 +271,7 @@ Public Class ShowCVPanel
                 MakeAttachment(2, currentFileName)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
     Private Function SaveCVSummary(ByVal filename As String) As String
