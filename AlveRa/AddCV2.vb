@@ -183,6 +183,7 @@ Public Class AddCV2
                 System.IO.File.Delete(CVRef)
                 Exit Sub
         End Select
+        RemoveHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
         AddHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
         With DisplayForms
             .ShowForm(GetType(Contact2), "New Candidate", "", 2)
@@ -260,6 +261,7 @@ Public Class AddCV2
 
             Dim s1 As String = String.Format(sSql.ToString, cand.ContactId.ToString.Replace("'", "''"), RSObjectModel.Application.LoginName.ToString.Replace("'", "''"), cand.FirstName.ToString.Replace("'", "''"), cand.LastName.ToString.Replace("'", "''"), cand.DisplayName.ToString.Replace("'", "''"), cand.JobTitle.ToString.Replace("'", "''"), cand.Company.ToString.Replace("'", "''"), cand.AddressLine1.ToString.Replace("'", "''"), cand.City.ToString.Replace("'", "''"), cand.County.ToString.Replace("'", "''"), cand.Country.ToString.Replace("'", "''"), cand.Postcode.ToString.Replace("'", "''"), cand.MobileTel.ToString.Replace("'", "''"), cand.HomeTel.ToString.Replace("'", "''"), cand.Email.ToString.Replace("'", "''"), Date.Now.ToString("yyyy-MM-ddTHH:mm:00"), StringLimit(sNotes.ToString, 3500).ToString.Replace("'", "''"))
             If DataSave.SQLNonQuery(s1) Then
+                RemoveHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
                 AddHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
                 With DisplayForms
                     .ShowForm(GetType(Contact2), cand.DisplayName.ToString, cand.ContactId, 2)

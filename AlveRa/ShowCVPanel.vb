@@ -230,6 +230,7 @@ Public Class ShowCVPanel
             End If
             ' The handler removes itself on its first call, so only the next added document is
             ' treated as the new candidate.
+            RemoveHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
             AddHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
             RRdata.DisplayForms.ShowForm(GetType(Contact2), "New Candidate", "", 2)
         Catch ex As Exception

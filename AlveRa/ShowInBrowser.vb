@@ -92,6 +92,7 @@ Public Class ShowInBrowser
         End If
         ' One-shot handler: DocumentAdded removes it, so only the next added document gets the
         ' attachment.
+        RemoveHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
         AddHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
         RRdata.DisplayForms.ShowForm(GetType(Contact2), "New Candidate", "", 2)
     End Sub
