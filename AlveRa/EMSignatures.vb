@@ -106,10 +106,10 @@ Public Class EMSignatures
 
             If templatesList.Count > 0 Then
                 For Each templateFile As String In templatesList
-                    ' Names containing ".txt" anywhere are skipped. The label is the text before
-                    ' the first dot, so "Main.v2.html" lists as "Main".
+                    ' Names containing ".txt" anywhere are skipped. Only the extension is removed
+                    ' from the label, so "Main.v2.html" lists as "Main.v2".
                     If templateFile.Contains(".txt") = False AndAlso templateFile.IndexOf(".") > 0 Then
-                        templateName = templateFile.Substring(0, templateFile.IndexOf("."))
+                        templateName = Path.GetFileNameWithoutExtension(templateFile)
                         signaturesList.Add(templateName)
                         isThereTemplates = True
                     End If
@@ -149,9 +149,9 @@ Public Class EMSignatures
         Dim foundSigs As Boolean = False
         For Each file As FileInfo In fileInfo
             ' Only ".html", in any case, counts here; ".htm" does not, unlike the Outlook folder.
-            ' A label is cut at the first dot, so "Sig.old.html" lists as "Sig".
+            ' Only the extension is removed from a label, so "Sig.old.html" lists as "Sig.old".
             If file.Extension.ToLower = ".html" Then
-                labelName = file.Name.Substring(0, file.Name.IndexOf("."))
+                labelName = Path.GetFileNameWithoutExtension(file.Name)
                 signaturesList.Add(labelName)
                 foundSigs = True
             End If

@@ -8,10 +8,11 @@ Public Class Signatures
     Private SignatureFile As String = "", defaultFile As String = "", NewDefaultFile As String = ""
     Private isTSUser As Boolean = False, isDirty As Boolean = False
     ''' <summary>
-    ''' Local files written by Save in this session. Cancel deletes every one of them, including one
-    ''' that overwrote an existing signature.
+    ''' Local files written by Save in this session. Cancel deletes every one of them, then puts back
+    ''' the earlier contents of any existing signature that a save overwrote.
     ''' </summary>
     Private newFileNames As New ArrayList
+    Private originalFiles As New Collections.Generic.Dictionary(Of String, Byte())
     ''' <summary>
     ''' Local deletions wait until OK. ShowFiles hides these paths in the meantime.
     ''' </summary>
@@ -50,10 +51,10 @@ Public Class Signatures
             ComboBox1.Items.Clear()
             Dim fi As FileInfo
             For Each fi In aryfi
-                ' The name is cut at the first dot, so "Main.v2.html" is listed as "Main".
+                ' Only the extension is removed, so "Main.v2.html" is listed as "Main.v2".
                 If fi.Extension.ToLower = ".html" And Not FilesToDelete.Contains(fi.FullName) Then
-                    ListBox1.Items.Add(fi.Name.Substring(0, fi.Name.IndexOf(".")))
-                    ComboBox1.Items.Add(fi.Name.Substring(0, fi.Name.IndexOf(".")))
+                    ListBox1.Items.Add(Path.GetFileNameWithoutExtension(fi.Name))
+                    ComboBox1.Items.Add(Path.GetFileNameWithoutExtension(fi.Name))
                 End If
             Next
             ComboBox1.Text = Path.GetFileNameWithoutExtension(CType(RSObjectModel.Application.Settings, Settings).DefaultSignatureFile)
@@ -73,8 +74,8 @@ Public Class Signatures
                 ' Entries starting with "DefaultF" are skipped so that DefaultFile.txt, kept in
                 ' the same folder, is not listed as a signature.
                 If Not fi.StartsWith("DefaultF") AndAlso fi.IndexOf(".") > 0 Then
-                    ListBox1.Items.Add(fi.Substring(0, fi.IndexOf(".")))
-                    ComboBox1.Items.Add(fi.Substring(0, fi.IndexOf(".")))
+                    ListBox1.Items.Add(Path.GetFileNameWithoutExtension(fi))
+                    ComboBox1.Items.Add(Path.GetFileNameWithoutExtension(fi))
                 End If
             Next
             ComboBox1.Text = Path.GetFileNameWithoutExtension(CType(RSObjectModel.Application.Settings, Settings).DefaultSignatureFile)
@@ -117,6 +118,7 @@ Public Class Signatures
                 End If
 
                 ComboBox1.Items.Remove(ListBox1.SelectedItem)
+                If Path.GetFileNameWithoutExtension(NewDefaultFile) = ListBox1.SelectedItem.ToString Then NewDefaultFile = ""
                 ' SelectedItem is still read here, so the ListBox item must be removed only after
                 ' this block.
                 If ComboBox1.Text = ListBox1.SelectedItem.ToString Then
@@ -127,10 +129,10 @@ Public Class Signatures
 
                 ListBox1.Items.Remove(ListBox1.SelectedItem)
                 WinFormHtmlEditor1.Content.ClearContent()
+                ' Reset once the signature is deleted, so the unsaved prompt is not repeated.
+                isDirty = False
 
             End If
-            ' Reset even when the user answers No, so the unsaved prompt is not repeated.
-            isDirty = False
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
@@ -151,7 +153,7 @@ Public Class Signatures
                 If isTSUser Then
                     RRdata.DataFiles.DeleteFile($"Templates\Signatures\{RRdata.userID}\DefaultFile.txt")
                 Else
-                    File.Delete(CType(RSObjectModel.Application.Settings, Settings).DefaultSignatureFile)
+                    If File.Exists(CType(RSObjectModel.Application.Settings, Settings).DefaultSignatureFile) Then File.Delete(CType(RSObjectModel.Application.Settings, Settings).DefaultSignatureFile)
                     CType(RSObjectModel.Application.Settings, Settings).DefaultSignatureFile = ""
                 End If
                 NewDefaultFile = ""
@@ -191,6 +193,9 @@ Public Class Signatures
                 End If
                 newFileNames.RemoveAt(0)
             End While
+            For Each kv In originalFiles
+                File.WriteAllBytes(kv.Key, kv.Value)
+            Next
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
@@ -202,9 +207,11 @@ Public Class Signatures
         Try
             ' There is no selection during load on an empty list or after an item is removed.
             If ListBox1.SelectedItems.Count = 0 Then Return
+            Dim clicked As Object = ListBox1.SelectedItem
             If isDirty Then
                 If MessageBox.Show("Do you want to save the current signature ?", "Save Signature", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                     Button5_Click(Me, Nothing)
+                    If ListBox1.SelectedItem Is Nothing Then ListBox1.SelectedItem = clicked
                 End If
             End If
             ' SelectedItem is an Object here and converts implicitly to String.
@@ -239,6 +246,7 @@ Public Class Signatures
             Cursor.Current = Cursors.WaitCursor
             If Not isTSUser Then
                 FileName = RRdata.ConfigObject.DataFolder & "Signatures\" & SignatureFile & ".html"
+                If File.Exists(FileName) AndAlso Not newFileNames.Contains(FileName) AndAlso Not originalFiles.ContainsKey(FileName) Then originalFiles.Add(FileName, File.ReadAllBytes(FileName))
                 ' This overwrites any existing file of the same name. StreamWriter defaults to
                 ' UTF-8 without a byte-order mark, matching the editor's charset.
                 Dim sw As New StreamWriter(FileName)
