@@ -102,6 +102,11 @@ Public Class SilverRenderer
             Return Color.LightSteelBlue
         End Get
     End Property
+    Public Overrides ReadOnly Property MenuItemPressedGradientEnd() As Color
+        Get
+            Return Color.LightSteelBlue
+        End Get
+    End Property
     Public Overrides ReadOnly Property ButtonPressedGradientBegin() As Color
         Get
             Return Color.LightSteelBlue
