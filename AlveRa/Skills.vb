@@ -130,6 +130,7 @@ Public Class Skills : Inherits System.Windows.Forms.Form
     End Sub
     Public Sub NewContact(ByVal Id As String)
         contactId = Id : ToolStrip1.Enabled = True
+        drItem = Nothing : currentSector = GetSector(Id)
         AddHandler Datasource.OnSkillsChanged, AddressOf ListSkills
     End Sub
     Public Sub Clear()
@@ -371,7 +372,7 @@ Public Class Skills : Inherits System.Windows.Forms.Form
             If TreeView1.Nodes.Count = 0 Then Return
             Dim currNode As TreeNode = TreeView1.SelectedNode
             If currNode Is Nothing Then Return
-            If currNode Is currNode.FirstNode Then Return 'this is not a skill value node
+            If currNode.Tag Is Nothing Then Return 'this is not a skill value node
             ' Rows.Remove drops the row from the table outright, leaving no pending delete in the
             ' dataset. That is why the database row is deleted here by a direct SQL statement.
             Dim dr As DataRow = dtSkills.Rows.Find(currNode.Tag)
