@@ -41,6 +41,7 @@ Public Class SkillsPaste
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         skillsTray.AddSkills()
+        skillsTray.Dispose()
         skillsTray = Nothing
         dsData = Nothing
         Panel1.Controls.Clear()
@@ -50,6 +51,7 @@ Public Class SkillsPaste
         Close()
     End Sub
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        skillsTray.Dispose()
         skillsTray = Nothing
         dsData = Nothing
         RichTextBox1.Dispose()
@@ -60,6 +62,8 @@ Public Class SkillsPaste
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+        RemoveHandler RichTextBox1.KeyDown, AddressOf RichTextBox1_KeyDown
+        RemoveHandler RichTextBox1.MouseDown, AddressOf RichTextBox1_MouseDown
         RichTextBox1.Clear()
         RichTextBox1.Font = New Font("Microsoft Sans Serif", 9, FontStyle.Regular, GraphicsUnit.Point, 0)
         RichTextBox1.SelectedText = Clipboard.GetDataObject().GetData(DataFormats.Text, False)
