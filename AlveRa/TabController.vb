@@ -105,7 +105,7 @@ Public Class TabController
             If TabItem.TabPage Is Nothing Then Return
             Dim TabPage As TabPage = TabItem.TabPage
             Application.ActiveTab = TabItem
-            TabControl.TabPages(TabPage.Title).Selected = True
+            TabPage.Selected = True
 
             'explorers
             Try
