@@ -310,6 +310,7 @@ Public Class Teams
 
   Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
     Dim drSector As DataRow
+    If BindingSource1.Current Is Nothing Then Exit Sub
     Dim Sector As New SelectSector(False)
     If Sector.ShowDialog() = DialogResult.OK Then
       If Not ListBox2.Items.Contains(Sector.SelectedSector) Then
@@ -332,7 +333,8 @@ Public Class Teams
     Dim drSector As DataRow() = RRdata.dtSectors.Select(String.Format("Sector='{0}'", Replace(CStr(ListBox2.SelectedItem), "'", "''")))
     If drSector.Length = 0 Then Exit Sub
     ' Column 0 of the sector row is its id, which link rows store in StrValue2.
-    drSector = dsSettings.Tables(0).Select(String.Format("StrValue2='{0}'", drSector(0)(0).ToString))
+    If BindingSource1.Current Is Nothing Then Exit Sub
+    drSector = dsSettings.Tables(0).Select(String.Format("StrValue1='{0}' AND StrValue2='{1}'", BindingSource1.Current(0).ToString.Replace("'", "''"), drSector(0)(0).ToString.Replace("'", "''")))
     If drSector.Length = 0 Then Exit Sub
     ' A link added in this session is removed outright; a loaded one is marked for deletion when
     ' SaveData runs.
