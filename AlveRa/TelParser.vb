@@ -31,17 +31,19 @@ Public Class TelParser
             End If
         End If
 
+        Dim tpl = template
         If style.ToLower = "uk" Then
             If numbers.StartsWith("0203") Or numbers.StartsWith("0207") Or numbers.StartsWith("08") Or numbers.StartsWith("0151") Or numbers.StartsWith("0161") Or numbers.StartsWith("0121") Or numbers.StartsWith("0191") Then
-                ' This overwrites the instance's template, so later calls on this parser keep the
-                ' UK grouping.
-                template = "XXXX XXX XXXX"
+                ' Only this call uses the UK grouping; the instance's template is left as it
+                ' was.
+                tpl = "XXXX XXX XXXX"
             End If
         End If
 
         Dim i = 0
-        For Each ch As Char In template
+        For Each ch As Char In tpl
             If ch = "X" Then
+                If i >= numbers.Length Then Exit For
                 final.Append(numbers(i))
                 i += 1
                 ' Once digits run out, the remaining template characters are dropped.
@@ -52,7 +54,7 @@ Public Class TelParser
         Next
         ' Leftover digits follow after a space: template "XXX XXX" with "1234567" gives "123 456
         ' 7".
-        final.Append(" ")
+        If i < numbers.Length Then final.Append(" ")
         While i < numbers.Length
             final.Append(numbers(i))
             i += 1
