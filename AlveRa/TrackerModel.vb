@@ -118,10 +118,10 @@ Public Class TrackerModel
                     Dim lwODT = RRdata.DataServer.SQLQuery(sSQL2)
                     ' Journal rows whose client contact no longer exists add no entry.
                     If lwODT.Rows.Count <> 0 Then
-                        Dim cName As String = lwODT(0)("DisplayName").ToString
-                        Dim cCompany As String = lwODT(0)("Company").ToString
-                        Dim lData As New Applicant With {.TrackerEvent = Applicant.APPEvent.CVSent, .EventDate = ljRow("EventDate"), .ClientId = ljRow("Name").ToString, .ClientEmail = lwODT(0)("Email").ToString,
-                                            .Company = cCompany, .ClientName = cName, .ContactId = contactId, .ApplicantName = applicantName, .Descriptor = lwODT(0)("Descriptor")}
+                        Dim cName As String = lwODT.Rows(0)("DisplayName").ToString
+                        Dim cCompany As String = lwODT.Rows(0)("Company").ToString
+                        Dim lData As New Applicant With {.TrackerEvent = Applicant.APPEvent.CVSent, .EventDate = ljRow("EventDate"), .ClientId = ljRow("Name").ToString, .ClientEmail = lwODT.Rows(0)("Email").ToString,
+                                            .Company = cCompany, .ClientName = cName, .ContactId = contactId, .ApplicantName = applicantName, .Descriptor = lwODT.Rows(0)("Descriptor")}
 
                         Select Case CInt(ljRow("Event"))
 
