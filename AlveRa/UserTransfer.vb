@@ -64,13 +64,15 @@ Public Class UserTransfer
             If RadioButton1.Checked = True Then
                 sMsg = RRdata.DataSave.ChangeUser(sFrom, sTo)
             Else
-                ' Any failure of the full transfer, a socket error included, shows the
-                ' database-update message instead of reaching the outer handlers.
+                ' A socket error reaches the outer handlers; any other failure of the full
+                ' transfer shows its error text along with the database-update hint.
                 Try
                     sMsg = RRdata.DataSave.FullChangeUser(sFrom, sTo)
+                Catch SockEx As System.Net.Sockets.SocketException
+                    Throw
                 Catch ex As Exception
                     Cursor.Current = Cursors.Default
-                    MessageBox.Show("You must update your database to support Full User Transfer")
+                    MessageBox.Show("Full User Transfer failed: " & ex.Message & vbCrLf & "Your database may need updating to support Full User Transfer")
                     Exit Sub
                 End Try
             End If
