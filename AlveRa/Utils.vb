@@ -22,7 +22,7 @@ Public NotInheritable Class Utils
         Dim path As New System.Drawing.Drawing2D.GraphicsPath
         path.AddLine(rect.Left + radius, rect.Top, rect.Right - radius, rect.Top)
         path.AddArc(rect.Right - (2 * radius), rect.Top, radius * 2, radius * 2, 270, 90)
-        path.AddLine(rect.Right, rect.Top + radius, rect.Right, rect.Bottom - 10)
+        path.AddLine(rect.Right, rect.Top + radius, rect.Right, rect.Bottom - radius)
         path.AddArc(rect.Right - (radius * 2), rect.Bottom - (radius * 2), radius * 2, radius * 2, 0, 90)
         path.AddLine(rect.Right - (2 * radius), rect.Bottom, rect.Left + radius, rect.Bottom)
         path.AddArc(rect.Left, rect.Bottom - (2 * radius), 2 * radius, 2 * radius, 90, 90)
