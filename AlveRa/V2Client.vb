@@ -164,11 +164,6 @@ Public Class V2Client
             If Not bAlreadySetup Then
                 BindingSource1.DataSource = dsData
                 BindingSource1.DataMember = "Vacancies"
-                ' This runs before the position is set below, so it applies to whichever row is
-                ' current at that moment.
-                If BindingSource1.Current("Confidential") Is DBNull.Value Then
-                    BindingSource1.Current("Confidential") = False
-                End If
                 ComboBox1.DataBindings.Add(New Binding("Text", BindingSource1, "PermanentJob"))
                 If datasource.VacanciesTable.Columns.Contains("Username2") Then
                     ComboBox3.DataBindings.Add(New Binding("Text", BindingSource1, "Username2"))
@@ -227,10 +222,15 @@ Public Class V2Client
                 bAlreadySetup = True
             End If
             vacancyId = Id
+            RemoveHandler CheckBox1.CheckedChanged, AddressOf CheckBox1_CheckedChanged
 
             ' Id must match a JobNumber in the Vacancies table.
             ndx = BindingSource1.Find("JobNumber", Id)
             BindingSource1.Position = ndx
+            ' This runs after the position is set, so it applies to the opened vacancy.
+            If BindingSource1.Current("Confidential") Is DBNull.Value Then
+                BindingSource1.Current("Confidential") = False
+            End If
 
             ShowSegments(Id, BindingSource1.Current("Sector").ToString)
 
