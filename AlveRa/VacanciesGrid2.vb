@@ -83,7 +83,8 @@ Public Class VacanciesGrid2
 
     Catch ex As Net.Sockets.SocketException
       MessageBox.Show("Data Service not available")
-    Catch
+    Catch ex As Exception
+      MessageBox.Show(ex.ToString)
     Finally
       Cursor.Current = Cursors.Default
     End Try
@@ -253,7 +254,7 @@ Public Class VacanciesGrid2
             ' quotes are doubled. An empty selectedUser gives "Username like '%'", which matches
             ' any non-null user. For example, "Acme" in Company mode gives "Company LIKE 'Acme%'
             ' AND Status = 0 AND Username like '%'".
-            m_SearchString = String.Format("{1} LIKE '{0}%' AND Status = {2} AND Username like '{3}%'", TextBox1.Text.Trim.Replace("'", "''"), sVacanciesSearch, jobStatus, Replace(selectedUser, "'", "''"))
+            m_SearchString = String.Format("{1} LIKE '{0}%' AND Status = {2} AND {3}", TextBox1.Text.Trim.Replace("'", "''"), sVacanciesSearch, jobStatus, If(selectedUser = "", "Username like '%'", "Username = '" & Replace(selectedUser, "'", "''") & "'"))
           End If
 
           ShowVacancies(m_SearchString)
@@ -327,7 +328,7 @@ Public Class VacanciesGrid2
         If dt.Rows.Count = 0 Then Return
         ' The payload is "9,<CompanyId>,<CompanyName>". If the company lookup finds no row, no
         ' drag starts.
-        obj = New DataObject(DataFormats.CommaSeparatedValue, "9," + dt.Rows(0)("CompanyId") + "," + dt.Rows(0)("CompanyName"))
+        obj = New DataObject(DataFormats.CommaSeparatedValue, "9," & dt.Rows(0)("CompanyId").ToString & "," & dt.Rows(0)("CompanyName").ToString)
       Else
         ' The payload is "1,<JobNumber>,<Company>/<JobTitle>".
         Dim s As String = "1," + e.Item.Tag("JobNumber") + "," + e.Item.tag("Company") + "/" + e.Item.tag("JobTitle")
