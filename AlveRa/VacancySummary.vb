@@ -866,7 +866,7 @@ Public Class VacancySummary
                 'do nothing - clicked on Cancel
                 Exit Sub
             End If
-            Me.TextBox16.Text = explorer.SelectedUser
+            Me.ComboBox3.Text = explorer.SelectedUser
             Me.BindingSource1.Current("Username2") = explorer.SelectedUser
             Me.BindingSource1.EndEdit()
 
