@@ -24,6 +24,7 @@ Public Class WebManager
     Private iGridRow As Integer
     Private iCurrentClick As Integer = -1
     Private sPassWord As String = ""
+    Private bGetDeclined As Boolean = False
     Public DataSource As New BusinessComponent
     Public dsData As DataSet 'the main dataset of the system
 #End Region
@@ -105,7 +106,7 @@ Public Class WebManager
         WebService.Url = url
 
         GetFromSite()
-        dsWebDataSet.AcceptChanges()
+        If Not bGetDeclined Then dsWebDataSet.AcceptChanges()
         ' Only one site can be picked per opening of the form, so changes are always sent to the
         ' site they were fetched from.
         ToolStripDropDownButton1.Enabled = False
@@ -123,17 +124,19 @@ Public Class WebManager
         ElseIf Style.StartsWith("ID") Then 'VS.NET
             DockPanel.Style = VisualStyle.IDE2005
         ElseIf Style.StartsWith("Si") Then
-            DockPanel.Style = VisualStyle.Office2007Blue
-        ElseIf Style.StartsWith("Bl") Then
             DockPanel.Style = VisualStyle.Office2007Silver
+        ElseIf Style.StartsWith("Bl") Then
+            DockPanel.Style = VisualStyle.Office2007Blue
         End If
     End Sub 'Style
 
     Private Sub GetFromSite()
 
         ' Clear below discards unsent edits, so the user is asked first.
+        bGetDeclined = False
         If dsWebDataSet.HasChanges Then
             If MessageBox.Show("If you get vacancies from web site you will overwrite any changes you have made - Continue ?", "Input from Web", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
+                bGetDeclined = True
                 Exit Sub
             End If
         End If
@@ -527,7 +530,7 @@ Public Class WebManager
                     End If
                     ' A vacancy already in the list, matched on JobNumber, is refused.
                     For Each dvw As DataRow In dtWebVacancies.Rows
-                        If dvw(0) = s1(1) Then
+                        If dvw.RowState <> DataRowState.Deleted AndAlso dvw(0) = s1(1) Then
                             MessageBox.Show("Vacancy is already in the list")
                             Exit Sub
                         End If
@@ -542,10 +545,14 @@ Public Class WebManager
                         If Path IsNot Nothing Then
                             ' The RichTextBox turns the RTF file into plain text. The temp file is
                             ' removed once read.
-                            Dim rtf As New RichTextBox
-                            rtf.LoadFile(Path, RichTextBoxStreamType.RichText)
-                            sVacText = rtf.Text
-                            File.Delete(Path)
+                            Using rtf As New RichTextBox
+                                Try
+                                    rtf.LoadFile(Path, RichTextBoxStreamType.RichText)
+                                    sVacText = rtf.Text
+                                Finally
+                                    File.Delete(Path)
+                                End Try
+                            End Using
                         End If
                     End If
 
@@ -583,12 +590,12 @@ Public Class WebManager
                     Drvw.EndEdit()
                     DataGrid1.DataSource = dvWebList
                     DataGrid1.CaptionText = (dvWebList.Count.ToString + " Entries")
+                    ' With the view unsorted, the new row is the last one. Selecting it and opening
+                    ' the entry dialog lets the user finish the entry at once.
+                    DataGrid1.CurrentRowIndex = dvWebList.Count - 1
+                    DataGrid1_DoubleClick(Me, Nothing)
                 End If
                 iCurrentClick = -1 ' reset from key ToolStripButton3
-                ' With the view unsorted, the new row is the last one. Selecting it and opening
-                ' the entry dialog lets the user finish the entry at once.
-                DataGrid1.CurrentRowIndex = dvWebList.Count - 1
-                DataGrid1_DoubleClick(Me, Nothing)
 
             Catch ex1 As System.Net.Sockets.SocketException
                 MessageBox.Show("Data Service not available")
