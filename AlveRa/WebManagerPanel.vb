@@ -7,6 +7,10 @@ Public Class WebManagerPanel
         AddHandler RSObjectModel.Application.OnSetStyle, AddressOf OnUIStyleSelected
     End Sub
 
+    Private Sub WebManagerPanel_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        RemoveHandler RSObjectModel.Application.OnSetStyle, AddressOf OnUIStyleSelected
+    End Sub
+
     Private Sub OnUIStyleSelected(ByVal source As Object, ByVal e As RSObjectModel.StringArgs)
         Style(e.Data)
     End Sub
