@@ -98,11 +98,12 @@ Public Class WebNotes
 
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         If Not String.Equals(currentPage, "About") Then
-            ClearChecks()
-            ToolStripButton1.Checked = True
             ' The save must come before currentPage changes, because the file path is built from
             ' currentPage.
             SaveCurrentPage()
+            If RichTextBox1.Modified Then Return
+            ClearChecks()
+            ToolStripButton1.Checked = True
             currentPage = "About"
             aboutFile = "Vacancies\WebNotes\" & jobNumber & "\about.txt"
 
@@ -118,9 +119,10 @@ Public Class WebNotes
 
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
         If Not String.Equals(currentPage, "Responsibilities") Then
+            SaveCurrentPage()
+            If RichTextBox1.Modified Then Return
             ClearChecks()
             ToolStripButton2.Checked = True
-            SaveCurrentPage()
             currentPage = "Responsibilities"
             responsibilitesFile = "Vacancies\WebNotes\" & jobNumber & "\Responsibilities.txt"
 
@@ -134,9 +136,10 @@ Public Class WebNotes
 
     Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
         If Not String.Equals(currentPage, "Requirements") Then
+            SaveCurrentPage()
+            If RichTextBox1.Modified Then Return
             ClearChecks()
             ToolStripButton3.Checked = True
-            SaveCurrentPage()
             currentPage = "Requirements"
             requirementsFile = "Vacancies\WebNotes\" & jobNumber & "\Requirements.txt"
 
@@ -151,6 +154,7 @@ Public Class WebNotes
     Private Sub ToolStripButton4_Click(sender As Object, e As EventArgs) Handles ToolStripButton4.Click
         If Not String.Equals(currentPage, "Additional") Then
             SaveCurrentPage()
+            If RichTextBox1.Modified Then Return
             currentPage = "Additional"
             ClearChecks()
             ToolStripButton4.Checked = True
@@ -170,8 +174,8 @@ Public Class WebNotes
         ToolStripButton4.Checked = False
     End Sub
     Private Sub SaveCurrentPage()
-        ' Errors are only shown, so a page switch still goes ahead after a failed save. Empty text
-        ' deletes the page file rather than saving an empty one.
+        ' Errors are shown and leave the text marked as modified, so a page switch does not go
+        ' ahead after a failed save. Empty text deletes the page file rather than saving an empty one.
         If Not RichTextBox1.Modified Then Return
 
         Try
@@ -181,6 +185,7 @@ Public Class WebNotes
                 RichTextBox1.Modified = False
             Else
                 RSObjectModel.Application.DataService.DataFiles.SaveStringToFile(RichTextBox1.Text, "Vacancies\WebNotes\" & jobNumber & "\" & currentPage & ".txt")
+                RichTextBox1.Modified = False
             End If
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
