@@ -635,7 +635,9 @@ Public Class DayForm
     Private Sub PictureBox2_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles PictureBox2.DragDrop
         ' Every drag source in this form passes a DiaryItemId string. An id that is not in
         ' DiaryTable ends the drop in the Select checks.
-        Dim diaryitemID As String = e.Data.GetData(DataFormats.Text).ToString
+        Dim oData As Object = e.Data.GetData(DataFormats.Text)
+        If oData Is Nothing Then Exit Sub
+        Dim diaryitemID As String = oData.ToString
         'now diaryitem is the dataset index of the item being dropped.
         'We know the current day and we know its index, but whats the new time?
         Dim p As Point = PictureBox2.PointToClient(New Point(e.X, e.Y))

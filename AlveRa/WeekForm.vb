@@ -285,7 +285,9 @@ Public Class WeekForm
     ''' both lists.
     ''' </summary>
     Private Sub ListViewWeek_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles ListView2.DragDrop, ListView3.DragDrop, ListView4.DragDrop, ListView5.DragDrop, ListView6.DragDrop, ListView7.DragDrop
-        Dim sID As String = e.Data.GetData(DataFormats.Text).ToString
+        Dim oData As Object = e.Data.GetData(DataFormats.Text)
+        If oData Is Nothing Then Exit Sub
+        Dim sID As String = oData.ToString
         Dim dr() As DataRow = DiaryData.DiaryTable.Select("DiaryItemId = '" & Replace(sID, "'", "''") & "'")
         ' Text that matches no DiaryItemId, for example text from another program, is ignored.
         If dr.Length = 0 Then Exit Sub
