@@ -144,6 +144,7 @@ Public Class Whiteboard
         ' Any pending edits are saved first, because the Clear calls below would otherwise throw
         ' away unsaved rows.
         If dsData.HasChanges Then Save()
+        If dsData.HasChanges Then Exit Sub
 
         ' With the default 60 days, only notes dated on or after today minus 60 days, from
         ' midnight, are loaded.
@@ -158,7 +159,9 @@ Public Class Whiteboard
                 ' the team box is blanked, so the two sets are not mixed.
                 If BarEditItem1.EditValue <> "" Then
                     dtEntries.Clear()
+                    RemoveHandler BarEditItem1.EditValueChanged, AddressOf OnTeamChanged
                     BarEditItem1.EditValue = ""
+                    AddHandler BarEditItem1.EditValueChanged, AddressOf OnTeamChanged
                 End If
                 ' Merge keeps the same bound table. Rows already loaded stay and are updated by
                 ' primary key, and new rows are added.
@@ -171,7 +174,7 @@ Public Class Whiteboard
 
                 ' The team row is found by its displayed name. Column 0 of that row is the value
                 ' put into {0} of the records query.
-                Dim rows() As DataRow = dtTeams.Select(String.Format("TeamName = '{0}'", BarEditItem1.EditValue))
+                Dim rows() As DataRow = dtTeams.Select(String.Format("TeamName = '{0}'", BarEditItem1.EditValue.ToString.Replace("'", "''")))
                 If rows.Length = 0 Then Exit Sub
 
                 Dim dtData As DataTable = RSObjectModel.Application.DataService.DataServer.SQLQuery(String.Format(records, rows(0).Item(0).ToString.Replace("'", "''"), start.ToString("yyyy-MM-dd")))
@@ -241,12 +244,20 @@ Public Class Whiteboard
     End Sub
 
     Private Sub BarCheckItem5_CheckedChanged(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarCheckItem5.CheckedChanged
+        If Not BarCheckItem5.Checked Then
+            If Not BarCheckItem3.Checked AndAlso Not BarCheckItem4.Checked Then BindingSource1.RemoveFilter()
+            Exit Sub
+        End If
         BarCheckItem3.Checked = False
         BarCheckItem4.Checked = False
         BindingSource1.Filter = String.Format("ItemDate < '{0}T00:00:00'", Date.Today.ToString("yyyy-MM-dd"))
     End Sub
 
     Private Sub BarCheckItem3_CheckedChanged(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarCheckItem3.CheckedChanged
+        If Not BarCheckItem3.Checked Then
+            If Not BarCheckItem4.Checked AndAlso Not BarCheckItem5.Checked Then BindingSource1.RemoveFilter()
+            Exit Sub
+        End If
         BarCheckItem5.Checked = False
         BarCheckItem4.Checked = False
         BindingSource1.RemoveFilter()
@@ -277,6 +288,10 @@ Public Class Whiteboard
     End Sub
 
     Private Sub BarCheckItem4_CheckedChanged(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarCheckItem4.CheckedChanged
+        If Not BarCheckItem4.Checked Then
+            If Not BarCheckItem3.Checked AndAlso Not BarCheckItem5.Checked Then BindingSource1.RemoveFilter()
+            Exit Sub
+        End If
         BarCheckItem5.Checked = False
         BarCheckItem3.Checked = False
         BindingSource1.Filter = String.Format("ItemDate >= '{0}T00:00:00'", Date.Today.ToString("yyyy-MM-dd"))
@@ -398,17 +413,19 @@ Public Class Whiteboard
             ' The dot is 10 by 10 pixels, placed 20 pixels in from the row's left edge and 4
             ' pixels down.
             e.Graphics.FillEllipse(Myb, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10)
+            Myb.Dispose()
         Catch ex As Exception
         End Try
     End Sub
 
     ''' <summary>
-    ''' This always returns True. It saves first, then sends email only if a new entry was added
+    ''' This returns False if the save fails, and True otherwise. It saves first, then sends email only if a new entry was added
     ''' during this session.
     ''' </summary>
     Function CloseQuery() As Boolean
         Try
             Save()
+            If dsData.HasChanges Then Return False
             If hasNew Then SendEMail()
             RemoveHandler Me.Load, AddressOf Whiteboard_Load
             RemoveHandler BarCheckItem1.CheckedChanged, AddressOf OnCheckedChanged
