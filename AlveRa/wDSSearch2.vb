@@ -91,7 +91,17 @@ Public Class WDSSearch2
         Style(e.Data)
     End Sub
     Private Sub Style(ByVal Style As String)
-        TabbedGroups1.Style = Crownwood.DotNetMagic.Common.VisualStyle.Office2007Blue
+        ' Style names are matched by prefix, as the other screens do. Anything unmatched keeps
+        ' Office2007Blue.
+        If Style.StartsWith("ID") Then
+            TabbedGroups1.Style = Crownwood.DotNetMagic.Common.VisualStyle.Plain
+        ElseIf Style.StartsWith("Si") Then
+            TabbedGroups1.Style = Crownwood.DotNetMagic.Common.VisualStyle.Office2007Silver
+        ElseIf Style.StartsWith("Bl") Then
+            TabbedGroups1.Style = Crownwood.DotNetMagic.Common.VisualStyle.Office2007Black
+        Else
+            TabbedGroups1.Style = Crownwood.DotNetMagic.Common.VisualStyle.Office2007Blue
+        End If
     End Sub
     Private Sub Button1_Activate(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem1.ItemClick
         ' Empty or whitespace-only text starts no search.
