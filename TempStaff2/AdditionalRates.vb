@@ -7,6 +7,7 @@ Public Class AdditionalRates
     Private addedRates As New BindingList(Of AdditionalContract)
     Private shiftsList As Dictionary(Of String, String)
     Private rateId As String
+    Private saveFailed As Boolean
 
     Public Sub New(ByRef bc As Contract, ByRef shifts As Dictionary(Of String, String))
         InitializeComponent()
@@ -58,15 +59,16 @@ Public Class AdditionalRates
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Dim rateList As New RatesListModel(True)
-        Dim newRate As New NewRate(rateList, booking.CompanyId, booking.ClientId, True)
         If String.IsNullOrEmpty(TextBox4.Text) Or String.IsNullOrEmpty(TextBox6.Text) Then
             MessageBox.Show("Enter charge and pay rates to create a new Rate")
             Exit Sub
         End If
+        Dim newRate As New NewRate(rateList, booking.CompanyId, booking.ClientId, True)
         newRate.ChargeRate = TextBox6.Text
         newRate.PayRate = TextBox4.Text
-        rateId = newRate.RateId
-        newRate.ShowDialog()
+        If newRate.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            rateId = newRate.RateId
+        End If
         newRate.Dispose()
         rateList = Nothing
         newRate = Nothing
@@ -112,9 +114,13 @@ Public Class AdditionalRates
             Me.Close()
             Exit Sub
         End If
-        For Each item As AdditionalContract In addedRates
-            Call SaveAddedContract(item)
-        Next
+        saveFailed = False
+        ' Saved lines leave the list, so after a failed save OK saves only the lines still shown.
+        Do While addedRates.Count > 0
+            Call SaveAddedContract(addedRates(0))
+            If saveFailed Then Exit Sub
+            addedRates.RemoveAt(0)
+        Loop
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
@@ -309,18 +315,24 @@ Public Class AdditionalRates
                 SqlText(item.Shift),
                 SqlText(parentContract),
                 SqlText(item.RateId)))
-            Call CreateRateInstance(booking.StartDate)
+            If Not result Then
+                saveFailed = True
+                MessageBox.Show("The rate line could not be saved")
+                Exit Sub
+            End If
+            Call CreateRateInstance(booking.StartDate, item)
         Catch ex As Exception
+            saveFailed = True
             MessageBox.Show("SaveAddedContract " & ex.ToString)
         Finally
             Cursor.Current = Cursors.Default
         End Try
     End Sub
 
-    Private Sub CreateRateInstance(startDate As Date)
+    Private Sub CreateRateInstance(startDate As Date, item As AdditionalContract)
         Try
             Dim insertSQL = "Insert Into RateInstances (RateInstanceId, ContractId,StartDate,ChargeRate, PayRate) Values('{0}','{1}','{2}',{3},{4})"
-            Dim result = RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format(insertSQL, RSObjectModel.Application.Factory.GetStringKey, SqlText(booking.ContractId), startDate.ToString("yyyy-MM-dd"), booking.ChargeRate, booking.PayRate))
+            Dim result = RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format(insertSQL, RSObjectModel.Application.Factory.GetStringKey, SqlText(item.ContractId), startDate.ToString("yyyy-MM-dd"), item.ChargeRate, item.PayRate))
         Catch ex As Exception
             MessageBox.Show("Create Rate Instance " & ex.ToString)
         End Try
