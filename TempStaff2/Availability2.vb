@@ -91,6 +91,7 @@ Public Class Availability2
         CalendarModel1.CloseDown()
         CalendarModel1 = Nothing
         selectedDayObj = Nothing
+        contactId = Nothing
         controller = Nothing
 
         Calendar1.Dispose()
@@ -155,6 +156,7 @@ Public Class Availability2
         colours.Add("Available-LD", NiceColors.Color2)
         colours.Add("Available-ALL", NiceColors.Color2)
         colours.Add("Available-NIGHT", NiceColors.Color2)
+        colours.Add("Available-Night", NiceColors.Color2)
 
         ' Seven company colours. CompanyColour wraps its index after 6, so that limit and this
         ' list must stay the same length.
