@@ -81,7 +81,7 @@ Public Class CYVEVIAAccounts
                         .ClientRef = CInt(DataService.DataServer.GetItem("Contacts", row("ClientId").ToString, "CandidateRef"))
                         .WorkLocation = row("SiteName").ToString
                         .JobDescription = row("Description").ToString
-                        .BookedBy = row("Description").ToString
+                        .BookedBy = row("Username").ToString
                         .PurchaseOrderNumber = row("PurchaseRef").ToString
                         .RateCode = "Basic"
                         .RateDescription1 = "Basic Rate"
