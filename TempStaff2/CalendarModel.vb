@@ -204,8 +204,8 @@ Public Class CalendarModel
                 cal = New CalendarDayDetails(crd, "Booked", strCompany, item.AvailabilityId)
                 cal.ContractId = item.ContractId
                 cal.CompanyId = item.CompanyId
-                cal.Role = CDS.ContractItems.Find(Function(p) p.CompanyId = item.CompanyId).Role
-                cal.Shift = CDS.ContractItems.Find(Function(p) p.CompanyId = item.CompanyId).Shift
+                cal.Role = contract.Role
+                cal.Shift = contract.Shift
                 calendarDays.Add(cal)
                 crd = crd.AddDays(1)
             Loop ' keep going until loop 'crd goes beyond the end date
@@ -298,10 +298,14 @@ Public Class CalendarModel
                 End If
                 ' Dependent rows go first and the contract header last, so no rows are left
                 ' pointing at a missing contract.
-                DeleteTimeAndRateRecords(line.ContractId) ' delete the lines in linked tables
-                ' Every availability row of the contract is removed, so a period booking
-                ' disappears from all its days, not just dt.
-                DeleteAvailabilityRecords(line) ' delete the lines in the avail table which is the base table
+                Try
+                    DeleteTimeAndRateRecords(line.ContractId) ' delete the lines in linked tables
+                    ' Every availability row of the contract is removed, so a period booking
+                    ' disappears from all its days, not just dt.
+                    DeleteAvailabilityRecords(line) ' delete the lines in the avail table which is the base table
+                Catch
+                    Exit Sub
+                End Try
                 DeleteContract(line.ContractId) ' last of all delete the contract header record
             End If
         Next
@@ -318,6 +322,7 @@ Public Class CalendarModel
             DataService.Datasave.SQLNonQuery(String.Format(strDeleteTimeRegister, SqlText(contractId)))
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+            Throw
         Finally
             Cursor.Current = Cursors.Default
         End Try
@@ -334,6 +339,7 @@ Public Class CalendarModel
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+            Throw
         Finally
             Cursor.Current = Cursors.Default
         End Try
@@ -502,7 +508,10 @@ Public Class CalendarModel
 
             Dim DS As New DateSelector
             ' Cancelling the date picker abandons all remaining bookings on the day.
-            If DS.ShowDialog = DialogResult.Cancel Then Exit Sub
+            If DS.ShowDialog = DialogResult.Cancel Then
+                DS.Dispose()
+                Exit Sub
+            End If
             Dim SelectedDate As Date = DS.DaySelected
             DS.Dispose()
 
