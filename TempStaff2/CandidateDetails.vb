@@ -107,7 +107,7 @@ Public Class CandidateDetails
                     ' listed here are ignored.
                     Select Case Inst1.Item("Certificate").ToString.Trim
                         Case "DBS"
-                            Me.DBSIssueDate = CDate(Inst1.Item("IssueDate"))
+                            If Not Inst1.IsNull("IssueDate") Then Me.DBSIssueDate = CDate(Inst1.Item("IssueDate"))
 
                         Case "Identity Check"
                             ' Identity, right-to-work and overseas police dates come from
