@@ -61,7 +61,8 @@ Public Class ChangeBooking
         If availabilityRecords.Count <> 0 Then
             Try
                 ' Cancelling the first booked day moves the start on by one, e.g. start 3rd,
-                ' cancel 3rd, new start 4th, in both Availability and Contracts2.
+                ' cancel 3rd, new start 4th, in both Availability and Contracts2. A first record of
+                ' that day only is deleted, and the contract starts with the next record.
                 If availabilityRecords(0).StartDate = day Then
                     Cursor.Current = Cursors.WaitCursor
                     Dim item As Availability = availabilityRecords(0)
@@ -69,21 +70,39 @@ Public Class ChangeBooking
                     Dim Str2 = "Update Contracts2 Set StartDate='{0}' Where ContractId='{1}'"
                     ' Dates go out as yyyy-MM-dd so the text does not depend on the local date
                     ' format.
-                    Application.DataService.Datasave.SQLNonQuery(String.Format(Str1, item.StartDate.AddDays(1).ToString("yyyy-MM-dd"), SqlText(item.AvailabilityId)))
-                    Application.DataService.Datasave.SQLNonQuery(String.Format(Str2, item.StartDate.AddDays(1).ToString("yyyy-MM-dd"), SqlText(contractId)))
+                    If item.EndDate = day Then
+                        DeleteAvailRecord(item.AvailabilityId)
+                        availabilityRecords.Remove(item)
+                        If availabilityRecords.Count <> 0 Then
+                            Application.DataService.Datasave.SQLNonQuery(String.Format(Str2, availabilityRecords.Min(Function(p) p.StartDate).ToString("yyyy-MM-dd"), SqlText(contractId)))
+                        End If
+                    Else
+                        item.StartDate = item.StartDate.AddDays(1)
+                        Application.DataService.Datasave.SQLNonQuery(String.Format(Str1, item.StartDate.ToString("yyyy-MM-dd"), SqlText(item.AvailabilityId)))
+                        Application.DataService.Datasave.SQLNonQuery(String.Format(Str2, item.StartDate.ToString("yyyy-MM-dd"), SqlText(contractId)))
+                    End If
 
                 Else
-                    ' Every loaded record carries this contractId, so this is the last record, the
-                    ' one with the latest start.
-                    Dim availItem = availabilityRecords.FindLast(Function(p) p.ContractId = contractId)
+                    ' The record with the latest start, which an in-filled day added at the end of
+                    ' the list is not.
+                    Dim availItem = availabilityRecords.OrderBy(Function(p) p.StartDate).Last()
                     ' Cancelling the last booked day pulls the end back by one, in both
                     ' Availability and Contracts2.
                     If availItem.EndDate = day Then
                         Cursor.Current = Cursors.WaitCursor
                         Dim Str1 = "Update Availability Set EndDate='{0}' Where AvailabilityId ='{1}'"
                         Dim Str2 = "Update Contracts2 Set EndDate='{0}' Where ContractId='{1}'"
-                        Application.DataService.Datasave.SQLNonQuery(String.Format(Str1, availItem.EndDate.AddDays(-1).ToString("yyyy-MM-dd"), SqlText(availItem.AvailabilityId)))
-                        Application.DataService.Datasave.SQLNonQuery(String.Format(Str2, availItem.EndDate.AddDays(-1).ToString("yyyy-MM-dd"), SqlText(contractId)))
+                        If availItem.StartDate = day Then
+                            DeleteAvailRecord(availItem.AvailabilityId)
+                            availabilityRecords.Remove(availItem)
+                            If availabilityRecords.Count <> 0 Then
+                                Application.DataService.Datasave.SQLNonQuery(String.Format(Str2, availabilityRecords.Max(Function(p) p.EndDate).ToString("yyyy-MM-dd"), SqlText(contractId)))
+                            End If
+                        Else
+                            availItem.EndDate = availItem.EndDate.AddDays(-1)
+                            Application.DataService.Datasave.SQLNonQuery(String.Format(Str1, availItem.EndDate.ToString("yyyy-MM-dd"), SqlText(availItem.AvailabilityId)))
+                            Application.DataService.Datasave.SQLNonQuery(String.Format(Str2, availItem.EndDate.ToString("yyyy-MM-dd"), SqlText(contractId)))
+                        End If
 
                     Else
 
@@ -121,6 +140,7 @@ Public Class ChangeBooking
         If day = item.StartDate And day = item.EndDate Then
             'single day 
             DeleteAvailRecord(item.AvailabilityId)
+            availabilityRecords.Remove(item)
             Return False
         ElseIf item.StartDate = day Then
             Dim dateIncrement As Integer = 1
@@ -143,6 +163,10 @@ Public Class ChangeBooking
                 newDay.ContractId = contractId
                 newDay.CompanyId = item.CompanyId
                 newDay.AllocatedTo = item.AllocatedTo
+                For Each rec As Availability In availabilityRecords
+                    If rec.Index > item.Index Then rec.Index += 1
+                Next
+                newDay.Index = item.Index + 1
                 availabilityRecords.Add(newDay)
 
                 Dim dateDecrement As Integer = -1
@@ -199,6 +223,7 @@ Public Class ChangeBooking
 
                     Cursor.Current = Cursors.WaitCursor
                     Application.DataService.Datasave.SQLNonQuery(String.Format(sql, day.ToString("yyyy-MM-dd"), SqlText(item.AvailabilityId)))
+                    item.EndDate = day
                     currentEndWeek = item.Index
                     Application.DataService.Datasave.SQLNonQuery(String.Format(sql2, day.ToString("yyyy-MM-dd"), SqlText(contractId), Date.Today.ToString("yyyy-MM-dd")))
                     Exit For
@@ -213,6 +238,7 @@ Public Class ChangeBooking
             For Each item In deletes
                 DeleteAvailRecord(item.AvailabilityId)
             Next
+            availabilityRecords.RemoveAll(Function(p) p.Index > currentEndWeek)
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
@@ -237,7 +263,7 @@ Public Class ChangeBooking
 
         ' A nonzero Count converts to True.
         If availabilityRecords.Count Then
-            Dim avail As Availability = availabilityRecords.FindLast(Function(p) p.ContractId = contractId)
+            Dim avail As Availability = availabilityRecords.OrderBy(Function(p) p.StartDate).Last()
             If day <= avail.EndDate Then
                 MakeLastDay(day)
             Else
