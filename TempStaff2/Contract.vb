@@ -597,7 +597,7 @@ Public Class Contract
         End Get
         Set(ByVal Value As String)
             socialSecurityNo1 = Value
-            OnPropertyChanged("Comments")
+            OnPropertyChanged("SocialSecurityNo")
         End Set
     End Property
 
