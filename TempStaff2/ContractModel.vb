@@ -609,15 +609,14 @@ Public Class ContractModel
             oEmail.StringItems.Add("Company", Booking.CompanyName)
             oEmail.StringItems.Add("ClientName", Booking.DisplayName)
             oEmail.StringItems.Add("WorkHours", Booking.WorkHours)
-            ' The first name is the text before the first space. A single-word name makes
-            ' Substring throw, the outer handler shows the error and nothing is sent. The same
-            ' applies to ClientFirstName below.
-            oEmail.StringItems.Add("CandidateFirstName", operativeName.Substring(0, operativeName.IndexOf(" ")))
+            ' The first name is the text before the first space, or the whole name when it has
+            ' no space. The same applies to ClientFirstName below.
+            oEmail.StringItems.Add("CandidateFirstName", operativeName.Split(" "c)(0))
 
             oEmail.StringItems.Add("ChargeRate", Booking.ChargeRate.ToString("c"))
             oEmail.StringItems.Add("Role", Booking.Description)
             oEmail.StringItems.Add("CandidateName", operativeName)
-            oEmail.StringItems.Add("ClientFirstName", booking1.DisplayName.Substring(0, booking1.DisplayName.IndexOf(" ")))
+            oEmail.StringItems.Add("ClientFirstName", booking1.DisplayName.Split(" "c)(0))
             oEmail.StringItems.Add("TerminationPeriod", Booking.TerminationPeriod)
             oEmail.StringItems.Add("SiteName", Booking.SiteName)
             oEmail.StringItems.Add("Currency", Booking.Currency)
@@ -766,9 +765,10 @@ Public Class ContractModel
         Finally
             If oDoc IsNot Nothing Then
                 ' The casts to _Document and _Application pick the Close and Quit methods rather
-                ' than the Word events of the same names. Word is closed only when a document was
-                ' opened.
+                ' than the Word events of the same names. Word is quit whenever it was started.
                 CType(oDoc, Word._Document).Close()
+            End If
+            If appWord IsNot Nothing Then
                 CType(appWord, Word._Application).Quit()
             End If
             Cursor.Current = Cursors.Default
@@ -1031,6 +1031,22 @@ Public Class ContractModel
                         End If
                     Case "TerminationPeriod"
                         If Not Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contracts2 Set NominalCode='{0}' Where ContractId='{1}'", SqlText(booking1.TerminationPeriod), SqlText(booking1.ContractId))) Then
+                            Return False
+                        End If
+                    Case "CustomerOrderNo"
+                        If Not Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contracts2 Set Segment='{0}' Where ContractId='{1}'", SqlText(booking1.CustomerOrderNo), SqlText(booking1.ContractId))) Then
+                            Return False
+                        End If
+                    Case "SocialSecurityNo"
+                        If Not Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contracts2 Set Comments='{0}' Where ContractId='{1}'", SqlText(booking1.SocialSecurityNo), SqlText(booking1.ContractId))) Then
+                            Return False
+                        End If
+                    Case "PendingContractId"
+                        If Not Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contracts2 Set ClientAccount='{0}' Where ContractId='{1}'", SqlText(booking1.PendingContractId), SqlText(booking1.ContractId))) Then
+                            Return False
+                        End If
+                    Case "IsLocked"
+                        If Not Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contracts2 Set IsExtension='{0}' Where ContractId='{1}'", booking1.IsLocked.ToString, SqlText(booking1.ContractId))) Then
                             Return False
                         End If
                     ' Any other changed property is written to a Contracts2 column of the same
