@@ -26,7 +26,7 @@ Public Class ContractsCollection
         Get
             If ContractId Is Nothing Then Return Nothing
             For Each o As Contract In List
-                If o.ContractId = ContractId Then Return o
+                If Not o Is Nothing AndAlso o.ContractId = ContractId Then Return o
             Next
             Return Nothing
         End Get
