@@ -661,7 +661,7 @@ Public Class Controller
                                  & "Where ContractType='D2D' AND (Contracts2.StartDate > '{0}' " _
                                  & "OR Exists (SELECT Contracts2.ContractId FROM Contracts2 INNER JOIN  " _
                                  & "TimeRegister ON Contracts2.ContractId = TimeRegister.ContractId WHERE  " _
-                                 & " Contracts2.ContractType='D2D' AND TimeRegister.StartTime > '{0}'))"
+                                 & " Contracts2.ContractType='D2D' AND Contracts2.CompanyId = Companies.CompanyId AND TimeRegister.StartTime > '{0}'))"
 
         Dim sqlLapsed As String = "Update Companies Set CompanyStatus= 'Lapsed' where CompanyStatus <> 'Not Using' AND CompanyStatus <> 'Using'"
 
@@ -669,9 +669,11 @@ Public Class Controller
 
             RSObjectModel.Application.DataService.Datasave.SQLNonQuery(sqlNotUsing)
 
+            RSObjectModel.Application.DataService.Datasave.SQLNonQuery("Update Companies Set CompanyStatus = 'Lapsed' Where CompanyStatus = 'Using'")
+
             ' The cutoff is today minus 14 days, so a run on the 15th counts activity after the
             ' 1st.
-            RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format(sqlUsing, Date.Today.AddDays(-14)))
+            RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format(sqlUsing, Date.Today.AddDays(-14).ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture)))
 
             RSObjectModel.Application.DataService.Datasave.SQLNonQuery(sqlLapsed)
 
@@ -1435,7 +1437,7 @@ Public Class Controller
 
 
         ClientContracts1.TileViewObj = ClientTileView
-        ClientContracts1.WeekEnding = WeekEnding
+        ClientContracts1.WeekEnding = GetWeekEnding(dt)
 
         Dim p As New Crownwood.DotNetMagic.Controls.TabPage("ClientView", ClientTileView)
         p.Tag = TabItem1
