@@ -117,9 +117,9 @@ Public Class CreateBooking
             ' Otherwise the username is the current logged in user.
 
             Dim ds As DataRow() = Application.CustomTables.Tables("Settings").Select()
-            ' Only whether a row with Id 229 exists is tested; none of that row's value columns
-            ' are read.
-            Dim count As Integer = ds.Count(Function(p) p("Id") = 229)
+            ' A row with Id 229 counts only when its BoolValue1 flag is set or empty, as for the
+            ' program's other settings.
+            Dim count As Integer = ds.Count(Function(p) p("Id") = 229 AndAlso (p.IsNull("BoolValue1") OrElse CBool(p("BoolValue1"))))
 
             If count > 0 Then
                 ' DataRow lookup by name ignores case, so "Username" finds the UserName column
@@ -185,7 +185,7 @@ Public Class CreateBooking
 
     Private Function SetLocked(shift As String) As Boolean
         'Returns whether or not lock can be set on this shift
-        Dim ds As DataRow() = Application.CustomTables.Tables("Settings").Select(String.Format("Id=207 AND StrValue1='{0}'", shift))
+        Dim ds As DataRow() = Application.CustomTables.Tables("Settings").Select(String.Format("Id=207 AND StrValue1='{0}'", SqlText(shift)))
         If ds.Length = 0 Then
             Return False
         End If
