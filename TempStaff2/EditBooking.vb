@@ -165,6 +165,7 @@ Public Class EditBooking
 
             ' Sorting puts consecutive days next to each other so they merge into one row, and
             ' makes the first and last items the overall start and end.
+            If days.Count > 0 Then
             days.Sort()
             StartDate = days(0).Date
             EndDate = days(days.Count - 1).Date
@@ -192,6 +193,7 @@ Public Class EditBooking
             dtAvailability.Rows.Add(dr)
 
             Application.DataService.Datasave.SaveData(dsData)
+            End If
         End If
 
 
@@ -225,7 +227,7 @@ Public Class EditBooking
 
 
         'if it is the next organization day, define it as the end of period
-        If CDate(dr("EndDate")).DayOfYear + 1 = dt.DayOfYear Then
+        If CDate(dr("EndDate")).Date.AddDays(1D) = dt.Date Then
             dr("EndDate") = dt
         Else
             dr("Designator") = "Booked"
