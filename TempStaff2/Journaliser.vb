@@ -168,8 +168,8 @@ Public Class Journaliser
             Exit Sub
         End If
 
+        Dim current As CultureInfo = Thread.CurrentThread.CurrentCulture
         Try
-            Dim current As CultureInfo = Thread.CurrentThread.CurrentCulture
             ' In a custom format string ":" is the culture's time separator, so en-US keeps it a
             ' colon. Seconds are always written as 00: 14:37:52 becomes T14:37:00.
             Thread.CurrentThread.CurrentCulture = CultureInfo.CreateSpecificCulture("en-US")
@@ -187,6 +187,7 @@ Public Class Journaliser
             ' Save again inserts every entry again unless Clear is called first.
             MessageBox.Show(ex.ToString)
         Finally
+            Thread.CurrentThread.CurrentCulture = current
             Cursor.Current = Cursors.Default
         End Try
 
