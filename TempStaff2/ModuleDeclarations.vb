@@ -238,13 +238,12 @@ Public Class TilesDataSource
             "WorkTue,WorkWed,WorkThu,WorkFri, WorkSat, WorkSun, ShiftTimes From Contracts2 Where ContractId = '{0}' "
         Dim dt As DataTable = Nothing
         For Each avTile As Availability In bookedItems
-            ' The cache is checked by CompanyId while rows are fetched by ContractId, so at most
-            ' one contract is loaded per company. A later tile of the same company is skipped even
-            ' if its ContractId differs, and contracts already cached by FindContract count too.
-            If contractRecords.Find(Function(p) p.CompanyId = avTile.CompanyId) Is Nothing Then
+            ' The cache is checked by ContractId, the same key the rows are fetched by, so each
+            ' contract is loaded once. Contracts already cached by FindContract count too.
+            If contractRecords.Find(Function(p) p.ContractId = avTile.ContractId) Is Nothing Then
                 'then have to get it.
                 dt = RSObjectModel.Application.DataService.DataServer.SQLQuery(String.Format(sql, SqlValue(avTile.ContractId)))
-                ' When no contract row exists, nothing is cached, so the next tile of that company
+                ' When no contract row exists, nothing is cached, so the next tile of that contract
                 ' queries again.
                 If dt IsNot Nothing AndAlso dt.Rows.Count <> 0 Then
                     Dim contractLite As New ContractLite
@@ -325,7 +324,7 @@ Public Class TilesDataSource
                     .PayRate = CDec(dr("PayRate"))
                     .ShiftTimes = dr("ShiftTimes").ToString
                     ' Cached by ContractId so a repeat call skips the query. GetContracts then
-                    ' also sees this company as loaded.
+                    ' also sees this contract as loaded.
                     contractRecords.Add(tileItem)
                     Return tileItem
                 End With
