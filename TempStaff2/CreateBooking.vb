@@ -363,8 +363,7 @@ Public Class CreateBooking
     End Function
 
     ''' <summary>
-    ''' A Nothing result, no rows, or an exception all give False. After an exception, execution
-    ''' reaches End Function and returns the Boolean default.
+    ''' A Nothing result or no rows give False. An exception is passed on to the caller.
     ''' </summary>
     Public Function IsBlacklisted(contactId As String, companyId As String) As Boolean
 
@@ -377,7 +376,7 @@ Public Class CreateBooking
             If dt.Rows.Count = 0 Then Return False
             Return True
         Catch ex As Exception
-            MessageBox.Show(ex.ToString)
+            Throw
         Finally
             If dt IsNot Nothing Then dt.Dispose()
         End Try

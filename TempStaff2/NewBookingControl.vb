@@ -49,6 +49,7 @@ Public Class NewBookingControl
             Return True
 
         Catch ex As Exception
+            Throw
 
         Finally
             ' Runs after either Return as well, so the table is always disposed.
