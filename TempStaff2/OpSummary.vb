@@ -73,9 +73,9 @@ Public Class OpSummary
     End Sub
 
     Private Sub OnRefresh()
-        ' The filter keeps rows with the open-ended end date and rows ending after midnight on the
-        ' first day of the week.
-        BindingSource1.Filter = String.Format("enddate = '2000-01-01T00:00:00' OR enddate > '{0}T00:00:00'", Controller.WeekEnding.AddDays(-6).Date.ToString("yyyy-MM-dd"))
+        ' The filter keeps rows with no end date, rows with the open-ended end date and rows ending
+        ' on or after the first day of the week.
+        BindingSource1.Filter = String.Format("enddate IS NULL OR enddate = '2000-01-01T00:00:00' OR enddate >= '{0}T00:00:00'", Controller.WeekEnding.AddDays(-6).Date.ToString("yyyy-MM-dd"))
     End Sub
     Private Sub BindingSource1_ListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
         ' The label is rebuilt on every list change because the controller's week may have moved
