@@ -135,7 +135,7 @@ Public Class OperativesExcel
             ' First loop for new Availabilities
             Dim startdate As Date = weekending.AddDays(-6)
             Dim RSCell As Integer = 7
-            While startdate < weekending
+            While startdate <= weekending
                 ' This guard writes bookings only when at least one of the new contracts belongs
                 ' to this contact.
                 If WeekModel.Operatives(excelData.ContactId).NewContracts.Find(Function(p) p.OperativeId = excelData.ContactId) IsNot Nothing Then
