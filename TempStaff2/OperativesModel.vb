@@ -5,10 +5,10 @@
 Public Class OperativesModel
 
     ''' <summary>
-    ''' {0} is matched as a prefix through LIKE, so an empty user matches every user's entries.
+    ''' {0} is matched exactly against the user name, and an empty user matches every user's entries.
     ''' Distinct keeps a contact that sits on several lists to one row.
     ''' </summary>
-    Dim getList As String = "SELECT Distinct Contacts.ContactId, Contacts.DisplayName, Contacts.FirstName, Contacts.LastName,Contacts.Sector, Contacts.JobTitle, Contacts.Location, Contacts.MobileTel, Contacts.HomeTel, Contacts.Email FROM Contacts INNER JOIN HotLists ON Contacts.ContactId = HotLists.ObjectId WHERE (Contacts.Descriptor = 2) AND (HotLists.Type=4) AND (HotLists.Username LIKE N'{0}%')"
+    Dim getList As String = "SELECT Distinct Contacts.ContactId, Contacts.DisplayName, Contacts.FirstName, Contacts.LastName,Contacts.Sector, Contacts.JobTitle, Contacts.Location, Contacts.MobileTel, Contacts.HomeTel, Contacts.Email FROM Contacts INNER JOIN HotLists ON Contacts.ContactId = HotLists.ObjectId WHERE (Contacts.Descriptor = 2) AND (HotLists.Type=4) AND (HotLists.Username = N'{0}' OR N'{0}' = N'')"
     ''' <summary>
     ''' The inner join means a contact with no Candidates row returns no rows, so dragging it in
     ''' does nothing.
@@ -55,7 +55,7 @@ Public Class OperativesModel
             ' The list is cleared before the query, so a failed or empty query leaves it empty.
             dtOperatives.Clear()
 
-            ' Full view blanks the user so the LIKE prefix matches every user's entries.
+            ' Full view blanks the user so the query matches every user's entries.
             If (Controller.HasFullView) Then
                 user = ""
             End If
