@@ -206,6 +206,7 @@ Public Class PreSearch
         ' Re-reads every bound property so the controls show the values Clear has just reset.
         BindingSource2.ResetBindings(False)
         DataGridView1.DataSource = Nothing
+        BindingSource1.DataSource = Nothing
         DataGridView1.Show()
     End Sub
     Private Sub DataGridView1_DragEnter(sender As Object, e As DragEventArgs) Handles DataGridView1.DragEnter
@@ -380,6 +381,7 @@ Public Class PreSearch
         Dim oMsg As DataObject = e.Data
         Dim oData As String()
 
+        Try
         If oMsg.GetDataPresent(DataFormats.CommaSeparatedValue, False) Then
             'Gets the data and saves in the String array.
             oData = oMsg.GetData(DataFormats.CommaSeparatedValue, False).split(",")
@@ -397,6 +399,9 @@ Public Class PreSearch
                 TextBox6.Text = drow("DisplayName").ToString
             End If
         End If
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+        End Try
 
     End Sub
     ''' <summary>
@@ -449,16 +454,16 @@ Public Class PreSearch
             book.CompanyId = RsObjectModel.Application.DataService.DataServer.GetItem("Contacts", book.ClientId, "CompanyId")
 
             ' The booking fields are filled from different controls depending on SectorSelection:
-            ' the job title and first sector in one case, the primary skill, radius and first
-            ' sector in the other.
+            ' the job title and first sector in one case, the primary skill and the two key
+            ' skills in the other.
             If Controller1.SectorSelection Then
                 book.Description = TextBox5.Text
                 book.KeySkill1 = ComboBox3.Text
                 book.KeySkill2 = ""
             Else
                 book.Description = TextBox1.Text
-                book.KeySkill1 = ComboBox2.Text
-                book.KeySkill2 = ComboBox3.Text
+                book.KeySkill1 = TextBox2.Text
+                book.KeySkill2 = TextBox3.Text
             End If
 
             book.CustomerOrderNo = ""
