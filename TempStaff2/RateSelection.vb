@@ -269,7 +269,7 @@ Public Class RateSelection
 
             ' Get Payroll Item Expiry Date
             If BindingSource1(e.RowIndex)("ExpiryDate") Is DBNull.Value Then
-                Dim brush As New SolidBrush(Color.Red)
+                Dim brush As Brush = Brushes.Red
                 e.Graphics.FillEllipse(brush,
                    e.RowBounds.Location.X + 5, e.RowBounds.Y + 4, 10, 10)
                 Exit Sub
@@ -281,7 +281,7 @@ Public Class RateSelection
             ' The comparison is strict, so a rate expiring 29 days from today is marked and one at
             ' 30 days is not. Past dates are always marked.
             If expiryDate < Date.Today.Date.AddDays(30) Then
-                Dim brush As New SolidBrush(Color.Red)
+                Dim brush As Brush = Brushes.Red
                 e.Graphics.FillEllipse(brush,
                    e.RowBounds.Location.X + 5, e.RowBounds.Y + 4, 10, 10)
             End If
