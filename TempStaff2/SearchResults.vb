@@ -206,17 +206,19 @@ Public Class SearchResults
             If String.IsNullOrEmpty(mobileTels.ToString) = False Then
                 m = Application.Factory.GetQuickText(mobileTels.ToString)
                 m.SetText(msg.ToString)
-                m.showDialog()
+                Dim result As DialogResult = m.showDialog()
                 ' Reads the text back before Dispose, so the log holds what the user left in the
                 ' dialog rather than the template.
                 Dim txt As String = m.GetText
                 m.Dispose()
                 '-- send and log the text
-                For Each id In contactIds
-                    ' This runs once for each contact that had a number, after the quick-text
-                    ' dialog has closed.
-                    Controller1.SMSLog(id, "Are you available text ?", txt)
-                Next
+                If result <> DialogResult.Cancel Then
+                    For Each id In contactIds
+                        ' This runs once for each contact that had a number, after the quick-text
+                        ' dialog has closed without being cancelled.
+                        Controller1.SMSLog(id, "Are you available text ?", txt)
+                    Next
+                End If
             Else
                 MessageBox.Show("Cannot send text - there is no mobile number for this person")
             End If
