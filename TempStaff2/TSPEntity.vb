@@ -80,7 +80,7 @@ Public Class TSPCheckPersonnel
             If String.Equals(res.StatusCode.ToString.ToLower, "ok") Then
 
                 Dim approvers As List(Of Approver) = JsonConvert.DeserializeObject(Of List(Of Approver))(res.Content.ReadAsStringAsync().Result)
-                Return approvers(0)
+                Return approvers.FirstOrDefault()
             Else
 
                 Return Nothing
@@ -307,15 +307,15 @@ Public Class TSPCheckPersonnel
             'leave as is
             Return output
         ElseIf output.StartsWith("00") Then
-            'if starts with 00, strip 00
-            output = output.Substring(2)
-        ElseIf rawnumber.StartsWith("0") Then
+            'if starts with 00, replace the 00 with +
+            Return "+" & output.Substring(2)
+        ElseIf output.StartsWith("0") Then
             'if starts with 0, replace the 0 with +44
             Return "+44" & output.Substring(1)
         ElseIf output.StartsWith("7") Then
             'if starts with 7
             Return "+44" & output
-        ElseIf rawnumber.StartsWith("44") Then
+        ElseIf output.StartsWith("44") Then
             'if starts with 44
             Return "+" & output
         Else
@@ -414,7 +414,7 @@ End Class
 
 Public Class TSPLogIn
     ''' <summary>
-    ''' Returns the bearer token used by TSPCheckPersonnel, or Nothing if the request throws.
+    ''' Returns the bearer token used by TSPCheckPersonnel, or Nothing if the request fails.
     ''' </summary>
     Public Function Login() As String
 
@@ -431,9 +431,13 @@ Public Class TSPLogIn
 
             Dim webadd As New Uri(String.Format("{0}/token", service("ConnectionString")))
             ' The credentials come from the same Services row as the base URL.
-            Dim content As Object = New Net.Http.StringContent("{" & String.Format("'Email': '{0}','Password': '{1}', 'AccountName': '{2}'", service("LogonName"), service("Password"), service("Sitecode")) & "}", Text.Encoding.UTF8, "application/json")
+            Dim content As Object = New Net.Http.StringContent(JsonConvert.SerializeObject(New With {.Email = service("LogonName").ToString(), .Password = service("Password").ToString(), .AccountName = service("Sitecode").ToString()}, Formatting.None), Text.Encoding.UTF8, "application/json")
             Dim res As Net.Http.HttpResponseMessage
             res = HttpClient1.PostAsync(webadd, content).Result
+            If Not res.IsSuccessStatusCode Then
+                MessageBox.Show("Connection to Time Sheet Portal failed ")
+                Return Nothing
+            End If
 
             ' The token endpoint replies with a quoted JSON string; removing every double quote
             ' and trimming leaves the bare token, e.g. "abc123" becomes abc123, which the other
