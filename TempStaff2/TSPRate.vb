@@ -90,7 +90,7 @@ Public Class TSPRate
         Else
             raCode = "098765"
         End If
-        Dim s As String = $"Insert Into Settings (SettingsId, Id, StrValue1, BoolValue1, Username) Values('{Application.Factory.GetStringKey}', {settingId}, '{raCode}','true', 'Admin')"
+        Dim s As String = $"Insert Into Settings (SettingsId, Id, StrValue1, BoolValue1, Username) Values('{Application.Factory.GetStringKey}', {settingId}, '{raCode}','false', 'Admin')"
         Application.DataService.Datasave.SQLNonQuery(s)
         Return raCode
     End Function
