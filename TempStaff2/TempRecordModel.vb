@@ -82,6 +82,8 @@ Public Class TempRecordModel
 
             ' Must run before ProcessData, because GetCompanyRecord writes columns by position in
             ' the order this creates.
+            dtWeekData.Reset()
+            CompanyList.Clear()
             CreateTable()
 
             ' Doubles single quotes in the Id, and gives the cutoff as yyyy-MM-dd to complete the
