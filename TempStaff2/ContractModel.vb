@@ -909,11 +909,11 @@ Public Class ContractModel
             strSQL = "Update Contracts2 Set PAYE='{0}', ShiftId='{1}', ContractType='{2}',RegDate='{3}', NominalCode='{4}' Where ContractId='{5}' "
             Application.DataService.Datasave.SQLNonQuery(String.Format(strSQL, SqlText(booking1.PAYE.ToString), SqlText(booking1.ShiftId), SqlText(booking1.ContractType), booking1.RegDate.ToString("yyyy-MM-dd"), SqlText(booking1.TerminationPeriod), SqlText(booking1.ContractId)))
             strSQL = "Update Contracts2 Set WorkHours='{0}', ShiftTimes='{1}', KeySkill1='{2}', KeySkill2='{3}', ChargeRate={4}, PayRate={5} Where ContractId='{6}' "
-            Application.DataService.Datasave.SQLNonQuery(String.Format(strSQL, SqlText(booking1.WorkHours), SqlText(booking1.ShiftHours), SqlText(booking1.KeySkill1), SqlText(booking1.KeySkill2), booking1.ChargeRate.ToString, booking1.PayRate.ToString, SqlText(booking1.ContractId)))
+            Application.DataService.Datasave.SQLNonQuery(String.Format(strSQL, SqlText(booking1.WorkHours), SqlText(booking1.ShiftHours), SqlText(booking1.KeySkill1), SqlText(booking1.KeySkill2), booking1.ChargeRate.ToString(System.Globalization.CultureInfo.InvariantCulture), booking1.PayRate.ToString(System.Globalization.CultureInfo.InvariantCulture), SqlText(booking1.ContractId)))
             ' ContractId is {8} and UserId is {9}.
             strSQL = "Update Contracts2 Set Comments='{0}', Segment='{1}',Shift='{2}', EstimatedValue={3}, 
                                                             CandidateProvider='{4}', VATExempt='{5}',VATNo='{6}',Currency='{7}',UserId='{9}' Where ContractId='{8}'"
-            Application.DataService.Datasave.SQLNonQuery(String.Format(strSQL, SqlText(booking1.SocialSecurityNo), SqlText(booking1.CustomerOrderNo), SqlText(booking1.Shift), booking1.EstimatedValue.ToString, SqlText(booking1.RateId), booking1.VATExempt.ToString, SqlText(booking1.VATNo), SqlText(booking1.Currency), SqlText(booking1.ContractId), SqlText(booking1.UserId.ToString)))
+            Application.DataService.Datasave.SQLNonQuery(String.Format(strSQL, SqlText(booking1.SocialSecurityNo), SqlText(booking1.CustomerOrderNo), SqlText(booking1.Shift), booking1.EstimatedValue.ToString(System.Globalization.CultureInfo.InvariantCulture), SqlText(booking1.RateId), booking1.VATExempt.ToString, SqlText(booking1.VATNo), SqlText(booking1.Currency), SqlText(booking1.ContractId), SqlText(booking1.UserId.ToString)))
             Cursor.Current = Cursors.WaitCursor
         Catch ex As Exception
             MessageBox.Show("SaveNewBooking " & ex.ToString)
@@ -965,7 +965,7 @@ Public Class ContractModel
             ' Deleting the row for the same contract and week start first means a repeated call
             ' replaces the rate instance instead of adding a second one.
             Application.DataService.Datasave.SQLNonQuery(String.Format(strSQL, SqlText(Booking.ContractId), weekEnding.ToString("yyyy-MM-dd")))
-            Application.DataService.Datasave.SQLNonQuery(String.Format(insertSQL, Application.Factory.GetStringKey, SqlText(Booking.ContractId), weekEnding.ToString("yyyy-MM-dd"), Booking.ChargeRate, Booking.PayRate))
+            Application.DataService.Datasave.SQLNonQuery(String.Format(System.Globalization.CultureInfo.InvariantCulture, insertSQL, Application.Factory.GetStringKey, SqlText(Booking.ContractId), weekEnding.ToString("yyyy-MM-dd"), Booking.ChargeRate, Booking.PayRate))
 
         Catch ex As Exception
             MessageBox.Show("Create Rate Instance " & ex.ToString)
@@ -1004,7 +1004,7 @@ Public Class ContractModel
                             Return False
                         End If
                     Case "PayRate", "ChargeRate", "EstimatedValue"
-                        If Not Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contracts2 Set {0}={1} Where ContractId='{2}'", fieldName, booking1.GetType().GetProperty(fieldName).GetValue(booking1, Nothing), SqlText(booking1.ContractId))) Then
+                        If Not Application.DataService.Datasave.SQLNonQuery(String.Format(System.Globalization.CultureInfo.InvariantCulture, "Update Contracts2 Set {0}={1} Where ContractId='{2}'", fieldName, booking1.GetType().GetProperty(fieldName).GetValue(booking1, Nothing), SqlText(booking1.ContractId))) Then
                             Return False
                         End If
                         rateChanged = True

@@ -508,6 +508,7 @@ Public Class WeekViewModel
             End If
         Next
 
+        If item Is Nothing OrElse item.ContractId <> Id Then Exit Sub
         WeekViewItems.Remove(item)
         RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format(sqlDeleteContract, SqlText(Id)))
         RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format(sqlDeleteAvailability, SqlText(Id)))
@@ -540,7 +541,7 @@ Public Class WeekViewModel
                 DataService.Datasave.SQLNonQuery(String.Format("Delete From TimeRegister Where OperativeId ='{0}' AND StartTime='{1}T00:00:00' AND ContractId='{2}'", SqlText(operativeId), cellDate.ToString("yyyy-MM-dd"), SqlText(contractId)))
 
             RSObjectModel.Application.
-                DataService.Datasave.SQLNonQuery(String.Format("Insert Into TimeRegister(RegisterId,OperativeId,ContractId,StartTime,UnitsWorked, PayRate, ChargeRate, AllocateTimeTo, RateId) Values('{0}','{1}','{2}','{3}',{4},{5},{6},0,'{7}')",
+                DataService.Datasave.SQLNonQuery(String.Format(System.Globalization.CultureInfo.InvariantCulture, "Insert Into TimeRegister(RegisterId,OperativeId,ContractId,StartTime,UnitsWorked, PayRate, ChargeRate, AllocateTimeTo, RateId) Values('{0}','{1}','{2}','{3}',{4},{5},{6},0,'{7}')",
                 RSObjectModel.Application.Factory.GetStringKey(),
                 SqlText(operativeId), SqlText(contractId), cellDate.ToString("yyyy-MM-dd"), CDec(value), timeItem.PayRate, timeItem.ChargeRate, DBNull.Value))
             Return True
