@@ -23,6 +23,19 @@ Public Class TeamsWebManagerTests
         End Using
     End Sub
 
+    ' A sector that two teams share, taken off one of them: the other team keeps its link.
+    <Fact>
+    Public Sub ASectorTakenOffOneTeamStaysWithTheOtherTeam()
+        RRdata.DataSave.SQLNonQuery("INSERT INTO Settings (SettingsId, Id, StrValue1, StrValue2) VALUES ('TW-S1', 108, 'TW-T9', 'SE2'), ('TW-S2', 108, 'T1', 'SE2')")
+        Using form = Shown(New Teams)
+            form.BindingSource1.Position = form.BindingSource1.Find("TeamName", "Main")
+            form.ListBox2.SelectedItem = "Engineering"
+            form.Button6.PerformClick()
+            Assert.Empty(Dialogs.Answering(Sub() form.Button2.PerformClick()))
+        End Using
+        Assert.Equal({"TW-T9"}, RRdata.DataServer.SQLQuery("Select StrValue1 From Settings Where Id = 108 AND StrValue2 = 'SE2'").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+    End Sub
+
     ' Each dropped vacancy's entry dialog gets its text; closing the program asks, and Yes sends.
     <Fact>
     Public Sub DroppedVacanciesGetTheirOwnDetailsAndGoOutWhenTheProgramCloses()
