@@ -97,6 +97,19 @@ Public Class BookingFormTests
         End Using
     End Sub
 
+    ' The NI number lives in the Comments column; an existing booking's changed one is saved there.
+    <Fact>
+    Public Sub AChangedNINumberOfAnExistingBookingIsSaved()
+        SeedBooking("NI1", "T2", 12D)
+        Using Start()
+            ControllerObj.OpenContractForm("NI1")
+            Dim form As ContractForm = Opened(Of ContractForm)()
+            CType(Ctl(Of PropertyGrid)(form, "PropertyGrid1").SelectedObject, Contract).SocialSecurityNo = "QQ123456C"
+            Assert.Contains("Booking saved", Dialogs.Answering(Sub() Ctl(Of ToolStripButton)(form, "SaveButton").PerformClick()))
+            Assert.Equal("QQ123456C", Query("Select Comments From Contracts2 Where ContractId='NI1'").Rows(0)(0).ToString)
+        End Using
+    End Sub
+
     ' A rate typed into the booking form's New Rate box.
     Private Sub NewRate(form As ContractForm, name As String, pay As String, charge As String)
         Dialogs.Handling(Sub(f)
