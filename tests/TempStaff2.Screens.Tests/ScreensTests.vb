@@ -23,6 +23,21 @@ Public Class ScreensTests
         End Using
     End Sub
 
+    ' Update Company Statuses: only a company with D2D work in the last two weeks is Using.
+    <Fact>
+    Public Sub OnlyACompanyWithRecentWorkIsMarkedUsing()
+        For Each c In {("CS1", "Lapsed", -3), ("CS2", "Using", -60)}
+            Seed("Companies", "CompanyId", c.Item1, "CompanyName", c.Item1 & " Ltd", "CompanyStatus", c.Item2)
+            Seed("Contracts2", "ContractId", "K" & c.Item1, "CompanyId", c.Item1, "ContractType", "D2D", "StartDate", Date.Today.AddDays(-90))
+            Seed("TimeRegister", "RegisterId", "R" & c.Item1, "ContractId", "K" & c.Item1, "StartTime", Date.Today.AddDays(c.Item3), "UnitsWorked", 8)
+        Next
+        Using Start()
+            Assert.Equal({"Company Statuses updated"}, Dialogs.Answering(Sub() ControllerObj.SetCompanyStatus()))
+        End Using
+        Dim status = Query("Select CompanyId, CompanyStatus From Companies Where CompanyId IN ('CS1', 'CS2') Order By CompanyId").Rows.Cast(Of DataRow).Select(Function(r) r(1).ToString)
+        Assert.Equal({"Using", "Lapsed"}, status)
+    End Sub
+
     <Fact>
     Public Sub TempsAreFoundBySkillAndWithinTheRadiusOfThePostcode()
         Using Start()
