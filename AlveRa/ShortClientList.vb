@@ -137,6 +137,7 @@ Public Class ShortClientList
             ' foundclient first holds the candidate for DisplayName. Case 0 reuses it for the
             ' dropped client.
             foundclient = Datasource.FindContact(contactId)
+            If foundclient Is Nothing Then Exit Sub
             row = dtCand.NewRow
             row(0) = RSObjectModel.Application.Factory.GetStringKey
             row("RegDate") = Date.Today.Date
@@ -162,6 +163,7 @@ Public Class ShortClientList
             Select Case kind
                 Case 0
                     foundclient = Datasource.FindContact(myArray(1))
+                    If foundclient Is Nothing Then Exit Sub
                     ' A dropped contact whose second column is not 1 is ignored. The row is
                     ' discarded before anything is logged or saved.
                     If CType(foundclient(1), Integer) <> 1 Then Exit Sub
@@ -172,6 +174,7 @@ Public Class ShortClientList
                     row("Username") = RSObjectModel.Application.LoginName
                 Case 1
                     foundrow = Datasource.FindVacancy(myArray(1))
+                    If foundrow Is Nothing Then Exit Sub
                     row("Username") = foundrow("Username").ToString
                     row("JobNumber") = foundrow("JobNumber").ToString
                     If dtCand.Columns.Contains("ClientId") Then row("ClientId") = foundrow("ContactId")
