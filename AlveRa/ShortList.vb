@@ -84,7 +84,7 @@ Public Class ShortList
 
             ' The dataset can hold shortlists merged in for several vacancies, so this filter
             ' limits the grid to the chosen one.
-            BindingSource1.Filter = $"JobNumber = '{Id}'"
+            BindingSource1.Filter = $"JobNumber = '{Replace(Id, "'", "''")}'"
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
@@ -117,6 +117,7 @@ Public Class ShortList
             'Look for the candidate 
             Dim drContact As DataRow = Datasource.FindContact(Id)
             If drContact Is Nothing Then Exit Sub
+            If drVacancy Is Nothing Then Exit Sub
 
             ' The second column of the contact row must be 2 for the contact to count as a
             ' candidate; any other value ignores the drop.
@@ -330,7 +331,7 @@ Public Class ShortList
 
         For Each col As DataColumn In dsData.Tables("CandidatesList2").Columns 'initialise the boolean fields
             If col.DataType Is GetType(Boolean) Then
-                If drv(col.ColumnName) Is Nothing Then drv(col.ColumnName) = False
+                If drv(col.ColumnName) Is DBNull.Value Then drv(col.ColumnName) = False
             End If
         Next
 
