@@ -80,6 +80,21 @@ Public Class EShotTests
         Assert.Equal({"ES-C1", "ES-C2"}, Logged("Spring list"))
     End Sub
 
+    ' A name with an accent reaches the service as it is stored, not with "?" in its place.
+    <Fact>
+    Public Sub AnAccentedNameReachesTheServiceIntact()
+        Dim bob As DataRowView = gui.SearchResults1.BindingSource1.Cast(Of DataRowView)().Single(Function(r) r("ContactId").ToString() = "ES-C2")
+        bob("FirstName") = "Zoë"
+        bob.EndEdit()
+        Try
+            Assert.Equal({"Uploaded OK"}, Upload("Accent list"))
+        Finally
+            bob("FirstName") = "Bob"
+            bob.EndEdit()
+        End Try
+        Assert.Contains("bob@example.com,Zoë,Ray", Uploads().Last()("Contacts").Select(Function(c) c("Email").ToString() & "," & c("Firstname").ToString() & "," & c("Lastname").ToString()))
+    End Sub
+
     <Fact>
     Public Sub AnExistingListIsFoundWhateverItsCase()
         Upload("Autumn list")
