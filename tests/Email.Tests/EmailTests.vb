@@ -78,6 +78,31 @@ Public Class EmailTests
         Assert.Equal({"4", "4", "", ""}, people.Select(Function(p) String.Join(",", Journal(Id(p)))))
     End Sub
 
+    ' A mailshot (IsMailShot set before the e-mailer opens) writes one batch journal entry, whose
+    ' Value counts the people mailed.
+    <Fact>
+    Public Sub AMailshotsJournalEntryCountsThePeopleMailed()
+        Dim people = {Candidate("Mo", "mo@example.com"), Candidate("Ned", "ned@example.com")}
+        Using emailer As New Emailer2()
+            Dim messages = Drive(emailer, Sub()
+                                              emailer.IsMailShot = True
+                                              Show(emailer)
+                                              For Each p In people
+                                                  Dim row As DataRow = p.ContactsTable.Rows(0)
+                                                  emailer.Recipient(row(0).ToString, 2, row("DisplayName").ToString, row("Email").ToString)
+                                              Next
+                                              emailer.MailSubject("Spring roles")
+                                              emailer.AddBody("Roles this spring.")
+                                              emailer.BarCheckItem6.PerformClick()
+                                              emailer.BarCheckItem13.PerformClick()
+                                              emailer.BarButtonItem14.PerformClick()
+                                          End Sub)
+            Assert.Contains("2 E-Mails sent", messages)
+        End Using
+        Dim batch As DataRow = Assert.Single(RRdata.DataServer.SQLQuery("Select Value From Journal Where Event = 35 And Text = 'Spring roles'").Rows.Cast(Of DataRow))
+        Assert.Equal(2, CInt(batch(0)))
+    End Sub
+
     ' The search results' GDPR E-Mail opens the e-mailer for GDPR (SearchResults2.EmailGDPR): the
     ' server's GDPR templates are listed, and each person gets the template with his name filled in.
     <Fact>
