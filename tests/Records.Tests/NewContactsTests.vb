@@ -23,4 +23,17 @@ Public Class NewContactsTests
         contacts.ToolStripButton3.PerformClick()
         Assert.Contains("Nina Newco", contacts.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
     End Sub
+
+    ' A client of another user whose id and name begin with ours (U10 and Admin2 beside U1 and
+    ' Admin) is not listed among our New Contacts.
+    <Fact>
+    Public Sub AnotherUsersClientIsNotListedAsOurs()
+        RRdata.DataSave.SQLNonQuery(String.Format("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Username, LastUser, RegDate) Values ('RC-1', 1, 'Ours', 'Olga Ours', 'Admin', 'U1', '{0}'), ('RC-2', 1, 'Theirs', 'Tom Theirs', 'Admin2', 'U10', '{0}')", Date.Today.ToString("yyyy-MM-dd") & "T10:00:00"))
+        Dim today = CType(RRdata.DisplayForms.ShowForm(GetType(StartForm), "Today Page"), StartForm)
+        Dim contacts = today.Controls.Find("ListView1", True).Select(Function(c) c.FindForm()).OfType(Of RecentContacts2).Single()
+        contacts.ToolStripButton3.PerformClick()
+        Dim names = contacts.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToList()
+        Assert.Contains("Olga Ours", names)
+        Assert.DoesNotContain("Tom Theirs", names)
+    End Sub
 End Class
