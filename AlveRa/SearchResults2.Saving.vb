@@ -225,6 +225,15 @@ Partial Public Class SearchResults2
             outputFileStream.Close()
             outputFileStream.Dispose()
 
+            dt = Nothing
+            Try
+                Cursor.Current = Cursors.WaitCursor
+                dt = JsonConvert.DeserializeObject(Of DataTable)(jsonInput, New JsonSerializerSettings With {.DateFormatHandling = DateFormatHandling.MicrosoftDateFormat, .DateParseHandling = DateParseHandling.None})
+            Catch ex As Exception
+                MessageBox.Show(ex.ToString)
+                Exit Sub
+            End Try
+
             'reset contacts table
             dsData.Tables("Contacts").Clear()
 
@@ -234,13 +243,6 @@ Partial Public Class SearchResults2
                 BindingSource1.SuspendBinding()
                 Application.ShowStatus(Me, "Processing...")
             End If
-            dt = Nothing
-            Try
-                Cursor.Current = Cursors.WaitCursor
-                dt = JsonConvert.DeserializeObject(Of DataTable)(jsonInput, New JsonSerializerSettings With {.DateFormatHandling = DateFormatHandling.MicrosoftDateFormat, .DateParseHandling = DateParseHandling.None})
-            Catch ex As Exception
-                MessageBox.Show(ex.ToString)
-            End Try
 
             'populate contacts table
             For Each dr As DataRow In dt.Rows
@@ -408,7 +410,7 @@ Partial Public Class SearchResults2
             Cursor.Current = Cursors.WaitCursor
             'write to db
             Dim str As String = "Insert Into Attachments (AttachmentId,Id,Type, AttachmentType, Ref, Filename, Text, DateAttached) " _
-            & " Values('{0}','{1}',1,29,'Vacancies\SearchList','{2}','{3}','{4}')"
+            & " Values('{0}','{1}',1,29,'Vacancies\SearchLists','{2}','{3}','{4}')"
             ' Single quotes are doubled so each value stays inside its quoted SQL literal. The
             ' date is written as yyyy-MM-dd HH:mm text.
             DataSave.SQLNonQuery(String.Format(str, dataRow(0).ToString.Replace("'", "''"), Controller.CurrentVacancy.Replace("'", "''"), fileRef.Replace("'", "''"), dataRow("Text").ToString.Replace("'", "''"), DateTime.Now.ToString("yyyy-MM-dd HH:mm")))
@@ -429,13 +431,18 @@ Partial Public Class SearchResults2
     ''' </summary>
     Private Function SaveSearchList(fileRef As String) As String
 
-        Dim tempFile As String
+        Dim tempFile As String = Nothing
+        Dim tempBase As String = Nothing
         Dim dsNew As DataSet
 
         Try
 
-            tempFile = Path.ChangeExtension(Path.GetTempFileName(), ".xml")
+            tempBase = Path.GetTempFileName()
+            tempFile = Path.ChangeExtension(tempBase, ".xml")
             dsNew = SaveToDataset()
+            If dsNew Is Nothing Then
+                Return Nothing
+            End If
             dsNew.WriteXml(tempFile)
             dsNew.Dispose()
 
@@ -452,6 +459,9 @@ Partial Public Class SearchResults2
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+        Finally
+            If tempBase IsNot Nothing Then File.Delete(tempBase)
+            If tempFile IsNot Nothing Then File.Delete(tempFile)
         End Try
 
 
@@ -548,6 +558,7 @@ Partial Public Class SearchResults2
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+            Return Nothing
         End Try
 
         Return (dsResults)
@@ -638,6 +649,7 @@ Partial Public Class SearchResults2
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+            Exit Sub
         Finally
             Cursor.Current = Cursors.Default
         End Try
@@ -705,7 +717,7 @@ Partial Public Class SearchResults2
 
         Controller.ShowTab("Search Results")
 
-        If MessageBox.Show("Do you want to update the email addresses from the database?", "Update Email Addresses", MessageBoxButtons.YesNo) = DialogResult.Yes Then
+        If contactsAreSelected AndAlso MessageBox.Show("Do you want to update the email addresses from the database?", "Update Email Addresses", MessageBoxButtons.YesNo) = DialogResult.Yes Then
             Cursor.Current = Cursors.WaitCursor
             'update email addresses
             For Each dataRow As DataRowView In BindingSource1
