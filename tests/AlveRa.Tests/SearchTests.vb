@@ -138,4 +138,25 @@ Public Class SearchTests
         Dim results = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1
         Assert.Equal({"PX-1"}, results.BindingSource1.Cast(Of DataRowView).Select(Function(v) v("ContactId").ToString()))
     End Sub
+
+    ' With the seven-day mail check on, a contact never mailed is shown and painted without a date
+    ' being written into its row (SearchResults2's CellFormatting and RowPostPaint).
+    <Fact>
+    Public Sub TheSevenDayCheckLeavesANeverMailedContactsDateEmpty()
+        Dialogs.LogIn("Admin", "admin")
+        Workspace.Open()
+        RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Email, Location) VALUES ('SD-1', 2, 'Sid', 'Day', 'Sid Day', 'sid@example.com', 'Sevendale')")
+        Dim search As New MiniController
+        search.SetSearch(2, True)
+        search.SearchItem("Location", "Equals", "Sevendale", "Properties")
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() search.DoSearch(False))))
+        Dim results = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1
+        results.SevenDayCheck = True
+        Dim grid = results.DataGridView1
+        Dim shown = grid.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)).Select(Function(c) c.FormattedValue).ToList()
+        Using shot As New Drawing.Bitmap(grid.Width, grid.Height)
+            grid.DrawToBitmap(shot, New Drawing.Rectangle(Drawing.Point.Empty, grid.Size))
+        End Using
+        Assert.True(results.BindingSource1.Cast(Of DataRowView).Single().Row.IsNull("LastMailShot"))
+    End Sub
 End Class
