@@ -159,4 +159,31 @@ Public Class SearchTests
         End Using
         Assert.True(results.BindingSource1.Cast(Of DataRowView).Single().Row.IsNull("LastMailShot"))
     End Sub
+
+    ' Bulk Log on the selected contacts saves the subject as typed, apostrophes and all
+    ' (SearchResults2.BulkLogs).
+    <Fact>
+    Public Sub BulkLogSavesTheSubjectAsTyped()
+        Dialogs.LogIn("Admin", "admin")
+        Workspace.Open()
+        RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Location) VALUES ('BL-1', 2, 'Bea', 'Log', 'Bea Log', 'Logdale')")
+        Dim search As New MiniController
+        search.SetSearch(2, True)
+        search.SearchItem("Location", "Equals", "Logdale", "Properties")
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() search.DoSearch(False))))
+        Dim results = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1
+        results.SelectAll()
+        Dim seen As New List(Of String)
+        Dialogs.Handling(Sub(f)
+                             If Dialogs.MessageText(f) IsNot Nothing Then
+                                 seen.Add(Dialogs.MessageText(f))
+                                 f.Close()
+                             ElseIf TypeOf f Is LogItemBasic AndAlso CType(f, LogItemBasic).TextBox1.Text = "" Then
+                                 CType(f, LogItemBasic).TextBox1.Text = "Sent Bea's CV"
+                                 CType(f, LogItemBasic).Button1.PerformClick()
+                             End If
+                         End Sub, Sub() results.BulkLogs())
+        Assert.Equal({"Bulk logs created"}, seen)
+        Assert.Equal({"Sent Bea's CV"}, RRdata.DataServer.SQLQuery("SELECT Subject FROM LogItems WHERE ItemId = 'BL-1'").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+    End Sub
 End Class
