@@ -186,4 +186,24 @@ Public Class SearchTests
         Assert.Equal({"Bulk logs created"}, seen)
         Assert.Equal({"Sent Bea's CV"}, RRdata.DataServer.SQLQuery("SELECT Subject FROM LogItems WHERE ItemId = 'BL-1'").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
     End Sub
+
+    ' The CV search assistant quotes each term as typed: a term holding the letters NOT stays whole
+    ' (SearchAssistant's Search).
+    <Fact>
+    Public Sub TheSearchAssistantKeepsATermThatHoldsNOT()
+        Dialogs.LogIn("Admin", "admin")
+        Workspace.Open()
+        Dim form As WDSSearch2 = Nothing
+        Dialogs.Answering(Sub() Workspace.InLoop(Sub() form = CType(RRdata.DisplayForms.ShowForm(GetType(WDSSearch2), "CV Search"), WDSSearch2)))
+        Dim assist = CType(GetType(WDSSearch2).GetField("SearchAssist", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form), SearchAssistant)
+        Dim control = CType(GetType(WDSSearch2).GetField("CVSControl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form), SearchControl)
+        If assist.DataGridView1.Rows.Count = 0 Then control.TabWidth = 800
+        Dim queries As New List(Of String)
+        AddHandler control.OnAssistedSearch, Sub(q) queries.Add(q)
+        assist.DataGridView1.Rows(0).Cells(2).Value = "Java"
+        assist.DataGridView1.Rows(1).Cells(1).Value = "AND"
+        assist.DataGridView1.Rows(1).Cells(2).Value = "NOTTINGHAM"
+        Dialogs.Answering(Sub() assist.Button2.PerformClick())
+        Assert.Equal({"(""Java"") AND (""NOTTINGHAM"")"}, queries)
+    End Sub
 End Class
