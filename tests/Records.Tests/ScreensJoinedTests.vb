@@ -92,6 +92,27 @@ Public Class ScreensJoinedTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
+    ' Cancel in the obtained dialog puts back the marks the months had; Clear leaves the year alone.
+    <Fact>
+    Public Sub AReferenceCancelKeepsTheEarlierMarkAndAClearKeepsTheYear()
+        Dim candidate = Workspace.NewContact(2, "Rita", "Referee")
+        Dim page = candidate.TabControl1.TabPages.Item("References")
+        page.Selected = True
+        Dim refs = CType(page.Control, References)
+        Dim march = refs.DataGridView1.Rows(0).Cells(3)
+        refs.DataGridView1.ClearSelection()
+        march.Selected = True
+        Workspace.Raise(refs, "Button3_Click") ' chasing
+        march.Selected = True
+        Workspace.Filling(Of RefDetails)(Sub(f) f.DialogResult = DialogResult.Cancel, Sub() Workspace.Raise(refs, "Button2_Click"))
+        Assert.Equal(3, CInt(march.Value))
+        refs.DataGridView1.Rows(0).Cells(0).Selected = True
+        march.Selected = True
+        Workspace.Raise(refs, "Button5_Click") ' clear
+        Assert.Equal((2018, -1), (CInt(refs.DataGridView1.Rows(0).Cells(0).Value), CInt(march.Value)))
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
     <Fact>
     Public Sub ATaskTypedIntoTheTaskListIsSavedAndTickedDone()
         Dim diary = CType(RRdata.DisplayForms.ShowForm(GetType(IDEDiary), "Diary"), IDEDiary)
