@@ -188,6 +188,7 @@ Public Class WebServiceTests
         Using mail As New SMTPGDPR("jim@example.com", "Jim Smith", Contact())
             mail.Show()
             Assert.Equal({"Please enter a Subject for the E-Mail"}, Dialogs.Answering(Sub() mail.ToolStripButton1.PerformClick()))
+            Assert.NotEqual(DialogResult.OK, mail.DialogResult)
         End Using
         Dim row As DataRow = RRdata.dtServices.Select("ServiceType = 39").Single()
         row("ConnectionString") = ""
