@@ -110,6 +110,31 @@ Public Class BookingFormTests
         End Using
     End Sub
 
+    ' An additional rate line is saved as a booking under the booking, and the line's rate goes to that
+    ' new booking, not to the booking it was added on.
+    <Fact>
+    Public Sub AnAdditionalRateLineGetsItsOwnRateInstance()
+        SeedBooking("AR1", "T2", 12D)
+        Using Start()
+            ControllerObj.OpenContractForm("AR1")
+            Dim form As ContractForm = Opened(Of ContractForm)()
+            Dim added As Boolean
+            Dialogs.Handling(Sub(f)
+                                 If Not TypeOf f Is AdditionalRates OrElse added Then Return
+                                 added = True
+                                 Ctl(Of ComboBox)(f, "ComboBox1").Text = "Weekend"
+                                 Ctl(Of TextBox)(f, "TextBox4").Text = "15"
+                                 Ctl(Of TextBox)(f, "TextBox6").Text = "25"
+                                 Ctl(Of Button)(f, "Button1").PerformClick()
+                                 Ctl(Of Button)(f, "Button2").PerformClick()
+                             End Sub, Sub() Ctl(Of ToolStripButton)(form, "AddRatesButton").PerformClick())
+            Dim line As String = Query("Select ContractId From Contracts2 Where ParentContract='AR1'").Rows(0)(0).ToString
+            Dim rate As DataRow = Query("Select PayRate, ChargeRate From RateInstances Where ContractId='" & line & "'").Rows.Cast(Of DataRow).Single()
+            Assert.Equal((15D, 25D), (CDec(rate(0)), CDec(rate(1))))
+            Assert.Empty(Query("Select * From RateInstances Where ContractId='AR1'").Rows)
+        End Using
+    End Sub
+
     ' A rate typed into the booking form's New Rate box.
     Private Sub NewRate(form As ContractForm, name As String, pay As String, charge As String)
         Dialogs.Handling(Sub(f)
