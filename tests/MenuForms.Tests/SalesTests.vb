@@ -62,6 +62,20 @@ Public Class SalesTests
         Assert.Equal(OrganiserModel.OrgEvent.Available, New OrganiserModel().GetCandidates().Single(Function(t) t.ContactId = "OR1").ItemEvent)
     End Sub
 
+    ' A contact on two users' boards: moving or removing it on this login's board leaves the other
+    ' user's board as it was.
+    <Fact>
+    Public Sub MovingOrRemovingACandidateChangesOnlyThisUsersBoard()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, FirstName, LastName) Values ('OR2', 2, 'Otto Org', 'Otto', 'Org')")
+        RRdata.DataSave.SQLNonQuery("Insert Into Collections (ListItemId, ObjectId, Username, ItemType, Status) Values ('OR2-B', 'OR2', 'Betty', 5, 'Onboarding')")
+        Dim board As New OrganiserModel
+        board.AddCandidate("OR2")
+        Dim tiles = board.GetCandidates()
+        board.UpdateCollectionsStatus(tiles.FindIndex(Function(t) t.ContactId = "OR2"), "Available")
+        board.RemoveCandidate("OR2")
+        Assert.Equal({"Betty:Onboarding"}, RRdata.DataServer.SQLQuery("Select Username, Status From Collections Where ItemType = 5 And ObjectId = 'OR2'").Rows.Cast(Of DataRow).Select(Function(r) r(0) & ":" & r(1)))
+    End Sub
+
     Private Shared Function Stage(id As String) As String
         Return RRdata.DataServer.SQLQuery($"Select Status From Collections Where ItemType = 5 And Username = 'Admin' And ObjectId = '{id}'").Rows.Cast(Of DataRow).Single()(0).ToString
     End Function
