@@ -251,4 +251,20 @@ Public Class RecordTests
             services.Rows.Remove(account)
         End Try
     End Sub
+    <Fact>
+    Public Sub ClearOrgChartClearsOnlyTheOpenCompanysChart()
+        Dim record As BusinessComponent = OpenContact("Chart")
+        Dim otherId As String = RSObjectModel.Application.Factory.GetStringKey
+        Assert.True(RRdata.DataSave.SQLNonQuery(String.Format("Insert Into Contacts (ContactId, FirstName, LastName, DisplayName, Descriptor) Values ('{0}', 'Other', 'Test', 'Other Test', 1)", otherId)))
+        Dim own As DataRow = record.ContactsTable.Rows(0)
+        Dim other As DataRow = record.FindContact(otherId)
+        own("CompanyId") = "OC-A" : own("ChartParent") = "XXX"
+        other("CompanyId") = "OC-B" : other("ChartParent") = "XXX"
+        Using chart As New OrgChart
+            chart.Show()
+            record.OpenCompany("OC-A")
+            Dialogs.Handling(Sub(f) f.DialogResult = DialogResult.Yes, Sub() chart.ToolStripButton1.PerformClick())
+        End Using
+        Assert.Equal(("", "XXX"), (own("ChartParent").ToString, other("ChartParent").ToString))
+    End Sub
 End Class
