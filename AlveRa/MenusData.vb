@@ -625,9 +625,7 @@ Public Class MenusData
                 dr = RRdata.dsDataSet1.Tables(currentTable).NewRow
                 dr(0) = RSObjectModel.Application.Factory.GetStringKey
                 Select Case currentTable
-                    Case "Titles", "Locations", "Counties", "Countries"
-                        dr(1) = i
-                    Case "Disciplines", "Sectors"
+                    Case "Titles", "Locations", "Counties", "Countries", "Disciplines", "Sectors"
                         dr(1) = i
                     Case "LogNotes2"
                         dr(1) = i
