@@ -204,7 +204,6 @@ Public Class SMTPMailer
             Exit Sub
         Finally
             Cursor.Current = Cursors.Default
-            If message IsNot Nothing Then message.Dispose()
             CloseDown()
         End Try
     End Sub
@@ -317,8 +316,6 @@ Public Class SMTPMailer
                                            = System.Windows.Forms.DialogResult.Cancel Then
                             ' Cancel stops the run and reports emailCount, the number of sends
                             ' started, not the number confirmed.
-                            message.Dispose()
-                            RemoveHandler SmtpClient.SendCompleted, AddressOf OnSendCompleted
                             RaiseEvent MailComplete(emailCount)
                             CloseDown()
                             Exit Sub
@@ -380,8 +377,6 @@ Public Class SMTPMailer
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
             MessageBox.Show("Mail delivery failed to " & RecipientObj.RecipientsList(index).EmailAddr)
-            If message IsNot Nothing Then message.Dispose()
-            If SmtpClient IsNot Nothing Then RemoveHandler SmtpClient.SendCompleted, AddressOf OnSendCompleted
             CloseDown()
             Exit Sub
         Finally
@@ -435,9 +430,12 @@ Public Class SMTPMailer
     End Function
 
     ''' <summary>
-    ''' Leaves the instance unable to send again, because every working field is cleared.
+    ''' Leaves the instance unable to send again, because every working field is cleared. The
+    ''' message is disposed and the client's completion handler removed first.
     ''' </summary>
     Public Sub CloseDown()
+        If message IsNot Nothing Then message.Dispose()
+        If SmtpClient IsNot Nothing Then RemoveHandler SmtpClient.SendCompleted, AddressOf OnSendCompleted
         If SmtpClient IsNot Nothing Then SmtpClient.Dispose()
         RecipientObj = Nothing
         EmailItem1 = Nothing
