@@ -1033,20 +1033,8 @@ Public Class ContractModel
                         If Not Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contracts2 Set NominalCode='{0}' Where ContractId='{1}'", SqlText(booking1.TerminationPeriod), SqlText(booking1.ContractId))) Then
                             Return False
                         End If
-                    Case "CustomerOrderNo"
-                        If Not Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contracts2 Set Segment='{0}' Where ContractId='{1}'", SqlText(booking1.CustomerOrderNo), SqlText(booking1.ContractId))) Then
-                            Return False
-                        End If
                     Case "SocialSecurityNo"
                         If Not Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contracts2 Set Comments='{0}' Where ContractId='{1}'", SqlText(booking1.SocialSecurityNo), SqlText(booking1.ContractId))) Then
-                            Return False
-                        End If
-                    Case "PendingContractId"
-                        If Not Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contracts2 Set ClientAccount='{0}' Where ContractId='{1}'", SqlText(booking1.PendingContractId), SqlText(booking1.ContractId))) Then
-                            Return False
-                        End If
-                    Case "IsLocked"
-                        If Not Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contracts2 Set IsExtension='{0}' Where ContractId='{1}'", booking1.IsLocked.ToString, SqlText(booking1.ContractId))) Then
                             Return False
                         End If
                     ' Any other changed property is written to a Contracts2 column of the same
