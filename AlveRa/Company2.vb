@@ -1160,7 +1160,7 @@ System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
         ' The new candidate opens in its own Contact2 form, whose data object does not exist yet.
         ' This handler fills in the company fields once that form's tab is shown, and it is passed
         ' the company through selectedCompanyId.
-        AddHandler DirectCast(Application.Tabs, RSObjectModel.CollectionBase).OnItemShow, AddressOf OnShowTab
+        AddHandler Application.Tabs.OnItemShow, AddressOf OnShowTab
         Dim iID As RSObjectModel.RSItemArgs = DirectCast(DisplayForms.ShowForm(GetType(Contact2), "New CandFromCompany", "", ObjectType.Candidate), RSObjectModel.RSItemArgs)
 
 
@@ -1172,7 +1172,7 @@ System.Globalization.CultureInfo.CreateSpecificCulture("en-US")
         ' named with the "New CandFromCompany" prefix is acted on, and the handler unsubscribes
         ' itself on that first match.
         If Not Doc.Name.StartsWith("New CandFromCompany") Then Exit Sub
-        RemoveHandler DirectCast(Application.Tabs, RSObjectModel.CollectionBase).OnItemShow, AddressOf OnShowTab
+        RemoveHandler Application.Tabs.OnItemShow, AddressOf OnShowTab
 
         Dim drNewCandidate As DataRow
         Dim ds As DataSet
