@@ -341,9 +341,7 @@ Public Class AppTracker1
         form.Show()
 
         SplitContainer1.Panel2.Controls.Add(form)
-        Dim ret = FindFormIndex(SplitContainer1.Panel2, header)
-
-        Return ret
+        Return FindFormIndex(SplitContainer1.Panel2, header)
     End Function
     Private Function LookForForm(cont As DevExpress.XtraEditors.SidePanel, formName As String) As Boolean
         For Each ctl As Control In cont.Controls
