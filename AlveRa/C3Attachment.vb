@@ -936,7 +936,7 @@ Public Class C3Attachment
         Dim row As DataRowView = CType(BindingSource1.Item(iRow), DataRowView)
         If row.Row.RowState = DataRowState.Deleted Then Exit Sub
         If CType(row("AttachmentType"), Integer) = 48 Then ' Protected file
-          Dim drUser As DataRow = CType(RRdata.dtUsers.Rows.Find(RRdata.userId), DataRow)
+          Dim drUser As DataRow = RRdata.dtUsers.Rows.Find(RRdata.userId)
           If drUser Is Nothing Then Exit Sub
           If Not CBool(drUser("AllowMenuAccess")) Then
             MessageBox.Show("You do not have permission to remove this attachment")
