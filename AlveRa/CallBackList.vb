@@ -918,7 +918,7 @@ Public Class CallBackList
                 recordset = RRdata.DataServer.SelectFromTable("Attachments", String.Format("(Id = '{0}') AND (AttachmentType=4)", SqlEscape(contactId)))
                 If recordset.Rows.Count > 0 Then
                     CVPath = recordset.Rows(0).Item("Ref").ToString
-                    Controller.ShowCV(CVPath.ToString)
+                    Controller.ShowCV(CVPath)
                 Else
                     Controller.ClearCVPanel("CV file not found")
                 End If
@@ -931,7 +931,7 @@ Public Class CallBackList
                 Else
                     Dim st As String
                     Try
-                        st = RRdata.DataServer.GetItem("Companies", companyId.ToString, "CompanyStatus")
+                        st = RRdata.DataServer.GetItem("Companies", companyId, "CompanyStatus")
                         RSObjectModel.Application.ShowStatus(Me, BindingSource1(DataGridView1.SelectedRows.Item(0).Index).Item("Company").ToString & " Status is " & st.ToString)
                     Catch ex As Exception
                         RSObjectModel.Application.ShowStatus(Me, "Company not found")
