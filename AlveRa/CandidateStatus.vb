@@ -721,7 +721,7 @@ Public Class CandidateStatus
             drNew.Item("VacancyId") = sVacancyId
             drNew.Item("CandidateId") = sContactId
 
-            drNew.Item("CandidateStatusRecord") = CandidateKey.ToString
+            drNew.Item("CandidateStatusRecord") = CandidateKey
             drNew.Item("ClientId") = sClientId
 
             drNew.Item("Company") = sCompany
