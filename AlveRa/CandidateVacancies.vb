@@ -128,8 +128,8 @@ Public Class CandidateVacancies
     Private Sub SetGrid()
         ' Every column is hidden first, so only the six columns named below show; their names must
         ' match the aliases in GetData.
-        For Each colum As DataGridViewColumn In DataGridView1.Columns
-            colum.Visible = False
+        For Each column As DataGridViewColumn In DataGridView1.Columns
+            column.Visible = False
         Next
 
         With DataGridView1
