@@ -95,12 +95,12 @@ Public Class CandidateDetails
             LinkLabel5.Enabled = True
 
         Else
-            Dim SouceOfData As DataView = RRdata.menuSource.Locations()
+            Dim SourceOfData As DataView = RRdata.menuSource.Locations()
             Dim DestinationCollectionofData As New AutoCompleteStringCollection()
-            For Each dvc In SouceOfData
+            For Each dvc In SourceOfData
                 DestinationCollectionofData.Add(dvc("Location").ToString.Trim)
             Next
-            SouceOfData.Dispose()
+            SourceOfData.Dispose()
             TextBox8.AutoCompleteMode = AutoCompleteMode.SuggestAppend
             TextBox8.AutoCompleteSource = AutoCompleteSource.CustomSource
             TextBox8.AutoCompleteCustomSource = DestinationCollectionofData
