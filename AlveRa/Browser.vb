@@ -52,19 +52,19 @@ Public Class Browser
             Case Else
                 mode = 7000
         End Select
-        Dim registriaKey As RegistryKey = Nothing
+        Dim registryKey As RegistryKey = Nothing
         Try
             ' Writes this exe's browser emulation value under the current user only when none
             ' exists, so a value already set is never overwritten. A registry failure is reported
             ' and loading goes on.
-            registriaKey = Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Internet Explorer\Main\FeatureControl\FEATURE_BROWSER_EMULATION", RegistryKeyPermissionCheck.ReadWriteSubTree)
-            If registriaKey.GetValue(Process.GetCurrentProcess().ProcessName + ".exe") Is Nothing Then
-                registriaKey.SetValue(Process.GetCurrentProcess().ProcessName + ".exe", mode, RegistryValueKind.DWord)
+            registryKey = Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Internet Explorer\Main\FeatureControl\FEATURE_BROWSER_EMULATION", RegistryKeyPermissionCheck.ReadWriteSubTree)
+            If registryKey.GetValue(Process.GetCurrentProcess().ProcessName + ".exe") Is Nothing Then
+                registryKey.SetValue(Process.GetCurrentProcess().ProcessName + ".exe", mode, RegistryValueKind.DWord)
             End If
         Catch ex As Exception
             MessageBox.Show("Error in browser version setup - please continue")
         Finally
-            If registriaKey IsNot Nothing Then registriaKey.Close()
+            If registryKey IsNot Nothing Then registryKey.Close()
         End Try
 
         WebBrowser1.BackColor = SystemColors.Window
