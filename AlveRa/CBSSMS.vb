@@ -68,11 +68,11 @@ Public Class CBSSMS
                 Dim stRespBytes As Byte()
 
                 stRespBytes = webClient.UploadValues(url, "POST", strPostData)
-                Dim stResponce As String = (New UTF8Encoding).GetString(stRespBytes)
+                Dim stResponse As String = (New UTF8Encoding).GetString(stRespBytes)
 
-                If String.IsNullOrEmpty(stResponce) Then stResponce = "Message Sent"
+                If String.IsNullOrEmpty(stResponse) Then stResponse = "Message Sent"
 
-                Return stResponce
+                Return stResponse
 
             End Using
 
