@@ -145,7 +145,7 @@ Public Class AllContacts
         BindingSource1.RemoveFilter()
     End Sub
 
-    Private Sub DataGridVew1_MouseDown(sender As Object, e As MouseEventArgs) Handles DataGridView1.MouseDown
+    Private Sub DataGridView1_MouseDown(sender As Object, e As MouseEventArgs) Handles DataGridView1.MouseDown
         Dim hti As DataGridView.HitTestInfo = DataGridView1.HitTest(e.X, e.Y)
         iGridRow = hti.RowIndex
         '------------------------------

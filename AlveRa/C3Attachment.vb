@@ -1342,7 +1342,7 @@ Public Class C3Attachment
   ''' <summary>
   ''' Clicking outside any row clears DragRectangle so no drag can start.
   ''' </summary>
-  Private Sub DataGridVew1_MouseDown(ByVal sender As Object,
+  Private Sub DataGridView1_MouseDown(ByVal sender As Object,
                                    ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseDown
     If BindingSource1.Count = 0 Then Exit Sub
     If DataGridView1.HitTest(e.X, e.Y).RowIndex < 0 Then

@@ -965,7 +965,7 @@ Public Class CallBackList
     ''' example, a 4 by 4 size pressed at (100, 50) gives a rectangle at (98, 48). A right-click
     ''' does not arm a drag, so the context menu can open, and a press outside any row disarms it.
     ''' </summary>
-    Private Sub DataGridVew1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseDown
+    Private Sub DataGridView1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseDown
         If BindingSource1.Count = 0 Then Exit Sub
         Dim hti As DataGridView.HitTestInfo
         hti = DataGridView1.HitTest(e.X, e.Y)
