@@ -61,12 +61,12 @@ Public Class BranchExplorer
     ''' <summary>
     ''' Every handler attached here is detached again in CloseDown.
     ''' </summary>
-    Public Sub New(ByVal contrl As CompanyController)
+    Public Sub New(ByVal controller As CompanyController)
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        Me.Controller = contrl
+        Me.Controller = controller
         DataSource = RSObjectModel.Application.ActiveDocument.DataObject
 
         dsData = DataSource.GetDataSet()
