@@ -270,14 +270,14 @@ Public Class ClientCallList2
             ' This local dlg is the mailer form and hides the field holding the list reload
             ' delegate.
             Dim dlg As Emailer2 = RRdata.DisplayForms.ShowForm(GetType(Emailer2), "E-Mailer", DataSource)
-            Dim se As String = "ObjectId"
+            Dim keyColumn As String = "ObjectId"
             ' If the list has no ContactId column, ObjectId is used as the recipient key instead.
-            If dtList.Columns.Contains("ContactId") Then se = "ContactId"
+            If dtList.Columns.Contains("ContactId") Then keyColumn = "ContactId"
             For Each row As DataGridViewRow In DataGridView1.SelectedRows
                 ' Selected rows with an empty e-mail are skipped, so the mailer may receive fewer
                 ' recipients than were selected.
                 If Not String.IsNullOrEmpty(BindingSource1.Item(row.Index)("Email").ToString) Then
-                    dlg.Recipient(BindingSource1.Item(row.Index)(se).ToString, 1, BindingSource1.Item(row.Index)("Name").ToString, BindingSource1.Item(row.Index)("Email"))
+                    dlg.Recipient(BindingSource1.Item(row.Index)(keyColumn).ToString, 1, BindingSource1.Item(row.Index)("Name").ToString, BindingSource1.Item(row.Index)("Email"))
                 End If
             Next
         Catch ex As Exception
