@@ -42,7 +42,7 @@ Public Class CallBackList
     ''' 2 makes ShowContactDetails show the contact's CV. Any other value shows the company status
     ''' instead.
     ''' </summary>
-    Dim contactDescriptor As Integer = 1
+    Dim contactDescriptor As Integer = RRModule.Clients
     ''' <summary>
     ''' DragRectangle is the drag threshold around the mouse-down point. An empty rectangle means no
     ''' drag is armed.
@@ -166,13 +166,13 @@ Public Class CallBackList
     ''' </summary>
     Private Sub OnShowCandidateCalls()
         GetCallBackData(currentUser)
-        contactDescriptor = 2
+        contactDescriptor = RRModule.Candidates
         contactFilter = "Ident = 2"
     End Sub
 
     Private Sub OnShowClientCalls()
         GetCallBackData(currentUser)
-        contactDescriptor = 1
+        contactDescriptor = RRModule.Clients
         contactFilter = "Ident = 1"
     End Sub
     Private Sub OnHistoryChanged()
@@ -912,7 +912,7 @@ Public Class CallBackList
             Datasource.GetContactLogs(contactId)
             Datasource.OpenContact(contactId)
             Controller.ClearCVPanel("")
-            If contactDescriptor = 2 Then
+            If contactDescriptor = RRModule.Candidates Then
                 Dim CVPath As String
                 Dim recordset As DataTable
                 recordset = RRdata.DataServer.SelectFromTable("Attachments", String.Format("(Id = '{0}') AND (AttachmentType=4)", SqlEscape(contactId)))
