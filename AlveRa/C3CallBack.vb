@@ -268,7 +268,7 @@ Public Class C3CallBack
             ' This uses the same guard as in Load. Without the column, the descriptor text is
             ' dropped.
             If dtDiary.Columns.Contains("Descriptor") Then
-                drDiary.Item("Descriptor") = Me.ComboBox3.Text.ToString
+                drDiary.Item("Descriptor") = Me.ComboBox3.Text
             End If
 
             If dtDiary.Columns.Contains("RegDate") Then
