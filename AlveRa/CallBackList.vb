@@ -764,7 +764,7 @@ Public Class CallBackList
                 Dim rowIndex As Integer
                 rowData = RRdata.DiaryData.DiaryTable.Rows.Find(Id)
                 If Not rowData Is Nothing Then
-                    Dim ID1 As Date = CDate(rowData("ItemDate"))
+                    Dim oldDiaryDate As Date = CDate(rowData("ItemDate"))
                     rowData("ItemDate") = e.Start.Date.AddHours(CDate(rowData("ItemDate")).Hour).AddMinutes(CDate(rowData("ItemDate")).Minute)
                     rowData("TaskCompleted") = False
                     rowData("Reminder") = DBNull.Value
@@ -772,8 +772,8 @@ Public Class CallBackList
                     rowData.AcceptChanges()
                 End If
                 rowIndex = FindCallRecord(Id)
-                Dim ID2 As Date = CDate(callsTable.Rows(rowIndex)("ItemDate"))
-                callsTable.Rows(rowIndex)("ItemDate") = e.Start.Date.AddHours(ID2.Hour).AddMinutes(ID2.Minute)
+                Dim oldCallDate As Date = CDate(callsTable.Rows(rowIndex)("ItemDate"))
+                callsTable.Rows(rowIndex)("ItemDate") = e.Start.Date.AddHours(oldCallDate.Hour).AddMinutes(oldCallDate.Minute)
                 RRdata.DataSave.SQLNonQuery(String.Format("Update DiaryTable Set ItemDate = '{0}' Where DiaryItemId = '{1}'", CDate(callsTable.Rows(rowIndex)("ItemDate")).ToString("yyyy-MM-ddTHH:mm:00"), SqlEscape(Id)))
                 RRdata.DataSave.SQLNonQuery(String.Format("Update DiaryTable Set Reminder = Null Where DiaryItemId='{0}'", SqlEscape(Id)))
             Next
@@ -855,7 +855,7 @@ Public Class CallBackList
                         Dim Id As String = dragdata(1)
                         callDiary = RRdata.DiaryData.DiaryTable.Rows.Find(Id)
                         If Not callDiary Is Nothing Then
-                            Dim ID1 As Date = CDate(callDiary("ItemDate"))
+                            Dim oldDiaryDate As Date = CDate(callDiary("ItemDate"))
                             ' As with DateSelected, the hour and minute are kept and only the day
                             ' changes.
                             callDiary("ItemDate") = HTI.Time.AddHours(CDate(callDiary("ItemDate")).Hour).AddMinutes(CDate(callDiary("ItemDate")).Minute)
@@ -867,8 +867,8 @@ Public Class CallBackList
                         Dim rowIndex As Integer = FindCallRecord(Id)
                         If rowIndex = -1 Then Exit Sub
                         callsTable.Rows(rowIndex)("TaskCompleted") = False
-                        Dim ID2 As Date = CDate(callsTable.Rows(rowIndex)("ItemDate"))
-                        callsTable.Rows(rowIndex)("ItemDate") = HTI.Time.AddHours(ID2.Hour).AddMinutes(ID2.Minute)
+                        Dim oldCallDate As Date = CDate(callsTable.Rows(rowIndex)("ItemDate"))
+                        callsTable.Rows(rowIndex)("ItemDate") = HTI.Time.AddHours(oldCallDate.Hour).AddMinutes(oldCallDate.Minute)
                         Cursor.Current = Cursors.WaitCursor
                         RRdata.DataSave.SQLNonQuery(String.Format("Update DiaryTable Set ItemDate = '{0}' Where DiaryItemId = '{1}'", CDate(callsTable.Rows(rowIndex)("ItemDate")).ToString("yyyy-MM-ddTHH:mm:00"), SqlEscape(Id)))
                         RRdata.DataSave.SQLNonQuery(String.Format("Update DiaryTable Set Reminder = Null Where DiaryItemId='{0}'", SqlEscape(Id)))
