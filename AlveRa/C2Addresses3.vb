@@ -144,14 +144,14 @@ Public Class C2Addresses3
         Dim Obj As DataObject = e.Data
         Try
             If Obj.GetDataPresent(DataFormats.CommaSeparatedValue, False) = True Then
-                Dim DT() As String
+                Dim dragData() As String
                 Dim thisAddressRow As DataRow
                 Dim thisMainRow As DataRow
                 Dim thisNewRow As DataRow
                 ' The payload is "kind,id": "0" carries a contact id, and "11" carries an address
                 ' key built in MouseMove.
-                DT = Obj.GetData(DataFormats.CommaSeparatedValue, False).split(",")
-                Select Case DT(0)
+                dragData = Obj.GetData(DataFormats.CommaSeparatedValue, False).split(",")
+                Select Case dragData(0)
                     Case "0"
                         'the rule here is let's check for a Main address if one doesn't exist.
                         'Dragging a contact to can have three use cases
@@ -163,11 +163,11 @@ Public Class C2Addresses3
                         'if the dragged address is not the Main address it should not be able to be made the main address for the copied address
                         'simply because, if they wanted the Main address, they would not drag from a different address
                         'Rule 1
-                        If DT(1) = sContactId Then Exit Sub 'we don't want to copy the Main address to  a different Address of the same Contact
-                        thisAddressRow = Datasource.FindContact(DT(1))
+                        If dragData(1) = sContactId Then Exit Sub 'we don't want to copy the Main address to  a different Address of the same Contact
+                        thisAddressRow = Datasource.FindContact(dragData(1))
                         If thisAddressRow Is Nothing Then Exit Sub
                     Case "11"
-                        thisAddressRow = dsData.Tables("Addresses").Rows.Find(DT(1))
+                        thisAddressRow = dsData.Tables("Addresses").Rows.Find(dragData(1))
                         If thisAddressRow Is Nothing Then Exit Sub
                         ' Dropping an address onto the panel of the contact that already owns it
                         ' is ignored.
@@ -258,7 +258,7 @@ Public Class C2Addresses3
             If DragRectangle <> Nothing And Not DragRectangle.Contains(e.X, e.Y) Then
                 Try
                     ' Item(0) must be the Addresses primary key, because the drop side resolves
-                    ' DT(1) with Rows.Find.
+                    ' dragData(1) with Rows.Find.
                     Dim str As String = "11," + BindingSource1.Item(gridRow).Item(0)
                     Dim Data As New DataObject(DataFormats.CommaSeparatedValue, str)
                     DataGridView1.DoDragDrop(Data, DragDropEffects.Copy)
