@@ -186,7 +186,7 @@ Public Class AddCV2
         RemoveHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
         AddHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
         With DisplayForms
-            .ShowForm(GetType(Contact2), "New Candidate", "", 2)
+            .ShowForm(GetType(Contact2), "New Candidate", "", RRModule.Candidates)
         End With
     End Sub
     Private Sub DocumentAdded(ByVal collection As RSObjectModel.CollectionBase, ByVal e As RSObjectModel.ItemEventArgs)
@@ -264,7 +264,7 @@ Public Class AddCV2
                 RemoveHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
                 AddHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
                 With DisplayForms
-                    .ShowForm(GetType(Contact2), cand.DisplayName.ToString, cand.ContactId, 2)
+                    .ShowForm(GetType(Contact2), cand.DisplayName.ToString, cand.ContactId, RRModule.Candidates)
                 End With
 
                 cand = Nothing

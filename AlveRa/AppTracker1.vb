@@ -199,7 +199,7 @@ Public Class AppTracker1
 
     Private Sub OnOpenClientForm()
         With TrackerModel1.ApplicantDataList(currentIndex)
-            RRdata.DisplayForms.ShowForm(GetType(Contact2), .ClientName, .ClientId, 1)
+            RRdata.DisplayForms.ShowForm(GetType(Contact2), .ClientName, .ClientId, RRModule.Clients)
         End With
 
     End Sub

@@ -165,7 +165,7 @@ Public Class CVsPending
             If Me.BindingSource1.Count = 0 Then Exit Sub
             If DataGridView1.CurrentRow.Index < 0 Then Exit Sub
 
-            RRdata.DisplayForms.ShowForm(GetType(Contact2), CStr(BindingSource1.Current("ClientName")), BindingSource1.Current("ClientId"), 1)
+            RRdata.DisplayForms.ShowForm(GetType(Contact2), CStr(BindingSource1.Current("ClientName")), BindingSource1.Current("ClientId"), RRModule.Clients)
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
 

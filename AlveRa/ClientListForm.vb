@@ -748,7 +748,7 @@ Public Class ClientListForm
                 RRdata.DisplayForms.ShowForm(GetType(Vacancy3), BindingSource1.Item(currentMouseOverRow)("Company").ToString, BindingSource1.Item(currentMouseOverRow)("Jobnumber"))
             Else
 
-                RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1.Item(currentMouseOverRow)("ClientName").ToString, BindingSource1.Item(currentMouseOverRow)("ClientId"), 1)
+                RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1.Item(currentMouseOverRow)("ClientName").ToString, BindingSource1.Item(currentMouseOverRow)("ClientId"), RRModule.Clients)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
