@@ -841,16 +841,16 @@ Public Class CandidateDetails
             'Clear MenuItem
             ContextMenu1.MenuItems.Clear()
 
-            Dim ds2 As DataView
+            Dim typesView As DataView
 
             'pass table into Dataview
-            ds2 = New DataView(RSObjectModel.Application.CustomTables.Tables.Item("Types"))
+            typesView = New DataView(RSObjectModel.Application.CustomTables.Tables.Item("Types"))
 
             'create Filter
-            ds2.RowFilter = "TypeIdentifier = 0"
+            typesView.RowFilter = "TypeIdentifier = 0"
 
             Dim dv As DataRowView
-            For Each dv In ds2
+            For Each dv In typesView
                 ContextMenu1.MenuItems.Add(dv(2).ToString, AddressOf Type_Click)
             Next
 
