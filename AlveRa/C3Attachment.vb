@@ -21,7 +21,7 @@ Public Class C3Attachment
   ''' The first of OnOpenContact or OnShowItem to run creates dvAttached and fixes isPlacements.
   ''' Later calls only change contactId.
   ''' </summary>
-  Private bAllReadySetup As Boolean = False
+  Private bAlreadySetup As Boolean = False
   ''' <summary>
   ''' tempfiles and newFiles are parallel lists: a temporary local copy, and the server path EndEdit
   ''' uploads it to.
@@ -158,10 +158,10 @@ Public Class C3Attachment
   ''' </summary>
   Public Sub OnOpenContact(ByVal Id As String)
     Try
-      If Not bAllReadySetup Then
+      If Not bAlreadySetup Then
         dvAttached = New DataView(dsData.Tables("Attachments"))
         isPlacements = False
-        bAllReadySetup = True
+        bAlreadySetup = True
       End If
       contactId = Id
       drRow = Datasource.ContactsTable.Rows.Find(Id)
@@ -183,11 +183,11 @@ Public Class C3Attachment
   ''' </summary>
   Private Sub OnShowItem(ByVal Id As String)
     Try
-      If Not bAllReadySetup Then
+      If Not bAlreadySetup Then
         dvAttached = New DataView(dsData.Tables("Attachments"))
         drRow = Nothing
         isPlacements = True
-        bAllReadySetup = True
+        bAlreadySetup = True
       End If
       contactId = Id
       ShowAttachments()
