@@ -104,8 +104,7 @@ Public Class DotDigital
                 Return Nothing
             End If
             Dim resultContent As String = result.Content.ReadAsStringAsync().Result
-            Dim lst As List(Of ResponseModel) = TryCast(JsonConvert.DeserializeObject(resultContent, GetType(List(Of ResponseModel))), List(Of ResponseModel))
-            Return lst
+            Return TryCast(JsonConvert.DeserializeObject(resultContent, GetType(List(Of ResponseModel))), List(Of ResponseModel))
         End Using
     End Function
 
