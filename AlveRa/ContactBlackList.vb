@@ -52,7 +52,7 @@ Public Class ContactBlackList
             Cursor.Current = Cursors.WaitCursor
             ' Single quotes in the contact id are doubled so the value stays inside the SQL
             ' literal.
-            dtList = RSObjectModel.Application.DataService.DataServer.SQLQuery(String.Format(getBlacklist, Replace(CStr(Datasource.ActiveContact), "'", "''")))
+            dtList = RSObjectModel.Application.DataService.DataServer.SQLQuery(String.Format(getBlacklist, Replace(Datasource.ActiveContact, "'", "''")))
             ' A Nothing result leaves the grid unbound.
             If dtList Is Nothing Then
                 Exit Sub
