@@ -414,7 +414,7 @@ Partial Public Class DalroNor
 
         Dim AddrFields() As String = {"Address1", "Address2", "Address3", "City", "PostCode", "County"}
         Dim LatLonInfo As Hashtable
-        Dim AdrrPostcode As String = Nothing
+        Dim AddrPostcode As String = Nothing
         Dim sb = New StringBuilder ' remove special characters
         sb.Append(addr)
 
@@ -439,7 +439,7 @@ Partial Public Class DalroNor
                 If n > 1 And RSObjectModel.Application.Settings.CheckUKPostcode Then
                     LatLonInfo = RSObjectModel.Application.DataService.WDSSearch.GetGeoCodes(s.Trim)
                     If LatLonInfo.Count > 0 Then
-                        AdrrPostcode = s.Trim
+                        AddrPostcode = s.Trim
                         BindingSource1.Current("GridEast") = LatLonInfo("XCoord")
                         BindingSource1.Current("GridNorth") = LatLonInfo("YCoord")
                         BindingSource1.Current(AddrFields(n - 1)) = ""
@@ -449,8 +449,8 @@ Partial Public Class DalroNor
 
             ' Postcode is written only when some part matched a lookup; otherwise the value left
             ' in the PostCode field by the split stays.
-            If Not String.IsNullOrEmpty(AdrrPostcode) Then
-                BindingSource1.Current("Postcode") = ParsePostcode(AdrrPostcode)
+            If Not String.IsNullOrEmpty(AddrPostcode) Then
+                BindingSource1.Current("Postcode") = ParsePostcode(AddrPostcode)
             End If
             BindingSource1.EndEdit()
             SetAddress()
