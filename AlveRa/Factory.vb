@@ -245,7 +245,7 @@ Public Class Factory
         End Set
     End Property
     Public Function GetEmailDocuments() As Object
-        Return New EmailDocments()
+        Return New EmailDocuments()
     End Function
 
 #End Region

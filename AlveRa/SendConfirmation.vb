@@ -48,7 +48,7 @@ Public Class SendConfirmation
                 Dim wordform As New AssignmentInWord With {.StringItems = stringItems1}
                 wordform.OpenTemplate(docFile) : wordform = Nothing
             Else
-                Dim sendEmail = New EmailDocments With {.Subject = "Details of your Assignment", .FileName = docFile, .StringItems = stringItems1}
+                Dim sendEmail = New EmailDocuments With {.Subject = "Details of your Assignment", .FileName = docFile, .StringItems = stringItems1}
                 sendEmail.Recipients.Add(ContactObj.ContactId, ContactObj.Email)
                 sendEmail.Send() : sendEmail = Nothing
             End If
@@ -59,7 +59,7 @@ Public Class SendConfirmation
             ' the staff alert.
             If dr.Count = 0 Then Return
             ' Staff receive the same template and placeholder values as the candidate.
-            Dim Alert = New EmailDocments With {.Subject = "Assignment Notification", .FileName = docFile, .StringItems = stringItems1}
+            Dim Alert = New EmailDocuments With {.Subject = "Assignment Notification", .FileName = docFile, .StringItems = stringItems1}
             For Each item In dr
                 Alert.Recipients.Add(RSObjectModel.Application.Factory.GetStringKey, item("StrValue1").ToString)
             Next

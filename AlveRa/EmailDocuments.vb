@@ -5,7 +5,7 @@ Imports Word = Microsoft.Office.Interop.Word
 ''' adds attachments and picks the sending account. objItem must hold a mail item before any method
 ''' here is called.
 ''' </summary>
-Public Class EmailDocments
+Public Class EmailDocuments
 
     Private stringItems1 As Dictionary(Of String, String)
     Private recipients1 As Dictionary(Of String, String)

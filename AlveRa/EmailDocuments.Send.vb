@@ -1,8 +1,8 @@
 Imports Outlook = Microsoft.Office.Interop.Outlook
 Imports Word = Microsoft.Office.Interop.Word
 
-' EmailDocments: the mail item it builds, and Send.
-Partial Public Class EmailDocments
+' EmailDocuments: the mail item it builds, and Send.
+Partial Public Class EmailDocuments
 
     Public Sub New()
         stringItems1 = New Dictionary(Of String, String)
