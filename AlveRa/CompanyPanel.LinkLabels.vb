@@ -463,7 +463,7 @@ Partial Public Class CompanyPanel
             RRdata.DiaryData.AddToOutlook(CDate(BindingSource1.Current("DateNextCall")).AddHours(10), "Call " & TextBox1.Text, "Call Back to Company", 0.5)
             ' The log entry is written only after the calendar call has returned without an
             ' exception.
-            DataSource.CreateLog(2, companyId, "Call back set in Outlook Calendar for " & CDate(BindingSource1.Current("DateNextCall")).ToString("dd MMM yyyy"), "", 1, Now, companyId)
+            DataSource.CreateLog(LogType.Company, companyId, "Call back set in Outlook Calendar for " & CDate(BindingSource1.Current("DateNextCall")).ToString("dd MMM yyyy"), "", 1, Now, companyId)
             MessageBox.Show("Next call date added to Outlook calendar")
         End If
 

@@ -492,7 +492,7 @@ Partial Public Class CompanyPanel
                     End If
                 Next
             End If
-            DataSource.CreateLog(2, BindingSource1.Current(0), "User changed from " & name & " to " & TextBox5.Text & " by " & RRdata.sLogInName, "", 1, DateTime.Now, "")
+            DataSource.CreateLog(LogType.Company, BindingSource1.Current(0), "User changed from " & name & " to " & TextBox5.Text & " by " & RRdata.sLogInName, "", 1, DateTime.Now, "")
         Catch ex As Exception
             ' Any failure here is reported as a database that may need updating.
             MessageBox.Show("You may need to update your database")
