@@ -437,7 +437,7 @@ Partial Public Class Emailer2
             SetProvider()
         End If
     End Sub
-    Private Sub Button17_Activate(sender As Object, e As EventArgs) Handles BarCheckItem13.ItemClick
+    Private Sub BarCheckItem13_ItemClick(sender As Object, e As EventArgs) Handles BarCheckItem13.ItemClick
         ' activate Smtp Credential screen from Options
         Dim smtp As New SMTPCredentials
         ' Only the result is kept once the dialog is disposed. Any result other than Cancel counts
