@@ -31,7 +31,7 @@ Partial Public Class DalroNor
             RemoveHandler Datasource.OnReadOnly, AddressOf OnReadOnly
             RemoveHandler Datasource.OnMandatoryField, AddressOf OnMandatoryField
             RemoveHandler Datasource.OnShowItem, AddressOf ShowItem
-            RemoveHandler MenuItem3.Click, AddressOf MenuItem1_Click
+            RemoveHandler MenuItem3.Click, AddressOf MenuItem3_Click
             RemoveHandler ListBox1.DragEnter, AddressOf ListBox1_DragEnter
             RemoveHandler ListBox1.DragDrop, AddressOf ListBox1_DragDrop
             RemoveHandler ListBox1.MouseDown, AddressOf ListBox1_MouseDown

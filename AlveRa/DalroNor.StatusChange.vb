@@ -285,7 +285,7 @@ Partial Public Class DalroNor
         Return False
     End Function
 
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
 
         Dim sb As New StringBuilder
         Dim Colnames() As String = {"DisplayName", "JobTitle", "Company", "Address1", "Address2", "Address3", "City", "County", "Postcode"}
