@@ -221,7 +221,7 @@ Partial Public Class Emailer2
 
     End Sub
 
-    Private Sub WindowsCombobox3_ValueChanged(sender As Object, e As EventArgs) Handles BarEditItem5.EditValueChanged
+    Private Sub BarEditItem5_EditValueChanged(sender As Object, e As EventArgs) Handles BarEditItem5.EditValueChanged
         ' use selected Outlook Signature
 
         If BarEditItem5.EditValue.ToLower = "<none>" Then
@@ -556,7 +556,7 @@ Partial Public Class Emailer2
             RemoveHandler Button10.Click, AddressOf Button10_Click
             RemoveHandler Button12.Click, AddressOf Button12_Click
 
-            RemoveHandler BarEditItem5.EditValueChanged, AddressOf WindowsCombobox3_ValueChanged
+            RemoveHandler BarEditItem5.EditValueChanged, AddressOf BarEditItem5_EditValueChanged
             RemoveHandler ListView1.DragEnter, AddressOf ListView1_DragEnter
             RemoveHandler ListView1.DragDrop, AddressOf ListView1_DragDrop
             RemoveHandler DataGridView1.RowPostPaint, AddressOf DataGridView1_RowPostPaint

@@ -89,7 +89,7 @@ Partial Public Class Emailer2
 
             WinFormHtmlEditor1.Toolbar2.Items(0).Visible = False
 
-            AddHandler BarEditItem5.EditValueChanged, AddressOf WindowsCombobox3_ValueChanged
+            AddHandler BarEditItem5.EditValueChanged, AddressOf BarEditItem5_EditValueChanged
             AddHandler BarEditItem4.EditValueChanged, AddressOf BarEditItem4_EditValueChanged
 
             ' If userId is not in dtUsers, Find returns Nothing and the indexer throws into the
