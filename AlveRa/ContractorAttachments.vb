@@ -353,7 +353,7 @@ Public Class ContractorAttachments
 
     End Function
 
-    Private Sub ContractorAttachments_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.Click
+    Private Sub ListView1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.Click
         ' Show joined Date attached in Status Bar
 
         Dim selectedItems = ListView1.SelectedItems
