@@ -272,13 +272,13 @@ Public Class EMailLogger
             Dim journaliser As New Journaliser
             contactid = ""
             For Each rcp In details.Recipients
-                If rcp.Descriptor = 2 Then
+                If rcp.Descriptor = RRModule.Candidates Then
                     contactid = rcp.ContactId
                     Exit For
                 End If
             Next
             For Each rcp In details.Recipients
-                If rcp.Send And rcp.Descriptor = 1 Then
+                If rcp.Send And rcp.Descriptor = RRModule.Clients Then
                     Datasource.InsertJournalEntry(52, contactid, rcp.ContactId, details.LogSubject)
                 End If
             Next
@@ -293,7 +293,7 @@ Public Class EMailLogger
         ' Descriptor 2 recipient. Either id stays empty when no recipient matches.
         Dim recruiterId As String = ""
         For Each recr In details.Recipients
-            If recr.Descriptor = 1 And recr.Send = True Then
+            If recr.Descriptor = RRModule.Clients And recr.Send = True Then
                 recruiterId = recr.ContactId
                 Exit For
             End If
@@ -301,7 +301,7 @@ Public Class EMailLogger
 
         Dim supplierId As String = ""
         For Each suply In details.Recipients
-            If suply.Descriptor = 2 And suply.Send = False Then
+            If suply.Descriptor = RRModule.Candidates And suply.Send = False Then
                 supplierId = suply.ContactId
                 Exit For
             End If
