@@ -405,10 +405,10 @@ Partial Public Class DalroNor
             Dim Descriptor = BindingSource1.Current(1)
             ' Only descriptors 0, 1 and 2 get a status colour. Any other value keeps the default,
             ' even though SetContact treats 3 like 2.
-            If Descriptor = 0 OrElse Descriptor = 1 Then
+            If Descriptor = 0 OrElse Descriptor = RRModule.Clients Then
                 dvLookup = menuSource.ClientStatus
                 TypeID = 1
-            ElseIf Descriptor = 2 Then
+            ElseIf Descriptor = RRModule.Candidates Then
                 dvLookup = menuSource.CandidateStatus
                 TypeID = 2
             Else
