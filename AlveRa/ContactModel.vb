@@ -208,8 +208,7 @@ Public Class ContactModel
                         smsForm = RSObjectModel.Application.Factory.GetQuickText(telNo & "|" & Contact.DisplayName & "|" & Contact.FirstName)
                     End If
                 End If
-                ' 1 is the value of DialogResult.OK.
-                If smsForm.ShowDialog = 1 Then
+                If smsForm.ShowDialog = DialogResult.OK Then
                     rt = smsForm.GetText
                     If rt <> "" Then
                         Datasource.CreateLog(0, contactId, "Mobile Text sent: " & rt.Replace("'", "''"), rt.Replace("'", "''") & vbCrLf & RemoveSpaces(Contact.MobileTel), eLogType.MobileTextIn, Date.Now, "")
