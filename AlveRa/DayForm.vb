@@ -178,12 +178,12 @@ Public Class DayForm
                                 Dim f As New OverBooked(tbOverbook, lbOverBook, index, i)
                                 alTextBoxes.Add(f)
                                 If iEntriesCount(i) > 1 Then
-                                    For Each mm As Object In alTextBoxes
-                                        If mm.Slot = i Then
-                                            mm.label.location = New Point(ControlPosX, iSlots(i + 2))
+                                    For Each overbook As Object In alTextBoxes
+                                        If overbook.Slot = i Then
+                                            overbook.label.location = New Point(ControlPosX, iSlots(i + 2))
                                             ControlPosX += 4
-                                            mm.textbox.size = New Size(ControlWidth, 21)
-                                            mm.textbox.location = New Point(ControlPosX, iSlots(i + 2))
+                                            overbook.textbox.size = New Size(ControlWidth, 21)
+                                            overbook.textbox.location = New Point(ControlPosX, iSlots(i + 2))
                                             ControlPosX += ControlWidth
                                         End If
                                     Next
@@ -234,10 +234,10 @@ Public Class DayForm
             End If
         Next
 
-        For Each mm As Object In alTextBoxes
-            mm.textbox.dispose()
-            mm.label.dispose()
-            mm.dispose()
+        For Each overbook As Object In alTextBoxes
+            overbook.textbox.dispose()
+            overbook.label.dispose()
+            overbook.dispose()
         Next
         alTextBoxes.Clear()
         SetupDay(dCurrentDate)
@@ -257,10 +257,10 @@ Public Class DayForm
             ClearSlots()
 
             'Dispose of the overbooking controls
-            For Each oo As Object In alTextBoxes
-                oo.textbox.dispose()
-                oo.label.dispose()
-                oo.dispose()
+            For Each overbook As Object In alTextBoxes
+                overbook.textbox.dispose()
+                overbook.label.dispose()
+                overbook.dispose()
             Next
             alTextBoxes.Clear()
         Catch
@@ -486,9 +486,9 @@ Public Class DayForm
         Dim iDBItem As Integer
         ' The overbook's stored index is its dvDay position, used for the notes text, the drag and
         ' the editor.
-        For Each ao As Object In alTextBoxes
-            If ao.textbox.equals(sender) Then
-                iDBItem = ao.index
+        For Each overbook As Object In alTextBoxes
+            If overbook.textbox.equals(sender) Then
+                iDBItem = overbook.index
                 Exit For
             End If
         Next
