@@ -112,7 +112,7 @@ Public Class SendCV
           If Rst.rows.count = 0 Then
             Exit Sub
           Else
-            Dim Dr = CType(Rst.rows(0), DataRow)
+            Dim Dr = Rst.rows(0)
             Dim st As New SendTarget With {.JobNumber = Dr(0).ToString,
                                           .ContactId = Dr("ContactId").ToString,
                                           .Email = RRdata.DataServer.GetItem("Contacts", .ContactId, "Email"),
