@@ -16,7 +16,7 @@ Public Class SendConfirmation
         Try
             ' Apostrophes are doubled because the provider is placed inside a quoted literal in
             ' the Select filter expression.
-            Dim temp = RRdata.dtSettings.Select(String.Format("Id = 153 AND StrValue2='{0}'", Replace(CStr(Booking1.Provider), "'", "''")))
+            Dim temp = RRdata.dtSettings.Select(String.Format("Id = 153 AND StrValue2='{0}'", Replace(Booking1.Provider, "'", "''")))
             If temp.count = 0 Then MessageBox.Show("Email templates not found in Settings 153") : Return
 
             docFile = RSObjectModel.Application.FileServer.ToTempFile(temp(0)("StrValue1").ToString)
@@ -54,7 +54,7 @@ Public Class SendConfirmation
             End If
 
             ' Alert Email Logic
-            Dim dr = RRdata.dtSettings.Select(String.Format("Id = 269 AND StrValue2='{0}'", Replace(CStr(Booking1.Provider), "'", "''")))
+            Dim dr = RRdata.dtSettings.Select(String.Format("Id = 269 AND StrValue2='{0}'", Replace(Booking1.Provider, "'", "''")))
             ' The candidate's email or Word document has already gone out; no rows here only skips
             ' the staff alert.
             If dr.Count = 0 Then Return
