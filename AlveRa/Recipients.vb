@@ -516,7 +516,7 @@ Public Class Recipients
             ' one Journal item for each contact that has been e-mailed
             For Each r As Recipient In RecipientsList
                 If r.EmailSent Then
-                    Dim t As Journal = j.NewJournalEntry(4)
+                    Dim t As Journal = j.NewJournalEntry(RRdata.JournalEvent.EmailSent)
                     t.Text = r.EmailAddr
                     t.EntityId = r.ItemId
                     t.Name = r.ItemName.Replace("'", "''")

@@ -315,7 +315,7 @@ Public Class Recipients3
 
             If recipient.EmailSent Then
                 '' only do this if recipient is sent.
-                LogRecord = obt.NewJournalEntry(4)
+                LogRecord = obt.NewJournalEntry(RRdata.JournalEvent.EmailSent)
                 LogRecord.Text = recipient.EmailAddr
                 LogRecord.EntityId = recipient.ItemId
                 ' Quotes in the name are doubled, as for SQL text.
