@@ -354,7 +354,7 @@ Public Class Placements2
         Dim sql As String = "Update Candidates Set StartingSalary = {0}, CurrentSalary = {0} Where ContactId = '{1}'"
         For Each dr As DataRow In dsData.Tables("Placements").Rows
             If dr.RowState = DataRowState.Added Then
-                Datasource.AddJournalEntry(0, dr.Item(0), dr.Item("DisplayName"), dr.Item("Company"))
+                Datasource.AddJournalEntry(RRdata.JournalEvent.Placement, dr.Item(0), dr.Item("DisplayName"), dr.Item("Company"))
                 Addlogs(dr)
             End If
             If dr.RowState = DataRowState.Added Or dr.RowState = DataRowState.Modified Then
@@ -566,7 +566,7 @@ Public Class Placements2
             BindingSource1.EndEdit()
 
             ' The log texts are built from the panel's text boxes, not from the saved row.
-            Datasource.AddJournalEntry(0, newId, TextBox1.Text, TextBox4.Text)
+            Datasource.AddJournalEntry(RRdata.JournalEvent.Placement, newId, TextBox1.Text, TextBox4.Text)
             Try
                 Datasource.CreateLog(0, candId, "Candidate placed at " + TextBox4.Text.Replace("'", "''") + ". Position of " + TextBox5.Text, "", 1, Date.Now, "")
                 If Not String.IsNullOrEmpty(clientId) Then
