@@ -1047,7 +1047,7 @@ Public Class Placements2
     ''' which is Date.MinValue. A digit part that cannot convert to Integer throws to the caller.
     ''' </summary>
     Private Function GetRegDate(ByVal id As String) As Date
-        Dim dayQuarter As Integer
+        Dim yearOffset As Integer
         Dim daynumber As Integer
         Dim sArr As String() = id.Split("-")
         If sArr.Length <> 3 Then Return Nothing
@@ -1056,15 +1056,15 @@ Public Class Placements2
             ' With two digits, the first is the year offset and the second the day. For "85" that
             ' is year 2008, day 5, so 5 January 2008. An offset below 7 returns Nothing.
             Case 2
-                dayQuarter = sArr(2).Substring(0, 1)
+                yearOffset = sArr(2).Substring(0, 1)
                 daynumber = sArr(2).Substring(1, 1)
-                If dayQuarter < 7 Then Return Nothing
+                If yearOffset < 7 Then Return Nothing
             ' With three digits, a leading pair above 20 means a one-digit year and a two-digit
             ' day. "945" gives 2009, day 45, which is 14 February. "153" gives 2015, day 3.
             Case 3
-                dayQuarter = sArr(2).Substring(0, 2)
-                If dayQuarter > 20 Then
-                    dayQuarter = sArr(2).Substring(0, 1)
+                yearOffset = sArr(2).Substring(0, 2)
+                If yearOffset > 20 Then
+                    yearOffset = sArr(2).Substring(0, 1)
                     daynumber = sArr(2).Substring(1, 2)
                 Else
                     daynumber = sArr(2).Substring(2, 1)
@@ -1072,9 +1072,9 @@ Public Class Placements2
             ' The same split applies to four digits. "9123" gives 2009, day 123. "1245" gives
             ' 2012, day 45.
             Case 4
-                dayQuarter = sArr(2).Substring(0, 2)
-                If dayQuarter > 20 Then
-                    dayQuarter = sArr(2).Substring(0, 1)
+                yearOffset = sArr(2).Substring(0, 2)
+                If yearOffset > 20 Then
+                    yearOffset = sArr(2).Substring(0, 1)
                     daynumber = sArr(2).Substring(1, 3)
                 Else
                     daynumber = sArr(2).Substring(2, 2)
@@ -1083,13 +1083,13 @@ Public Class Placements2
             ' Five digits are always a two-digit year and a three-digit day. "23145" gives day 145
             ' of 2023, which is 25 May.
             Case 5
-                dayQuarter = sArr(2).Substring(0, 2)
+                yearOffset = sArr(2).Substring(0, 2)
                 daynumber = sArr(2).Substring(2, 3)
 
         End Select
         ' For any other length both numbers stay 0, so the result is 1 January 2000 minus one day,
         ' which is 31 December 1999.
-        Dim tempDate As Date = New Date(dayQuarter + 2000, 1, 1)
+        Dim tempDate As Date = New Date(yearOffset + 2000, 1, 1)
         Return tempDate.AddDays(daynumber - 1)
 
 
