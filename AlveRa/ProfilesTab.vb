@@ -165,11 +165,11 @@ Partial Public Class ProfilesTab
         End With
 
         'handle the security
-        Dim strSQL As DataRow() = RRdata.dtSettings.Select("Id=196")
+        Dim lockingStatusRows As DataRow() = RRdata.dtSettings.Select("Id=196")
         ' Settings rows with Id 196 list contact statuses (StrValue1) that lock the checklist.
         ' This applies only to contact entities (entity below 3), and never to administrators or
         ' to contacts with an empty status.
-        If strSQL.Length > 0 And entity < 3 Then
+        If lockingStatusRows.Length > 0 And entity < 3 Then
 
             Dim strContactStatus As String = String.Empty
             Dim cRow As DataRow = Datasource.ContactsTable.Rows.Find(contactId)
@@ -178,7 +178,7 @@ Partial Public Class ProfilesTab
             End If
 
             If Not RSObjectModel.Application.Settings.IsAdministrator And Not String.IsNullOrEmpty(strContactStatus) Then
-                For Each dRW As DataRow In strSQL
+                For Each dRW As DataRow In lockingStatusRows
                     ' Compared in lower case and trimmed. The first match makes the whole grid
                     ' read-only.
                     If String.Equals(strContactStatus, dRW("StrValue1").ToString.ToLower.Trim) Then
