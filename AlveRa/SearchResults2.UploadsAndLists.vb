@@ -194,16 +194,16 @@ Partial Public Class SearchResults2
 
         Dim accountId As Integer = 0
         ' Setting 132 for this account name holds the e-shot account id in StrValue2.
-        Dim factorId As String = String.Format("Id=132 And StrValue1='{0}'", accountName)
-        Dim stngs() As DataRow = RRdata.dtSettings.Select(factorId)
+        Dim settingsFilter As String = String.Format("Id=132 And StrValue1='{0}'", accountName)
+        Dim stngs() As DataRow = RRdata.dtSettings.Select(settingsFilter)
         If stngs.Length > 0 Then
             accountId = stngs(0)("StrValue2").ToString
         End If
         Dim isDefault As Integer = CInt(stngs(0)("IntValue1").ToString)
 
         'Get the API key
-        factorId = String.Format("Id=250 And StrValue1='{0}'", accountName)
-        stngs = RRdata.dtSettings.Select(factorId)
+        settingsFilter = String.Format("Id=250 And StrValue1='{0}'", accountName)
+        stngs = RRdata.dtSettings.Select(settingsFilter)
         If stngs.Length > 0 Then
             authCode = stngs(0)("StrValue2").ToString
         End If
