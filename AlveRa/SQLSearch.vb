@@ -695,7 +695,7 @@ Public Class SQLSearch
             If item.IncludeClosedVacancies Then sb.Replace("=0", "=1")
             Dim strOp As String = "LIKE"
             Dim s2 As String = ""
-            Dim _dateDeals As Boolean = False
+            Dim dateRangeAdded As Boolean = False
             Select Case item.Oper
                 Case "Equals"
                     strOp = "="
@@ -706,12 +706,12 @@ Public Class SQLSearch
                             Case "DateCVAdded", "DateEmailed", "DateLastCalled", "LastReviewDate", "Lastupdate", "RegDate"
                                 Dim ndt As DateTime = DateTime.Parse(item.StringValue)
                                 ' Equals on a date field becomes a whole-day range from 00:00:00
-                                ' to 23:59:59, so any time on that day matches. _dateDeals stops
+                                ' to 23:59:59, so any time on that day matches. dateRangeAdded stops
                                 ' the generic clause from being appended as well.
                                 Dim start As String = "'" & ndt.ToString("yyyy-MM-ddT00:00:00") & "'"
                                 Dim finish As String = "'" & ndt.ToString("yyyy-MM-ddT23:59:59") & "'"
                                 sb.Append("(" & tn & "." & SqlIdentifier(item.SearchField) & ">=" & start & ") AND (" & tn & "." & SqlIdentifier(item.SearchField) & "<=" & finish & ")")
-                                _dateDeals = True
+                                dateRangeAdded = True
                             Case Else
                                 s2 = "N'" & SqlQuote(item.StringValue) & "'"
                         End Select
@@ -739,7 +739,7 @@ Public Class SQLSearch
                         s2 = "'" & ndt.ToString("yyyy-MM-ddT00:00:00") & "'"
                     End If
             End Select
-            If Not _dateDeals Then
+            If Not dateRangeAdded Then
                 sb.Append("(" & tn & "." & SqlIdentifier(item.SearchField) & " " & strOp & " " & s2 & ")")
             End If
             If (applyTeamRules And String.IsNullOrEmpty(searchObj.TeamCode) = False) Then
