@@ -127,8 +127,8 @@ Partial Public Class SearchGUI
                 TabbedGroups1.RootSequence.RemoveAt(0, False, True)
                 TabbedGroups1.RootSequence.Reposition()
                 seq2.Reposition()
-                Dim tabdatas As New TabPage("Searches List", SearchSelection)
-                firstLeaf.TabPages.Add(tabdatas)
+                Dim tpSearches As New TabPage("Searches List", SearchSelection)
+                firstLeaf.TabPages.Add(tpSearches)
                 Dim tpResults As New TabPage("Search Results", SearchResults1)
                 ' The controller keeps this page so it can bring the results tab forward later.
                 Controller.ResultsTab = tpResults
