@@ -309,13 +309,13 @@ Public Class Recipients3
 
         Dim LogRecord As Object
         ' Save and Clear run even when no recipient was sent.
-        Dim obt As Object = RSObjectModel.Application.Factory.JournaliserObj
+        Dim journalObj As Object = RSObjectModel.Application.Factory.JournaliserObj
 
         For Each recipient In RecipientsList
 
             If recipient.EmailSent Then
                 '' only do this if recipient is sent.
-                LogRecord = obt.NewJournalEntry(RRdata.JournalEvent.EmailSent)
+                LogRecord = journalObj.NewJournalEntry(RRdata.JournalEvent.EmailSent)
                 LogRecord.Text = recipient.EmailAddr
                 LogRecord.EntityId = recipient.ItemId
                 ' Quotes in the name are doubled, as for SQL text.
@@ -323,8 +323,8 @@ Public Class Recipients3
             End If
         Next
 
-        obt.Save()
-        obt.Clear()
+        journalObj.Save()
+        journalObj.Clear()
 
     End Sub
 
