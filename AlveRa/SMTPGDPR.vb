@@ -95,12 +95,12 @@ Public Class SMTPGDPR
     Private Function GetSendGridCredentials() As Boolean
         Dim dtServices As DataTable = RSObjectModel.Application.CustomTables.Tables("Services")
         ' Only the first matching Services row is used.
-        Dim PBrows As DataRow() = dtServices.Select("ServiceType=39")
-        If PBrows.Length = 0 Then
+        Dim serviceRows As DataRow() = dtServices.Select("ServiceType=39")
+        If serviceRows.Length = 0 Then
             MessageBox.Show("There is no Services record for the SendGrid Add In")
             Return False
         End If
-        sendGridAPI = PBrows(0)("ConnectionString").ToString
+        sendGridAPI = serviceRows(0)("ConnectionString").ToString
         If String.IsNullOrEmpty(sendGridAPI) Then
             MessageBox.Show("The Services record must have a SendGrid API key")
             Return False
@@ -118,17 +118,17 @@ Public Class SMTPGDPR
     Private Sub GetCredentials()
 
         Dim dtServices As DataTable = RSObjectModel.Application.CustomTables.Tables("Services")
-        Dim PBrows As DataRow() = dtServices.Select("ServiceType=13")
+        Dim serviceRows As DataRow() = dtServices.Select("ServiceType=13")
         ' Without a record the SMTP fields stay Nothing. A later send then fails in the
         ' MailAddress constructor, and the catch in the click handler reports it.
-        If PBrows.Length = 0 Then
+        If serviceRows.Length = 0 Then
             MessageBox.Show("There are no credentials for SMTP emailing.")
         Else
-            myEMailAddr = PBrows(0)("ConnectionString").ToString
-            myName = PBrows(0)("Description").ToString
-            logOnName = PBrows(0)("LogonName").ToString
-            password = PBrows(0)("Password").ToString
-            serviceProvider = PBrows(0)("ServiceProvider").ToString
+            myEMailAddr = serviceRows(0)("ConnectionString").ToString
+            myName = serviceRows(0)("Description").ToString
+            logOnName = serviceRows(0)("LogonName").ToString
+            password = serviceRows(0)("Password").ToString
+            serviceProvider = serviceRows(0)("ServiceProvider").ToString
         End If
 
     End Sub
