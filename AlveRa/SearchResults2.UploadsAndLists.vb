@@ -170,13 +170,13 @@ Partial Public Class SearchResults2
 
     Public Sub EShotFileUpload(accountName As String, notify As Boolean)
         'Check the user has an E-Shot account
-        Dim serviceNotes() As DataRow = RRdata.dtServices.Select("ServiceType=19")
-        If serviceNotes.Length = 0 Then
+        Dim eShotServices() As DataRow = RRdata.dtServices.Select("ServiceType=19")
+        If eShotServices.Length = 0 Then
             MessageBox.Show("You must have an account to use the E-Shot emailing service")
             Exit Sub
         End If
 
-        Dim authCode As String = serviceNotes(0)("AuthorisationCode").ToString
+        Dim authCode As String = eShotServices(0)("AuthorisationCode").ToString
         ' An API key is needed only for the upload; CSV mode continues without one.
         If String.IsNullOrEmpty(authCode) And eshotCSVFile = False Then
             MessageBox.Show("You must have an API key to use the E-Shot service")
