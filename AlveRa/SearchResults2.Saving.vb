@@ -759,7 +759,7 @@ Partial Public Class SearchResults2
                     If Controller.ActiveSearch.SearchTable <> "Vacancies" Then Exit Sub
                     dataRow = Datasource.FindVacancy(textarray(1))
 
-                Case 9 'company
+                Case ObjectType.Company 'company
                     If Controller.ActiveSearch.SearchTable <> "Companies" Then Exit Sub
                     dataRow = Datasource.FindCompany(textarray(1))
 
