@@ -32,7 +32,7 @@ Public Class SectorsPanel
     End Sub
     Private Sub OnOpenObject(ByVal Id As String)
         Try
-            Dim reps As New List(Of String)
+            Dim sectorNames As New List(Of String)
 
             Cursor.Current = Cursors.WaitCursor
             TreeView1.Nodes.Clear()
@@ -55,21 +55,21 @@ Public Class SectorsPanel
             Dim dtSegments As DataTable = RRdata.DataServer.SQLQuery(String.Format(getSegments, safeId))
             If dtSegments Is Nothing Then Exit Sub
 
-            Dim nDivs As New TreeNode("Sectors")
-            TreeView1.Nodes.Add(nDivs)
+            Dim nSectors As New TreeNode("Sectors")
+            TreeView1.Nodes.Add(nSectors)
 
             For Each dr As DataRow In dtResult.Rows
-                ' reps keeps each sector name once, so duplicate rows from the join add only one
+                ' sectorNames keeps each sector name once, so duplicate rows from the join add only one
                 ' node.
-                If Not reps.Contains(dr(0).ToString) Then
-                    reps.Add(dr(0).ToString)
-                    Dim nRep As New TreeNode(dr(0).ToString)
-                    nDivs.Nodes.Add(nRep)
+                If Not sectorNames.Contains(dr(0).ToString) Then
+                    sectorNames.Add(dr(0).ToString)
+                    Dim nSector As New TreeNode(dr(0).ToString)
+                    nSectors.Nodes.Add(nSector)
                     For Each sr As DataRow In dtSegments.Rows
                         ' Segments are matched to a sector by SectorId compared as text.
                         If sr("SectorId").ToString.Equals(dr("SectorId").ToString) Then
                             Dim nSub As New TreeNode(sr(0).ToString)
-                            nRep.Nodes.Add(nSub)
+                            nSector.Nodes.Add(nSub)
                         End If
                     Next
                 End If
