@@ -705,7 +705,7 @@ Public Class SQLIssuer
             For Each contactId As String In arraylist
                 ' Logs are written for every collected contact once the dialog returns OK, using
                 ' the same message text.
-                DataSource.CreateLog(0, contactId, "Text Message Sent: " & messageText, messageText, 4, DateTime.Now, "")
+                DataSource.CreateLog(0, contactId, "Text Message Sent: " & messageText, messageText, ActionType.SMS, DateTime.Now, "")
             Next
 
 
