@@ -88,36 +88,36 @@ Public Class CandidateDetails
             ' If a certificate appears more than once, the last row returned for it overwrites the
             ' earlier ones.
             If Data.Rows.Count > 0 Then
-                For Each Inst1 As DataRow In Data.Rows
-                    If Inst1.IsNull("IssueDate") Then
+                For Each certification As DataRow In Data.Rows
+                    If certification.IsNull("IssueDate") Then
                         SDate = ""
                     Else
                         ' Formats as two-digit day, abbreviated month name from the current
                         ' culture, and four-digit year.
-                        SDate = CDate(Inst1.Item("IssueDate")).ToString("dd MMM yyyy")
+                        SDate = CDate(certification.Item("IssueDate")).ToString("dd MMM yyyy")
                     End If
-                    If Inst1.IsNull("CheckedDate") Then
+                    If certification.IsNull("CheckedDate") Then
                         CheckDate = ""
                     Else
-                        CheckDate = CDate(Inst1.Item("CheckedDate")).ToString("dd MMM yyyy")
+                        CheckDate = CDate(certification.Item("CheckedDate")).ToString("dd MMM yyyy")
                     End If
 
 
                     ' The match is exact and case-sensitive after trimming. Certificate names not
                     ' listed here are ignored.
-                    Select Case Inst1.Item("Certificate").ToString.Trim
+                    Select Case certification.Item("Certificate").ToString.Trim
                         Case "DBS"
-                            If Not Inst1.IsNull("IssueDate") Then Me.DBSIssueDate = CDate(Inst1.Item("IssueDate"))
+                            If Not certification.IsNull("IssueDate") Then Me.DBSIssueDate = CDate(certification.Item("IssueDate"))
 
                         Case "Identity Check"
                             ' Identity, right-to-work and overseas police dates come from
                             ' CheckedDate. The others come from IssueDate.
                             Me.IdCheckDate = CheckDate
-                            Me.IdCheckRef = Inst1.Item("CertificateReference").ToString
+                            Me.IdCheckRef = certification.Item("CertificateReference").ToString
 
                         Case "Right To Work"
                             Me.RightToWorkCheckDate = CheckDate
-                            Me.RightToWorkRef = Inst1.Item("CertificateReference").ToString
+                            Me.RightToWorkRef = certification.Item("CertificateReference").ToString
 
                         Case "Update Service Check"
                             Me.UpdateServiceCheckDate = SDate
@@ -133,7 +133,7 @@ Public Class CandidateDetails
                             Me.ProhibitedProfessionCheckDate = SDate
                         Case "Teacher Check"
                             Me.TeacherCheckDate = SDate
-                            Me.TeacherCheckRef = Inst1.Item("CertificateReference").ToString
+                            Me.TeacherCheckRef = certification.Item("CertificateReference").ToString
                         Case "SafeGuarding Training"
                             Me.SafeGuardingTrainingIssueDate = SDate
 
@@ -185,14 +185,14 @@ Public Class CandidateDetails
 
 
             If Data.Rows.Count > 0 Then
-                For Each Inst1 As DataRow In Data.Rows
+                For Each profile As DataRow In Data.Rows
                     ' This matches on the first column, ReportHeaderText, lowercased, so header
                     ' capitalisation does not matter.
-                    Select Case Inst1.Item(0).ToString.ToLower
+                    Select Case profile.Item(0).ToString.ToLower
                         Case "dbs comments"
                             ' A null HasItem keeps the default set above instead of forcing "No".
-                            If Not Inst1.IsNull("HasItem") Then
-                                If CBool(Inst1.Item("HasItem")) Then
+                            If Not profile.IsNull("HasItem") Then
+                                If CBool(profile.Item("HasItem")) Then
                                     Me.DBSComments = "Yes"
                                 Else
                                     Me.DBSComments = "No"
@@ -200,24 +200,24 @@ Public Class CandidateDetails
                             End If
 
                         Case "update service"
-                            If Not Inst1.IsNull("HasItem") Then
-                                If CBool(Inst1.Item("HasItem")) Then
+                            If Not profile.IsNull("HasItem") Then
+                                If CBool(profile.Item("HasItem")) Then
                                     Me.DBSUpdateCheck = "Yes"
                                 Else
                                     Me.DBSUpdateCheck = "No"
                                 End If
                             End If
                         Case "dfe check"
-                            If Not Inst1.IsNull("HasItem") Then
-                                If CBool(Inst1.Item("HasItem")) Then
+                            If Not profile.IsNull("HasItem") Then
+                                If CBool(profile.Item("HasItem")) Then
                                     Me.DFECheck = "Yes"
                                 Else
                                     Me.DFECheck = "No"
                                 End If
                             End If
                         Case "overseas check"
-                            If Not Inst1.IsNull("HasItem") Then
-                                If CBool(Inst1.Item("HasItem")) Then
+                            If Not profile.IsNull("HasItem") Then
+                                If CBool(profile.Item("HasItem")) Then
                                     Me.OverseasPoliceCheck = "Yes"
                                 Else
                                     Me.OverseasPoliceCheck = "No"
