@@ -675,10 +675,10 @@ Public Class WeekViewForm
                         Dim rate6 As New XElement("Rate6", "")
                         o5 = rate6
                         cons.Clear()
-                        For Each coff In WVModel.WeekViewData
-                            If String.Equals(coff.ParentContract, obj.ContractId) Then
-                                coff.Total = coff.Mon + coff.Tue + coff.Wed + coff.Thu + coff.Fri + coff.Sat + coff.Sun
-                                cons.Add(coff.ContractId)
+                        For Each child In WVModel.WeekViewData
+                            If String.Equals(child.ParentContract, obj.ContractId) Then
+                                child.Total = child.Mon + child.Tue + child.Wed + child.Thu + child.Fri + child.Sat + child.Sun
+                                cons.Add(child.ContractId)
                             End If
                         Next
                         ' Up to five child contracts fill Rate2 to Rate6 in list order. Any unused
