@@ -12,7 +12,7 @@ Public Class TSPJob
                  ByRef booking1 As Contract,
                  otherConsultant As User) As Boolean
 
-        Dim value1 As Double = 1
+        Dim commissionSplit As Double = 1
 
         Try
 
@@ -32,7 +32,7 @@ Public Class TSPJob
             If Not otherConsultant Is Nothing Then
                 ' Each consultant gets 0.5, so the two splits still add up to 1, the same total as
                 ' a single consultant.
-                value1 = 0.5
+                commissionSplit = 0.5
             End If
 
             'Set consultant splits
@@ -40,20 +40,20 @@ Public Class TSPJob
             comm1.ConsultantCode = booking1.UserId
             comm1.SplitCategoryCode = ""
             comm1.ConsultantFullName = booking1.Username
-            comm1.Split = value1
+            comm1.Split = commissionSplit
 
             'Set consultant splits
             Dim commList As New List(Of Commission) From {comm1}
 
             'If the commission is split add the other consultant
-            If value1 < 1 Then
-                ' Only reached when otherConsultant is not Nothing, because value1 drops below 1
+            If commissionSplit < 1 Then
+                ' Only reached when otherConsultant is not Nothing, because commissionSplit drops below 1
                 ' only in that case.
                 Dim comm2 As New Commission
                 comm2.ConsultantCode = otherConsultant.Usercode
                 comm2.SplitCategoryCode = ""
                 comm2.ConsultantFullName = otherConsultant.Firstname & " " & otherConsultant.Lastname
-                comm2.Split = value1
+                comm2.Split = commissionSplit
                 commList.Add(comm2)
             End If
 
