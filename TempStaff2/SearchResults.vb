@@ -138,7 +138,7 @@ Public Class SearchResults
         '-----------------------------------------------------------------
         Dim mobileTels As New StringBuilder
         Dim msg As New StringBuilder
-        Dim more As Boolean = True
+        Dim productExists As Boolean = True
         '-----------------------------------------------------------------
         If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
         '-----------------------------------------------------_______________________
@@ -161,7 +161,7 @@ Public Class SearchResults
         Dim services As DataRow() = CType(Application.CustomTables, DataSet).Tables("Services").Select("ServiceType=23")
         ' With no Services row of ServiceType 23, each entry is sent as
         ' "number|DisplayName|FirstName" instead of the number alone.
-        If services.Length = 0 Then more = False
+        If services.Length = 0 Then productExists = False
         '------------------------------------------------------------------------
         Try
             '---------------------------------------------------------_________________________________
@@ -183,7 +183,7 @@ Public Class SearchResults
                     tmpMobile = MobileTelConditioning(tmpMobile)
                     If tmpMobile IsNot Nothing Then
                         mobileTels.Append(tmpMobile)
-                        If more = False Then
+                        If productExists = False Then
                             ' FirstName is read from the bound table even though SetGrid hides it,
                             ' so dtResults must carry that column.
                             mobileTels.Append("|" & BindingSource1(row.Index).Item("DisplayName").ToString & "|" & BindingSource1(row.Index).Item("FirstName").ToString)
