@@ -268,7 +268,7 @@ Public Class PreSearch
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
         'Build a list of selected operatives
-        Dim names As New StringBuilder
+        Dim mobileTels As New StringBuilder
         Dim smsText As New StringBuilder
         Dim Assignment As Boolean = True
         Dim template As String = RsObjectModel.Application.DataService.DataFiles.GetFileAsString("Templates\Documents\DoYouWantThisJob.txt")
@@ -295,19 +295,19 @@ Public Class PreSearch
                     'Item will be added to the list only is the number can be resolved so the list may be empty and no other actions required
                     mobile = MobileTelConditioning(mobile)
                     If Not mobile Is Nothing Then
-                        names.Append(mobile)
-                        If Not Assignment Then names.Append("|" & BindingSource1(row.Index)("DisplayName").ToString & "|" & BindingSource1(row.Index)("FirstName").ToString)
-                        names.Append(",")
-                        ' smstargets holds exactly the contacts whose numbers went into names, so
+                        mobileTels.Append(mobile)
+                        If Not Assignment Then mobileTels.Append("|" & BindingSource1(row.Index)("DisplayName").ToString & "|" & BindingSource1(row.Index)("FirstName").ToString)
+                        mobileTels.Append(",")
+                        ' smstargets holds exactly the contacts whose numbers went into mobileTels, so
                         ' the log below covers only people actually sent the text.
                         smstargets.Add(BindingSource1(row.Index)("ContactId").ToString)
                     End If
                 End If
             Next
             'Strip comma
-            If names.Length > 0 Then names.Length = names.Length - 1
-            If Not String.IsNullOrEmpty(names.ToString) Then
-                Dim oSender As Object = RsObjectModel.Application.Factory.GetQuickText(names.ToString)
+            If mobileTels.Length > 0 Then mobileTels.Length = mobileTels.Length - 1
+            If Not String.IsNullOrEmpty(mobileTels.ToString) Then
+                Dim oSender As Object = RsObjectModel.Application.Factory.GetQuickText(mobileTels.ToString)
                 oSender.SetText(smsText.ToString)
                 oSender.showDialog
                 ' The logged message is the text read back after the dialog closes, so any edits
