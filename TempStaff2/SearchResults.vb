@@ -251,10 +251,10 @@ Public Class SearchResults
     '=================================================================================================================================
     Private Function MobileTelConditioning(rawNumber As String) As String
         '---------------------------------------------------------------------------------
-        Dim i As String = rawNumber.Trim
+        Dim trimmed As String = rawNumber.Trim
         ' Keeps digits only, so spaces, dashes, brackets and a leading plus sign are dropped
         ' before any prefix test. For example, " +44 7123-456789" becomes "447123456789".
-        rawNumber = New String(i.Where(Function(c) Char.IsDigit(c)).ToArray)
+        rawNumber = New String(trimmed.Where(Function(c) Char.IsDigit(c)).ToArray)
         '-- validate raw number
         If String.IsNullOrEmpty(rawNumber) Then Return Nothing
         If IsNumeric(rawNumber) = False Then Return Nothing
