@@ -442,9 +442,7 @@ Public Class TSPLogIn
             ' The token endpoint replies with a quoted JSON string; removing every double quote
             ' and trimming leaves the bare token, e.g. "abc123" becomes abc123, which the other
             ' calls put straight into the Authorization header.
-            Dim token As String = res.Content.ReadAsStringAsync().Result.ToString().Replace("""", "").Trim
-
-            Return token
+            Return res.Content.ReadAsStringAsync().Result.ToString().Replace("""", "").Trim
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         Finally
