@@ -333,7 +333,7 @@ Public Class OpAvailControl
                         If WeekEnding < Date.Today Then
                             'For previous weeks, only shows actions taken, hiding the default Unknown designator
                             'Except for Non Working days when set to "unavailable"
-                            Select Case CStr(Op.Personal(myDate).Descriptor).ToLower
+                            Select Case Op.Personal(myDate).Descriptor.ToLower
                                 Case "unknown", "available"
                                 Case Else
                                     row(days(i)) = Op.Personal(myDate).Descriptor
