@@ -284,7 +284,7 @@ Public Class Controller
 
     Public Event AddedBooking(ContractId As String)
 
-    Public Event OnContractDeleted(ContactId As String)
+    Public Event OnContractDeleted(ContractId As String)
 
     Public Event AddNewRate()
 
