@@ -139,11 +139,11 @@ Public Class AdditionalRates
             booking.Notes = ""
         End If
 
-        If booking.StartDate = #12:00:00 AM# Then
+        If booking.StartDate = Date.MinValue Then
             booking.StartDate = DateTime.Today
         End If
 
-        If booking.EndDate = #12:00:00 AM# Then
+        If booking.EndDate = Date.MinValue Then
             booking.EndDate = DateTime.Today
         End If
 
@@ -223,7 +223,7 @@ Public Class AdditionalRates
             booking.Currency = ""
         End If
 
-        If booking.RegDate = #12:00:00 AM# Then
+        If booking.RegDate = Date.MinValue Then
             booking.RegDate = DateTime.Today
         End If
 
