@@ -30,12 +30,12 @@ namespace GarteLix
                 "$2 SELECT $3 WHERE NOT EXISTS ($1)", Opt);
 
             // UPDATE t SET ... FROM joins WHERE w  /  DELETE FROM t FROM joins WHERE w -> rows of t picked by rowid
-            var m2 = Regex.Match(s, @"^UPDATE\s+\[?(\w+)\]?\s+SET\s+((?:(?!\bWHERE\b)[^()])*?)\s+FROM\s+(.*?)(?:\s+WHERE\s+(.*))?$", Opt);
-            if (m2.Success)
-                s = $"UPDATE {m2.Groups[1].Value} SET {Regex.Replace(m2.Groups[2].Value, @"(^|,)\s*\w+\.(\w+)\s*=", "$1 $2 =")} WHERE rowid IN (SELECT {m2.Groups[1].Value}.rowid FROM {m2.Groups[3].Value}{Where(m2.Groups[4])})";
-            m2 = Regex.Match(s, @"^DELETE\s+(?:FROM\s+)?\[?(\w+)\]?\s+FROM\s+(.*?)(?:\s+WHERE\s+(.*))?$", Opt);
-            if (m2.Success)
-                s = $"DELETE FROM {m2.Groups[1].Value} WHERE rowid IN (SELECT {m2.Groups[1].Value}.rowid FROM {m2.Groups[2].Value}{Where(m2.Groups[3])})";
+            var fromJoins = Regex.Match(s, @"^UPDATE\s+\[?(\w+)\]?\s+SET\s+((?:(?!\bWHERE\b)[^()])*?)\s+FROM\s+(.*?)(?:\s+WHERE\s+(.*))?$", Opt);
+            if (fromJoins.Success)
+                s = $"UPDATE {fromJoins.Groups[1].Value} SET {Regex.Replace(fromJoins.Groups[2].Value, @"(^|,)\s*\w+\.(\w+)\s*=", "$1 $2 =")} WHERE rowid IN (SELECT {fromJoins.Groups[1].Value}.rowid FROM {fromJoins.Groups[3].Value}{Where(fromJoins.Groups[4])})";
+            fromJoins = Regex.Match(s, @"^DELETE\s+(?:FROM\s+)?\[?(\w+)\]?\s+FROM\s+(.*?)(?:\s+WHERE\s+(.*))?$", Opt);
+            if (fromJoins.Success)
+                s = $"DELETE FROM {fromJoins.Groups[1].Value} WHERE rowid IN (SELECT {fromJoins.Groups[1].Value}.rowid FROM {fromJoins.Groups[2].Value}{Where(fromJoins.Groups[3])})";
 
             // ORDER BY a bare name the select list gives as t.name: SQL Server takes that column, SQLite finds it ambiguous.
             var ob = Regex.Match(s, @"^(SELECT\s+(.*?)\s+FROM\s+.*\bORDER\s+BY\s+)(.*)$", Opt);
