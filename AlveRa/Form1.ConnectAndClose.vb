@@ -322,7 +322,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub OnHelpPageCLicked(ByVal item As String) 'need change in structure
+    Private Sub OnHelpPageClicked(ByVal item As String) 'need change in structure
     End Sub
 
     Public Function ReadHelpIndex() As Boolean

@@ -53,7 +53,7 @@ Partial Public Class Form1
             AddHandler TabbedGroups1.PageCloseRequest, New Crownwood.DotNetMagic.Controls.TabbedGroups.PageCloseRequestHandler(AddressOf OnTabPageClose)
 
             Dim helpPanel As HelpMenu = New HelpMenu()
-            AddHandler helpPanel.HelpPageClicked, New HelpMenu.HelpPageClickedEventHandler(AddressOf OnHelpPageCLicked)
+            AddHandler helpPanel.HelpPageClicked, New HelpMenu.HelpPageClickedEventHandler(AddressOf OnHelpPageClicked)
 
             TabbedGroups1.BringToFront()
             TabbedGroups1.RootSequence.Clear()
