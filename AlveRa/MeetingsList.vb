@@ -334,7 +334,7 @@ Public Class MeetingsList
         Datasource.OpenContact(contactId)
         DataGridView1.Focus()
     End Sub
-    Private Sub DataGridVew1_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseDown
+    Private Sub DataGridView1_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseDown
         If BindingSource1.Count = 0 Then Exit Sub
         With DataGridView1
             Dim hitTestInfo As DataGridView.HitTestInfo = .HitTest(e.X, e.Y)

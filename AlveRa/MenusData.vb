@@ -558,7 +558,7 @@ Public Class MenusData
 
     End Sub
 
-    Private Sub DataGridVew1_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub DataGridView1_MouseDown(sender As Object, e As MouseEventArgs)
 
         If e.Button = Windows.Forms.MouseButtons.Right Then Exit Sub
 
