@@ -1629,24 +1629,23 @@ Public Class ListController
 				plac.StartDate = CDate(drShort("StartDate"))
 			End If
 
-			Dim placed2 As Placed = plac
-			If placed2.ShowDialog() = DialogResult.OK Then
-				drShort("StartDate") = placed2.StartDate
+			If plac.ShowDialog() = DialogResult.OK Then
+				drShort("StartDate") = plac.StartDate
 				drShort.EndEdit()
-				If placed2.AddToPlacements Then
+				If plac.AddToPlacements Then
 
-					AddToPlacements(ShortListId, placed2.BillableSalary, placed2.Currency, formerCompany)
+					AddToPlacements(ShortListId, plac.BillableSalary, plac.Currency, formerCompany)
 
 				End If
 
 				' Raises PlacedByUs and then CloseVacancy, then sets Status 1 in the database.
 				' ProgressStage, when present, stores the start date as dd MMM yyyy.
-				If placed2.SetClosed Then
+				If plac.SetClosed Then
 					RaiseEvent PlacedByUs()
 					RaiseEvent CloseVacancy()
 
 					If Datasource.VacanciesTable.Columns.Contains("ProgressStage") Then
-						RRdata.DataSave.SQLNonQuery(String.Format("Update Vacancies Set Status = 1, ProgressStage= '{1}' Where JobNumber = '{0}'", SqlEscape(drVacancy(0)), placed2.StartDate.ToString("dd MMM yyyy")))
+						RRdata.DataSave.SQLNonQuery(String.Format("Update Vacancies Set Status = 1, ProgressStage= '{1}' Where JobNumber = '{0}'", SqlEscape(drVacancy(0)), plac.StartDate.ToString("dd MMM yyyy")))
 					Else
 						RRdata.DataSave.SQLNonQuery(String.Format("Update Vacancies Set Status = 1 Where JobNumber = '{0}'", SqlEscape(drVacancy(0))))
 					End If
@@ -1654,7 +1653,7 @@ Public Class ListController
 				End If
 
 			End If
-			placed2.Dispose()
+			plac.Dispose()
 			' JobAccepted is raised whether or not the dialog returned OK.
 			RaiseEvent JobAccepted(ShortListId)
 
