@@ -1511,7 +1511,7 @@ Public Class ListController
 	''' </summary>
 	Public Sub EmailClient()
 		Try
-			If Datasource.FindContact(drVacancy("ContactId"))("Email").ToString.ToString = "" Then
+			If Datasource.FindContact(drVacancy("ContactId"))("Email").ToString = "" Then
 				MessageBox.Show("Client has no email address")
 				Exit Sub
 			End If
