@@ -620,12 +620,12 @@ Public Class ListController
 					DateTime.Today.AddDays(gap).DayOfWeek = DayOfWeek.Sunday Then
 					gap += 3
 				End If
-				Dim task1 As String = name & " was shortlisted on " & DateTime.Today.ToString("dd MMM yyyy")
+				Dim subject As String = name & " was shortlisted on " & DateTime.Today.ToString("dd MMM yyyy")
 				Dim task As String = "Shortlisted for role of " & drVacancy("JobTitle").ToString & " at " & drVacancy("Company").ToString & " on " & DateTime.Today.ToString("dd MMM yyyy") & Environment.NewLine &
 					 "Where is he/she working now ?"
 				Dim sql As String = "Insert Into DiaryTable (DiaryItemId, ItemDate, Time, Subject,Text, Type, TaskCompleted, ContactId, Username, Icon, Descriptor, RegDate) Values  ('{0}', '{1}', '10:30','{2}', '{3}', 3, 'false', '{4}', '{5}',3,'Call Back','{6}')"
 				RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format(sql, RSObjectModel.Application.Factory.GetStringKey,
-																	DateTime.Today.AddDays(gap).ToString("yyyy-MM-dd"), SqlEscape(task1), SqlEscape(task), SqlEscape(Id), SqlEscape(RSObjectModel.Application.LoginName), DateTime.Now.ToString("yyyy-MM-dd")))
+																	DateTime.Today.AddDays(gap).ToString("yyyy-MM-dd"), SqlEscape(subject), SqlEscape(task), SqlEscape(Id), SqlEscape(RSObjectModel.Application.LoginName), DateTime.Now.ToString("yyyy-MM-dd")))
 
 				RSObjectModel.Application.ShowStatus(Me, "Call back created on " & DateTime.Today.AddDays(gap).ToString("dd MMM yyyy"))
 			End If
