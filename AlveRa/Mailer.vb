@@ -100,11 +100,8 @@ Public Class Mailer
             Wd = CreateObject("Word.Application")
             Dim objDocs As Documents = Wd.Documents
 
-            Dim docRR As Word.Document = Nothing
             Try
-                docRR = objDocs.Open(TempFilePath)
-
-                Dd = docRR
+                Dd = objDocs.Open(TempFilePath)
                 Dd.Select()
             Catch
                 CType(Wd, Word._Application).Quit()
