@@ -97,20 +97,20 @@ Public Class ListVacancies
                 End If
             End If
 
-            For Each Me_row As DataRow In Datasource.VacanciesTable.Rows
+            For Each vacancyRow As DataRow In Datasource.VacanciesTable.Rows
                 ' For example, Salary 25000, Salary1 30000 and Currency1 "£" give "£25000 -
                 ' 30000". Only a literal "0 - 0" is blanked; a null salary becomes an empty string
                 ' on its side of the dash.
-                Dim s As String = Me_row.Item("Salary").ToString & " - " & Me_row.Item("Salary1").ToString
+                Dim s As String = vacancyRow.Item("Salary").ToString & " - " & vacancyRow.Item("Salary1").ToString
                 If String.Equals(s, "0 - 0") Then
                     s = String.Empty
                 Else
-                    s = Me_row.Item("Currency1").ToString & s
+                    s = vacancyRow.Item("Currency1").ToString & s
                 End If
 
-                Me_row.Item("Segment") = s
-                Me_row.EndEdit()
-                Me_row.AcceptChanges()
+                vacancyRow.Item("Segment") = s
+                vacancyRow.EndEdit()
+                vacancyRow.AcceptChanges()
             Next
 
             ' The handlers below index dvVacancies by grid row index, so the grid rows must keep
