@@ -181,13 +181,13 @@ Partial Public Class ListCandidates3
     End Sub
 
     Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
-        Dim oput As DataGridViewColumn
+        Dim column As DataGridViewColumn
         ' The column map is built from the grid only on first use. Later calls reuse it, so
         ' earlier choices carry over.
         If listOfColumns Is Nothing Then
             listOfColumns = New Dictionary(Of String, Boolean)
-            For Each oput In DataGridView1.Columns
-                listOfColumns.Add(oput.Name, oput.Visible)
+            For Each column In DataGridView1.Columns
+                listOfColumns.Add(column.Name, column.Visible)
             Next
         End If
         Dim dialog As New SelectCols(listOfColumns)
