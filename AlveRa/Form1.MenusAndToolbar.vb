@@ -559,12 +559,12 @@ Partial Public Class Form1
 
     Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
         Dim c2 As New Configure2(True)
-        Dim i As DialogResult = c2.ShowDialog()
+        Dim result As DialogResult = c2.ShowDialog()
         c2.Dispose()
 
         ' Any result other than Cancel closes the main window, since configuration changes need a
-        ' restart. i is read before c2 is disposed.
-        If i <> DialogResult.Cancel Then
+        ' restart. result is read before c2 is disposed.
+        If result <> DialogResult.Cancel Then
             MessageBox.Show("Recruit Studio will now close. Re-open it to effect Configuration changes")
             Me.Close()
         End If
