@@ -489,7 +489,7 @@ Partial Public Class Form1
     Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
         ' The last argument is the contact kind: 1 opens Contact2 as a client, 2 as a candidate
         ' (see ToolStripButton5). Users_Click passes ItemType 1 or 2 the same way.
-        DisplayForms.ShowForm(GetType(Contact2), "New Client", "", 1)
+        DisplayForms.ShowForm(GetType(Contact2), "New Client", "", RRModule.Clients)
     End Sub
 
     Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
@@ -503,7 +503,7 @@ Partial Public Class Form1
             ce.Dispose()
         Else
 
-            DisplayForms.ShowForm(GetType(Contact2), "New Candidate", "", 2)
+            DisplayForms.ShowForm(GetType(Contact2), "New Candidate", "", RRModule.Candidates)
         End If
     End Sub
 

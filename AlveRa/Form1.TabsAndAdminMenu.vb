@@ -393,11 +393,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ClientVacancyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClientVacancyToolStripMenuItem.Click
-        RRdata.DisplayForms.ShowForm(GetType(Contact2), "New Client", "", 1)
+        RRdata.DisplayForms.ShowForm(GetType(Contact2), "New Client", "", RRModule.Clients)
     End Sub
 
     Private Sub CandidateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CandidateToolStripMenuItem.Click
-        RRdata.DisplayForms.ShowForm(GetType(Contact2), "New Candidate", "", 2)
+        RRdata.DisplayForms.ShowForm(GetType(Contact2), "New Candidate", "", RRModule.Candidates)
     End Sub
 
     Private Sub CompanyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CompanyToolStripMenuItem.Click

@@ -1320,7 +1320,7 @@ Public Class Interviews2
 
         Try
             Dim rowIndex As Integer = DataGridView2.SelectedRows(0).Index
-            RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1.Item(rowIndex)("CandidateName"), BindingSource1.Item(rowIndex)("CandidateId"), 2)
+            RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1.Item(rowIndex)("CandidateName"), BindingSource1.Item(rowIndex)("CandidateId"), RRModule.Candidates)
         Catch ex As Exception
             MessageBox.Show("Cannot open form")
         End Try

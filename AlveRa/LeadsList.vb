@@ -371,7 +371,7 @@ Public Class LeadsList
 
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs)
         Dim index As Integer = DataGridView1.SelectedRows(0).Index
-        If Not String.IsNullOrEmpty(BindingSource1(index)("HRManagerId").ToString) Then RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1(index)("HRManager").ToString, BindingSource1(index)("HRManagerId").ToString, 1)
+        If Not String.IsNullOrEmpty(BindingSource1(index)("HRManagerId").ToString) Then RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1(index)("HRManager").ToString, BindingSource1(index)("HRManagerId").ToString, RRModule.Clients)
     End Sub
 
     Public Sub ShowManager(manager As Integer)
@@ -384,10 +384,10 @@ Public Class LeadsList
         End If
         Select Case manager
             Case 0
-                If Not String.IsNullOrEmpty(BindingSource1(index)("ClientId").ToString) Then RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1(index)("HiringClient").ToString, BindingSource1(index)("ClientId").ToString, 1)
+                If Not String.IsNullOrEmpty(BindingSource1(index)("ClientId").ToString) Then RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1(index)("HiringClient").ToString, BindingSource1(index)("ClientId").ToString, RRModule.Clients)
             Case 1
             Case 2
-                If Not String.IsNullOrEmpty(BindingSource1(index)("HRManagerId").ToString) Then RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1(index)("HRManager").ToString, BindingSource1(index)("HRManagerId").ToString, 1)
+                If Not String.IsNullOrEmpty(BindingSource1(index)("HRManagerId").ToString) Then RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1(index)("HRManager").ToString, BindingSource1(index)("HRManagerId").ToString, RRModule.Clients)
             Case 3
 
         End Select

@@ -114,7 +114,7 @@ Partial Public Class ListCandidates3
             If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
             Dim index As Integer = DataGridView1.SelectedRows.Item(0).Index
             ' Any failure here is swallowed and nothing opens.
-            RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1.Item(index)("FirstName") + " " + BindingSource1.Item(index)("LastName"), BindingSource1.Item(index)("ContactId"), 2)
+            RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1.Item(index)("FirstName") + " " + BindingSource1.Item(index)("LastName"), BindingSource1.Item(index)("ContactId"), RRModule.Candidates)
         Catch ex As Exception
         End Try
     End Sub

@@ -146,9 +146,9 @@ Public Class MainMenu4
                     objSearchForm.Controller.SearchUpdated()
                     objSearchForm.Controller.RunSearch(searchObj)
                 Case 5
-                    RRdata.DisplayForms.ShowForm(GetType(Contact2), "New Client", "", 1)
+                    RRdata.DisplayForms.ShowForm(GetType(Contact2), "New Client", "", RRModule.Clients)
                 Case 6
-                    RRdata.DisplayForms.ShowForm(GetType(Contact2), "New Candidate", "", 2)
+                    RRdata.DisplayForms.ShowForm(GetType(Contact2), "New Candidate", "", RRModule.Candidates)
                 Case 7
                     RRdata.DisplayForms.ShowForm(GetType(Company2), "New Company", "")
                 Case 8
