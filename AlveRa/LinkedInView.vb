@@ -22,6 +22,6 @@ Public Class LinkedInView
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         If e.RowIndex < 0 Then Exit Sub
         Dim row As DataRowView = CType(DataGridView1.Rows(e.RowIndex).DataBoundItem, DataRowView)
-        RSObjectModel.Application.Factory.ShowContact(row("ContactId").ToString, row("DisplayName").ToString, If(IsDBNull(row("Descriptor")), 1, CInt(row("Descriptor"))))
+        RSObjectModel.Application.Factory.ShowContact(row("ContactId").ToString, row("DisplayName").ToString, If(IsDBNull(row("Descriptor")), RRModule.Clients, CInt(row("Descriptor"))))
     End Sub
 End Class
