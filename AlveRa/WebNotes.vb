@@ -6,7 +6,7 @@ Public Class WebNotes
     Private jobNumber As String
     Private Datasource As BusinessComponent
     Private aboutFile As String
-    Private responsibilitesFile As String
+    Private responsibilitiesFile As String
     Private requirementsFile As String
     Private additionalFile As String
     Private currentPage As String = "About"
@@ -124,11 +124,11 @@ Public Class WebNotes
             ClearChecks()
             ToolStripButton2.Checked = True
             currentPage = "Responsibilities"
-            responsibilitesFile = "Vacancies\WebNotes\" & jobNumber & "\Responsibilities.txt"
+            responsibilitiesFile = "Vacancies\WebNotes\" & jobNumber & "\Responsibilities.txt"
 
             RichTextBox1.Clear()
-            If RRdata.DataFiles.FileExists(responsibilitesFile) Then
-                RichTextBox1.Text = RRdata.DataFiles.GetFileAsString(responsibilitesFile)
+            If RRdata.DataFiles.FileExists(responsibilitiesFile) Then
+                RichTextBox1.Text = RRdata.DataFiles.GetFileAsString(responsibilitiesFile)
             End If
             RichTextBox1.Modified = False
         End If
