@@ -250,7 +250,7 @@ Public Class WeekForm
     ''' <summary>
     ''' Clicking Label1 opens Saturday in the day display.
     ''' </summary>
-    Private Sub Labe1l_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.Click
+    Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.Click
         dCurrentDate = dDateofMon.Add(New TimeSpan(5, 0, 0, 0))
         AddrDiary.DisplayDay(dCurrentDate)
     End Sub
