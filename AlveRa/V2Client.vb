@@ -706,7 +706,7 @@ Public Class V2Client
             Case "vacancies"
                 For Each ctl As Control In GroupBox4.Controls
                     If ctl.DataBindings.Count > 0 Then
-                        If CType(ctl.DataBindings(0), Binding).BindingMemberInfo.BindingMember.ToLower = field.Trim.ToLower Then
+                        If ctl.DataBindings(0).BindingMemberInfo.BindingMember.ToLower = field.Trim.ToLower Then
                             ctl.BackColor = Color.LawnGreen
                             ctl.ForeColor = Color.Black
                             Exit Sub
