@@ -132,10 +132,10 @@ Public Class SendGridEmailer
         Try
             ' Parsing checks the hand-built JSON. Malformed text throws, is shown and returns
             ' False.
-            Dim xx = JsonConvert.DeserializeObject(Of Object)(personalised)
+            Dim requestJson = JsonConvert.DeserializeObject(Of Object)(personalised)
             Cursor.Current = Cursors.WaitCursor
             Dim client As Object = New SendGridClient(SendGridAPI, System.Configuration.ConfigurationManager.AppSettings("SendGridHost"))
-            Dim Response As SendGrid.Response = Task.Run(Async Function() Await client.RequestAsync(method:=SendGrid.BaseClient.Method.POST, requestBody:=xx.ToString, urlPath:="mail/send")).Result
+            Dim Response As SendGrid.Response = Task.Run(Async Function() Await client.RequestAsync(method:=SendGrid.BaseClient.Method.POST, requestBody:=requestJson.ToString, urlPath:="mail/send")).Result
 
             If Response Is Nothing Then Return False
 
