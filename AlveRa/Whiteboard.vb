@@ -395,7 +395,7 @@ Public Class Whiteboard
             ' A null Icon, code 0 or an unknown code draws nothing. Any exception is swallowed so
             ' that painting continues.
             If BindingSource1.Item(e.RowIndex).Item("Icon") Is DBNull.Value Then Exit Sub
-            Dim Myb As SolidBrush
+            Dim iconBrush As SolidBrush
             Dim iconColor As System.Drawing.Color
             Select Case BindingSource1.Item(e.RowIndex).Item("Icon")
                 Case 0
@@ -409,11 +409,11 @@ Public Class Whiteboard
                 Case Else
                     Exit Sub
             End Select
-            Myb = New SolidBrush(iconColor)
+            iconBrush = New SolidBrush(iconColor)
             ' The dot is 10 by 10 pixels, placed 20 pixels in from the row's left edge and 4
             ' pixels down.
-            e.Graphics.FillEllipse(Myb, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10)
-            Myb.Dispose()
+            e.Graphics.FillEllipse(iconBrush, e.RowBounds.Location.X + 20, e.RowBounds.Y + 4, 10, 10)
+            iconBrush.Dispose()
         Catch ex As Exception
         End Try
     End Sub
