@@ -344,7 +344,7 @@ Public Class ShortList
         Datasource.SaveTable("CandidatesList2")
 
         'Log the event in the diary
-        Dim drJ As DataRow = DiaryData.AddJournalEntry(5, 1)
+        Dim drJ As DataRow = DiaryData.AddJournalEntry(RRdata.JournalEvent.ToShortlist, 1)
         drJ("Text") = "Vacancy Ref: " + jobNumber
         drJ("EntityId") = Id
         drJ("Name") = dr("DisplayName").ToString 'Added so that the name of the candidate can be sorted
