@@ -554,7 +554,7 @@ Public Class Vacancy3
                     emailer.LogRecipient(sJobNumber, "Vacancy")
                 Case 4 ' close
 
-                    Dim logId As Integer = 21
+                    Dim logId As Integer = RRdata.JournalEvent.CloseVacancy
                     Dim sLogText As String = ""
                     If MessageBox.Show("Do you want to change the Open/Close status of this Vacancy ?", "Open/Close Vacancy", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then Exit Sub
                     Dim sProgStage = "Placed by us"
@@ -602,7 +602,7 @@ Public Class Vacancy3
                         End If
                         DataSource.CreateLog(1, sJobNumber, "Vacancy Closed for " & drVacancy.Item("JobTitle").ToString & " at " & drVacancy.Item("Company").ToString & "." & sLogText, sProgStage, 12, Now, "")
                         DataSource.CreateLog(2, drVacancy.Item("CompanyId").ToString(), "Vacancy Closed for " & drVacancy.Item("JobTitle").ToString & "." & sLogText, sProgStage, 12, Now, "")
-                        logId = 21
+                        logId = RRdata.JournalEvent.CloseVacancy
                     Else
                         drVacancy.Item("Status") = 0
                         drVacancy.Item("JobStatus") = "Active"
@@ -616,7 +616,7 @@ Public Class Vacancy3
                                  "Vacancy Opened for " & drVacancy.Item("JobTitle").ToString & " at " & drVacancy.Item("Company").ToString, "", 12, Now, "")
                             End If
                         End If
-                        logId = 20
+                        logId = RRdata.JournalEvent.OpenVacancy
                         If DataSource.VacanciesTable.Columns.Contains("DateClosed") Then
                             drVacancy.Item("DateClosed") = DBNull.Value
                         End If
