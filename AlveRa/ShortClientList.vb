@@ -187,7 +187,7 @@ Public Class ShortClientList
             End Select
 
             ' This is read after the Select so the log carries the dropped entry's CompanyId.
-            Datasource.CreateLog(0, contactId, row("DisplayName").ToString & " added to short list for " & row("Company").ToString, "", 1, DateTime.Now, row("CompanyId").ToString)
+            Datasource.CreateLog(EnumLogCategory.Contact, contactId, row("DisplayName").ToString & " added to short list for " & row("Company").ToString, "", 1, DateTime.Now, row("CompanyId").ToString)
 
 
             dtCand.Rows.Add(row)

@@ -175,7 +175,7 @@ Public Class ShortList
         ' above, so nothing is logged or saved.
         If dr Is Nothing Then Exit Sub
 
-        Datasource.CreateLog(0, Id, dr("DisplayName").ToString + " added to short list for " + dr("Company").ToString, "", 1, Date.Now, dr("CompanyId").ToString)
+        Datasource.CreateLog(EnumLogCategory.Contact, Id, dr("DisplayName").ToString + " added to short list for " + dr("Company").ToString, "", 1, Date.Now, dr("CompanyId").ToString)
 
         dt.Rows.Add(dr)
 

@@ -597,11 +597,11 @@ Public Class Vacancy3
                             ' The client log entry is written only when LogVacancyChange is on.
                             ' The vacancy entry (type 1) and company entry (type 2) below are
                             ' always written on close.
-                            DataSource.CreateLog(0, drClientRef(0),
+                            DataSource.CreateLog(EnumLogCategory.Contact, drClientRef(0),
                                  "Vacancy Closed for " & drVacancy.Item("JobTitle").ToString & " at " & drVacancy.Item("Company").ToString & "." & sLogText, sProgStage, 12, Now, "")
                         End If
-                        DataSource.CreateLog(1, sJobNumber, "Vacancy Closed for " & drVacancy.Item("JobTitle").ToString & " at " & drVacancy.Item("Company").ToString & "." & sLogText, sProgStage, 12, Now, "")
-                        DataSource.CreateLog(2, drVacancy.Item("CompanyId").ToString(), "Vacancy Closed for " & drVacancy.Item("JobTitle").ToString & "." & sLogText, sProgStage, 12, Now, "")
+                        DataSource.CreateLog(EnumLogCategory.Vacancy, sJobNumber, "Vacancy Closed for " & drVacancy.Item("JobTitle").ToString & " at " & drVacancy.Item("Company").ToString & "." & sLogText, sProgStage, 12, Now, "")
+                        DataSource.CreateLog(EnumLogCategory.Company, drVacancy.Item("CompanyId").ToString(), "Vacancy Closed for " & drVacancy.Item("JobTitle").ToString & "." & sLogText, sProgStage, 12, Now, "")
                         logId = RRdata.JournalEvent.CloseVacancy
                     Else
                         drVacancy.Item("Status") = 0
@@ -610,9 +610,9 @@ Public Class Vacancy3
                         ' Reopening writes logs only when LogVacancyChange is on. Reopening also
                         ' sets JobStatus back to "Active" and clears DateClosed.
                         If CType(RSObjectModel.Application.Settings, AlveRa.Settings).LogVacancyChange Then
-                            DataSource.CreateLog(1, JobNumber, "Vacancy Opened", "", 1, Now, "")
+                            DataSource.CreateLog(EnumLogCategory.Vacancy, JobNumber, "Vacancy Opened", "", 1, Now, "")
                             If drClientRef IsNot Nothing And CType(RSObjectModel.Application.Settings, AlveRa.Settings).LogVacancyChange Then
-                                DataSource.CreateLog(0, drClientRef(0),
+                                DataSource.CreateLog(EnumLogCategory.Contact, drClientRef(0),
                                  "Vacancy Opened for " & drVacancy.Item("JobTitle").ToString & " at " & drVacancy.Item("Company").ToString, "", 12, Now, "")
                             End If
                         End If
@@ -724,7 +724,7 @@ ruian:              RRdata.DisplayForms.ShowForm(GetType(Company2), drVacancy.It
             dr.Item("ClientName") = drClientRef.Item("DisplayName").ToString
             dr.EndEdit()
         Next
-        DataSource.CreateLog(1, sJobNumber, "Client changed to " & drClientRef.Item("DisplayName").ToString.Replace("'", "''"), "", 1, Now, "")
+        DataSource.CreateLog(EnumLogCategory.Vacancy, sJobNumber, "Client changed to " & drClientRef.Item("DisplayName").ToString.Replace("'", "''"), "", 1, Now, "")
     End Sub
     Private Sub MakeLog(ByVal Id As String, ByVal Type As Integer, ByVal Subject As String, ByVal Text As String)
 
@@ -745,7 +745,7 @@ ruian:              RRdata.DisplayForms.ShowForm(GetType(Company2), drVacancy.It
             ' The menu handler is removed first so that no further action can run on a vacancy
             ' that is being torn down.
             RemoveHandler actions.ContactMenuSelect, AddressOf ActionsMenu
-            DataSource.CreateLog(1, sJobNumber, "Deleted", "", 1, Now, "")
+            DataSource.CreateLog(EnumLogCategory.Vacancy, sJobNumber, "Deleted", "", 1, Now, "")
             DataSource.InsertJournalEntry(39, sJobNumber, drVacancy.Item("JobTitle").ToString.Replace("\", ""), drVacancy.Item("Company").ToString.Replace("\", "").Replace("'", "''"))
             ' The vacancy row is kept and its Status set to 99. The job number has its quotes
             ' doubled because it is placed inside the SQL literal.
