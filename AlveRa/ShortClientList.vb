@@ -58,7 +58,7 @@ Public Class ShortClientList
             If foundrow Is Nothing Then Exit Sub
             ' Only contacts whose second column equals 2 get a short list. Any other contact
             ' leaves contactId empty.
-            If foundrow.Item(1) <> 2 Then Exit Sub
+            If foundrow.Item(1) <> RRModule.Candidates Then Exit Sub
             contactId = Id
             Cursor.Current = Cursors.WaitCursor
             ' Single quotes are doubled so the Id can sit inside the quoted literal.
@@ -166,7 +166,7 @@ Public Class ShortClientList
                     If foundclient Is Nothing Then Exit Sub
                     ' A dropped contact whose second column is not 1 is ignored. The row is
                     ' discarded before anything is logged or saved.
-                    If CType(foundclient(1), Integer) <> 1 Then Exit Sub
+                    If CType(foundclient(1), Integer) <> RRModule.Clients Then Exit Sub
                     If dtCand.Columns.Contains("ClientId") Then row("ClientId") = foundclient("ContactId").ToString
                     If dtCand.Columns.Contains("Company") Then row("Company") = foundclient("Company").ToString
                     If dtCand.Columns.Contains("CompanyId") Then row("CompanyId") = foundclient("CompanyId").ToString

@@ -121,7 +121,7 @@ Public Class ShortList
 
             ' The second column of the contact row must be 2 for the contact to count as a
             ' candidate; any other value ignores the drop.
-            If CInt(drContact(1)) <> 2 Then Exit Sub 'only candidates can be added to the Shortlist
+            If CInt(drContact(1)) <> RRModule.Candidates Then Exit Sub 'only candidates can be added to the Shortlist
 
             dr = dt.NewRow
 
