@@ -179,25 +179,25 @@ Public Class ShowCVPanel
         Try
             Cursor.Current = Cursors.WaitCursor
             rsd = New DevExpress.XtraRichEdit.RichEditDocumentServer
-            Dim RTFformat As DevExpress.XtraRichEdit.DocumentFormat
+            Dim inputFormat As DevExpress.XtraRichEdit.DocumentFormat
 
             Dim ext As String = System.IO.Path.GetExtension(input).ToLower
             Select Case ext.ToLower
                 Case ".doc"
-                    RTFformat = DevExpress.XtraRichEdit.DocumentFormat.Doc
+                    inputFormat = DevExpress.XtraRichEdit.DocumentFormat.Doc
                 Case ".txt"
-                    RTFformat = DevExpress.XtraRichEdit.DocumentFormat.PlainText
+                    inputFormat = DevExpress.XtraRichEdit.DocumentFormat.PlainText
                 Case ".docx"
-                    RTFformat = DevExpress.XtraRichEdit.DocumentFormat.OpenXml
+                    inputFormat = DevExpress.XtraRichEdit.DocumentFormat.OpenXml
                 Case ".htm"
-                    RTFformat = DevExpress.XtraRichEdit.DocumentFormat.Html
+                    inputFormat = DevExpress.XtraRichEdit.DocumentFormat.Html
                 Case ".tmp"
-                    RTFformat = DevExpress.XtraRichEdit.DocumentFormat.Undefined
+                    inputFormat = DevExpress.XtraRichEdit.DocumentFormat.Undefined
                 Case Else
                     Return False
             End Select
 
-            rsd.Document.LoadDocument(input, RTFformat)
+            rsd.Document.LoadDocument(input, inputFormat)
             rsd.Document.SaveDocument(output, DevExpress.XtraRichEdit.DocumentFormat.Rtf)
             Return True
         Catch ex As Exception
