@@ -52,7 +52,7 @@ Public Class ContactsPresenter
                 ' Opens the contact form only when the reference matches exactly one row. Zero or
                 ' several matches are left in the list.
                 If View.BindingSource.Count = 1 Then
-                    RRdata.DisplayForms.ShowForm(GetType(Contact2), View.BindingSource.Item(0)("DisplayName"), View.BindingSource.Item(0)("ContactId"), 2)
+                    RRdata.DisplayForms.ShowForm(GetType(Contact2), View.BindingSource.Item(0)("DisplayName"), View.BindingSource.Item(0)("ContactId"), RRModule.Candidates)
                 End If
             Case "quicksearch"
                 Exit Sub

@@ -302,7 +302,7 @@ Partial Public Class Form1
     Private Sub ClearanceExpiring_Click(sender As Object, e As EventArgs)
 
         Dim index As Integer = sender.text.ToString.IndexOf(":")
-        DisplayForms.ShowForm(GetType(Contact2), sender.text.ToString.Substring(0, index), sender.Tag.ToString,2)
+        DisplayForms.ShowForm(GetType(Contact2), sender.text.ToString.Substring(0, index), sender.Tag.ToString,RRModule.Candidates)
         ToolStripDropDownButton3.DropDownItems.Remove(sender)
         ' If only the "Clear..." entry is left after the removal, it is removed too, leaving the
         ' drop-down empty.

@@ -74,7 +74,7 @@ Public Class OperativesList
             Cursor.Current = Cursors.WaitCursor
 
             ' Open contact
-            RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1(rowIndex)("Teacher").ToString, BindingSource1(rowIndex)("ContactId").ToString, 2)
+            RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1(rowIndex)("Teacher").ToString, BindingSource1(rowIndex)("ContactId").ToString, RRModule.Candidates)
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         Finally

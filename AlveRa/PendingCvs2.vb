@@ -214,7 +214,7 @@ Public Class PendingCvs2
     Private Sub DataGridView1_Click(sender As Object, e As EventArgs) Handles DataGridView1.DoubleClick
         Try
             Dim selectedRow As Integer = DataGridView1.CurrentRow.Index
-            RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1(selectedRow)("DisplayName").ToString, BindingSource1(selectedRow)("ContactId"), 2)
+            RRdata.DisplayForms.ShowForm(GetType(Contact2), BindingSource1(selectedRow)("DisplayName").ToString, BindingSource1(selectedRow)("ContactId"), RRModule.Candidates)
         Catch ex As Net.Sockets.SocketException
             MessageBox.Show("Data Service not available")
         Catch ex As Exception

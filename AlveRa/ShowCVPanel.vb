@@ -232,7 +232,7 @@ Public Class ShowCVPanel
             ' treated as the new candidate.
             RemoveHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
             AddHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
-            RRdata.DisplayForms.ShowForm(GetType(Contact2), "New Candidate", "", 2)
+            RRdata.DisplayForms.ShowForm(GetType(Contact2), "New Candidate", "", RRModule.Candidates)
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try

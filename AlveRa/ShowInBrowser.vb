@@ -94,7 +94,7 @@ Public Class ShowInBrowser
         ' attachment.
         RemoveHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
         AddHandler RSObjectModel.Application.Documents.OnItemCollectionAdd, AddressOf DocumentAdded
-        RRdata.DisplayForms.ShowForm(GetType(Contact2), "New Candidate", "", 2)
+        RRdata.DisplayForms.ShowForm(GetType(Contact2), "New Candidate", "", RRModule.Candidates)
     End Sub
     Private Sub DocumentAdded(ByVal collection As RSObjectModel.CollectionBase, ByVal e As RSObjectModel.ItemEventArgs)
         Try
