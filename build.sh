@@ -26,8 +26,8 @@ run_tests() {
 }
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
   # now and then Mono's first connection to the display fails, and with it every test, or Mono
-  # crashes (in its font code) before it has failed a test or finished: run again once
-  for _ in 1 2; do
+  # crashes (in its font code) before it has failed a test or finished: run again, up to twice
+  for _ in 1 2 3; do
     out=$(run_tests "$dll")
     if ! grep -q "Could not open display" <<<"$out" && grep -qE "\[FAIL\]|Finished:" <<<"$out"; then break; fi
   done
