@@ -135,16 +135,7 @@ Public Class SMTPMailer
         ' A shared message has no single recipient, so the display-name token gets fixed text.
         message.Subject = EmailItem1.Subject.Replace("{DisplayName}", "Mail Message")
 
-        If EmailItem1.AttachmentsObj IsNot Nothing Then
-            With EmailItem1.AttachmentsObj
-                For Each item As EmailAttachment In .AttachedFiles
-                    Dim attachObj As System.Net.Mail.Attachment
-
-                    attachObj = New System.Net.Mail.Attachment(item.Filename)
-                    message.Attachments.Add(attachObj)
-                Next item
-            End With
-        End If
+        AttachFiles(message)
 
         If EmailItem1.HTMLEditor IsNot Nothing Then
 
@@ -209,6 +200,21 @@ Public Class SMTPMailer
     End Sub
 
     ''' <summary>
+    ''' Adds the item's attached files to mail.
+    ''' </summary>
+    Private Sub AttachFiles(mail As MailMessage)
+        If EmailItem1.AttachmentsObj IsNot Nothing Then
+            With EmailItem1.AttachmentsObj
+                For Each item As EmailAttachment In .AttachedFiles
+                    Dim attachObj As System.Net.Mail.Attachment
+                    attachObj = New System.Net.Mail.Attachment(item.Filename)
+                    mail.Attachments.Add(attachObj)
+                Next item
+            End With
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Truncates to at most len characters, e.g. ("abcdef", 3) gives "abc". An empty or Nothing
     ''' string gives "".
     ''' </summary>
@@ -249,15 +255,7 @@ Public Class SMTPMailer
             message.Body = RecipientObj.BodyPlusEscapeChars(EmailItem1.HTMLEditor.BodyHtml)
         End If
 
-        If EmailItem1.AttachmentsObj IsNot Nothing Then
-            With EmailItem1.AttachmentsObj
-                For Each item As EmailAttachment In .AttachedFiles
-                    Dim attachObj As System.Net.Mail.Attachment
-                    attachObj = New System.Net.Mail.Attachment(item.Filename)
-                    message.Attachments.Add(attachObj)
-                Next item
-            End With
-        End If
+        AttachFiles(message)
 
         bccEmailAddress = String.Empty
 
