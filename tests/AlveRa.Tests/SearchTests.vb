@@ -71,11 +71,7 @@ Public Class SearchTests
         Workspace.Open()
         RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Location) VALUES " &
                                     String.Join(", ", Enumerable.Range(1, 5).Select(Function(i) $"('AC-{i}', 2, 'Al', 'No{i}', 'Al No{i}', 'Acceptville')")))
-        Dim search As New MiniController
-        search.SetSearch(2, True)
-        search.SearchItem("Location", "Equals", "Acceptville", "Properties")
-        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() search.DoSearch(False))))
-        Dim results = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1
+        Dim results = CandidatesIn("Acceptville")
         results.DataGridView1.ClearSelection()
         For i = 1 To 3
             results.DataGridView1.Rows(i).Selected = True
@@ -146,11 +142,7 @@ Public Class SearchTests
         Dialogs.LogIn("Admin", "admin")
         Workspace.Open()
         RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Email, Location) VALUES ('SD-1', 2, 'Sid', 'Day', 'Sid Day', 'sid@example.com', 'Sevendale')")
-        Dim search As New MiniController
-        search.SetSearch(2, True)
-        search.SearchItem("Location", "Equals", "Sevendale", "Properties")
-        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() search.DoSearch(False))))
-        Dim results = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1
+        Dim results = CandidatesIn("Sevendale")
         results.SevenDayCheck = True
         Dim grid = results.DataGridView1
         Dim shown = grid.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)).Select(Function(c) c.FormattedValue).ToList()
@@ -167,11 +159,7 @@ Public Class SearchTests
         Dialogs.LogIn("Admin", "admin")
         Workspace.Open()
         RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Location) VALUES ('BL-1', 2, 'Bea', 'Log', 'Bea Log', 'Logdale')")
-        Dim search As New MiniController
-        search.SetSearch(2, True)
-        search.SearchItem("Location", "Equals", "Logdale", "Properties")
-        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() search.DoSearch(False))))
-        Dim results = CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1
+        Dim results = CandidatesIn("Logdale")
         results.SelectAll()
         Dim seen As New List(Of String)
         Dialogs.Handling(Sub(f)
@@ -206,4 +194,13 @@ Public Class SearchTests
         Dialogs.Answering(Sub() assist.Button2.PerformClick())
         Assert.Equal({"(""Java"") AND (""NOTTINGHAM"")"}, queries)
     End Sub
+
+    ' The results of a candidate search on Location, run as the search editor runs it.
+    Private Function CandidatesIn(location As String) As SearchResults2
+        Dim search As New MiniController
+        search.SetSearch(2, True)
+        search.SearchItem("Location", "Equals", location, "Properties")
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() search.DoSearch(False))))
+        Return CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1
+    End Function
 End Class
