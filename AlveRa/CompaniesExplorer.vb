@@ -348,15 +348,8 @@ Public Class CompaniesExplorer
             ToolStripDropDownButton1.Text = "All HotLists"
             TextBox1.Visible = False
             Cursor.Current = Cursors.WaitCursor
-            Dim sSql As String = String.Format(
-"SELECT Distinct CompanyId, CompanyName, Sector, Location FROM Companies " &
-"INNER JOIN HotLists ON Companies.CompanyId = HotLists.ObjectId " &
-"WHERE (MoreOnFile is null OR MoreOnFile = 'False') AND (HotLists.Type=1)",
-                    RRdata.sLogInName)
-            Dim dt As DataTable = RRdata.DataServer.SQLQuery(sSql)
-            RRdata.dtCompaniesIndex.Clear()
-            RRdata.dtCompaniesIndex.Merge(dt)                                                     'Restricted Security set in XML
-            dt.Dispose()
+            ' Through ShowCompanies, so the access, restricted, team and location filters apply.
+            ShowCompanies("(MoreOnFile is null OR MoreOnFile = 'False') AND CompanyId IN (SELECT ObjectId FROM HotLists WHERE HotLists.Type=1)")
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         Finally

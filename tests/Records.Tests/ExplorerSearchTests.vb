@@ -54,6 +54,18 @@ Public Class ExplorerSearchTests
     End Sub
 
     <Fact>
+    Public Sub AllHotListsLeavesOutRestrictedCompaniesForAUserWithoutRestrictedAccess()
+        RRdata.DataSave.SQLNonQuery("Insert Into Companies (CompanyId, CompanyName, Restricted) Values ('HOT-R1', 'Open Hot Ltd', 'False'), ('HOT-R2', 'Secret Hot Ltd', 'True')")
+        RRdata.DataSave.SQLNonQuery("Insert Into HotLists (HotListId, ObjectId, Username, Type) Values ('HR1', 'HOT-R1', 'Pat', 1), ('HR2', 'HOT-R2', 'Pat', 1)")
+        CType(RSObjectModel.Application.Settings, Settings).AllowRestrictedAccess = False
+        Assert.Empty(Workspace.Answering(Sub() Workspace.Raise(Workspace.Companies, "AllHotListsToolStripMenuItem_Click")))
+        Dim names = Workspace.Companies.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("CompanyName").Value.ToString())
+        Assert.Contains("Open Hot Ltd", names)
+        Assert.DoesNotContain("Secret Hot Ltd", names)
+        Workspace.Raise(Workspace.Companies, "ToolStripMenuItem4_Click") ' back to Company Name, the other tests' search
+    End Sub
+
+    <Fact>
     Public Sub CandidatesAreFoundByTheirThirdEmailAddress()
         RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Email, Email3) Values ('E3-1', 2, 'Third', 'Tess Third', 'tess@one.test', 'tess@third.test'), ('E3-2', 2, 'First', 'Fay First', 'fay@third.test', '')")
         Dim view = Workspace.Contacts
