@@ -100,11 +100,11 @@ Public Class ListContacts
 
             ToolStripLabel2.Text = RSObjectModel.Application.LoginName
 
-            ShowListing()
-
             If Datasource.ContactsTable.Columns.Contains("Restricted") Then
                 hasRestricted = True
             End If
+
+            ShowListing()
 
             If RRdata.PersonalViewsOnly Then ToolStripButton2.Enabled = False
             Return

@@ -160,6 +160,16 @@ Public Class VacancyWorkTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
+    <Fact>
+    Public Sub MyCandidatesLeavesOutRestrictedCandidatesForAUserWithoutRestrictedAccess()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Username, Restricted) Values ('RC-1', 2, 'Kept', 'Rita Kept', 'Admin', 'True')")
+        CType(RSObjectModel.Application.Settings, Settings).AllowRestrictedAccess = False
+        RRdata.DisplayForms.ShowForm(GetType(Listing2), "My Candidates", 2)
+        Dim candidates = Shown(Of ListContacts)(Workspace.Active(Of Listing2)())
+        Assert.DoesNotContain("Rita Kept", candidates.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DisplayName").Value.ToString))
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
     ' Switching My Vacancies to the closed ones and back saves nothing: the salary range that the
     ' list shows in its Segment column is not written to the stored vacancy.
     <Fact>
