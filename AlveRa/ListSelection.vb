@@ -452,9 +452,9 @@ Public Class ListSelection
     Private Sub ToPrivateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToPrivateToolStripMenuItem.Click
         If TreeView1.SelectedNode Is Nothing OrElse TreeView1.SelectedNode.Tag Is Nothing Then Exit Sub
 
-        ' Only list nodes carry a Tag, so Parent is always a group header here. The permission
-        ' checks compare against that header's text.
-        Dim ndtext As String = TreeView1.SelectedNode.Parent.Text
+        ' Only list nodes carry a Tag. The permission checks compare against the node's Name, its
+        ' stored access, as the header's text is renamed for core companies.
+        Dim ndtext As String = TreeView1.SelectedNode.Name
         If ndtext = "Public" Then
             If Not Application.Settings.IsAdministrator Then
                 MessageBox.Show("You must be an Administrator to change Public to Private")

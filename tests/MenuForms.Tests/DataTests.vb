@@ -175,6 +175,30 @@ Public Class DataTests
         Assert.Equal("Admin", RRdata.DataServer.SQLQuery("Select Username From Collections Where ListItemId = 'TL'").Rows(0)(0).ToString)
     End Sub
 
+    ' For a core company the Public group shows as Key Clients; a user who is not the administrator
+    ' still may not move a list out of it.
+    <Theory>
+    <InlineData(False, "You must be an Administrator to change Public to Private")>
+    Public Sub OnlyTheAdministratorMovesAListOutOfKeyClients(archive As Boolean, message As String)
+        Dim settings = CType(RSObjectModel.Application.Settings, Settings)
+        Dim id = "KC" & archive.ToString
+        RRdata.DataSave.SQLNonQuery($"Insert Into Collections (ListItemId, ListId, ListName, ItemType, Username, AccessModifier) Values ('{id}', '{id}', 'Key Firms', 4, 'Admin', 'Public')")
+        RSObjectModel.Application.LoginName = "Sue"
+        RRdata.sLogInName = "Sue"
+        settings.IsCoreCompany = True
+        Try
+            Using lists = Shown(New ListSelection(4))
+                lists.TreeView1.SelectedNode = lists.TreeView1.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).Single(Function(n) CStr(n.Tag) = id)
+                Assert.Equal({message}, Dialogs.Answering(Sub() Call If(archive, lists.ToArchiveToolStripMenuItem, lists.ToPrivateToolStripMenuItem).PerformClick()))
+            End Using
+        Finally
+            settings.IsCoreCompany = False
+            RRdata.sLogInName = "Admin"
+            RSObjectModel.Application.LoginName = "Admin"
+        End Try
+        Assert.Equal("Public", RRdata.DataServer.SQLQuery($"Select AccessModifier From Collections Where ListItemId = '{id}'").Rows(0)(0).ToString)
+    End Sub
+
     ' Company Lists > Select List opens a list of two companies; a click on each row shows its log.
     <Fact>
     Public Sub ACompanyListRowShowsItsCompanysLog()
