@@ -536,7 +536,7 @@ Public Class ListSelection
     Private Sub ToArchiveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToArchiveToolStripMenuItem.Click
         If TreeView1.SelectedNode Is Nothing OrElse TreeView1.SelectedNode.Tag Is Nothing Then Exit Sub
 
-        Dim ndtext As String = TreeView1.SelectedNode.Parent.Text
+        Dim ndtext As String = TreeView1.SelectedNode.Name
         If ndtext = "Public" Then
             If Not Application.Settings.IsAdministrator Then
                 MessageBox.Show("You must be an Administrator to change Public to Archived")

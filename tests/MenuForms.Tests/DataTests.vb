@@ -179,6 +179,7 @@ Public Class DataTests
     ' still may not move a list out of it.
     <Theory>
     <InlineData(False, "You must be an Administrator to change Public to Private")>
+    <InlineData(True, "You must be an Administrator to change Public to Archived")>
     Public Sub OnlyTheAdministratorMovesAListOutOfKeyClients(archive As Boolean, message As String)
         Dim settings = CType(RSObjectModel.Application.Settings, Settings)
         Dim id = "KC" & archive.ToString
