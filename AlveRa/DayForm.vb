@@ -713,7 +713,7 @@ Public Class DayForm
 
             ' With no banner event shown (-1), delete does nothing.
             If Not iCurrentEventIndex = -1 Then
-                If Not (dvEvent(iCurrentEventIndex).Item("Username") = "Admin" And DirectCast(RSObjectModel.Application.Settings, Settings).IsAdministrator) Then
+                If Not (dvEvent(iCurrentEventIndex).Item("Username") = "Admin" And Not DirectCast(RSObjectModel.Application.Settings, Settings).IsAdministrator) Then
                     dvEvent(iCurrentEventIndex).Delete()
                     lbEvent.Visible = False
                     iCurrentEventIndex = -1

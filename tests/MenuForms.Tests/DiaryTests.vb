@@ -195,6 +195,35 @@ Public Class DiaryTests
                        End Sub)
     End Sub
 
+    ' Day View: Delete Event on the administrator's banner event, chosen by another user, leaves it.
+    <Fact>
+    Public Sub OnlyTheAdministratorDeletesTheAdministratorsBannerEvent()
+        InDocumentArea(Sub()
+                           Dim banner As DataRow = RRdata.DiaryData.GetNewEntry
+                           banner("Type") = 1
+                           banner("Username") = "Admin"
+                           banner("ItemDate") = Date.Today
+                           banner("Subject") = "Office shuts at four"
+                           RRdata.DiaryData.DiaryTable.Rows.Add(banner)
+                           Dim diary = CType(RRdata.DisplayForms.ShowForm(GetType(IDEDiary), "Diary"), IDEDiary)
+                           diary.DisplayDay(Date.Today)
+                           Dim day = diary.dayForm1
+                           Assert.Equal("Office shuts at four", day.lbEvent.Text)
+                           Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                           GetType(ContextMenu).GetMethod("OnPopup", flags).Invoke(day.ContextMenu1, {EventArgs.Empty})
+                           RRdata.sLogInName = "Sue"
+                           Try
+                               GetType(DayForm).GetMethod("EventItems", flags).Invoke(day, {day.ContextMenu1.MenuItems(0), EventArgs.Empty})
+                           Finally
+                               RRdata.sLogInName = "Admin"
+                           End Try
+                           Assert.DoesNotContain(banner.RowState, {DataRowState.Deleted, DataRowState.Detached})
+                           banner.Delete()
+                           RRdata.DiaryData.Save()
+                           Assert.Empty(ClosedThroughItsTab(diary))
+                       End Sub)
+    End Sub
+
     Private Shared Function Inside(Of T As Control)(parent As Control) As T
         For Each c As Control In parent.Controls
             Dim found As T = If(TryCast(c, T), Inside(Of T)(c))
