@@ -67,7 +67,7 @@ Partial Public Class DalroNor
                     view.Dispose()
                     Exit Sub
                 End If
-                view.RowFilter = String.Format("Location like '*{0}*'", TextBox12.Text)
+                view.RowFilter = String.Format("Location like '*{0}*'", TextBox12.Text.Replace("'", "''"))
                 If view.Count > 20 Then
                     MessageBox.Show("Too many locations - please refine the filter")
                     view.Dispose()
@@ -178,7 +178,7 @@ Partial Public Class DalroNor
             If Not String.IsNullOrEmpty(TextBox12.Text.Trim) Then
                 ' This needs an exact match on the location text. The first column of the first
                 ' matching row is used as the LocationId for the sub-location filter.
-                Dim _loc = dtLocations.Select(String.Format("Location = '{0}'", TextBox12.Text.Trim))
+                Dim _loc = dtLocations.Select(String.Format("Location = '{0}'", TextBox12.Text.Trim.Replace("'", "''")))
                 If _loc.Count = 0 Then Exit Sub
                 Dim _subloc As New DataView(CustomTables.Tables("SubLocations"))
                 _subloc.RowFilter = String.Format("LocationId = '{0}'", _loc(0)(0).ToString.Trim)

@@ -1,5 +1,6 @@
-' Record jobs that keep what the user typed: Quick Entry's numbers, the company panel's boxes and
-' a client's company chosen with the Company lookup, read back from the data server.
+' Record jobs that keep what the user typed: Quick Entry's numbers, the company panel's boxes,
+' a client's company chosen with the Company lookup, read back from the data server, and a
+' location typed with an apostrophe.
 <Collection("Server")>
 Public Class TypedEntryTests
     Public Sub New(server As ServerFixture)
@@ -48,5 +49,13 @@ Public Class TypedEntryTests
         Workspace.Raise(client.PersonalPanel, "Company_Select", sender:=pick)
         Assert.True(Workspace.CloseActive())
         Assert.Equal(company.Id, Workspace.Stored("Contacts", $"ContactId = '{client.Id}'").Single()("CompanyId"))
+    End Sub
+
+    <Fact>
+    Public Sub ASubLocationIsLookedUpForALocationWithAnApostrophe()
+        Dim client = Workspace.NewContact(1, "Sam", "Stortford")
+        Workspace.Part(Of TextBox)(client.PersonalPanel, "TextBox12").Text = "Bishop's Stortford"
+        Workspace.Raise(client.PersonalPanel, "LinkLabel22_LinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
+        Assert.True(Workspace.CloseActive())
     End Sub
 End Class
