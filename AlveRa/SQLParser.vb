@@ -2,12 +2,14 @@ Imports System.Data.SqlClient
 
 Public Class SQLParser
     ''' <summary>
-    ''' Both collections keep their contents between calls, so each parse adds to earlier results.
+    ''' The names queue keeps its contents between calls, so each parse adds to earlier results;
+    ''' the bracket positions are emptied at the start of each parse, so they are the string's own.
     ''' </summary>
     Dim indexes As New List(Of Integer)
     Dim results As New Queue(Of String)
 
     Public Function ParseString(inputString As String) As Integer
+        indexes.Clear()
         If inputString.IndexOf("[") < 0 Then Return indexes.Count
         indexes.Add(inputString.IndexOf("["))
         Dim i = indexes(0) + 1

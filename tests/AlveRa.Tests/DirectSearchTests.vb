@@ -1,5 +1,6 @@
 ' The e-mailer's Direct Search: the recipients not yet sent to are listed in a Direct DB Search
-' tab, an address added with Add Address among them.
+' tab, an address added with Add Address among them; and the [Name] placeholders of its SQL
+' templates, read by SQLParser.
 <Collection("Server")>
 Public Class DirectSearchTests
     Public Sub New(server As ServerFixture)
@@ -19,5 +20,13 @@ Public Class DirectSearchTests
         Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() emailer.BarButtonItem13.PerformClick())))
         Dim grid = CType(GetType(SQLIssuer).GetProperty("DataGridView1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(RSObjectModel.Application.ActiveDocument.Inspector), DataGridView)
         Assert.Equal({"walk.in@example.com"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Email").Value.ToString))
+    End Sub
+
+    <Fact>
+    Public Sub AParserGivesTheNamesOfEachTemplateItReads()
+        Dim parser As New SQLParser
+        Assert.Equal(2, parser.ParseString("Select * From Contacts Where Town = '[Town]' And Type = '[Type]'"))
+        Assert.Equal(1, parser.ParseString("Where Id = '[Id]'"))
+        Assert.Equal({"Town", "Type", "Id", ""}, Enumerable.Range(0, 4).Select(Function(i) parser.GetNextParam).ToArray)
     End Sub
 End Class
