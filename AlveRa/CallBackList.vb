@@ -1133,12 +1133,13 @@ Public Class CallBackList
 
     ''' <summary>
     ''' Linear search that returns the position in callsTable.Rows, not the grid or binding index,
-    ''' and returns -1 when the id is absent. Surrounding spaces are ignored on both sides.
+    ''' and returns -1 when the id is absent. Surrounding spaces are ignored on both sides. Rows
+    ''' deleted but not yet accepted are counted but not read.
     ''' </summary>
     Private Function FindCallRecord(ByVal Id As String) As Integer
         Dim rowIndex As Integer = 0
         For Each Row As DataRow In callsTable.Rows
-            If String.Equals(Row("DiaryItemId").ToString.Trim, Id.Trim) Then
+            If Row.RowState <> DataRowState.Deleted AndAlso String.Equals(Row("DiaryItemId").ToString.Trim, Id.Trim) Then
                 Return rowIndex
             End If
             rowIndex += 1

@@ -122,6 +122,30 @@ Public Class DiaryTests
                        End Sub)
     End Sub
 
+    ' Call Backs > Clients > Today, two call-backs selected from the bottom up, then Delete answered Yes: both leave the list and the diary.
+    <Fact>
+    Public Sub TwoSelectedCallBacksAreDeletedFromTheListAndTheDiary()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName) Values ('CX1', 1, 'Del One', 'One'), ('CX2', 1, 'Del Two', 'Two')")
+        RRdata.DataSave.SQLNonQuery(String.Format("Insert Into DiaryTable (DiaryItemId, ContactId, Type, Username, Text, ItemDate) Values ('DX1', 'CX1', 3, 'Admin', 'Ring', '{0:yyyy-MM-dd} 08:00:00'), ('DX2', 'CX2', 3, 'Admin', 'Ring', '{0:yyyy-MM-dd} 08:30:00')", Date.Today))
+        InDocumentArea(Sub()
+                           Dim calls = CType(RRdata.DisplayForms.ShowForm(GetType(CallBacks), "Call Backs"), CallBacks)
+                           Dim list = Application.OpenForms.OfType(Of CallBackList).Single
+                           Assert.Empty(Dialogs.Answering(Sub()
+                                                              calls.Controller.SelectClients()
+                                                              calls.Controller.Today()
+                                                          End Sub))
+                           Dim names = Function() list.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("DisplayName").Value)).ToList()
+                           For Each r As DataGridViewRow In list.DataGridView1.Rows.Cast(Of DataGridViewRow).Reverse()
+                               r.Selected = r.Cells("DisplayName").Value.ToString.StartsWith("Del ")
+                           Next
+                           Dialogs.Handling(Sub(box) box.DialogResult = DialogResult.Yes, Sub() calls.Controller.DeleteItem())
+                           Assert.DoesNotContain("Del One", names())
+                           Assert.DoesNotContain("Del Two", names())
+                       End Sub)
+        Assert.All({"DX1", "DX2"}, Sub(id) Assert.Null(RRdata.DiaryData.DiaryTable.Rows.Find(id)))
+        Assert.Equal(0, RRdata.DataServer.SQLQuery("Select DiaryItemId From DiaryTable Where DiaryItemId In ('DX1', 'DX2')").Rows.Count)
+    End Sub
+
     ' Call Backs > Candidates > List All, then Move to Today answered Yes: the candidates' earlier call-backs are today's, each logged.
     <Fact>
     Public Sub MoveToTodayMovesTheCandidatesEarlierCallBacks()
