@@ -220,11 +220,12 @@ Public Class BranchExplorer
                 ToolStripButton1.Enabled = False
             End If
 
-            ' The loop sees only rows that pass whatever filter the ShowTree call above left on
-            ' dvContacts. The last matching client row decides whether the newsletter-off marker
-            ' is shown.
+            ' ShowTree leaves dvContacts filtered to candidates, so the loop's rows are set here as
+            ' the newsletter actions set them. The last matching client row decides whether the
+            ' newsletter-off marker is shown.
             Dim isNewsletterOff As Boolean = False
             ToolStripButton6.Visible = False
+            dvContacts.RowFilter = String.Format("CompanyId = '{0}' AND Descriptor=1", companyId)
             For Each view As DataRowView In dvContacts
                 If CInt(view("Descriptor")) = RRModule.Clients Then
                     If Not view.Row.IsNull("Newsletter") AndAlso String.Equals(companyId, view("CompanyId").ToString) Then

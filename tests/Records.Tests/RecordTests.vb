@@ -125,6 +125,16 @@ Public Class RecordTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
+    ' A company whose client has the newsletter switched off opens with the newsletter-off marker.
+    <Fact>
+    Public Sub ACompanyWithAClientOffTheNewsletterShowsTheMarker()
+        RRdata.DataSave.SQLNonQuery("Insert Into Companies (CompanyId, CompanyName) Values ('NL-C1', 'Quiet Post Ltd')")
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Company, CompanyId, Newsletter) Values ('NL-1', 1, 'Quiet', 'Quinn Quiet', 'Quiet Post Ltd', 'NL-C1', 'false')")
+        RRdata.DisplayForms.ShowForm(GetType(Company2), "Quiet Post Ltd", "NL-C1")
+        Assert.True(Workspace.Active(Of Company2)().OutlookPanelEx1.Controls.OfType(Of BranchExplorer).Single().ToolStripButton6.Available)
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
     <Fact>
     Public Sub APlacementIsRecordedAndTheVacancyClosed()
         Dim candidate = Workspace.NewContact(2, "Paul", "Placed")
