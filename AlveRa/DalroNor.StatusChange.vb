@@ -149,10 +149,9 @@ Partial Public Class DalroNor
 
             If TextBox14.Text.Trim.ToLower = "active" And dvContacts(1) = 2 Then
                 Dim dr As DataRow = ds.Tables("Candidates").Rows.Find(sContactId)
-                ' With no candidate row found the handler returns here, so the setting 198,
-                ' setting 52 and Placed steps below do not run.
-                If dr Is Nothing Then Exit Sub
-                dr("Placed") = False
+                ' With no candidate row found there is no Placed flag to clear, and the steps
+                ' below still run, detaching this handler from the shared menu among them.
+                If dr IsNot Nothing Then dr("Placed") = False
             End If
 
             If TextBox14.Text.Trim.ToLower.StartsWith("left company") And CInt(dvContacts(1)) = 1 Then CheckBox4.Checked = False

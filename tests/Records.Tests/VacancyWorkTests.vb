@@ -170,6 +170,22 @@ Public Class VacancyWorkTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
+    ' My Candidates, a candidate stored as a Contacts row alone (as a parsed CV is) clicked and Active
+    ' picked from its Status link's menu: the status change is dated.
+    <Fact>
+    Public Sub ACandidateSetActiveInMyCandidatesHasItsStatusChangeDated()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Username, ContactStatus) Values ('ST-1', 2, 'Status', 'Stan Status', 'Admin', 'Passive')")
+        RRdata.DisplayForms.ShowForm(GetType(Listing2), "My Candidates", 2)
+        Dim candidates = Shown(Of ListContacts)(Workspace.Active(Of Listing2)())
+        candidates.DataGridView1.ClearSelection()
+        candidates.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("DisplayName").Value.ToString = "Stan Status").Selected = True
+        Workspace.Raise(candidates, "DataGridview1_Click")
+        Dim personal = Shown(Of DalroNor)(Workspace.Active(Of Listing2)())
+        Workspace.Raise(personal, "Users5_Click", sender:=personal.ContextMenu1.MenuItems.Add("Active"))
+        Assert.Equal(Date.Today, CType(RSObjectModel.Application.ActiveDocument.DataObject, BusinessComponent).ContactsTable.Rows.Find("ST-1")("DateStatusChanged"))
+        Workspace.Answering(Sub() Workspace.CloseActive())
+    End Sub
+
     ' Switching My Vacancies to the closed ones and back saves nothing: the salary range that the
     ' list shows in its Segment column is not written to the stored vacancy.
     <Fact>
