@@ -292,7 +292,7 @@ Public Class CompanyVacancies
                 sReference = "Vacancy Closed for " & BindingSource1(index)("JobTitle").ToString.Replace("'", "''") & ". Reason for vacancy closure: " + f.Reason
                 sNotes = f.Notes.trim
                 sProgressStage = f.Reason
-                BindingSource1(index)("ProgressStage") = f.Reason
+                If Datasource.VacanciesTable.Columns.Contains("ProgressStage") Then BindingSource1(index)("ProgressStage") = f.Reason
             Else
                 f.Dispose()
                 Exit Sub

@@ -36,4 +36,21 @@ Public Class VacancyDeleteTests
         Assert.Equal("Night shifts only", Workspace.Stored("Vacancies", $"JobNumber = '{job}'").Single()("VacancyDetails").ToString)
         Assert.True(Workspace.CloseActive())
     End Sub
+
+    <Fact>
+    Public Sub AVacancyClosedWhereTheTableHasNoProgressStageIsClosed()
+        Dim job = Workspace.NewVacancy("Closure Works", "Closer")
+        Workspace.Companies.TextBox1.Text = "Closure Works"
+        Workspace.Raise(Workspace.Companies, "TextBox1_KeyUp", Workspace.Enter())
+        Workspace.Raise(Workspace.Companies, "DataGridView1_KeyDown", Workspace.Enter())
+        Dim window = Workspace.Active(Of Company2)()
+        ' a Vacancies table without the ProgressStage column, as some databases have
+        window.DataSource.VacanciesTable.Columns.Remove("ProgressStage")
+        ' the vacancy picked on the Vacancies tab, Close chosen and the reason dialog confirmed
+        Dim vacancies = Workspace.Part(Of Control)(window, "CompanyVacancies")
+        Workspace.Part(Of DataGridView)(vacancies, "DataGridView1").Rows(0).Selected = True
+        Assert.Empty(Workspace.Answering(Sub() Workspace.Raise(vacancies, "ToolStripMenuItem2_Click"), DialogResult.OK))
+        Assert.True(Workspace.CloseActive())
+        Assert.Equal(1, CInt(Workspace.Stored("Vacancies", $"JobNumber = '{job}'").Single()("Status")))
+    End Sub
 End Class
