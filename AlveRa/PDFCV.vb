@@ -255,10 +255,9 @@ Public Class PDFCV
             j.EndEdit()
             If Not String.IsNullOrEmpty(ref) Then
                 Dim arow As DataRow()
-                ' Only the new summary row is kept. Every other type-63 row in the table is marked
-                ' deleted, whichever contact it belongs to. If MakeAttachment returned Nothing,
-                ' the old rows stay.
-                arow = Datasource.AttachmentsTable.Select("AttachmentType=63")
+                ' Only the new summary row is kept. Every other type-63 row of this contact is
+                ' marked deleted. If MakeAttachment returned Nothing, the old rows stay.
+                arow = Datasource.AttachmentsTable.Select(String.Format("Id = '{0}' AND AttachmentType = 63", contactId))
                 Dim a As DataRow
                 For Each a In arow
                     If Not String.Equals(a(0).ToString, ref) Then

@@ -135,4 +135,22 @@ Public Class Contact2020Tests
         Assert.Equal("Head Analyst", Desk.Query("Select JobTitle From Contacts Where ContactId = 'S1'").Rows(0)(0))
         Assert.Null(Desk.Window("S1"))
     End Sub
+
+    <Fact>
+    Public Sub AddingACVSummaryKeepsAnotherContactsSummary()
+        Desk.AddContact("V1", 2, "Val Vitae")
+        RRdata.DataSave.SQLNonQuery("Insert Into Attachments (AttachmentId, Id, Type, AttachmentType, Ref) Values ('VS2', 'V2', 0, 63, 'CVSummaries\V2.pdf')")
+        Dim form = Desk.OpenContact("V1", "Val Vitae")
+        Click(form, 11)
+        ' another contact's summary among the record's attachments
+        Dim data = CType(RSObjectModel.Application.Documents.Cast(Of RSObjectModel.Document).Single(Function(d) d.Inspector Is form).DataObject, BusinessComponent)
+        data.GetAttachments("Id = 'V2'")
+        Dim cv = IO.Path.Combine(server.Folder, "Val Vitae.pdf")
+        Dim builder As New UglyToad.PdfPig.Writer.PdfDocumentBuilder
+        builder.AddPage(UglyToad.PdfPig.Content.PageSize.A4).AddText("Val Vitae", 12, New UglyToad.PdfPig.Core.PdfPoint(25, 700), builder.AddStandard14Font(UglyToad.PdfPig.Fonts.Standard14Fonts.Standard14Font.Helvetica))
+        IO.File.WriteAllBytes(cv, builder.Build())
+        CType(Desk.Part(form, "PDFCV"), PDFCV).AddPDFToTab(cv, "")
+        Assert.Single(data.AttachmentsTable.Select("Id = 'V1' AND AttachmentType = 63"))
+        Assert.Single(data.AttachmentsTable.Select("AttachmentId = 'VS2'"))
+    End Sub
 End Class
