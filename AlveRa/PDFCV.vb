@@ -314,7 +314,7 @@ Public Class PDFCV
 
     Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
         ' Marks current cv file attachment as ready to delete
-        Dim attA As DataRow() = Datasource.AttachmentsTable.Select("AttachmentType=63")
+        Dim attA As DataRow() = Datasource.AttachmentsTable.Select(String.Format("Id = '{0}' AND AttachmentType = 63", contactId))
         For Each attRow As DataRow In attA
             attRow.Delete()
 

@@ -137,7 +137,7 @@ Public Class Contact2020Tests
     End Sub
 
     <Fact>
-    Public Sub AddingACVSummaryKeepsAnotherContactsSummary()
+    Public Sub AddingOrDeletingACVSummaryKeepsAnotherContactsSummary()
         Desk.AddContact("V1", 2, "Val Vitae")
         RRdata.DataSave.SQLNonQuery("Insert Into Attachments (AttachmentId, Id, Type, AttachmentType, Ref) Values ('VS2', 'V2', 0, 63, 'CVSummaries\V2.pdf')")
         Dim form = Desk.OpenContact("V1", "Val Vitae")
@@ -151,6 +151,10 @@ Public Class Contact2020Tests
         IO.File.WriteAllBytes(cv, builder.Build())
         CType(Desk.Part(form, "PDFCV"), PDFCV).AddPDFToTab(cv, "")
         Assert.Single(data.AttachmentsTable.Select("Id = 'V1' AND AttachmentType = 63"))
+        Assert.Single(data.AttachmentsTable.Select("AttachmentId = 'VS2'"))
+        ' Delete PDF CV File drops this contact's summary alone
+        CType(Desk.Part(form, "PDFCV"), PDFCV).ToolStripButton4.PerformClick()
+        Assert.Empty(data.AttachmentsTable.Select("Id = 'V1' AND AttachmentType = 63"))
         Assert.Single(data.AttachmentsTable.Select("AttachmentId = 'VS2'"))
     End Sub
 End Class
