@@ -79,7 +79,7 @@ Public Class CustomerList
                     End If
             End Select
 
-            Dim RowInd = DataGridView1.SelectedRows(0).Index
+            Dim RowInd = e.Row.Index
             Controller.CustomersModel.OnClientDeleted(BindingSource1(RowInd)(0).ToString)
             e.Cancel = False
             BindingSource1.EndEdit()

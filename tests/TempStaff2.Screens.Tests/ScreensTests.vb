@@ -150,6 +150,29 @@ Public Class ScreensTests
         End Using
     End Sub
 
+    ' Of two selected clients, the row the grid deletes (UserDeletingRow, raised first for the other
+    ' of them than the first in SelectedRows, as .NET's grid does) is the client taken off the list.
+    <Fact>
+    Public Sub DeletingASelectedClientRowTakesThatClientOffTheList()
+        For Each c In {("C8", "Bay Builders"), ("C9", "Cove Carpentry")}
+            Seed("Contacts", "ContactId", c.Item1, "Descriptor", 1, "DisplayName", c.Item2 & " Contact", "Company", c.Item2)
+            Seed("Collections", "ListItemId", "L" & c.Item1, "ListName", "Temp Clients", "ObjectId", c.Item1, "ItemType", 0, "Username", "Admin")
+        Next
+        Using main As TempsMain = Start()
+            Dim grid As DataGridView = Ctl(Of DataGridView)(Ctl(Of SplitContainer)(main, "SplitContainer2").Panel2.Controls.OfType(Of CustomerList).Single(), "DataGridView1")
+            grid.ClearSelection()
+            For Each row As DataGridViewRow In grid.Rows
+                row.Selected = {"Bay Builders", "Cove Carpentry"}.Contains(CStr(row.Cells("Company").Value))
+            Next
+            Dim deleted As DataGridViewRow = grid.SelectedRows(1)
+            Dim kept As String = CStr(grid.SelectedRows(0).Cells("ContactId").Value)
+            Dim e As New DataGridViewRowCancelEventArgs(deleted)
+            GetType(DataGridView).GetMethod("OnUserDeletingRow", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {e})
+            Assert.False(e.Cancel)
+            Assert.Equal({"C1", kept}, Query("Select ObjectId From Collections Where ListName='Temp Clients' Order By ObjectId").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+        End Using
+    End Sub
+
     ' Operatives > Delete Calendar Booking asks, as the calendar's own button does, about the booking
     ' on the day pressed in the calendar on screen: No keeps it, Yes removes its rows. Another
     ' operative's calendar, open behind it with its booked day pressed, keeps its booking.
