@@ -8,10 +8,11 @@ Public Class OpSummaryControl
     Private sqlLine2 As String = " FROM Contracts2 INNER JOIN"
     Private sqlLine4 As String = " Contacts On Contacts.contactid=contracts2.operativeId"
     ''' <summary>
-    ''' {1} is the week's last day and {2} is its first day. A contract counts if it starts by the
-    ''' end of the last day and is open-ended, has no end date, or ends on or after the first day.
+    ''' {0} is the user pattern, {1} is the week's last day and {2} is its first day. A contract
+    ''' counts if its user matches, it starts by the end of the last day and it is open-ended, has
+    ''' no end date, or ends on or after the first day.
     ''' </summary>
-    Private sqlLine5 As String = " WHERE (Contracts2.StartDate <= '{1}T23:59:59') AND (EndDate = '2000-01-01' OR EndDate is Null OR EndDate >= '{2}T00:00:00')"
+    Private sqlLine5 As String = " WHERE (Contracts2.StartDate <= '{1}T23:59:59') AND (EndDate = '2000-01-01' OR EndDate is Null OR EndDate >= '{2}T00:00:00') AND (Contracts2.Username LIKE '{0}')"
     Private sqlCommand As New StringBuilder
 
 
@@ -55,7 +56,7 @@ Public Class OpSummaryControl
         If controller.ShowAllAvailableOperatives Then
             userID = "%"
         Else
-            userID = controller.CurrentUser & "%"
+            userID = SqlText(controller.CurrentUser) & "%"
         End If
 
 

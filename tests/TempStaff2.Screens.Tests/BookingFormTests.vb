@@ -20,13 +20,18 @@ Public Class BookingFormTests
         Return Opened(Of ContractForm)()
     End Function
 
+    ' Another user's booking stays out while all operatives are not shown.
     <Fact>
     Public Sub TheSummaryListsTheOperativesOfTheWeek()
         SeedBooking("OS1", "T3", 10D)
+        Seed("Contacts", "ContactId", "T7", "Descriptor", 2, "DisplayName", "Olga Other")
+        Seed("Contracts2", "ContractId", "OS2", "CompanyId", "CO1", "CompanyName", "Acme Ltd", "OperativeId", "T7", "Description", "Welder",
+             "StartDate", Monday, "EndDate", Monday.AddDays(4), "Username", "Bob")
         Using Start()
             Assert.Empty(Dialogs.Answering(Sub() ControllerObj.ShowSummary()))
             Dim grid As DataGridView = Ctl(Of DataGridView)(Opened(Of OpSummary)(), "DataGridView1")
             Assert.Contains(grid.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells("DisplayName").Value.ToString = "Terry Hand" AndAlso r.Cells("startdate").Value IsNot Nothing)
+            Assert.DoesNotContain(grid.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells("DisplayName").Value.ToString = "Olga Other")
         End Using
     End Sub
 
