@@ -566,13 +566,14 @@ Public Class ContactNotes
 
             ' Single quotes are doubled because the text is built straight into the SQL string.
             rtf = RichTextBox1.Rtf.Replace("'", "''")
-            ' Update or insert is chosen from what the last GetNotes found for this record.
+            ' Update or insert is chosen from whether the last GetNotes found this record's row or
+            ' an earlier save here inserted it.
             If hasNotesRecord Then
                 updateString = String.Format("Update Notes Set Text='{0}' Where NotesId='{1}'", rtf, notesId.Replace("'", "''"))
             Else
-                updateString = String.Format("Insert Into Notes (NotesId, ContactId, Text) Values ('{0}','{1}', '{2}')", notesId.Replace("'", "''"), notesId.Replace("'", "''"), rtf)
+                updateString = String.Format("Insert Into Notes (NotesId, ContactId, Text) Values ('{0}','{1}', '{2}')", notesId.Replace("'", "''"), keyId.Replace("'", "''"), rtf)
             End If
-            RRdata.DataSave.SQLNonQuery(updateString)
+            If RRdata.DataSave.SQLNonQuery(updateString) Then hasNotesRecord = True
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)

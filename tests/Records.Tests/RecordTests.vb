@@ -135,6 +135,39 @@ Public Class RecordTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
+    ' Where the notes live in the Notes table (setting 271 on a site's own database), a company's
+    ' About notes saved twice hold the second text in the one row kept under the company.
+    <Fact>
+    Public Sub ACompanysAboutNotesSavedTwiceKeepTheSecondText()
+        Dim settings = CType(RSObjectModel.Application.Settings, Settings)
+        Dim notesTable = RRdata.dtSettings.NewRow
+        notesTable("SettingsId") = "NT-S1"
+        notesTable("Id") = 271
+        RRdata.dtSettings.Rows.Add(notesTable)
+        notesTable.AcceptChanges()
+        settings.IsExpressDatabase = True
+        Try
+            RRdata.DataSave.SQLNonQuery("Insert Into Companies (CompanyId, CompanyName) Values ('NT-C1', 'Noted Ltd')")
+            RRdata.DisplayForms.ShowForm(GetType(Company2), "Noted Ltd", "NT-C1")
+            Dim window = Workspace.Active(Of Company2)()
+            Dim page = window.TabControl1.TabPages.Item("About")
+            page.Selected = True
+            Dim notes = Workspace.Part(Of RichTextBox)(page.Control, "RichTextBox1")
+            Dim explorer = window.OutlookPanelEx1.Controls.OfType(Of BranchExplorer).Single()
+            For Each typed In {"Founded 1990", "Founded 1990, moved 2020"}
+                notes.Text = typed
+                Workspace.Answering(Sub() Workspace.Raise(explorer, "ToolStripButton1_Click"))
+            Next
+            Dim row = Workspace.Stored("Notes", "NotesId = 'XNT-C1'").Single()
+            Assert.Equal("NT-C1", row("ContactId"))
+            Assert.Contains("moved 2020", row("Text").ToString)
+            Assert.True(Workspace.CloseActive())
+        Finally
+            settings.IsExpressDatabase = False
+            RRdata.dtSettings.Rows.Remove(notesTable)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub APlacementIsRecordedAndTheVacancyClosed()
         Dim candidate = Workspace.NewContact(2, "Paul", "Placed")
