@@ -28,7 +28,7 @@ Public Class Log
     Public Sub New()
         LogDate = System.DateTime.Now
         ShortUser = RSObjectModel.Application.ShortUser
-        UserId = UserId
+        UserId = RRdata.userId
         icon1 = Icon
         tag1 = 0
         SetMonthFolder()
@@ -41,7 +41,7 @@ Public Class Log
     Public Sub New(ItemId As String, tp As Integer, icon As Integer)
         LogDate = System.DateTime.Now
         ShortUser = RSObjectModel.Application.ShortUser
-        UserId = UserId
+        UserId = RRdata.userId
         icon1 = icon
         tag1 = 0
         Dim itm As New LogParams(RSObjectModel.Application.Factory.GetStringKey, ItemId, tp)

@@ -234,6 +234,18 @@ Public Class RecordTests
         Assert.Equal("Registered by phone", Saved("LogItems", logId, "Subject"))
     End Sub
 
+    ' A new log written in LogItem2 is saved under the user logged in.
+    <Fact>
+    Public Sub LogItem2SavesANewLogUnderTheUser()
+        Dialogs.LogIn("Admin", "admin")
+        Using dialog As New LogItem2("C-NEWLOG", True, "Log Test")
+            dialog.Show()
+            dialog.TextBox1.Text = "Rang about the role"
+            dialog.Button1.PerformClick()
+        End Using
+        Assert.Equal({"U1"}, RRdata.DataServer.SQLQuery("Select UserId From LogItems Where ItemId = 'C-NEWLOG'").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+    End Sub
+
     <Fact>
     Public Sub TwitterAccountNeedsATokenAndJoinsTheLookups()
         Dim services As DataTable = CType(RSObjectModel.Application.CustomTables, DataSet).Tables("Services")
