@@ -412,8 +412,8 @@ Partial Public Class Form1
         Catch sx As Net.Sockets.SocketException ''14
             'Communication probably lost to remote server
             MessageBox.Show("Cannot connect to the server - RS will close")
-        Catch
-            'End now gets a dialog from RS to confirm - do not output any text from running program (screen is dark to user!)
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         Finally
             Cursor.Current = Cursors.Default
         End Try
