@@ -606,6 +606,9 @@ Public Class CallBackList
             If e.RowIndex < 0 Or e.ColumnIndex < 0 Then Exit Sub
             If Not RRdata.DiaryData.DiaryTable.Columns.Contains("TaskCompleted") Then Exit Sub
             If DataGridView1.Columns(e.ColumnIndex).HeaderText = "Called" Then
+                ' Under period 6's uncalled-only filter the change drops a called row from the view,
+                ' so e.RowIndex then points at another row; the clicked row is kept for what follows.
+                Dim callRow As DataRowView = CType(BindingSource1(e.RowIndex), DataRowView)
                 ' A DBNull flag is set to False in the list rather than toggled.
                 If BindingSource1(e.RowIndex).Item("TaskCompleted") Is DBNull.Value Then
                     BindingSource1(e.RowIndex).Item("TaskCompleted") = (False)
@@ -615,7 +618,7 @@ Public Class CallBackList
                 BindingSource1.EndEdit()
 
                 Dim Record As DataRow
-                Record = RRdata.DiaryData.DiaryTable.Rows.Find(BindingSource1(e.RowIndex).Item("DiaryItemId"))
+                Record = RRdata.DiaryData.DiaryTable.Rows.Find(callRow.Item("DiaryItemId"))
                 If Not Record Is Nothing Then
                     If Record("TaskCompleted") Is DBNull.Value Then
                         Record.Item("TaskCompleted") = False
@@ -625,8 +628,8 @@ Public Class CallBackList
                     Record.AcceptChanges()
                 End If
                 RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format("Update DiaryTable Set TaskCompleted = '{0}' Where DiaryItemId = '{1}'",
-                                          CBool(BindingSource1(e.RowIndex).Item("TaskCompleted")),
-                                          SqlEscape(BindingSource1(e.RowIndex).Item("DiaryItemId"))))
+                                          CBool(callRow.Item("TaskCompleted")),
+                                          SqlEscape(callRow.Item("DiaryItemId"))))
                 GroupCalledRecords()
             End If
 

@@ -146,6 +146,26 @@ Public Class DiaryTests
         Assert.Equal(0, RRdata.DataServer.SQLQuery("Select DiaryItemId From DiaryTable Where DiaryItemId In ('DX1', 'DX2')").Rows.Count)
     End Sub
 
+    ' Call Backs > Clients > Overdue, then a click on the first row's Called cell: that call-back is marked called, the next stays uncalled.
+    <Fact>
+    Public Sub ACalledClickUnderOverdueMarksTheClickedCallBack()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName) Values ('CO1', 1, 'Ov One', 'One'), ('CO2', 1, 'Ov Two', 'Two')")
+        RRdata.DataSave.SQLNonQuery(String.Format("Insert Into DiaryTable (DiaryItemId, ContactId, Type, Username, Text, ItemDate, TaskCompleted) Values ('DO1', 'CO1', 3, 'Admin', 'Ring', '{0:yyyy-MM-dd} 08:00:00', 0), ('DO2', 'CO2', 3, 'Admin', 'Ring', '{0:yyyy-MM-dd} 09:00:00', 0)", Date.Today.AddDays(-1)))
+        InDocumentArea(Sub()
+                           Dim calls = CType(RRdata.DisplayForms.ShowForm(GetType(CallBacks), "Call Backs"), CallBacks)
+                           Dim list = Application.OpenForms.OfType(Of CallBackList).Single
+                           Assert.Empty(Dialogs.Answering(Sub()
+                                                              calls.Controller.SelectClients()
+                                                              calls.Controller.Overdue()
+                                                          End Sub))
+                           Dim called = list.DataGridView1.Columns("TaskCompleted").Index
+                           Assert.Empty(Dialogs.Answering(Sub() GetType(CallBackList).GetMethod("DataGridView1_CellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {list.DataGridView1, New DataGridViewCellEventArgs(called, 0)})))
+                       End Sub)
+        Assert.Equal({True, False}, {"DO1", "DO2"}.Select(Function(id) CBool(RRdata.DiaryData.DiaryTable.Rows.Find(id)("TaskCompleted"))))
+        Assert.Equal({True, False}, RRdata.DataServer.SQLQuery("Select TaskCompleted From DiaryTable Where DiaryItemId In ('DO1', 'DO2') Order By DiaryItemId").Rows.Cast(Of DataRow).Select(Function(r) CBool(r(0))))
+        RRdata.DataSave.SQLNonQuery("Delete From DiaryTable Where DiaryItemId In ('DO1', 'DO2')")
+    End Sub
+
     ' Call Backs > Candidates > List All, then Move to Today answered Yes: the candidates' earlier call-backs are today's, each logged.
     <Fact>
     Public Sub MoveToTodayMovesTheCandidatesEarlierCallBacks()
