@@ -133,13 +133,13 @@ Public Class CompanyVacancies
         '=================================================================================
         'If this is first time through then need to run the Setup to initialise everything
         If Not bAlReadySetup Then
-            sCompanyId = Id
             ' The first open event decides the mode. In company mode, contact events are ignored
             ' from here on, and clientId stays unset.
             RemoveHandler Datasource.OnOpenContact, AddressOf OnOpenContact
             SetUp()
             bAlReadySetup = True
         End If
+        sCompanyId = Id
         '=================================================================================
         Datasource.FindCompany(Id)
         Me.BindingSource1.Filter = String.Format("Status = 0 AND CompanyId = '{0}'", Id) 'show only those coming up

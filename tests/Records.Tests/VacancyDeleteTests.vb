@@ -53,4 +53,21 @@ Public Class VacancyDeleteTests
         Assert.True(Workspace.CloseActive())
         Assert.Equal(1, CInt(Workspace.Stored("Vacancies", $"JobNumber = '{job}'").Single()("Status")))
     End Sub
+
+    <Fact>
+    Public Sub AllVacanciesAfterSteppingToAnotherCompanyListsThatCompanys()
+        Workspace.NewVacancy("First Step Ltd", "Stepper")
+        Dim job = Workspace.NewVacancy("Second Step Ltd", "Strider")
+        Workspace.Companies.TextBox1.Text = "First Step Ltd"
+        Workspace.Raise(Workspace.Companies, "TextBox1_KeyUp", Workspace.Enter())
+        Workspace.Raise(Workspace.Companies, "DataGridView1_KeyDown", Workspace.Enter())
+        Dim window = Workspace.Active(Of Company2)()
+        ' the explorer's Next company button in the same window, then All Vacancies on the Vacancies tab
+        Dim nextId = Workspace.Stored("Vacancies", $"JobNumber = '{job}'").Single()("CompanyId").ToString
+        Assert.Empty(Workspace.Answering(Sub() GetType(Company2).GetMethod("NextCompany", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(window, {nextId})))
+        Dim vacancies = Workspace.Part(Of Control)(window, "CompanyVacancies")
+        Workspace.Raise(vacancies, "ShowAllToolStripMenuItem_Click")
+        Assert.Equal({"Strider"}, Workspace.Part(Of DataGridView)(vacancies, "DataGridView1").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("JobTitle").Value.ToString))
+        Assert.True(Workspace.CloseActive())
+    End Sub
 End Class
