@@ -94,7 +94,7 @@ Public Class BranchExplorer
         showCandidates = RSObjectModel.Application.Settings.ShowCandidatesInCompany
         TreeControl2.AllowDrop = True
 
-        ' Attached here rather than in the constructor, and CloseDown does not detach it.
+        ' Attached here rather than in the constructor; CloseDown detaches it with the others.
         AddHandler DataSource.OnCompanyStatusChanged, AddressOf OnCompanyStatusChanged
     End Sub
     Private Sub OnUIStyleSelected(source As Object, e As RSObjectModel.StringArgs)
@@ -1011,6 +1011,7 @@ Public Class BranchExplorer
 
             RemoveHandler DataSource.OnOpenCompany, AddressOf OnOpen
             RemoveHandler DataSource.OnReShow, AddressOf ShowTree
+            RemoveHandler DataSource.OnCompanyStatusChanged, AddressOf OnCompanyStatusChanged
 
             RemoveHandler Me.Controller.ItemAdded, AddressOf OnItemAdded
             RemoveHandler Me.Controller.ShowCompanyTree, AddressOf ShowTree

@@ -168,6 +168,16 @@ Public Class RecordTests
         End Try
     End Sub
 
+    ' A company window closed: a later status change on its data no longer reaches the closed explorer.
+    <Fact>
+    Public Sub AClosedCompanysExplorerNoLongerTakesItsStatusChanges()
+        RRdata.DataSave.SQLNonQuery("Insert Into Companies (CompanyId, CompanyName) Values ('SC-C1', 'Shut Case Ltd')")
+        RRdata.DisplayForms.ShowForm(GetType(Company2), "Shut Case Ltd", "SC-C1")
+        Dim data = Workspace.Active(Of Company2)().DataSource
+        Assert.True(Workspace.CloseActive())
+        data.CompanyStatusChanged("Ceased")
+    End Sub
+
     <Fact>
     Public Sub APlacementIsRecordedAndTheVacancyClosed()
         Dim candidate = Workspace.NewContact(2, "Paul", "Placed")
