@@ -193,13 +193,14 @@ Partial Public Class SearchResults2
         End If
 
         Dim accountId As Integer = 0
+        Dim isDefault As Integer = 0
         ' Setting 132 for this account name holds the e-shot account id in StrValue2.
         Dim settingsFilter As String = String.Format("Id=132 And StrValue1='{0}'", accountName)
         Dim stngs() As DataRow = RRdata.dtSettings.Select(settingsFilter)
         If stngs.Length > 0 Then
             accountId = stngs(0)("StrValue2").ToString
+            isDefault = CInt(stngs(0)("IntValue1").ToString)
         End If
-        Dim isDefault As Integer = CInt(stngs(0)("IntValue1").ToString)
 
         'Get the API key
         settingsFilter = String.Format("Id=250 And StrValue1='{0}'", accountName)

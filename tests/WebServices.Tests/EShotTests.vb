@@ -145,6 +145,20 @@ Public Class EShotTests
                      services.Read("eshot-export.csv").Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).OrderBy(Function(s) s))
     End Sub
 
+    ' Create CSV for an account name that has no E-Shot setting (no account id) still writes the file.
+    <Fact>
+    Public Sub TheCsvVariantNeedsNoAccountSetting()
+        Dim documents As String = RRdata.sMyDocs
+        RRdata.sMyDocs = services.Folder
+        gui.BarEditItem8.EditValue = "Other"
+        Try
+            Assert.Equal({"File " & services.Folder & "\eshot-other.csv created"}, Run(Sub() gui.BarButtonItem42.PerformClick(), False, "Other list", "eshot-other"))
+        Finally
+            RRdata.sMyDocs = documents
+        End Try
+        Assert.Contains("ann@example.com,Ann,O_Neil", services.Read("eshot-other.csv"))
+    End Sub
+
     ' dotdigital's Upload (SearchGUI) makes the address book on the first upload to a new name and
     ' sends it the selected contacts, each one logged; a second upload to the name reuses the book.
     <Fact>
