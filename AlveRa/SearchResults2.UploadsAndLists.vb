@@ -195,7 +195,7 @@ Partial Public Class SearchResults2
         Dim accountId As Integer = 0
         Dim isDefault As Integer = 0
         ' Setting 132 for this account name holds the e-shot account id in StrValue2.
-        Dim settingsFilter As String = String.Format("Id=132 And StrValue1='{0}'", accountName)
+        Dim settingsFilter As String = String.Format("Id=132 And StrValue1='{0}'", accountName.Replace("'", "''"))
         Dim stngs() As DataRow = RRdata.dtSettings.Select(settingsFilter)
         If stngs.Length > 0 Then
             accountId = stngs(0)("StrValue2").ToString
@@ -203,7 +203,7 @@ Partial Public Class SearchResults2
         End If
 
         'Get the API key
-        settingsFilter = String.Format("Id=250 And StrValue1='{0}'", accountName)
+        settingsFilter = String.Format("Id=250 And StrValue1='{0}'", accountName.Replace("'", "''"))
         stngs = RRdata.dtSettings.Select(settingsFilter)
         If stngs.Length > 0 Then
             authCode = stngs(0)("StrValue2").ToString

@@ -159,6 +159,25 @@ Public Class EShotTests
         Assert.Contains("ann@example.com,Ann,O_Neil", services.Read("eshot-other.csv"))
     End Sub
 
+    ' An account whose name holds an apostrophe is found in the settings: the upload goes to its account id.
+    <Fact>
+    Public Sub AnAccountNameWithAnApostropheFindsItsSetting()
+        Dim account As DataRow = RRdata.dtSettings.NewRow()
+        account("SettingsId") = "ES2"
+        account("Id") = 132
+        account("StrValue1") = "Jo's"
+        account("StrValue2") = "2"
+        account("IntValue1") = 0
+        RRdata.dtSettings.Rows.Add(account)
+        gui.BarEditItem8.EditValue = "Jo's"
+        Try
+            Assert.Equal({"Uploaded OK"}, Run(Sub() gui.BarButtonItem25.PerformClick(), True, "Jo list"))
+        Finally
+            RRdata.dtSettings.Rows.Remove(account)
+        End Try
+        Assert.Equal(2, CInt(Uploads().Last()("SubaccountID")))
+    End Sub
+
     ' dotdigital's Upload (SearchGUI) makes the address book on the first upload to a new name and
     ' sends it the selected contacts, each one logged; a second upload to the name reuses the book.
     <Fact>
