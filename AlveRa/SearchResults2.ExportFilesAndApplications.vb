@@ -240,8 +240,8 @@ Partial Public Class SearchResults2
 
             ' Leave export file
             MessageBox.Show("Contacts exported to " & SaveFileDialog1.FileName)
-        Catch
-
+        Catch exc As Exception
+            MessageBox.Show("Export to Outlook CSV " & exc.ToString)
         End Try
     End Sub
 
