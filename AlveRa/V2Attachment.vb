@@ -492,8 +492,8 @@ Public Class V2Attachment
                 newRow("Text") = CStr(RRdata.DataServer.GetItem("Contacts", ddItems(0), "Email"))
             End If
             newRow.EndEdit()
+            ' ShowAttachments attaches ListChanged again as it ends.
             ShowAttachments()
-            AddHandler dvAttached.ListChanged, AddressOf ListChanged
             ' MenuItem7 stores this returned key as the note's ContactId, tying the note to the
             ' attachment.
             Return CType(newRow(0), String)

@@ -4,6 +4,7 @@ Imports System.Reflection
 ' Attachments: the administrator removes a contact's attachment (Remove on its Attachments tab),
 ' and it is gone once the contact is saved; in the record's narrow pane the toolbar's CVs sit in
 ' its overflow (»), and Make CV public picked there leaves no drop-down open over the screen.
+' A company's Attachments tab lists what is dropped on it.
 <Collection("Server")>
 Public Class AttachmentRemovalTests
     Private ReadOnly folder As String
@@ -54,6 +55,28 @@ Public Class AttachmentRemovalTests
         attachments.ToolStripMenuItem7.PerformClick()
         Assert.Equal("Public CV", CType(attachments.DataGridView1.Rows(0).DataBoundItem, DataRowView)("Folder"))
         Assert.False(attachments.ToolStrip1.OverflowButton.DropDown.Visible)
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
+    ' A new company's Attachments tab.
+    Private Shared Function CompanyAttachments(name As String) As V2Attachment
+        Dim page = Workspace.NewCompany(name).TabControl1.TabPages.Item("Attachments")
+        page.Selected = True
+        Return CType(page.Control, V2Attachment)
+    End Function
+
+    ' Two documents dropped on it are listed, and the tab watches its list once, so a change rebuilds it once.
+    <Fact>
+    Public Sub DocumentsDroppedOnACompanyAreListedAndTheListWatchedOnce()
+        Dim attachments = CompanyAttachments("Drop Docs Ltd")
+        For Each file In {"plan.txt", "terms.txt"}
+            Dim dragged As New DataObject(DataFormats.CommaSeparatedValue, $"2,Vacancies\Files\DD\{file},Vacancies\Files\DD,{file}")
+            Assert.Empty(Workspace.Answering(Sub() Workspace.Raise(attachments, "ListView1_DragDrop", New DragEventArgs(dragged, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))))
+        Next
+        Assert.Equal({"plan.txt", "terms.txt"}, Workspace.Part(Of ListView)(attachments, "ListView1").Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        Dim view = CType(GetType(V2Attachment).GetField("dvAttached", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(attachments), DataView)
+        Dim watch = GetType(DataView).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Single(Function(f) f.FieldType Is GetType(System.ComponentModel.ListChangedEventHandler))
+        Assert.Single(CType(watch.GetValue(view), [Delegate]).GetInvocationList())
         Assert.True(Workspace.CloseActive())
     End Sub
 End Class
