@@ -202,6 +202,8 @@ Public Class V2Attachment
                             Case 51 'Facebook
 
                                 newItem = ListView1.Items.Add("Facebook", 26)
+                            Case 52, 53 'Twitter, web link
+                                newItem = ListView1.Items.Add(drv.Item("Filename").ToString, 11)
                         End Select
                         If Not newItem Is Nothing Then
                             ' Tag holds column 0 of the attachment row. The menu handlers pass it
@@ -658,7 +660,7 @@ Public Class V2Attachment
                         RaiseEvent ShowFile(filename)
                     ' Link types carry the URL itself in Ref, so it is raised without fetching
                     ' anything.
-                    Case 50, 51 'LinkedIn
+                    Case 50, 51, 52, 53 'LinkedIn, Facebook, Twitter, web link
                         RaiseEvent ShowFile(dr("Ref").ToString)
 
                 End Select

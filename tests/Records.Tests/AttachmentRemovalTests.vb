@@ -4,7 +4,7 @@ Imports System.Reflection
 ' Attachments: the administrator removes a contact's attachment (Remove on its Attachments tab),
 ' and it is gone once the contact is saved; in the record's narrow pane the toolbar's CVs sit in
 ' its overflow (»), and Make CV public picked there leaves no drop-down open over the screen.
-' A company's Attachments tab lists what is dropped on it.
+' A company's Attachments tab lists what is dropped or linked on it, and opens a link.
 <Collection("Server")>
 Public Class AttachmentRemovalTests
     Private ReadOnly folder As String
@@ -77,6 +77,29 @@ Public Class AttachmentRemovalTests
         Dim view = CType(GetType(V2Attachment).GetField("dvAttached", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(attachments), DataView)
         Dim watch = GetType(DataView).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Single(Function(f) f.FieldType Is GetType(System.ComponentModel.ListChangedEventHandler))
         Assert.Single(CType(watch.GetValue(view), [Delegate]).GetInvocationList())
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
+    ' Add Social Media Link with a Twitter or a plain web address: listed under its label, and Show
+    ' in Browser opens the address.
+    <Theory>
+    <InlineData("Tweet Tiles", "https://twitter.com/tweettiles", "Twitter")>
+    <InlineData("Web Weavers", "https://www.webweavers.example", "Web Link")>
+    Public Sub ALinkAttachedToACompanyIsListedAndOpens(company As String, url As String, label As String)
+        Dim attachments = CompanyAttachments(company)
+        Workspace.Filling(Of AttachURL)(Sub(f)
+                                             f.TextBox1.Text = url
+                                             f.Button1.PerformClick()
+                                         End Sub, Sub() Workspace.Raise(attachments, "MenuItem19_Click"))
+        Dim item = Assert.Single(Workspace.Part(Of ListView)(attachments, "ListView1").Items.Cast(Of ListViewItem))
+        Assert.Equal(label, item.Text)
+        item.Selected = True
+        ' the address raised is read here, in place of the window's Internet tab
+        Dim shown As String = Nothing
+        GetType(V2Attachment).GetField("ShowFileEvent", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(attachments, Nothing)
+        AddHandler attachments.ShowFile, Sub(ref) shown = ref
+        Workspace.Raise(attachments, "MenuItem11_Click")
+        Assert.Equal(url, shown)
         Assert.True(Workspace.CloseActive())
     End Sub
 End Class
