@@ -48,8 +48,10 @@ Public Class SelectPublicCV
                 ref.Name = cand("DisplayName").ToString
                 Dim nod As New TreeNode(Path.GetFileName(row("Ref").ToString))
                 nod.ForeColor = Color.Blue
-                ' A candidate node is ticked only once it has at least one file node.
+                ' Each file node starts ticked, and a candidate node is ticked only once it has
+                ' at least one file node.
                 candNode.Checked = True
+                nod.Checked = True
                 nod.Tag = ref
                 candNode.Nodes.Add(nod)
             Next

@@ -27,6 +27,24 @@ Public Class PickerTests
         End Try
     End Sub
 
+    ' A shortlisted candidate's public CV is listed ticked, so OK as it opens hands it back.
+    <Fact>
+    Public Sub SelectPublicCVHandsBackTheCVsListedTicked()
+        RRdata.DataSave.SQLNonQuery("Insert Into Attachments (AttachmentId, Id, Type, AttachmentType, Ref) Values ('PCV1', 'PC1', 0, 21, 'PublicCVs\pia_cv.txt')")
+        RRdata.DataFiles.SaveStringToFile("Pia Public", "PublicCVs\pia_cv.txt")
+        Dim shortlist As New DataTable
+        For Each column In {"ShortListId", "ContactId", "FirstName", "LastName", "DisplayName"}
+            shortlist.Columns.Add(column)
+        Next
+        shortlist.Rows.Add("SL1", "PC1", "Pia", "Public", "Pia Public")
+        Dim picked As New List(Of PublicCVRef)
+        Using dialog As New SelectPublicCV(New List(Of String) From {"SL1"}, shortlist, picked)
+            dialog.Show()
+            dialog.Button1.PerformClick()
+        End Using
+        Assert.Equal({"PublicCVs\pia_cv.txt"}, picked.Select(Function(r) r.FileRef))
+    End Sub
+
     <Fact>
     Public Sub SelectJobTitleFindsTitlesWithWildcardCharactersLiterally()
         Dim titles As DataTable = RRdata.dtPosition
