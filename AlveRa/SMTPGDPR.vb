@@ -189,7 +189,20 @@ Public Class SMTPGDPR
         Try
             ' The message body and any local images come from the editor.
             mailMessage = WinFormHtmlEditor1.Content.GetEmailMessageWithLocalImagesEmbedded
-            mailMessage.To.Add(recipientEmail)
+            If RecipientObj Is Nothing Then
+                mailMessage.To.Add(recipientEmail)
+            Else
+                ' EmailItem mode: the screened recipients go to To, CC or BCC as each is marked,
+                ' as SMTPMailer sends a shared message.
+                Dim mailList = RecipientObj.GetEMailList(EmailItem)
+                If mailList Is Nothing Then Return
+                For Each it As Recipient In mailList
+                    If Not it.Send Then Continue For
+                    If Not it.CCItem And Not it.BCCItem Then mailMessage.To.Add(it.EmailAddr)
+                    If it.CCItem Then mailMessage.CC.Add(it.EmailAddr)
+                    If it.BCCItem Then mailMessage.Bcc.Add(it.EmailAddr)
+                Next
+            End If
 
             mailMessage.From = New MailAddress(myEMailAddr)
             mailMessage.SubjectEncoding = System.Text.Encoding.UTF8

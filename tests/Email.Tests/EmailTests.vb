@@ -140,6 +140,31 @@ Public Class EmailTests
         Next
     End Sub
 
+    ' The GDPR dialog opened for an e-mail's recipients sends the mail written in it to them.
+    <Fact>
+    Public Sub TheGdprDialogSendsToTheRecipientsItWasOpenedFor()
+        Dim record = Candidate("Ida", "ida@example.com")
+        Dim item As New EmailItem With {.RecipientObj = New Recipients(record)}
+        item.RecipientObj.AddRecipient(Id(record), "ida@example.com")
+        Dim messages As List(Of String)
+        Using mail As New SMTPGDPR(item, "<p>May we keep your details?</p>")
+            mail.Show()
+            Pump()
+            mail.TextBox1.Text = "GDPR Consent Request"
+            ' the test server's own certificate trusted
+            Net.ServicePointManager.ServerCertificateValidationCallback = Function(s, c, ch, e) True
+            Try
+                messages = Dialogs.Answering(Sub() mail.ToolStripButton1.PerformClick())
+            Finally
+                Net.ServicePointManager.ServerCertificateValidationCallback = Nothing
+            End Try
+        End Using
+        Assert.Equal({"E-Mail sent"}, messages)
+        Dim sent = Assert.Single(smtp.MessagesTo("ida@example.com"))
+        Assert.Contains("Subject: GDPR Consent Request", sent)
+        Assert.Contains("May we keep your details?", sent)
+    End Sub
+
     ' A send without a subject, or a shared message whose body greets each person by name, is refused.
     <Fact>
     Public Sub ASendWithoutSubjectOrWithAGreetingInASharedMessageIsRefused()

@@ -1,8 +1,10 @@
 # Test helper: a local SMTP server (aiosmtpd) on 127.0.0.1:<port> that writes each message it
 # receives to <folder> as text: the headers, then each part decoded (attachments by file name).
-# Usage: python3 smtpsink.py <port> <folder>; it stops when its standard input closes.
-import email, email.policy, pathlib, sys, uuid
+# Usage: python3 smtpsink.py <port> <folder>; it stops when its standard input closes. It offers
+# STARTTLS with a certificate of its own, for mailers that ask for it, and then takes any login.
+import email, email.policy, pathlib, ssl, subprocess, sys, tempfile, uuid
 from aiosmtpd.controller import Controller
+from aiosmtpd.smtp import AuthResult
 
 
 class Save:
@@ -20,7 +22,17 @@ class Save:
         return "250 OK"
 
 
-controller = Controller(Save(), hostname="127.0.0.1", port=int(sys.argv[1]))
+keys = tempfile.TemporaryDirectory()
+key, cert = pathlib.Path(keys.name, "tls.key"), pathlib.Path(keys.name, "tls.crt")
+subprocess.run(["openssl", "req", "-x509", "-newkey", "rsa:2048", "-nodes", "-days", "1", "-subj", "/CN=127.0.0.1",
+                "-keyout", str(key), "-out", str(cert)], check=True, capture_output=True)
+tls = ssl.create_default_context(ssl.Purpose.CLIENT_AUTH)
+tls.load_cert_chain(cert, key)
+# Mono's SmtpClient speaks only the older TLS versions and ciphers.
+tls.minimum_version = ssl.TLSVersion.TLSv1
+tls.set_ciphers("DEFAULT:@SECLEVEL=0")
+controller = Controller(Save(), hostname="127.0.0.1", port=int(sys.argv[1]), tls_context=tls,
+                        authenticator=lambda *args: AuthResult(success=True))
 controller.start()
 print("ready", flush=True)
 sys.stdin.read()
