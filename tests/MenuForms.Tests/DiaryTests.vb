@@ -108,12 +108,8 @@ Public Class DiaryTests
         RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName) Values ('CW1', 1, 'Wee Kin', 'Kin'), ('CW2', 1, 'Lay Ter', 'Ter')")
         RRdata.DataSave.SQLNonQuery(String.Format("Insert Into DiaryTable (DiaryItemId, ContactId, Type, Username, Text, ItemDate) Values ('DW1', 'CW1', 3, 'Admin', 'Ring today', '{0:yyyy-MM-dd} 10:00:00'), ('DW2', 'CW2', 3, 'Admin', 'Ring later', '{1:yyyy-MM-dd} 10:00:00')", Date.Today, Date.Today.AddDays(10)))
         InDocumentArea(Sub()
-                           Dim calls = CType(RRdata.DisplayForms.ShowForm(GetType(CallBacks), "Call Backs"), CallBacks)
+                           Dim calls = ClientCallBacks(Sub(c) c.ThirtyDays())
                            Dim list = Application.OpenForms.OfType(Of CallBackList).Single
-                           Assert.Empty(Dialogs.Answering(Sub()
-                                                              calls.Controller.SelectClients()
-                                                              calls.Controller.ThirtyDays()
-                                                          End Sub))
                            list.DataGridView1.CurrentCell = list.DataGridView1.Rows(1).Cells("DisplayName")
                            Assert.Empty(Dialogs.Answering(Sub() calls.Controller.ThisWeek()))
                            Assert.Equal({"Wee Kin"}, list.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DisplayName").Value.ToString))
@@ -128,12 +124,8 @@ Public Class DiaryTests
         RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName) Values ('CX1', 1, 'Del One', 'One'), ('CX2', 1, 'Del Two', 'Two')")
         RRdata.DataSave.SQLNonQuery(String.Format("Insert Into DiaryTable (DiaryItemId, ContactId, Type, Username, Text, ItemDate) Values ('DX1', 'CX1', 3, 'Admin', 'Ring', '{0:yyyy-MM-dd} 08:00:00'), ('DX2', 'CX2', 3, 'Admin', 'Ring', '{0:yyyy-MM-dd} 08:30:00')", Date.Today))
         InDocumentArea(Sub()
-                           Dim calls = CType(RRdata.DisplayForms.ShowForm(GetType(CallBacks), "Call Backs"), CallBacks)
+                           Dim calls = ClientCallBacks(Sub(c) c.Today())
                            Dim list = Application.OpenForms.OfType(Of CallBackList).Single
-                           Assert.Empty(Dialogs.Answering(Sub()
-                                                              calls.Controller.SelectClients()
-                                                              calls.Controller.Today()
-                                                          End Sub))
                            Dim names = Function() list.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("DisplayName").Value)).ToList()
                            For Each r As DataGridViewRow In list.DataGridView1.Rows.Cast(Of DataGridViewRow).Reverse()
                                r.Selected = r.Cells("DisplayName").Value.ToString.StartsWith("Del ")
@@ -152,12 +144,8 @@ Public Class DiaryTests
         RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName) Values ('CO1', 1, 'Ov One', 'One'), ('CO2', 1, 'Ov Two', 'Two')")
         RRdata.DataSave.SQLNonQuery(String.Format("Insert Into DiaryTable (DiaryItemId, ContactId, Type, Username, Text, ItemDate, TaskCompleted) Values ('DO1', 'CO1', 3, 'Admin', 'Ring', '{0:yyyy-MM-dd} 08:00:00', 0), ('DO2', 'CO2', 3, 'Admin', 'Ring', '{0:yyyy-MM-dd} 09:00:00', 0)", Date.Today.AddDays(-1)))
         InDocumentArea(Sub()
-                           Dim calls = CType(RRdata.DisplayForms.ShowForm(GetType(CallBacks), "Call Backs"), CallBacks)
+                           ClientCallBacks(Sub(c) c.Overdue())
                            Dim list = Application.OpenForms.OfType(Of CallBackList).Single
-                           Assert.Empty(Dialogs.Answering(Sub()
-                                                              calls.Controller.SelectClients()
-                                                              calls.Controller.Overdue()
-                                                          End Sub))
                            Dim called = list.DataGridView1.Columns("TaskCompleted").Index
                            Assert.Empty(Dialogs.Answering(Sub() GetType(CallBackList).GetMethod("DataGridView1_CellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {list.DataGridView1, New DataGridViewCellEventArgs(called, 0)})))
                        End Sub)
@@ -267,6 +255,16 @@ Public Class DiaryTests
                            Assert.Empty(ClosedThroughItsTab(diary))
                        End Sub)
     End Sub
+
+    ' Call Backs opened on the clients' call-backs, then the period picked.
+    Private Shared Function ClientCallBacks(period As Action(Of SalesController)) As CallBacks
+        Dim calls = CType(RRdata.DisplayForms.ShowForm(GetType(CallBacks), "Call Backs"), CallBacks)
+        Assert.Empty(Dialogs.Answering(Sub()
+                                           calls.Controller.SelectClients()
+                                           period(calls.Controller)
+                                       End Sub))
+        Return calls
+    End Function
 
     Private Shared Function Inside(Of T As Control)(parent As Control) As T
         For Each c As Control In parent.Controls
