@@ -9,10 +9,7 @@ Public Class GridColumnsTests
     <Fact>
     Public Sub VacanciesAndAttachmentsShowTheirSetColumns()
         Workspace.NewVacancy("Column Works", "Welder")
-        Workspace.Companies.TextBox1.Text = "Column Works"
-        Workspace.Raise(Workspace.Companies, "TextBox1_KeyUp", Workspace.Enter())
-        Workspace.Raise(Workspace.Companies, "DataGridView1_KeyDown", Workspace.Enter())
-        Dim company = Workspace.Active(Of Company2)()
+        Dim company = Workspace.OpenCompany("Column Works")
         company.TabControl1.TabPages.Item("Vacancies").Selected = True
         Assert.Equal({"DisplayName", "JobTitle", "Location", "PermanentJob", "RegDate", "Sector", "Username", "UserReference", "VacancyId"}, Shown(Workspace.Part(Of Control)(company, "CompanyVacancies")))
         Assert.True(Workspace.CloseActive())

@@ -53,10 +53,7 @@ Public Class RecordTests
         Assert.Equal(candidate.Id, Workspace.Active(Of Contact2)().Id)
 
         Dim job = Workspace.NewVacancy("Dredging Co", "Diver")
-        Workspace.Companies.TextBox1.Text = "Dredging"
-        Workspace.Raise(Workspace.Companies, "TextBox1_KeyUp", Workspace.Enter())
-        Workspace.Raise(Workspace.Companies, "DataGridView1_KeyDown", Workspace.Enter())
-        Assert.Equal("Dredging Co", Workspace.Active(Of Company2)().DataSource.CompaniesTable.Rows(0)("CompanyName"))
+        Assert.Equal("Dredging Co", Workspace.OpenCompany("Dredging").DataSource.CompaniesTable.Rows(0)("CompanyName"))
 
         Assert.Equal(job, Workspace.OpenVacancy("Dredging Co").DataSource.ActiveVacancy)
     End Sub

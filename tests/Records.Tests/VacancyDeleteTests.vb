@@ -20,10 +20,7 @@ Public Class VacancyDeleteTests
     <Fact>
     Public Sub NotesTypedOnAVacancysDetailsAreSaved()
         Dim job = Workspace.NewVacancy("Notary Hall", "Notary")
-        Workspace.Companies.TextBox1.Text = "Notary Hall"
-        Workspace.Raise(Workspace.Companies, "TextBox1_KeyUp", Workspace.Enter())
-        Workspace.Raise(Workspace.Companies, "DataGridView1_KeyDown", Workspace.Enter())
-        Dim window = Workspace.Active(Of Company2)()
+        Dim window = Workspace.OpenCompany("Notary Hall")
         ' the vacancy clicked on the Vacancies tab, its notes typed, Save pressed
         Dim vacancies = Workspace.Part(Of Control)(window, "CompanyVacancies")
         Workspace.Part(Of DataGridView)(vacancies, "DataGridView1").Rows(0).Selected = True
@@ -40,10 +37,7 @@ Public Class VacancyDeleteTests
     <Fact>
     Public Sub AVacancyClosedWhereTheTableHasNoProgressStageIsClosed()
         Dim job = Workspace.NewVacancy("Closure Works", "Closer")
-        Workspace.Companies.TextBox1.Text = "Closure Works"
-        Workspace.Raise(Workspace.Companies, "TextBox1_KeyUp", Workspace.Enter())
-        Workspace.Raise(Workspace.Companies, "DataGridView1_KeyDown", Workspace.Enter())
-        Dim window = Workspace.Active(Of Company2)()
+        Dim window = Workspace.OpenCompany("Closure Works")
         ' a Vacancies table without the ProgressStage column, as some databases have
         window.DataSource.VacanciesTable.Columns.Remove("ProgressStage")
         ' the vacancy picked on the Vacancies tab, Close chosen and the reason dialog confirmed
@@ -58,10 +52,7 @@ Public Class VacancyDeleteTests
     Public Sub AllVacanciesAfterSteppingToAnotherCompanyListsThatCompanys()
         Workspace.NewVacancy("First Step Ltd", "Stepper")
         Dim job = Workspace.NewVacancy("Second Step Ltd", "Strider")
-        Workspace.Companies.TextBox1.Text = "First Step Ltd"
-        Workspace.Raise(Workspace.Companies, "TextBox1_KeyUp", Workspace.Enter())
-        Workspace.Raise(Workspace.Companies, "DataGridView1_KeyDown", Workspace.Enter())
-        Dim window = Workspace.Active(Of Company2)()
+        Dim window = Workspace.OpenCompany("First Step Ltd")
         ' the explorer's Next company button in the same window, then All Vacancies on the Vacancies tab
         Dim nextId = Workspace.Stored("Vacancies", $"JobNumber = '{job}'").Single()("CompanyId").ToString
         Assert.Empty(Workspace.Answering(Sub() GetType(Company2).GetMethod("NextCompany", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(window, {nextId})))

@@ -161,6 +161,14 @@ Public Module Workspace
         Return job
     End Function
 
+    ' The company's window from the Companies explorer: its name searched, the first found opened.
+    Public Function OpenCompany(name As String) As Company2
+        Companies.TextBox1.Text = name
+        Raise(Companies, "TextBox1_KeyUp", Enter())
+        Raise(Companies, "DataGridView1_KeyDown", Enter())
+        Return Active(Of Company2)()
+    End Function
+
     ' The vacancy's window from the Vacancies explorer: its company searched, the vacancy chosen.
     Public Function OpenVacancy(company As String) As Vacancy3
         Vacancies.TextBox1.Text = company
