@@ -1079,13 +1079,15 @@ Public Class BranchExplorer
                 MessageBox.Show("You must be a Manager or Administrator to set an Embargo")
                 Exit Sub
             End If
-            ' The dialog result only decides whether the company row gets a new expiry. The steps
-            ' after it run either way.
+            ' A cancelled dialog leaves the company and its contacts as they were.
             Dim date_selector As New DateSelector
             If date_selector.ShowDialog = DialogResult.OK Then
                 row("EmbargoExpiry") = date_selector.DaySelected
                 row("Embargoed") = True
                 row.EndEdit()
+            Else
+                date_selector.Dispose()
+                Exit Sub
             End If
             date_selector.Dispose()
             ' There is no Descriptor test here, so clients and candidates of this company are both

@@ -175,6 +175,20 @@ Public Class RecordTests
         data.CompanyStatusChanged("Ceased")
     End Sub
 
+    ' Set Embargo Date on the company's tree with its date dialog cancelled embargoes and logs nothing.
+    <Fact>
+    Public Sub ACancelledEmbargoDateEmbargoesNothing()
+        RRdata.DataSave.SQLNonQuery("Insert Into Companies (CompanyId, CompanyName) Values ('EM-C1', 'Embargo Eyes Ltd')")
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Company, CompanyId) Values ('EM-1', 1, 'Eyes', 'Eve Eyes', 'Embargo Eyes Ltd', 'EM-C1')")
+        RRdata.DisplayForms.ShowForm(GetType(Company2), "Embargo Eyes Ltd", "EM-C1")
+        Dim window = Workspace.Active(Of Company2)()
+        Dim explorer = window.OutlookPanelEx1.Controls.OfType(Of BranchExplorer).Single()
+        Assert.Empty(Workspace.Filling(Of DateSelector)(Sub(f) Workspace.Raise(f, "Button1_Click"), Sub() Workspace.Raise(explorer, "SetEmbargoDateToolStripMenuItem_Click")))
+        Assert.False(True.Equals(window.DataSource.ContactsTable.Rows.Find("EM-1")("Embargoed")))
+        Assert.Empty(Workspace.Stored("LogItems", "ItemId = 'EM-C1'"))
+        Workspace.Answering(Sub() Workspace.CloseActive())
+    End Sub
+
     <Fact>
     Public Sub APlacementIsRecordedAndTheVacancyClosed()
         Dim candidate = Workspace.NewContact(2, "Paul", "Placed")
