@@ -88,9 +88,6 @@ Public Class CompanyController
         If currentItem = 3 Then
             Dim absorbingCompany As DataRow = Datasource.CompaniesTable.Rows.Find(companyId1)
             Dim incomingCompany As DataRow = Datasource.CompaniesTable.Rows.Find(currentId)
-            ' The incoming row is made Unchanged so that the copy imported for the Deleted archive
-            ' below carries no pending edits.
-            incomingCompany.AcceptChanges()
             Dim contacts() As DataRow
             Dim dv As New DataView(Datasource.VacanciesTable)
             For Each drContact As DataRow In Datasource.ContactsTable.Rows
@@ -165,6 +162,9 @@ Public Class CompanyController
                     Dim params As New ArrayList()
                     params.Add("Companies")
                     dsComp = RRdata.DataProperties.GetSubDataSet(params)
+                    ' The incoming row is made Unchanged so that the copy imported for the Deleted
+                    ' archive carries no pending edits and the deleted company is not saved again.
+                    incomingCompany.AcceptChanges()
                     dsComp.Tables(0).ImportRow(incomingCompany)
                     ' Before the row is deleted, a copy is saved as XML under Deleted\, named
                     ' after the company and its id with slashes removed so the name cannot add folders.

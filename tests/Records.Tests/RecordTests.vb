@@ -189,6 +189,23 @@ Public Class RecordTests
         Workspace.Answering(Sub() Workspace.CloseActive())
     End Sub
 
+    ' A branch with an unsaved change merged into its parent company and kept (No to deleting it)
+    ' keeps the change when the company is saved.
+    <Fact>
+    Public Sub ABranchMergedAndKeptKeepsItsUnsavedChange()
+        RRdata.DataSave.SQLNonQuery("Insert Into Companies (CompanyId, CompanyName) Values ('MG-A', 'Main Mills'), ('MG-B', 'Branch Mills')")
+        RRdata.DataSave.SQLNonQuery("Insert Into BranchCompanies (BranchId, CompanyId, BranchCompanyId, CompanyName) Values ('MG-1', 'MG-A', 'MG-B', 'Branch Mills')")
+        RRdata.DisplayForms.ShowForm(GetType(Company2), "Main Mills", "MG-A")
+        Dim window = Workspace.Active(Of Company2)()
+        Dim explorer = window.OutlookPanelEx1.Controls.OfType(Of BranchExplorer).Single()
+        explorer.TreeControl2.GetNodeFromKey("MG-B").Select()
+        window.DataSource.CompaniesTable.Rows.Find("MG-B")("TelNo") = "0113 496 0000"
+        Assert.Equal({"Company merged successfully - Do you want to delete the incoming company ?"}, Workspace.Answering(Sub() Workspace.Raise(explorer, "MergeCompanyIntoParentCompanyToolStripMenuItem_Click"), DialogResult.No))
+        Workspace.Answering(Sub() Workspace.Raise(explorer, "ToolStripButton1_Click"))
+        Assert.Equal("0113 496 0000", Workspace.Stored("Companies", "CompanyId = 'MG-B'").Single()("TelNo").ToString)
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
     <Fact>
     Public Sub APlacementIsRecordedAndTheVacancyClosed()
         Dim candidate = Workspace.NewContact(2, "Paul", "Placed")
