@@ -157,11 +157,12 @@ Public Class Vacancy3
             drVacancy = DataSource.VacanciesTable.Rows.Find(sJobNumber)
             RaiseEvent OpenVacancy(sJobNumber)
             DataSource.OpenVacancy(sJobNumber)
+            ' Attached with or without a client, as a vacancy without one gets it by a drop.
+            AddHandler vacClient.ChangedClient, AddressOf OnChangedClient
             If drVacancy.Item("ContactId").ToString <> "" Then
                 clientId = drVacancy.Item("ContactId").ToString
                 drClientRef = DataSource.FindContact(clientId)
                 DataSource.OpenContact(clientId)
-                AddHandler vacClient.ChangedClient, AddressOf OnChangedClient
                 ' Only candidate rows with an empty ClientId are filled with this vacancy's
                 ' client, title and company. Rows that already have a client are left alone,
                 ' unlike in OnChangedClient.

@@ -206,6 +206,21 @@ Public Class RecordTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
+    ' A vacancy opened without a client, its client then dropped on the client panel as the
+    ' message asks: the change is logged.
+    <Fact>
+    Public Sub AClientDroppedOnAVacancyWithoutOneIsLogged()
+        Dim job = Workspace.NewVacancy("Drop Docks", "Docker")
+        Dim client = Workspace.Stored("Vacancies", $"JobNumber = '{job}'").Single()("ContactId").ToString
+        RRdata.DataSave.SQLNonQuery($"Update Vacancies Set ContactId = '' Where JobNumber = '{job}'")
+        Assert.Contains("New Vacancy (or Client not found) - drag a Client into the Client panel above", Workspace.Answering(Sub() RRdata.DisplayForms.ShowForm(GetType(Vacancy3), "Drop Docks", job)))
+        Dim panel = Workspace.Active(Of Vacancy3)().OutlookPanelEx1.Controls.OfType(Of V2Client).Single()
+        Dim drop As New DataObject(DataFormats.CommaSeparatedValue, $"0,{client}")
+        Workspace.Raise(panel, "Groupbox1_DragDrop", New DragEventArgs(drop, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        Assert.Contains("Client changed to Harry Drop Docks", Workspace.Stored("LogItems", $"ItemId = '{job}'").Select(Function(r) r("Subject").ToString))
+        Workspace.Answering(Sub() Workspace.CloseActive())
+    End Sub
+
     <Fact>
     Public Sub APlacementIsRecordedAndTheVacancyClosed()
         Dim candidate = Workspace.NewContact(2, "Paul", "Placed")
