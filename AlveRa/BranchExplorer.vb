@@ -569,8 +569,8 @@ Public Class BranchExplorer
         Dim lbranch, mbranch As Node
         For Each row As DataRow In dsData.Tables("Contacts").Rows
             ' Keys are lowercased so "Leeds" and "leeds" share one node. The node shows the first
-            ' spelling seen.
-            If companyNode.Text.StartsWith(row("Company").ToString) AndAlso Not String.IsNullOrEmpty(row("Location").ToString) AndAlso Not locations.ContainsKey(row("Location").ToString.ToLower) Then
+            ' spelling seen. Deleted rows, whose columns can't be read, are skipped.
+            If Not row.RowState = DataRowState.Deleted AndAlso companyNode.Text.StartsWith(row("Company").ToString) AndAlso Not String.IsNullOrEmpty(row("Location").ToString) AndAlso Not locations.ContainsKey(row("Location").ToString.ToLower) Then
                 lbranch = New Node(row("Location").ToString)
                 lbranch.Tag = -1
                 lbranch.Key = ""

@@ -189,6 +189,20 @@ Public Class RecordTests
         Workspace.Answering(Sub() Workspace.CloseActive())
     End Sub
 
+    ' In the company's location view, a client row deleted (as on the Data tab) leaves the others in the rebuilt tree.
+    <Fact>
+    Public Sub TheLocationTreeAfterAClientIsDeletedListsTheOthers()
+        RRdata.DataSave.SQLNonQuery("Insert Into Companies (CompanyId, CompanyName) Values ('LV-C1', 'Leeds Looms')")
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Company, CompanyId, Location) Values ('LV-1', 1, 'Kept', 'Kay Kept', 'Leeds Looms', 'LV-C1', 'Leeds'), ('LV-2', 1, 'Gone', 'Gil Gone', 'Leeds Looms', 'LV-C1', 'York')")
+        RRdata.DisplayForms.ShowForm(GetType(Company2), "Leeds Looms", "LV-C1")
+        Dim window = Workspace.Active(Of Company2)()
+        Dim explorer = window.OutlookPanelEx1.Controls.OfType(Of BranchExplorer).Single()
+        window.DataSource.ContactsTable.Rows.Find("LV-2").Delete()
+        Assert.Empty(Workspace.Answering(Sub() Workspace.Raise(explorer, "ShowCompanyLocationsToolStripMenuItem_Click")))
+        Assert.NotNull(explorer.TreeControl2.GetNodeFromKey("LV-1"))
+        Workspace.Answering(Sub() Workspace.CloseActive(), DialogResult.No)
+    End Sub
+
     ' A branch with an unsaved change merged into its parent company and kept (No to deleting it)
     ' keeps the change when the company is saved.
     <Fact>
