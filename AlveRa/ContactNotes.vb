@@ -155,6 +155,8 @@ Public Class ContactNotes
                         If Not String.IsNullOrEmpty(dr("Comments").ToString) Then
                             RichTextBox1.Text = dr("Comments").ToString
                             dr.EndEdit()
+                        Else
+                            RichTextBox1.Clear()
                         End If
                 End Select
             End If
@@ -204,6 +206,8 @@ Public Class ContactNotes
                         If Not String.IsNullOrEmpty(dr(textField).ToString) Then
                             RichTextBox1.Text = dr(textField).ToString
                             dr.EndEdit()
+                        Else
+                            RichTextBox1.Clear()
                         End If
                 End Select
             End If
@@ -254,6 +258,8 @@ Public Class ContactNotes
                         If Not String.IsNullOrEmpty(dr(textField).ToString) Then
                             RichTextBox1.Text = dr(textField).ToString
                             dr.EndEdit()
+                        Else
+                            RichTextBox1.Clear()
                         End If
                 End Select
             End If

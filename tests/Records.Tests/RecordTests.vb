@@ -165,6 +165,25 @@ Public Class RecordTests
         End Try
     End Sub
 
+    ' A company's Employees tab, a client with notes clicked and then one without: the notes box
+    ' is empty for the second, not left with the first one's notes.
+    <Fact>
+    Public Sub AClientWithoutNotesClickedAfterOneWithNotesShowsNoNotes()
+        RRdata.DataSave.SQLNonQuery("Insert Into Companies (CompanyId, CompanyName) Values ('EN-C1', 'Empty Notes Ltd')")
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Company, CompanyId, Comments) Values ('EN-1', 1, 'Noted', 'Nina Noted', 'Empty Notes Ltd', 'EN-C1', 'Rings after six')")
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Company, CompanyId) Values ('EN-2', 1, 'Blank', 'Bob Blank', 'Empty Notes Ltd', 'EN-C1')")
+        RRdata.DisplayForms.ShowForm(GetType(Company2), "Empty Notes Ltd", "EN-C1")
+        Dim window = Workspace.Active(Of Company2)()
+        Dim page = window.TabControl1.TabPages.Item("Employees")
+        page.Selected = True
+        Dim notes = Workspace.Part(Of RichTextBox)(Workspace.Part(Of Form)(page.Control, "ContactNotes"), "RichTextBox1")
+        window.DataSource.ContactClicked("EN-1")
+        Assert.Equal("Rings after six", notes.Text)
+        window.DataSource.ContactClicked("EN-2")
+        Assert.Equal("", notes.Text)
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
     ' A company window closed: a later status change on its data no longer reaches the closed explorer.
     <Fact>
     Public Sub AClosedCompanysExplorerNoLongerTakesItsStatusChanges()
