@@ -286,7 +286,7 @@ Public Class ContactNotes
                 Case 1
                     filedr = selected(0)
                 Case Is > 1
-                    filedr = RRdata.dtSettings.Select().First(Function(p) p("Username") <> "Admin")
+                    filedr = selected.First(Function(p) p("Username") <> "Admin")
             End Select
 
             Cursor.Current = Cursors.WaitCursor

@@ -184,6 +184,34 @@ Public Class RecordTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
+    ' A new candidate where two note templates are set for candidates (setting 79), the company's
+    ' and a user's: the notes start with the user's template.
+    <Fact>
+    Public Sub ANewCandidatesNotesStartWithTheUsersTemplateOfTwo()
+        RRdata.DataFiles.SaveStringToFile("Company template", "Templates\Documents\company-cand.txt")
+        RRdata.DataFiles.SaveStringToFile("Sam's template", "Templates\Documents\sam-cand.txt")
+        Dim templates As New List(Of DataRow)
+        For Each t In {("NT-79A", "Admin", "company-cand.txt"), ("NT-79B", "Sam", "sam-cand.txt")}
+            Dim row = RRdata.dtSettings.NewRow
+            row("SettingsId") = t.Item1
+            row("Id") = 79
+            row("IntValue1") = 2
+            row("Username") = t.Item2
+            row("StrValue2") = t.Item3
+            RRdata.dtSettings.Rows.Add(row)
+            row.AcceptChanges()
+            templates.Add(row)
+        Next
+        Try
+            Dim window As Contact2 = Nothing
+            Assert.Empty(Workspace.Answering(Sub() window = Workspace.NewContact(2, "Tina", "Template")))
+            Assert.Equal("Sam's template", Workspace.Part(Of RichTextBox)(window.TabControl1.TabPages.Item("Notes").Control, "RichTextBox1").Text)
+            Workspace.CloseActive()
+        Finally
+            templates.ForEach(Sub(r) RRdata.dtSettings.Rows.Remove(r))
+        End Try
+    End Sub
+
     ' A company window closed: a later status change on its data no longer reaches the closed explorer.
     <Fact>
     Public Sub AClosedCompanysExplorerNoLongerTakesItsStatusChanges()
