@@ -464,8 +464,8 @@ Partial Public Class DalroNor
     ''' </summary>
     Private Function SPSCTD(telNo As String) As Boolean
 
-        ' If userId has no row, Find returns Nothing and this line throws; there is no Try in this
-        ' function, so the exception reaches the calling link handler.
+        ' If userId has no row, Find returns Nothing and this line throws; the Try below covers only
+        ' the upload, so the exception reaches the calling link handler.
         Dim sourceNo = dtUsers.Rows.Find(userId)("DonkyUserId").ToString.Trim
         If String.IsNullOrEmpty(sourceNo) Then Return False
         Dim dialNo = SPSTelConditioning(telNo)
@@ -485,7 +485,13 @@ Partial Public Class DalroNor
             System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
             ' The POST body is empty; every parameter travels in the query string built above.
             Dim values As New Specialized.NameValueCollection
-            Dim arrResult() As Byte = client.UploadValues(completeURl, "POST", values)
+            Dim arrResult() As Byte
+            Try
+                arrResult = client.UploadValues(completeURl, "POST", values)
+            Catch ex As Net.WebException
+                MessageBox.Show("Call Not made")
+                Return False
+            End Try
             ' Success is judged by the text "204" appearing anywhere in the ASCII-decoded response
             ' body, not by the HTTP status code.
             If System.Text.Encoding.ASCII.GetString(arrResult).Contains("204") Then Return True

@@ -31,4 +31,24 @@ Public Class DiallingTests
             dialler.Process.Kill()
         End Try
     End Sub
+
+    ' The dialler not reachable: the link says the call was not made, and the record stays open.
+    <Fact>
+    Public Sub AWorkNumberLinkWithTheDiallerDownSaysTheCallWasNotMade()
+        Dim settings = CType(RSObjectModel.Application.Settings, Settings)
+        Dim service = RRdata.dtServices.Select("ServiceType=48").Single()
+        Dim address = service("ConnectionString")
+        service("ConnectionString") = "http://127.0.0.1:" & ServerFixture.FreePort() & "/dial"
+        RRdata.dtUsers.Rows.Find(RRdata.userId)("DonkyUserId") = "01632 960111"
+        settings.IsSPS = True
+        Try
+            Dim window = Workspace.NewContact(1, "Don", "Down")
+            window.DataSource.ContactsTable.Rows.Find(window.Id)("TelTemplate") = "01632 960333"
+            Assert.Equal({"Call Not made"}, Workspace.Answering(Sub() Workspace.Raise(window.PersonalPanel, "LinkLabel31_LinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))))
+            Workspace.CloseActive()
+        Finally
+            settings.IsSPS = False
+            service("ConnectionString") = address
+        End Try
+    End Sub
 End Class
