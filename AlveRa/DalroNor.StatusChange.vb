@@ -329,7 +329,7 @@ Partial Public Class DalroNor
                 ' The five Colnames entries cap the lines; a sixth line throws out of range. The
                 ' catch below then shows the format message and skips EndEdit and SetAddress,
                 ' while earlier lines stay assigned.
-                strResult = CStr(iData.GetData(DataFormats.Text)).Split(ChrW(13))
+                strResult = CStr(iData.GetData(DataFormats.Text)).TrimEnd(ChrW(13), ChrW(10)).Split({vbCrLf, vbLf, vbCr}, StringSplitOptions.None)
                 If strResult.Length = 0 Then Exit Sub
                 For i = 0 To strResult.Length - 1
                     BindingSource1.Current(Colnames(i)) = strResult(i)

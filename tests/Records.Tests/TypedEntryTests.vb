@@ -58,4 +58,16 @@ Public Class TypedEntryTests
         Workspace.Raise(client.PersonalPanel, "LinkLabel22_LinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
         Assert.True(Workspace.CloseActive())
     End Sub
+
+    ' An address of three lines copied with Windows line ends and a final one, pasted on a client:
+    ' each line lands whole in its field.
+    <Fact>
+    Public Sub AnAddressPastedWithWindowsLineEndsFillsTheFieldsLineByLine()
+        Dim client = Workspace.NewContact(1, "Pam", "Paste")
+        Clipboard.SetDataObject("1 Mill Lane" & vbCrLf & "Upper Town" & vbCrLf & "Hill End" & vbCrLf)
+        Assert.Empty(Workspace.Answering(Sub() Workspace.Raise(client.PersonalPanel, "MenuItem4_Click")))
+        Dim row = client.DataSource.ContactsTable.Rows.Find(client.Id)
+        Assert.Equal({"1 Mill Lane", "Upper Town", "Hill End"}, {row("Address1"), row("Address2"), row("Address3")})
+        Assert.True(Workspace.CloseActive())
+    End Sub
 End Class
