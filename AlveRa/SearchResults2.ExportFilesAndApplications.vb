@@ -48,7 +48,7 @@ Partial Public Class SearchResults2
                             ' Only diary entries of Type 3 or 4 are exported.
                             dsData.Merge(RRdata.DataServer.SelectFromTable("DiaryTable", String.Format("ContactId = '{0}' AND (Type = 3 or Type = 4)", dRow.Item(0))))
                             dsData.Merge(RRdata.DataServer.SelectFromTable("LogItems", String.Format("ItemId = '{0}'", dRow.Item(0))))
-                            dsData.Merge(RRdata.DataServer.SelectFromTable("Attachments", String.Format("AttachmentId = '{0}'", dRow.Item(0))))
+                            dsData.Merge(RRdata.DataServer.SelectFromTable("Attachments", String.Format("Id = '{0}'", dRow.Item(0))))
                         End If
                     Next
 

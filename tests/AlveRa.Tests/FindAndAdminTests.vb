@@ -37,7 +37,7 @@ Public Class FindAndAdminTests
 
     ' Runs the action answering Yes to each message box (its text returned) and choosing the file
     ' in a file dialog, as typing its name and clicking Open does.
-    Private Shared Function Confirming(action As Action, Optional file As String = Nothing) As List(Of String)
+    Friend Shared Function Confirming(action As Action, Optional file As String = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Dialogs.Handling(Sub(f)
                              If Dialogs.MessageText(f) IsNot Nothing Then

@@ -3,7 +3,10 @@
 ' whatever is ticked under Previous Results.
 <Collection("Server")>
 Public Class SearchTests
+    Private ReadOnly server As ServerFixture
+
     Public Sub New(server As ServerFixture)
+        Me.server = server
     End Sub
 
     <Fact>
@@ -173,6 +176,23 @@ Public Class SearchTests
                          End Sub, Sub() results.BulkLogs())
         Assert.Equal({"Bulk logs created"}, seen)
         Assert.Equal({"Sent Bea's CV"}, RRdata.DataServer.SQLQuery("SELECT Subject FROM LogItems WHERE ItemId = 'BL-1'").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+    End Sub
+
+    ' Export to XML of a client search writes each client's attachments, those whose Id is the
+    ' client's (SearchResults2.ExportToXML).
+    <Fact>
+    Public Sub AnXMLExportOfClientsHoldsTheirAttachments()
+        Dialogs.LogIn("Admin", "admin")
+        Workspace.Open()
+        RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Location) VALUES ('XC-1', 1, 'Xia', 'Cole', 'Xia Cole', 'Exportby')")
+        RRdata.DataSave.SQLNonQuery("INSERT INTO Attachments (AttachmentId, Id, Type, AttachmentType, Ref) VALUES ('XA-1', 'XC-1', 0, 2, 'CVs\xia.txt')")
+        Dim search As New MiniController
+        search.SetSearch(1, True)
+        search.SearchItem("Location", "Equals", "Exportby", "Properties")
+        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() search.DoSearch(False))))
+        Dim saved As String = IO.Path.Combine(server.Folder, "clients.xml")
+        Assert.Empty(FindAndAdminTests.Confirming(Sub() CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1.ExportToXML(""), saved))
+        Assert.Contains("<AttachmentId>XA-1</AttachmentId>", IO.File.ReadAllText(saved))
     End Sub
 
     ' The CV search assistant quotes each term as typed: a term holding the letters NOT stays whole
