@@ -315,7 +315,7 @@ Partial Public Class SearchResults2
             If text.Length > 0 Then
                 For Each row As DataGridViewRow In DataGridView1.SelectedRows  'we have to do the logging of the mailing ourselves
                     Dim rv2 As DataRowView = BindingSource1(row.Index)
-                    Datasource.CreateLog(JournalEvents.Mail, rv2("ContactId").ToString, text.Replace("'", "''"), " ", 1, DateTime.Now, "")
+                    Datasource.CreateLog(JournalEvents.Mail, rv2("ContactId").ToString, text, " ", 1, DateTime.Now, "")
                 Next
             End If
         Catch sx As Net.Sockets.SocketException
@@ -438,7 +438,7 @@ Partial Public Class SearchResults2
                 Me.JournalExport("Export to Clipboard")
                 If logText.Length > 0 Then
                     For Each row As DataGridViewRow In DataGridView1.SelectedRows  'we have to do the logging of the mailing ourselves
-                        Datasource.CreateLog(JournalEvents.Mail, BindingSource1(row.Index)(0), logText.Replace(" '", "''"), "", 1, Date.Now, "")
+                        Datasource.CreateLog(JournalEvents.Mail, BindingSource1(row.Index)(0), logText, "", 1, Date.Now, "")
                     Next
                 End If
                 MessageBox.Show("Selected data copied to Clipboard - please Paste")

@@ -178,6 +178,20 @@ Public Class SearchTests
         Assert.Equal({"Sent Bea's CV"}, RRdata.DataServer.SQLQuery("SELECT Subject FROM LogItems WHERE ItemId = 'BL-1'").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
     End Sub
 
+    ' To Clipboard and Export to Word log the mailing on each selected contact with its text as
+    ' typed, quotes and all (SearchResults2.ExportToClipboard and MailListFinish).
+    <Fact>
+    Public Sub ExportsLogTheMailingTextAsTyped()
+        Dialogs.LogIn("Admin", "admin")
+        Workspace.Open()
+        RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Location) VALUES ('EL-1', 2, 'Eve', 'Log', 'Eve Log', 'Mailham')")
+        Dim results = CandidatesIn("Mailham")
+        results.SelectAll()
+        Assert.Equal({"Selected data copied to Clipboard - please Paste"}, Dialogs.Answering(Sub() results.ExportToClipboard("Mailing 'Spring'")))
+        FindAndAdminTests.Confirming(Sub() results.ExportToWord("Jo's list"), IO.Path.Combine(server.Folder, "mailham.csv"))
+        Assert.Equal({"Jo's list", "Mailing 'Spring'"}, RRdata.DataServer.SQLQuery("SELECT Subject FROM LogItems WHERE ItemId = 'EL-1' ORDER BY Subject").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+    End Sub
+
     ' Export to XML of a client search writes each client's attachments, those whose Id is the
     ' client's (SearchResults2.ExportToXML).
     <Fact>
