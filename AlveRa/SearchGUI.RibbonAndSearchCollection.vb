@@ -3,7 +3,7 @@ Imports DevExpress.XtraBars
 Partial Public Class SearchGUI
     Inherits System.Windows.Forms.Form
 
-    Private addressBooks As List(Of ResponseModel)
+    Private addressBooks As New List(Of ResponseModel)
     Private currentAccount As String
     Private addressBookName As String = ""
     Private addressBookId As Integer
@@ -211,6 +211,13 @@ Partial Public Class SearchGUI
             Return
         End If
 
+        ' A book in the cached list (one made through the prompt) is taken with its own id.
+        Dim cached As ResponseModel = addressBooks.Find(Function(b) String.Equals(b.Name.ToLower(), BarEditItem7.EditValue.ToString().ToLower()))
+        If cached IsNot Nothing Then
+            addressBookName = cached.Name
+            addressBookId = cached.Id
+        End If
+
         ' A new address book is created only when the entered name differs, ignoring case, from
         ' the last one created or used. Otherwise the stored id is reused, so repeated exports go
         ' to the same book.
@@ -279,9 +286,10 @@ Partial Public Class SearchGUI
             addressBookId = 0
 
             BarEditItem7.Enabled = True
-            ' The combo is emptied on an account change, so it only offers books added after the
-            ' switch.
+            ' The combo and the cached list are emptied on an account change, so they only offer
+            ' books added after the switch.
             DirectCast(BarEditItem7.Edit, DevExpress.XtraEditors.Repository.RepositoryItemComboBox).Items.Clear()
+            addressBooks.Clear()
         End If
     End Sub
 
