@@ -172,6 +172,7 @@ Public Class OpAvailability
     End Sub
 
     Private Sub DataGridView1_DoubleClick(sender As Object, e As EventArgs) Handles DataGridView1.DoubleClick
+        If DataGridView1.SelectedCells.Count = 0 Then Exit Sub
         ' Indexing the binding source by the grid row picks the record from the current sorted and
         ' filtered view.
         Dim operative As DataRowView = BindingSource1(DataGridView1.SelectedCells(0).RowIndex)

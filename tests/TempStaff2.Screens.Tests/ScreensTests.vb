@@ -128,6 +128,21 @@ Public Class ScreensTests
         End Using
     End Sub
 
+    ' A surname typed in the search box that no operative has leaves the list empty; a double-click
+    ' on the empty list opens nothing.
+    <Fact>
+    Public Sub ADoubleClickOnAnEmptyAvailabilityListDoesNothing()
+        Using Start()
+            ControllerObj.OpenAvailability()
+            Dim form As OpAvailability = Opened(Of OpAvailability)()
+            Ctl(Of ToolStripTextBox)(form, "ToolStripTextBox2").Text = "Nobody"
+            form.GetType().GetMethod("ToolStripTextBox2_KeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {Nothing, New KeyEventArgs(Keys.Y)})
+            Dim grid As DataGridView = Ctl(Of DataGridView)(form, "DataGridView1")
+            Assert.Equal(0, grid.Rows.Count)
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {EventArgs.Empty})
+        End Using
+    End Sub
+
     ' The Delete key on a middle operative, just dragged in, removes that one from the list and the
     ' HotLists, though the handler's AcceptChanges resets the sorted list and the SelectionChanged
     ' handler reads the current row's item (GridDeleteKey); no blank row stays to be clicked, and the
