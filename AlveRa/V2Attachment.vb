@@ -429,36 +429,37 @@ Public Class V2Attachment
             Dim dataObj As DataObject
 
             Try
-                ' The list position is used as the dvAttached index. This relies on each view row
-                ' having produced one list item, in view order, during ShowAttachments.
-                Select Case dvAttached(selectedItems(0))("AttachmentType")
+                ' ShowAttachments lists no item for some view rows, so the row is found by the item's
+                ' Tag, its key, and not by its list position.
+                Dim dr As DataRow = Datasource.AttachmentsTable.Rows.Find(ListView1.Items(selectedItems(0)).Tag)
+                Select Case dr("AttachmentType")
                     Case 1, 8
                         'contract document
-                        copyData = "3," + dvAttached(selectedItems(0))("Ref") + "," + dvAttached(selectedItems(0))("Folder") + "," + dvAttached(selectedItems(0))("Filename")
+                        copyData = "3," + dr("Ref") + "," + dr("Folder") + "," + dr("Filename")
                     Case 2, 21
                         'accounts file
-                        copyData = "2," + dvAttached(selectedItems(0))("Ref") + "," + dvAttached(selectedItems(0))("Folder") + "," + dvAttached(selectedItems(0))("Filename")
+                        copyData = "2," + dr("Ref") + "," + dr("Folder") + "," + dr("Filename")
                     Case 3
                         'Diary entry
-                        copyData = "5," + dvAttached(selectedItems(0))("Ref")
+                        copyData = "5," + dr("Ref")
                     Case 4
                         'Accounts Statement
-                        copyData = "8," + dvAttached(selectedItems(0))("Ref") + "," + dvAttached(selectedItems(0))("Folder") + "," + dvAttached(selectedItems(0))("Filename")
+                        copyData = "8," + dr("Ref") + "," + dr("Folder") + "," + dr("Filename")
 
                     Case 5 'contact
-                        copyData = "0," + dvAttached(selectedItems(0))("Ref")
+                        copyData = "0," + dr("Ref")
                     Case 6 ' vacancy
-                        copyData = "1," + dvAttached(selectedItems(0))("Ref")
+                        copyData = "1," + dr("Ref")
                     Case 13 ' map page
                         ' Code 10 has no case in this form's DragDrop, so dropping a map page back
                         ' onto an attachment list adds nothing.
-                        copyData = "10," + dvAttached(selectedItems(0))("Ref")
+                        copyData = "10," + dr("Ref")
                     Case 14 'Attached file from folder
-                        copyData = "3," + dvAttached(selectedItems(0))("Ref") + "," + dvAttached(selectedItems(0))("Folder") + "," + dvAttached(selectedItems(0))("Filename")
+                        copyData = "3," + dr("Ref") + "," + dr("Folder") + "," + dr("Filename")
                     Case 16 'search attachment
-                        copyData = "13," + dvAttached(selectedItems(0))("Ref") + "," + dvAttached(selectedItems(0))("Folder") + "," + dvAttached(selectedItems(0))("Filename")
+                        copyData = "13," + dr("Ref") + "," + dr("Folder") + "," + dr("Filename")
                     Case 19 'client place
-                        copyData = "14," + dvAttached(selectedItems(0))("Ref") + "," + dvAttached(selectedItems(0))("Folder") + "," + dvAttached(selectedItems(0))("Filename")
+                        copyData = "14," + dr("Ref") + "," + dr("Folder") + "," + dr("Filename")
                     Case Else
                         Exit Sub
                 End Select
@@ -735,9 +736,10 @@ Public Class V2Attachment
         If selectedIndices.Count = 0 Then
             Exit Sub
         Else
+            Dim dr As DataRow = Datasource.AttachmentsTable.Rows.Find(ListView1.Items(selectedIndices(0)).Tag)
             ' A cancelled InputBox returns "", so cancelling clears any existing note text.
-            Dim txt As String = InputBox("Enter text for " + dvAttached(selectedIndices(0))("Ref"), "Attachment Notes")
-            dvAttached(selectedIndices(0))("Text") = txt
+            Dim txt As String = InputBox("Enter text for " + dr("Ref"), "Attachment Notes")
+            dr("Text") = txt
         End If
 
     End Sub
@@ -749,7 +751,8 @@ Public Class V2Attachment
         If selectedIndices.Count = 0 Then
             Exit Sub
         Else
-            ToolTip1.SetToolTip(ListView1, CStr(dvAttached(selectedIndices(0))("Text")))
+            Dim dr As DataRow = Datasource.AttachmentsTable.Rows.Find(ListView1.Items(selectedIndices(0)).Tag)
+            ToolTip1.SetToolTip(ListView1, CStr(dr("Text")))
         End If
     End Sub
 
@@ -825,16 +828,17 @@ Public Class V2Attachment
         If selectedIndices.Count = 0 Then
             Exit Sub
         Else
-            Select Case dvAttached(selectedIndices(0))("AttachmentType")
+            Dim dr As DataRow = Datasource.AttachmentsTable.Rows.Find(ListView1.Items(selectedIndices(0)).Tag)
+            Select Case dr("AttachmentType")
                 Case 1, 2, 4, 12, 21, 19, 22
                     'contract document, accounts file
-                    ToolTip1.SetToolTip(ListView1, " File name: " + dvAttached(selectedIndices(0))("Ref"))
+                    ToolTip1.SetToolTip(ListView1, " File name: " + dr("Ref"))
                 Case 3 'diary entry
-                    ToolTip1.SetToolTip(ListView1, " Diary Entry: " + dvAttached(selectedIndices(0))("Ref"))
+                    ToolTip1.SetToolTip(ListView1, " Diary Entry: " + dr("Ref"))
                 Case 5 'contact
                     Try
                         Dim cRow As DataRow
-                        cRow = Datasource.FindContact(dvAttached(selectedIndices(0))("Ref"))
+                        cRow = Datasource.FindContact(dr("Ref"))
                         ToolTip1.SetToolTip(ListView1, cRow("Type") + " " + cRow("DisplayName"))
                     Catch ex As System.Net.Sockets.SocketException
                         MessageBox.Show(My.Resources.NoDataService)
@@ -893,8 +897,9 @@ Public Class V2Attachment
         Else
 
             ' Only type 8 attachments open in the job spec window, passing the attachment key.
-            If dvAttached(selectedIndices(0))("AttachmentType") = 8 Then
-                Datasource.ShowJobSpec(CStr(dvAttached(selectedIndices(0))(0)))
+            Dim dr As DataRow = Datasource.AttachmentsTable.Rows.Find(ListView1.Items(selectedIndices(0)).Tag)
+            If dr("AttachmentType") = 8 Then
+                Datasource.ShowJobSpec(CStr(dr(0)))
             End If
         End If
     End Sub

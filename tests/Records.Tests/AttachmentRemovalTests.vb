@@ -80,6 +80,26 @@ Public Class AttachmentRemovalTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
+    ' A diary entry dropped with no reference is kept but not listed; the document dropped after it,
+    ' picked in the list, is the one whose Properties show and whose note is typed.
+    <Fact>
+    Public Sub TheDocumentPickedBehindAnUnlistedAttachmentIsTheOneUsed()
+        Dim attachments = CompanyAttachments("Hidden Row Ltd")
+        For Each dropped In {"5,", "2,Vacancies\Files\HR\hr_terms.txt,Vacancies\Files\HR,hr_terms.txt"}
+            Assert.Empty(Workspace.Answering(Sub() Workspace.Raise(attachments, "ListView1_DragDrop", New DragEventArgs(New DataObject(DataFormats.CommaSeparatedValue, dropped), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))))
+        Next
+        Dim list = Workspace.Part(Of ListView)(attachments, "ListView1")
+        Assert.Single(list.Items.Cast(Of ListViewItem)).Selected = True
+        Workspace.Raise(attachments, "MenuItem10_Click")
+        Assert.Equal(" File name: Vacancies\Files\HR\hr_terms.txt", attachments.ToolTip1.GetToolTip(list))
+        Workspace.Filling(Of Form)(Sub(f)
+                                       f.Controls.OfType(Of TextBox).First.Text = "Signed copy"
+                                       f.AcceptButton.PerformClick()
+                                   End Sub, Sub() Workspace.Raise(attachments, "MenuItem3_Click"))
+        Assert.True(Workspace.CloseActive())
+        Assert.Equal("Signed copy", Assert.Single(Workspace.Stored("Attachments", "Filename = 'hr_terms.txt'"))("Text").ToString)
+    End Sub
+
     ' Add Social Media Link with a Twitter or a plain web address: listed under its label, and Show
     ' in Browser opens the address.
     <Theory>
