@@ -52,7 +52,7 @@ Public Class SMTPGDPRSender
                         message.IsBodyHtml = True
                         message.SubjectEncoding = Encoding.UTF8
                         message.BodyEncoding = Encoding.UTF8
-                        message.Subject = EmailItem1.Subject
+                        message.Subject = If(String.IsNullOrEmpty(recip.ItemId), EmailItem1.Subject, RecipientObj.SetSubject(recip.ItemId, EmailItem1.Subject))
                         message.Body = RecipientObj.BodyPlusEscapeChars(PersonalBody(recip))
                         For Each item As EmailAttachment In EmailItem1.AttachmentsObj.AttachedFiles
                             message.Attachments.Add(New Attachment(item.Filename))

@@ -133,7 +133,7 @@ Public Class SMTPMailer
         message.SubjectEncoding = System.Text.Encoding.UTF8
         message.BodyEncoding = System.Text.Encoding.UTF8
         ' A shared message has no single recipient, so the display-name token gets fixed text.
-        message.Subject = EmailItem1.Subject.Replace("{DisplayName}", "Mail Message")
+        message.Subject = EmailItem1.Subject.Replace("[DisplayName]", "Mail Message")
 
         AttachFiles(message)
 
@@ -301,7 +301,7 @@ Public Class SMTPMailer
                 If RecipientObj.RecipientsList(index).Send = False Then
                     index += 1
                 Else
-                    message.Subject = EmailItem1.Subject
+                    message.Subject = If(String.IsNullOrEmpty(RecipientObj.RecipientsList(index).ItemId), EmailItem1.Subject, RecipientObj.SetSubject(RecipientObj.RecipientsList(index).ItemId, EmailItem1.Subject))
 
                     Try
                         message.To.Add(RecipientObj.RecipientsList(index).EmailAddr)

@@ -78,6 +78,28 @@ Public Class EmailTests
         Assert.Equal({"4", "4", "", ""}, people.Select(Function(p) String.Join(",", Journal(Id(p)))))
     End Sub
 
+    ' [DisplayName] picked from the subject's menu: with Individual E-Mails each person's own name, in
+    ' a shared message a fixed text.
+    <Theory>
+    <InlineData("Pia", True, "Pia Test")>
+    <InlineData("Quin", False, "Mail Message")>
+    Public Sub TheSubjectsNameIsThePersonsOwnInIndividualEmails(first As String, individual As Boolean, name As String)
+        Dim record = Candidate(first, first & "@example.com")
+        Using emailer As New Emailer2(record)
+            Dim messages = Drive(emailer, Sub()
+                                              Show(emailer)
+                                              emailer.Recipient(Id(record), first & "@example.com")
+                                              emailer.MailSubject("Roles for [DisplayName]")
+                                              emailer.AddBody("Roles this week.")
+                                              If individual Then emailer.BarCheckItem6.PerformClick()
+                                              emailer.BarCheckItem13.PerformClick()
+                                              emailer.BarButtonItem14.PerformClick()
+                                          End Sub)
+            Assert.Contains("1 E-Mails sent", messages)
+        End Using
+        Assert.Contains("Subject: Roles for " & name & vbLf, Assert.Single(smtp.MessagesTo(first & "@example.com")))
+    End Sub
+
     ' A mailshot (IsMailShot set before the e-mailer opens) writes one batch journal entry, whose
     ' Value counts the people mailed.
     <Fact>
@@ -104,7 +126,8 @@ Public Class EmailTests
     End Sub
 
     ' The search results' GDPR E-Mail opens the e-mailer for GDPR (SearchResults2.EmailGDPR): the
-    ' server's GDPR templates are listed, and each person gets the template with his name filled in.
+    ' server's GDPR templates are listed, and each person gets the template and subject with his name
+    ' filled in.
     <Fact>
     Public Sub AGdprEmailFillsTheTemplateForEachPersonAndRecordsTheRequest()
         RRdata.DataFiles.SaveStringToFile("<p>Dear [FirstName] [LastName],</p><p>May we keep your details?</p>", "Templates\GDPR\Consent.htm")
@@ -114,7 +137,7 @@ Public Class EmailTests
                                               emailer.Show()
                                               emailer.IsMailShot = True
                                               emailer.IsGDPR = True
-                                              emailer.MailSubject("GDPR Consent Request")
+                                              emailer.MailSubject("GDPR Consent Request for [FirstName]")
                                               For Each p In people
                                                   Dim row As DataRow = p.ContactsTable.Rows(0)
                                                   emailer.Recipient(row(0).ToString, 2, row("DisplayName").ToString, row("Email").ToString)
@@ -132,7 +155,7 @@ Public Class EmailTests
         For Each p In people
             Dim first As String = p.ContactsTable.Rows(0)("FirstName").ToString
             Dim mail = Assert.Single(smtp.MessagesTo(first.ToLower & "@example.com"))
-            Assert.Contains("Subject: GDPR Consent Request", mail)
+            Assert.Contains("Subject: GDPR Consent Request for " & first & vbLf, mail)
             Assert.Contains("Dear " & first & " Test,", mail)
             Assert.Contains("Attachment: privacy.txt" & vbLf & "Our privacy notice", mail)
             Assert.Equal({40}, Journal(Id(p)))
