@@ -321,9 +321,8 @@ Public Class C3CallBack
                     dr.Item("Text") = "Call back on " & DateTimePicker1.Value.ToString("dd/MM/yyyy")
                     dr.EndEdit()
                     If CheckBox1.Checked Then
-                        ' Single quotes in the log message are doubled, as in a SQL string
-                        ' literal.
-                        Datasource.CreateLog(0, sContactId, sLogMessage.Replace("'", "''") & " " & dTemp.ToString("dd MMM yyyy HH:mm"), TextBox2.Text, 1, System.DateTime.Now, "")
+                        ' The log message is passed as typed; CreateLog quotes it itself.
+                        Datasource.CreateLog(0, sContactId, sLogMessage & " " & dTemp.ToString("dd MMM yyyy HH:mm"), TextBox2.Text, 1, System.DateTime.Now, "")
                     End If
 
 
@@ -332,7 +331,7 @@ Public Class C3CallBack
                 Case 4       ' Action Item
                     ' Create log entry
                     If CheckBox1.Checked Then
-                        Datasource.CreateLog(0, sContactId, sLogMessage.Replace("'", "''") & " " & dTemp.ToString("dd/MM/yyyy HH:mm"), TextBox2.Text, 1, System.DateTime.Now, "")
+                        Datasource.CreateLog(0, sContactId, sLogMessage & " " & dTemp.ToString("dd/MM/yyyy HH:mm"), TextBox2.Text, 1, System.DateTime.Now, "")
                     End If
 
                     ' Add the entry to the outlook calendar 

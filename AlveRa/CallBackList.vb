@@ -1358,7 +1358,7 @@ Public Class CallBackList
 
             If mobileNumbers.Count = 0 Then Exit Sub
             For Each id As String In mobileNumbers
-                Datasource.CreateLog(0, id, "Text Message Sent: " & messageText.Replace("'", "''"), messageText.Replace("'", "''"), 4, DateTime.Now, "")
+                Datasource.CreateLog(0, id, "Text Message Sent: " & messageText, messageText, 4, DateTime.Now, "")
                 RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contacts Set LastUpdate = '{0}' Where ContactId ='{1}'", DateTime.Now.ToString("yyyy-MM-ddTHH:mm:ss", System.Globalization.CultureInfo.InvariantCulture), SqlEscape(id)))
             Next
         Catch ex As SocketException

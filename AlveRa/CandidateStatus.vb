@@ -387,8 +387,8 @@ Public Class CandidateStatus
 
     Private Sub MakeLogEntry(ByVal subject As String, ByVal sText As String)
 
-        DataSource.CreateLog(0, sContactId, subject.Replace("'", "''"), "", 1, DateTime.Now, "")
-        DataSource.CreateLog(1, sVacancyId, subject.Replace("'", "''"), "", 1, DateTime.Now, "")
+        DataSource.CreateLog(0, sContactId, subject, "", 1, DateTime.Now, "")
+        DataSource.CreateLog(1, sVacancyId, subject, "", 1, DateTime.Now, "")
 
     End Sub
 

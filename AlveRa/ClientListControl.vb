@@ -393,13 +393,12 @@ Public Class ClientListControl
         If Not drCandL Is Nothing Then
             Dim drVac As DataRow = Nothing
             If drCandL("JobNumber").ToString <> "" Then drVac = Datasource.FindVacancy(drCandL("JobNumber").ToString)
-            ' Single quotes in the subject and company are doubled before logging, e.g. A'B
-            ' becomes A''B.
-            Datasource.CreateLog(0, Datasource.ActiveContact, name & " " & subject.Replace("'", "''") & ": " & drCandL("Company").ToString.Replace("'", "''"), "", 1, Date.Now, "")
+            ' The subject and company are logged as typed; CreateLog quotes them itself.
+            Datasource.CreateLog(0, Datasource.ActiveContact, name & " " & subject & ": " & drCandL("Company").ToString, "", 1, Date.Now, "")
 
             'Make log entry for Vacancy
             If Not drVac Is Nothing Then
-                Datasource.CreateLog(1, drCandL("JobNumber").ToString, name & " " & subject.Replace("'", "''") & ": " & drCandL("Company").ToString & " for position of " & drVac.Item("JobTitle").ToString, "", 1, Date.Now, "")
+                Datasource.CreateLog(1, drCandL("JobNumber").ToString, name & " " & subject & ": " & drCandL("Company").ToString & " for position of " & drVac.Item("JobTitle").ToString, "", 1, Date.Now, "")
             End If
         End If
     End Sub

@@ -289,7 +289,7 @@ Public Class CompanyVacancies
             sNotes = ""
             Dim f As New ClosedReasons
             If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                sReference = "Vacancy Closed for " & BindingSource1(index)("JobTitle").ToString.Replace("'", "''") & ". Reason for vacancy closure: " + f.Reason
+                sReference = "Vacancy Closed for " & BindingSource1(index)("JobTitle").ToString & ". Reason for vacancy closure: " + f.Reason
                 sNotes = f.Notes.trim
                 sProgressStage = f.Reason
                 If Datasource.VacanciesTable.Columns.Contains("ProgressStage") Then BindingSource1(index)("ProgressStage") = f.Reason

@@ -211,7 +211,7 @@ Public Class ContactModel
                 If smsForm.ShowDialog = DialogResult.OK Then
                     rt = smsForm.GetText
                     If rt <> "" Then
-                        Datasource.CreateLog(0, contactId, "Mobile Text sent: " & rt.Replace("'", "''"), rt.Replace("'", "''") & vbCrLf & RemoveSpaces(Contact.MobileTel), eLogType.MobileTextIn, Date.Now, "")
+                        Datasource.CreateLog(0, contactId, "Mobile Text sent: " & rt, rt & vbCrLf & RemoveSpaces(Contact.MobileTel), eLogType.MobileTextIn, Date.Now, "")
                         Contact.LastUpdate=Date.Now()
                     End If
                 End If

@@ -362,7 +362,7 @@ Partial Public Class DalroNor
                         BindingSource1.EndEdit()
 
                         ShowTreePanel(sContactId)
-                        Datasource.CreateLog(0, sContactId, "Moved company to " & BindingSource1.Current("Company").ToString.Replace("'", "''") & " from " & sOldCompany, "", 1, Date.Now, "")
+                        Datasource.CreateLog(0, sContactId, "Moved company to " & BindingSource1.Current("Company").ToString & " from " & sOldCompany, "", 1, Date.Now, "")
                 End Select
             ElseIf d.GetDataPresent(DataFormats.Text) = True Then
                 sender.text = d.GetData(DataFormats.Text)

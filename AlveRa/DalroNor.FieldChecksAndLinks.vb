@@ -425,11 +425,10 @@ Partial Public Class DalroNor
             If CInt(form.ShowDialog()) = DialogResult.OK Then
                 text = form.GetText
                 If text <> "" Then
-                    ' Apostrophes are doubled in the log text and the number has its spaces
-                    ' removed.
+                    ' The log text is kept as typed and the number has its spaces removed.
                     Datasource.CreateLog(0, sContactId,
-                                                      "Mobile Text sent: " & text.Replace("'", "''"),
-                                                      text.Replace("'", "''") & vbNewLine & RemoveSpaces(BindingSource1.Current("MobileTel").ToString), 4, Date.Now, "")
+                                                      "Mobile Text sent: " & text,
+                                                      text & vbNewLine & RemoveSpaces(BindingSource1.Current("MobileTel").ToString), 4, Date.Now, "")
                     BindingSource1.Current("LastUpdate") = Date.Now
                     BindingSource1.EndEdit()
                 End If

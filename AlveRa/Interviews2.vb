@@ -1246,7 +1246,7 @@ Public Class Interviews2
             If phoneNumbers.Count = 0 Then Exit Sub
 
             For Each id As String In phoneNumbers
-                DataSource.CreateLog(0, id, "Text Message Sent: " + txt.Replace("'", "''"), txt.Replace("'", "''"), 4, Date.Now, "")
+                DataSource.CreateLog(0, id, "Text Message Sent: " + txt, txt, 4, Date.Now, "")
                 Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contacts Set LastUpdate = '{0}' Where ContactId ='{1}'", Date.Now.ToString("yyyy-MM-ddTHH:mm:ss", System.Globalization.CultureInfo.InvariantCulture), SqlText(id)))
             Next
 

@@ -55,7 +55,7 @@ Partial Public Class ListCandidates3
             If selectedIds.Count = 0 Then Exit Sub
 
             For Each i In selectedIds
-                Datasource.CreateLog(0, i, "Text Message Sent: " + msg.Replace("'", "''"), msg.Replace("'", "''"), 4, Date.Now, "")
+                Datasource.CreateLog(0, i, "Text Message Sent: " + msg, msg, 4, Date.Now, "")
                 ' The fixed date format keeps the SQL literal independent of the user's locale.
                 RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contacts Set LastUpdate = '{0}' Where ContactId ='{1}'", DateTime.Now.ToString("yyyy-MM-ddTHH:mm:ss", System.Globalization.CultureInfo.InvariantCulture), i.Replace("'", "''")))
             Next

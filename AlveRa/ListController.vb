@@ -388,11 +388,11 @@ Public Class ListController
 	Private Sub StatusChangeLog(ByVal Id As String, ByVal name As String, ByVal subject As String) ' new status
 		Try
 			Dim desc As String = name + " " + subject + " for " + drVacancy("JobTitle").ToString + " at " + drVacancy("Company").ToString
-			Datasource.CreateLog(0, Id, desc.Replace("'", "''"), "", 1, DateTime.Now, "")
+			Datasource.CreateLog(0, Id, desc, "", 1, DateTime.Now, "")
 
-			Datasource.CreateLog(1, drVacancy(0), name + " " + subject.Replace("'", "''"), "", 1, DateTime.Now, "")
+			Datasource.CreateLog(1, drVacancy(0), name + " " + subject, "", 1, DateTime.Now, "")
 
-			Datasource.CreateLog(0, drVacancy("ContactId").ToString, desc.Replace("'", "''"), "", 1, DateTime.Now, "")
+			Datasource.CreateLog(0, drVacancy("ContactId").ToString, desc, "", 1, DateTime.Now, "")
 		Catch ex As Exception
 			MessageBox.Show(ex.ToString)
 		End Try

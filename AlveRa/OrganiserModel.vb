@@ -383,8 +383,8 @@ Public Class OrganiserModel
             If CInt(objSMS.ShowDialog) = DialogResult.OK Then
                 If Datasource Is Nothing Then Datasource = New BusinessComponent
                 log = objSMS.GetText
-                ' Nothing is logged for an empty message. Quotes are doubled before logging.
-                If log <> "" Then Datasource.CreateLog(LogType.Candidate, CandidateData.Item(index).ContactId, "Mobile Text sent: " & log.Replace("'", "''"), log.Replace("'", "''") & Chr(13) + Chr(10) + RemoveSpaces(CandidateData.Item(index).MobileTel), ContactMethod.Mobile, Date.Now, "")
+                ' Nothing is logged for an empty message.
+                If log <> "" Then Datasource.CreateLog(LogType.Candidate, CandidateData.Item(index).ContactId, "Mobile Text sent: " & log, log & Chr(13) + Chr(10) + RemoveSpaces(CandidateData.Item(index).MobileTel), ContactMethod.Mobile, Date.Now, "")
             End If
             ' The dialog is disposed whatever its result.
             objSMS.Dispose()

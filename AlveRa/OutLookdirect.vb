@@ -439,8 +439,8 @@ Public Class OutlookDirect
                     dsData.Tables("Journal").EndLoadData()
 
                     If Datasource IsNot Nothing Then
-                        ' Single quotes in the body are doubled before being passed to CreateLog.
-                        Datasource.CreateLog(0, dr.Id, "EMailed with subject: " & objItem.Subject, objItem.Body.Replace("'", "''"), 3, DateTime.Now, "")
+                        ' The body is passed as typed; CreateLog quotes it itself.
+                        Datasource.CreateLog(0, dr.Id, "EMailed with subject: " & objItem.Subject, objItem.Body, 3, DateTime.Now, "")
                     Else
 
 

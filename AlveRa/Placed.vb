@@ -425,8 +425,8 @@ Public Class Placed
 
     Private Sub MakeLogEntry(ByVal ItemId As String, ByVal logType As Integer, ByVal subject As String, ByVal sText As String)
 
-        ' Quotes in subject and text are doubled before being passed to CreateLog.
-        Datasource.CreateLog(logType, ItemId, subject.Replace("'", "''"), sText.Replace("'", "''"), 1, DateTime.Now, "")
+        ' Subject and text are passed as typed; CreateLog quotes them itself.
+        Datasource.CreateLog(logType, ItemId, subject, sText, 1, DateTime.Now, "")
 
     End Sub
 

@@ -374,10 +374,10 @@ Public Class Placements2
         Try
             Dim candName As String = dr("CandFirstName").ToString + " " + dr("CandLastName").ToString
 
-            Datasource.CreateLog(0, dr("ContactId").ToString, "Candidate placed at " + dr("Company").ToString.Replace("'", "''") + " position of " + dr("Position").ToString, "", 1, Date.Now, "")
-            Datasource.CreateLog(0, dr("ClientId").ToString, candName + " placed at " + dr("Company").ToString.Replace("'", "''") + " position of " + dr("Position").ToString, "", 1, Date.Now, dr("CompanyId").ToString)
+            Datasource.CreateLog(0, dr("ContactId").ToString, "Candidate placed at " + dr("Company").ToString + " position of " + dr("Position").ToString, "", 1, Date.Now, "")
+            Datasource.CreateLog(0, dr("ClientId").ToString, candName + " placed at " + dr("Company").ToString + " position of " + dr("Position").ToString, "", 1, Date.Now, dr("CompanyId").ToString)
             If dr("VacancyId").ToString <> "" Then
-                Datasource.CreateLog(1, dr("VacancyId").ToString, candName + " placed at " + dr("Company").ToString.Replace("'", "''") + " position of " + dr("Position").ToString, "", 1, Date.Now, "")
+                Datasource.CreateLog(1, dr("VacancyId").ToString, candName + " placed at " + dr("Company").ToString + " position of " + dr("Position").ToString, "", 1, Date.Now, "")
 
             End If
         Catch ex As Exception
@@ -568,12 +568,12 @@ Public Class Placements2
             ' The log texts are built from the panel's text boxes, not from the saved row.
             Datasource.AddJournalEntry(RRdata.JournalEvent.Placement, newId, TextBox1.Text, TextBox4.Text)
             Try
-                Datasource.CreateLog(0, candId, "Candidate placed at " + TextBox4.Text.Replace("'", "''") + ". Position of " + TextBox5.Text, "", 1, Date.Now, "")
+                Datasource.CreateLog(0, candId, "Candidate placed at " + TextBox4.Text + ". Position of " + TextBox5.Text, "", 1, Date.Now, "")
                 If Not String.IsNullOrEmpty(clientId) Then
-                    Datasource.CreateLog(0, clientId, TextBox1.Text + " placed at " + TextBox4.Text.Replace("'", "''") + ". Position of " + TextBox5.Text, "", 1, Date.Now, "")
+                    Datasource.CreateLog(0, clientId, TextBox1.Text + " placed at " + TextBox4.Text + ". Position of " + TextBox5.Text, "", 1, Date.Now, "")
                 End If
                 If Not String.IsNullOrEmpty(jobId) Then
-                    Datasource.CreateLog(1, jobId, TextBox1.Text + " placed at " + TextBox4.Text.Replace("'", "''") + ". Position of " + TextBox5.Text, "", 1, Date.Now, "")
+                    Datasource.CreateLog(1, jobId, TextBox1.Text + " placed at " + TextBox4.Text + ". Position of " + TextBox5.Text, "", 1, Date.Now, "")
                 End If
             Catch ex As Exception
 

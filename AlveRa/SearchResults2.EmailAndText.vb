@@ -184,7 +184,7 @@ Partial Public Class SearchResults2
                         ' A log entry and a LastUpdate stamp are written for every listed contact
                         ' once the dialog closes without Cancel. The ISO format with a literal T
                         ' keeps the date string independent of the local culture.
-                        Datasource.CreateLog(0, id, "Text Message Sent: " & messageText.Replace("'", "''"), messageText.Replace("'", "''"), CInt(ActionType.SMS), DateTime.Now, "")
+                        Datasource.CreateLog(0, id, "Text Message Sent: " & messageText, messageText, CInt(ActionType.SMS), DateTime.Now, "")
                         RSObjectModel.Application.DataService.Datasave.SQLNonQuery(String.Format("Update Contacts Set LastUpdate = '{0}' Where ContactId ='{1}'", Date.Now.ToString("yyyy-MM-ddTHH:mm:ss", System.Globalization.CultureInfo.InvariantCulture), id.Replace("'", "''")))
                     Next
                 Catch socketEx As Sockets.SocketException

@@ -88,7 +88,7 @@ Public Class SendConfirmation
         If CInt(quicktextform.ShowDialog) = DialogResult.OK Then
             quicktext = quicktextform.GetText
             ' The log stores the unconditioned mobile number as entered on the contact.
-            If quicktext <> "" Then Datasource.CreateLog(0, ContactObj.ContactId, "Mobile Text sent: " & quicktext.Replace("'", "''"), quicktext.Replace("'", "''") & Environment.NewLine & ContactObj.MobileTel, eLogType.MobileTextIn, Date.Now, "")
+            If quicktext <> "" Then Datasource.CreateLog(0, ContactObj.ContactId, "Mobile Text sent: " & quicktext, quicktext & Environment.NewLine & ContactObj.MobileTel, eLogType.MobileTextIn, Date.Now, "")
         End If
         quicktextform.Dispose()
 

@@ -154,12 +154,12 @@ Public Class SetStatus
                 Dim summary As String = r("DisplayName") + msg + r("Company").ToString + " (" + r("ClientName") + ")"
                 ' Every change logs against the candidate. The client and job get entries only
                 ' when their ids are not empty. Each reference is kept so Cancel can remove it.
-                logRefs.Add(Datasource.CreateLog(EnumLogCategory.Contact, CStr(r("ContactId")), summary.Replace("'", "''"), "", 1, Date.Now, ""))
+                logRefs.Add(Datasource.CreateLog(EnumLogCategory.Contact, CStr(r("ContactId")), summary, "", 1, Date.Now, ""))
                 If Not r("ClientId").ToString = "" Then
-                    logRefs.Add(Datasource.CreateLog(EnumLogCategory.Contact, CStr(r("ClientId")), summary.Replace("'", "''"), "", 1, Date.Now, ""))
+                    logRefs.Add(Datasource.CreateLog(EnumLogCategory.Contact, CStr(r("ClientId")), summary, "", 1, Date.Now, ""))
                 End If
                 If Not r("JobNumber").ToString = "" Then
-                    logRefs.Add(Datasource.CreateLog(EnumLogCategory.Vacancy, CStr(r("JobNumber")), summary.Replace("'", "''"), "", 1, Date.Now, ""))
+                    logRefs.Add(Datasource.CreateLog(EnumLogCategory.Vacancy, CStr(r("JobNumber")), summary, "", 1, Date.Now, ""))
                 End If
             Catch ex As Exception
                 MessageBox.Show("SetStatus error " + ex.ToString)

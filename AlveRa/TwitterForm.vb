@@ -100,8 +100,8 @@ Public Class TwitterForm
                 ' supplied the log type and record id.
                 If CheckBox1.Visible = True And CheckBox1.Checked = True Then
                     Datasource = RSObjectModel.Application.ActiveDocument.DataObject
-                    ' Single quotes are doubled, so "it's" is stored as "it''s".
-                    Datasource.CreateLog(logType1, objectId, "Tweet Sent: " & RichTextBox1.Text.Replace("'", "''"), "", 1, Now, "")
+                    ' The tweet is logged as typed; CreateLog quotes it itself.
+                    Datasource.CreateLog(logType1, objectId, "Tweet Sent: " & RichTextBox1.Text, "", 1, Now, "")
                 End If
             Else
                 MessageBox.Show("Tweet not sent")

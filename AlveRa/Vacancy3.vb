@@ -725,11 +725,11 @@ ruian:              RRdata.DisplayForms.ShowForm(GetType(Company2), drVacancy.It
             dr.Item("ClientName") = drClientRef.Item("DisplayName").ToString
             dr.EndEdit()
         Next
-        DataSource.CreateLog(EnumLogCategory.Vacancy, sJobNumber, "Client changed to " & drClientRef.Item("DisplayName").ToString.Replace("'", "''"), "", 1, Now, "")
+        DataSource.CreateLog(EnumLogCategory.Vacancy, sJobNumber, "Client changed to " & drClientRef.Item("DisplayName").ToString, "", 1, Now, "")
     End Sub
     Private Sub MakeLog(ByVal Id As String, ByVal Type As Integer, ByVal Subject As String, ByVal Text As String)
 
-        DataSource.CreateLog(Type, Id, Subject.Replace("'", "''"), Text.Replace("'", "''"), 1, Now, "")
+        DataSource.CreateLog(Type, Id, Subject, Text, 1, Now, "")
 
     End Sub
 

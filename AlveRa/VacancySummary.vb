@@ -494,9 +494,8 @@ Public Class VacancySummary
                     Me.BindingSource1.Current("DisplayName") = ctcRow("DisplayName").ToString
                     Me.BindingSource1.EndEdit()
                     Datasource.ReShow()
-                    ' The first column of the vacancy row is passed as the log key. Single quotes
-                    ' in the name are doubled for storage.
-                    Datasource.CreateLog(EnumLogCategory.Vacancy, Me.BindingSource1.Current(0), "Client changed to " + ctcRow("DisplayName").ToString.Replace("'", "''"), "", 1, Date.Today, "")
+                    ' The first column of the vacancy row is passed as the log key.
+                    Datasource.CreateLog(EnumLogCategory.Vacancy, Me.BindingSource1.Current(0), "Client changed to " + ctcRow("DisplayName").ToString, "", 1, Date.Today, "")
                 End If
 
             End If
@@ -570,7 +569,7 @@ Public Class VacancySummary
                 Me.BindingSource1.EndEdit()
                 ' Listeners see the committed title.
                 RaiseEvent PositionEntered()
-                Datasource.CreateLog(EnumLogCategory.Contact, CType(Me.BindingSource1.Current("ContactId"), String), "Vacancy entered for " + Me.BindingSource1.Current("JobTitle").ToString.Replace("'", "''") + " at " + Me.BindingSource1.Current("Company"), "", 1, Date.Now, Me.BindingSource1.Current("CompanyId").ToString)
+                Datasource.CreateLog(EnumLogCategory.Contact, CType(Me.BindingSource1.Current("ContactId"), String), "Vacancy entered for " + Me.BindingSource1.Current("JobTitle").ToString + " at " + Me.BindingSource1.Current("Company"), "", 1, Date.Now, Me.BindingSource1.Current("CompanyId").ToString)
             End If
 
             dlg.Dispose()

@@ -96,4 +96,17 @@ Public Class InterviewListTests
         Dim shortlist As DataRow = CType(RSObjectModel.Application.ActiveDocument.DataObject, BusinessComponent).GetDataSet.Tables("CandidatesList2").Rows.Find("SIL3")
         Assert.True(CBool(shortlist("Offered")))
     End Sub
+
+    ' The status change is logged on the candidate with the company's name as typed, quote and all.
+    <Fact>
+    Public Sub ShowChangeStatusLogsTheCompanyAsTyped()
+        Dim list As Interviews2 = Nothing
+        InDocumentArea(Sub() list = Selected("IL6"))
+        RRdata.DataSave.SQLNonQuery("Update CandidatesList2 Set Company = 'O''Neil Ltd', ClientName = 'Cy Client' Where ShortListId = 'SIL6'")
+        Assert.Empty(Filling(Of SetStatus)(Sub(f)
+                                               f.CheckBox2.Checked = True
+                                               f.Button1.PerformClick()
+                                           End Sub, Sub() list.BarButtonItem9.PerformClick()))
+        Assert.Equal("Ian Terview Offered for position at O'Neil Ltd (Cy Client)", RRdata.DataServer.SQLQuery("Select Subject From LogItems Where ItemId = 'CIL6'").Rows(0)(0))
+    End Sub
 End Class
