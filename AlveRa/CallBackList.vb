@@ -1103,9 +1103,9 @@ Public Class CallBackList
                     Dim dow As DayOfWeek = newDate.DayOfWeek
                     Select Case dow
                         Case DayOfWeek.Sunday
-                            newDate = existingDate.AddDays(1)
-                        Case DayOfWeek.Saturday
                             newDate = existingDate.AddDays(2)
+                        Case DayOfWeek.Saturday
+                            newDate = existingDate.AddDays(3)
                     End Select
                     callDiary("ItemDate") = newDate.Date.AddHours(10)
                     callDiary("Reminder") = DBNull.Value

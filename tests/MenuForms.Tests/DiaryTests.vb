@@ -172,6 +172,27 @@ Public Class DiaryTests
         RRdata.DataSave.SQLNonQuery("Delete From DiaryTable Where DiaryItemId In ('DM1', 'DM2')") ' not to be listed among today's by the tests after
     End Sub
 
+    ' Call Backs > Clients > +30 Days, then Next Day on a call-back of a Friday or a Saturday: it moves to the Monday after.
+    <Theory>
+    <InlineData(DayOfWeek.Friday)>
+    <InlineData(DayOfWeek.Saturday)>
+    Public Sub NextDayOnAFridayOrSaturdayCallBackMovesItToMonday(day As DayOfWeek)
+        Dim dated = Date.Today.AddDays((day - Date.Today.DayOfWeek + 7) Mod 7)
+        RRdata.DataSave.SQLNonQuery($"Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName) Values ('CN{day}', 1, 'Nex {day}', '{day}')")
+        RRdata.DataSave.SQLNonQuery($"Insert Into DiaryTable (DiaryItemId, ContactId, Type, Username, Text, ItemDate) Values ('DN{day}', 'CN{day}', 3, 'Admin', 'Ring', '{dated:yyyy-MM-dd} 09:00:00')")
+        InDocumentArea(Sub()
+                           ClientCallBacks(Sub(c) c.ThirtyDays())
+                           Dim list = Application.OpenForms.OfType(Of CallBackList).Single
+                           For Each r As DataGridViewRow In list.DataGridView1.Rows
+                               r.Selected = r.Cells("DisplayName").Value.ToString = "Nex " & day.ToString
+                           Next
+                           Assert.Empty(Dialogs.Answering(Sub() list.ToolStripMenuItem1.PerformClick()))
+                       End Sub)
+        Dim moved = CDate(RRdata.DataServer.SQLQuery($"Select ItemDate From DiaryTable Where DiaryItemId = 'DN{day}'").Rows(0)(0))
+        RRdata.DataSave.SQLNonQuery($"Delete From DiaryTable Where DiaryItemId = 'DN{day}'") ' not to be listed by the tests after
+        Assert.Equal(dated.AddDays(8 - day).AddHours(10), moved)
+    End Sub
+
     ' Today on the tool strip: today's diary in the day view beside the clients added today.
     <Fact>
     Public Sub TheTodayPageShowsTodaysDiaryAndTheClientsAddedToday()
