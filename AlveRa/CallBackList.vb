@@ -1065,7 +1065,7 @@ Public Class CallBackList
         Try
             If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
             If String.IsNullOrEmpty(BindingSource1(DataGridView1.SelectedRows.Item(0).Index).Item("CompanyId").ToString) Then Exit Sub
-            If RRdata.PersonalViewsOnly And Not Equals(BindingSource1.Current.Item("Owner"), RSObjectModel.Application.LoginName) Then Exit Sub
+            If RRdata.PersonalViewsOnly AndAlso Not Equals(RRdata.DataServer.GetItem("Companies", BindingSource1.Current.Item("CompanyId").ToString, "Owner"), RSObjectModel.Application.LoginName) Then Exit Sub
             RRdata.DisplayForms.ShowForm(GetType(Company2), BindingSource1.Current.Item("Company").ToString, BindingSource1.Current.Item("CompanyId").ToString)
         Catch
             MessageBox.Show("Company not found")

@@ -193,6 +193,36 @@ Public Class DiaryTests
         Assert.Equal(dated.AddDays(8 - day).AddHours(10), moved)
     End Sub
 
+    ' Call Backs > Clients > Today, then Show Company on a call-back of a client of a company the user owns: the company opens,
+    ' with or without personal views only.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub ShowCompanyOnACallBackOpensItsCompany(personalViews As Boolean)
+        Dim id = "SC" & personalViews.ToString
+        RRdata.DataSave.SQLNonQuery($"Insert Into Companies (CompanyId, CompanyName, Owner) Values ('{id}', 'Firm {id}', 'Admin')")
+        RRdata.DataSave.SQLNonQuery($"Insert Into Contacts (ContactId, Descriptor, DisplayName, LastName, Company, CompanyId) Values ('C{id}', 1, 'Show {id}', '{id}', 'Firm {id}', '{id}')")
+        RRdata.DataSave.SQLNonQuery($"Insert Into DiaryTable (DiaryItemId, ContactId, Type, Username, Text, ItemDate) Values ('D{id}', 'C{id}', 3, 'Admin', 'Ring', '{Date.Today:yyyy-MM-dd} 07:00:00')")
+        Dim opened As New List(Of String)
+        Dim opening As RSObjectModel.Application.ItemEventHandler = Sub(source, ByRef item) opened.Add(item.ItemType & " " & item.ItemId)
+        AddHandler RSObjectModel.Application.OnOpen, opening
+        RRdata.PersonalViewsOnly = personalViews
+        Try
+            InDocumentArea(Sub()
+                               ClientCallBacks(Sub(c) c.Today())
+                               Dim list = Application.OpenForms.OfType(Of CallBackList).Single
+                               Dim row = list.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("DisplayName").Value.ToString = "Show " & id)
+                               list.DataGridView1.CurrentCell = row.Cells("DisplayName")
+                               Assert.Empty(Dialogs.Answering(Sub() list.ShowCompanyToolStripMenuItem.PerformClick()))
+                           End Sub)
+            Assert.Equal({"Companies " & id}, opened)
+        Finally
+            RemoveHandler RSObjectModel.Application.OnOpen, opening
+            RRdata.PersonalViewsOnly = False
+            RRdata.DataSave.SQLNonQuery($"Delete From DiaryTable Where DiaryItemId = 'D{id}'") ' not to be listed among today's by the tests after
+        End Try
+    End Sub
+
     ' Today on the tool strip: today's diary in the day view beside the clients added today.
     <Fact>
     Public Sub TheTodayPageShowsTodaysDiaryAndTheClientsAddedToday()
