@@ -908,7 +908,7 @@ Public Class DayForm
                 If objTB.GetType Is GetType(TextBox) Then
                     If DirectCast(objTB, TextBox).Modified Then
                         iWhich = WhichSlot(objTB)
-                        dvDay(iDVIndex(iWhich)).Item("Subject") = objTB.text
+                        If iStatus(iWhich) = 3 Then dvDay(iDVIndex(iWhich)).Item("Subject") = objTB.text
                     End If
                 End If
             Next

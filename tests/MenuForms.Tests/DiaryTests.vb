@@ -307,6 +307,36 @@ Public Class DiaryTests
                        End Sub)
     End Sub
 
+    ' Day View: a subject typed into today's 11:30 slot without Enter, then the next day shown: the typed entry is stored and
+    ' the day's other entry keeps its subject.
+    <Fact>
+    Public Sub ASubjectTypedWithoutEnterIsStoredWhenTheDayChanges()
+        InDocumentArea(Sub()
+                           Dim dentist As DataRow = RRdata.DiaryData.GetNewEntry
+                           dentist("Type") = 0
+                           dentist("Username") = "Admin"
+                           dentist("ItemDate") = Date.Today.AddHours(9)
+                           dentist("Time") = "09:00"
+                           dentist("Subject") = "Dentist"
+                           RRdata.DiaryData.DiaryTable.Rows.Add(dentist)
+                           Dim diary = CType(RRdata.DisplayForms.ShowForm(GetType(IDEDiary), "Diary"), IDEDiary)
+                           diary.DisplayDay(Date.Today)
+                           Raiser("OnMouseDown").Invoke(diary.dayForm1.PictureBox2, {New MouseEventArgs(MouseButtons.Left, 1, 100, 210, 0)})
+                           diary.dayForm1.TextBox9.Text = "Payroll"
+                           diary.dayForm1.TextBox9.Modified = True
+                           Raiser("OnKeyDown").Invoke(diary.dayForm1.TextBox9, {New KeyEventArgs(Keys.P)})
+                           diary.DisplayDay(Date.Today.AddDays(1))
+                           Dim typed = RRdata.DiaryData.DiaryTable.Select("Subject = 'Payroll'")
+                           Dim shown = {dentist("Subject"), typed.Length, typed.FirstOrDefault()?("Time")}
+                           For Each row In typed.Union({dentist})
+                               row.Delete()
+                           Next
+                           RRdata.DiaryData.Save()
+                           Assert.Empty(ClosedThroughItsTab(diary))
+                           Assert.Equal({"Dentist", 1, "11:30"}, shown)
+                       End Sub)
+    End Sub
+
     ' Call Backs opened on the clients' call-backs, then the period picked.
     Private Shared Function ClientCallBacks(period As Action(Of SalesController)) As CallBacks
         Dim calls = CType(RRdata.DisplayForms.ShowForm(GetType(CallBacks), "Call Backs"), CallBacks)
