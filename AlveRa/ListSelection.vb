@@ -360,6 +360,7 @@ Public Class ListSelection
         ' The notes box is saved against the previous list before selectedListId1 is overwritten
         ' below, so this call must stay ahead of that assignment.
         If TreeView1.SelectedNode.Tag Is Nothing Then
+            If hasNotesCol Then SaveNotes(selectedListId1)
             selectedListName1 = ""
             selectedListId1 = ""
         Else

@@ -175,6 +175,23 @@ Public Class DataTests
         Assert.Equal("Admin", RRdata.DataServer.SQLQuery("Select Username From Collections Where ListItemId = 'TL'").Rows(0)(0).ToString)
     End Sub
 
+    ' Named Lists: notes typed for a list, then its group's header clicked before another list: the notes are kept.
+    <Fact>
+    Public Sub NotesTypedForAListAreSavedWhenAGroupHeaderIsClicked()
+        RSObjectModel.Application.LoginName = "Admin"
+        RRdata.userId = "U1"
+        RRdata.DataSave.SQLNonQuery("Insert Into Collections (ListItemId, ListId, ListName, ItemType, Username, AccessModifier) Values ('NA', 'NA', 'Alpha', 4, 'Admin', 'Public'), ('NB', 'NB', 'Beta', 4, 'Admin', 'Public')")
+        Using lists = Shown(New ListSelection(4))
+            Dim node = lists.TreeView1.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).Single(Function(n) CStr(n.Tag) = "NA")
+            lists.TreeView1.SelectedNode = node
+            lists.RichTextBox1.Text = "Call in May"
+            lists.RichTextBox1.Modified = True
+            lists.TreeView1.SelectedNode = node.Parent
+            lists.TreeView1.SelectedNode = node.Parent.Nodes.Cast(Of TreeNode).Single(Function(n) CStr(n.Tag) = "NB")
+        End Using
+        Assert.Equal("Call in May", RRdata.DataServer.SQLQuery("Select Notes From Collections Where ListItemId = 'NA'").Rows(0)(0).ToString)
+    End Sub
+
     ' For a core company the Public group shows as Key Clients; a user who is not the administrator
     ' still may not move a list out of it.
     <Theory>
