@@ -444,6 +444,7 @@ Public Class ListSelection
             End If
 
             selectedListId1 = TreeView1.SelectedNode.Tag
+            If hasNotesCol Then SaveNotes(selectedListId1)
             DialogResult = Windows.Forms.DialogResult.OK
             Close()
 
