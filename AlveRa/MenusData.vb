@@ -409,9 +409,12 @@ Public Class MenusData
                 'skillType = 2 is always a Discipline and therefore a menu item.
                 'skillType = 1 is always a sector specific skill and a ListView item.
                 'SkillType = 0 is a generic, sector free skill and a listview item.
+                Dim skills() As DataRow = RRdata.dsDataSet1.Tables("Skills").Select(String.Format("SkillType < 2 AND Skill = '{0}' AND SectorId = '{1}'", Replace(item, "'", "''"), sectorId))
+                If skills.Length = 0 Then Return
+                currentSkillId = skills(0).Item("SkillId") 'Checked for value at Enter
                 currentTable = "SkillAliases"
                 showColumn = "SkillAlias"
-                filter = String.Format("SkillType = 0 AND SkillId = '{0}'", sectorId)
+                filter = String.Format("SkillId = '{0}'", currentSkillId)
 
         End Select
 

@@ -42,6 +42,30 @@ Public Class MenuTablesTests
         listed(0).Row.Delete() ' not saved with the other test's skills
     End Sub
 
+    ' Menu Tables: a sector's skill picked for its synonyms (Id 26), then a synonym typed and Enter: the skill's synonyms are
+    ' listed and the new one is stored under that skill.
+    <Fact>
+    Public Sub ASectorSkillsSynonymsAreListedAndTheTypedOneAddedToIt()
+        Dim skill = RRdata.dsDataSet1.Tables("Skills").Rows.Add("SKJ", "Java", 1, "SE2")
+        Dim aliases = RRdata.dsDataSet1.Tables("SkillAliases")
+        aliases.Rows.Add("SAJ", "SKJ", "J2EE", False)
+        Try
+            InDocumentArea(Sub()
+                               Dim menus = CType(RRdata.DisplayForms.ShowForm(GetType(MenusMain), "Menu Tables"), MenusMain)
+                               Dim edit = CType(GetType(MenusMain).GetField("editPanel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(menus), MenusData)
+                               Assert.Empty(Dialogs.Answering(Sub() CType(RSObjectModel.Application.ActiveDocument.DataObject, MenusController).SectorSelected("Engineering", "Java", 26)))
+                               Assert.Equal({"J2EE"}, edit.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value))
+                               edit.ToolStripTextBox1.Text = "JEE"
+                               Assert.Empty(Dialogs.Answering(Sub() GetType(ToolStripTextBox).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(edit.ToolStripTextBox1, {New KeyEventArgs(Keys.Enter)})))
+                           End Sub)
+            Assert.Equal({"SKJ"}, aliases.Select("SkillAlias = 'JEE'").Select(Function(r) r("SkillId")))
+        Finally
+            For Each row As DataRow In aliases.Select("SkillId = 'SKJ'").Append(skill)
+                row.Delete() ' not saved with the other test's skills
+            Next
+        End Try
+    End Sub
+
     ' Types each name into the grid's last row, as a user clicks it, types and presses Enter.
     Private Sub TypeRows(grid As DataGridView, column As Integer, ParamArray names As String())
         For Each name In names
