@@ -155,10 +155,11 @@ Public Class SearchTests
         Assert.True(results.BindingSource1.Cast(Of DataRowView).Single().Row.IsNull("LastMailShot"))
     End Sub
 
-    ' Bulk Log on the selected contacts saves the subject as typed, apostrophes and all
-    ' (SearchResults2.BulkLogs).
+    ' Bulk Log, To Clipboard and Export to Word on the selected contacts log the subject or the
+    ' mailing text as typed, quotes and all (SearchResults2.BulkLogs, ExportToClipboard and
+    ' MailListFinish).
     <Fact>
-    Public Sub BulkLogSavesTheSubjectAsTyped()
+    Public Sub BulkLogAndExportsLogTheTextAsTyped()
         Dialogs.LogIn("Admin", "admin")
         Workspace.Open()
         RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Location) VALUES ('BL-1', 2, 'Bea', 'Log', 'Bea Log', 'Logdale')")
@@ -175,21 +176,9 @@ Public Class SearchTests
                              End If
                          End Sub, Sub() results.BulkLogs())
         Assert.Equal({"Bulk logs created"}, seen)
-        Assert.Equal({"Sent Bea's CV"}, RRdata.DataServer.SQLQuery("SELECT Subject FROM LogItems WHERE ItemId = 'BL-1'").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
-    End Sub
-
-    ' To Clipboard and Export to Word log the mailing on each selected contact with its text as
-    ' typed, quotes and all (SearchResults2.ExportToClipboard and MailListFinish).
-    <Fact>
-    Public Sub ExportsLogTheMailingTextAsTyped()
-        Dialogs.LogIn("Admin", "admin")
-        Workspace.Open()
-        RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Location) VALUES ('EL-1', 2, 'Eve', 'Log', 'Eve Log', 'Mailham')")
-        Dim results = CandidatesIn("Mailham")
-        results.SelectAll()
         Assert.Equal({"Selected data copied to Clipboard - please Paste"}, Dialogs.Answering(Sub() results.ExportToClipboard("Mailing 'Spring'")))
-        FindAndAdminTests.Confirming(Sub() results.ExportToWord("Jo's list"), IO.Path.Combine(server.Folder, "mailham.csv"))
-        Assert.Equal({"Jo's list", "Mailing 'Spring'"}, RRdata.DataServer.SQLQuery("SELECT Subject FROM LogItems WHERE ItemId = 'EL-1' ORDER BY Subject").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+        FindAndAdminTests.Confirming(Sub() results.ExportToWord("Jo's list"), IO.Path.Combine(server.Folder, "logdale.csv"))
+        Assert.Equal({"Jo's list", "Mailing 'Spring'", "Sent Bea's CV"}, RRdata.DataServer.SQLQuery("SELECT Subject FROM LogItems WHERE ItemId = 'BL-1' ORDER BY Subject").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
     End Sub
 
     ' Export to XML of a client search writes each client's attachments, those whose Id is the
@@ -207,6 +196,7 @@ Public Class SearchTests
         Dim saved As String = IO.Path.Combine(server.Folder, "clients.xml")
         Assert.Empty(FindAndAdminTests.Confirming(Sub() CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1.ExportToXML(""), saved))
         Assert.Contains("<AttachmentId>XA-1</AttachmentId>", IO.File.ReadAllText(saved))
+        Dialogs.Answering(Sub() Workspace.CloseActive())
     End Sub
 
     ' The CV search assistant quotes each term as typed: a term holding the letters NOT stays whole

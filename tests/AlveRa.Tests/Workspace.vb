@@ -17,6 +17,14 @@ Public Module Workspace
             Sub(c, e) If TypeOf e.Item Is RSObjectModel.Document Then e.Item.Show()
     End Sub
 
+    ' Closes the active document's tab, as its X does, so the tests keep below the 20 tabs that
+    ' bring up a warning.
+    Public Sub CloseActive()
+        Dim page = CType(RSObjectModel.Application.ActiveTab.TabPage, Crownwood.DotNetMagic.Controls.TabPage)
+        Controller.CloseTabPage(page)
+        page.Dispose()
+    End Sub
+
     ' Runs a step inside the application's message loop, as a click in the running program does.
     Public Sub InLoop(action As Action)
         Dim failure As Exception = Nothing
