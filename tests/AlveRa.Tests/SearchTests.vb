@@ -74,7 +74,7 @@ Public Class SearchTests
         Workspace.Open()
         RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Location) VALUES " &
                                     String.Join(", ", Enumerable.Range(1, 5).Select(Function(i) $"('AC-{i}', 2, 'Al', 'No{i}', 'Al No{i}', 'Acceptville')")))
-        Dim results = CandidatesIn("Acceptville")
+        Dim results = ResultsIn(2, "Acceptville")
         results.DataGridView1.ClearSelection()
         For i = 1 To 3
             results.DataGridView1.Rows(i).Selected = True
@@ -145,7 +145,7 @@ Public Class SearchTests
         Dialogs.LogIn("Admin", "admin")
         Workspace.Open()
         RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Email, Location) VALUES ('SD-1', 2, 'Sid', 'Day', 'Sid Day', 'sid@example.com', 'Sevendale')")
-        Dim results = CandidatesIn("Sevendale")
+        Dim results = ResultsIn(2, "Sevendale")
         results.SevenDayCheck = True
         Dim grid = results.DataGridView1
         Dim shown = grid.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)).Select(Function(c) c.FormattedValue).ToList()
@@ -163,7 +163,7 @@ Public Class SearchTests
         Dialogs.LogIn("Admin", "admin")
         Workspace.Open()
         RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Location) VALUES ('BL-1', 2, 'Bea', 'Log', 'Bea Log', 'Logdale')")
-        Dim results = CandidatesIn("Logdale")
+        Dim results = ResultsIn(2, "Logdale")
         results.SelectAll()
         Dim seen As New List(Of String)
         Dialogs.Handling(Sub(f)
@@ -189,12 +189,9 @@ Public Class SearchTests
         Workspace.Open()
         RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Location) VALUES ('XC-1', 1, 'Xia', 'Cole', 'Xia Cole', 'Exportby')")
         RRdata.DataSave.SQLNonQuery("INSERT INTO Attachments (AttachmentId, Id, Type, AttachmentType, Ref) VALUES ('XA-1', 'XC-1', 0, 2, 'CVs\xia.txt')")
-        Dim search As New MiniController
-        search.SetSearch(1, True)
-        search.SearchItem("Location", "Equals", "Exportby", "Properties")
-        Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() search.DoSearch(False))))
+        Dim results = ResultsIn(1, "Exportby")
         Dim saved As String = IO.Path.Combine(server.Folder, "clients.xml")
-        Assert.Empty(FindAndAdminTests.Confirming(Sub() CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1.ExportToXML(""), saved))
+        Assert.Empty(FindAndAdminTests.Confirming(Sub() results.ExportToXML(""), saved))
         Assert.Contains("<AttachmentId>XA-1</AttachmentId>", IO.File.ReadAllText(saved))
         Dialogs.Answering(Sub() Workspace.CloseActive())
     End Sub
@@ -219,10 +216,11 @@ Public Class SearchTests
         Assert.Equal({"(""Java"") AND (""NOTTINGHAM"")"}, queries)
     End Sub
 
-    ' The results of a candidate search on Location, run as the search editor runs it.
-    Private Function CandidatesIn(location As String) As SearchResults2
+    ' The results of a search on Location for clients (1) or candidates (2), run as the search
+    ' editor runs it.
+    Private Function ResultsIn(itemType As Integer, location As String) As SearchResults2
         Dim search As New MiniController
-        search.SetSearch(2, True)
+        search.SetSearch(itemType, True)
         search.SearchItem("Location", "Equals", location, "Properties")
         Assert.Empty(Dialogs.Answering(Sub() Workspace.InLoop(Sub() search.DoSearch(False))))
         Return CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).SearchResults1
