@@ -175,25 +175,10 @@ Public Class DataTests
         Assert.Equal("Admin", RRdata.DataServer.SQLQuery("Select Username From Collections Where ListItemId = 'TL'").Rows(0)(0).ToString)
     End Sub
 
-    ' Named Lists: notes typed for a list, then the list double-clicked, which picks it as OK does: the notes are kept.
+    ' Named Lists: notes typed for a list are kept when its group's header is clicked before another
+    ' list, and when that list, notes typed, is double-clicked, which picks it as OK does.
     <Fact>
-    Public Sub NotesTypedForAListAreSavedWhenTheListIsDoubleClicked()
-        RSObjectModel.Application.LoginName = "Admin"
-        RRdata.userId = "U1"
-        RRdata.DataSave.SQLNonQuery("Insert Into Collections (ListItemId, ListId, ListName, ItemType, Username, AccessModifier) Values ('ND', 'ND', 'Delta', 4, 'Admin', 'Public')")
-        Using lists = Shown(New ListSelection(4))
-            lists.TreeView1.SelectedNode = lists.TreeView1.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).Single(Function(n) CStr(n.Tag) = "ND")
-            lists.RichTextBox1.Text = "Ring in June"
-            lists.RichTextBox1.Modified = True
-            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lists.TreeView1, {EventArgs.Empty})
-            Assert.Equal("ND", lists.SelectedListId)
-        End Using
-        Assert.Equal("Ring in June", RRdata.DataServer.SQLQuery("Select Notes From Collections Where ListItemId = 'ND'").Rows(0)(0).ToString)
-    End Sub
-
-    ' Named Lists: notes typed for a list, then its group's header clicked before another list: the notes are kept.
-    <Fact>
-    Public Sub NotesTypedForAListAreSavedWhenAGroupHeaderIsClicked()
+    Public Sub NotesTypedForAListAreSavedWhenAGroupHeaderIsClickedOrTheListDoubleClicked()
         RSObjectModel.Application.LoginName = "Admin"
         RRdata.userId = "U1"
         RRdata.DataSave.SQLNonQuery("Insert Into Collections (ListItemId, ListId, ListName, ItemType, Username, AccessModifier) Values ('NA', 'NA', 'Alpha', 4, 'Admin', 'Public'), ('NB', 'NB', 'Beta', 4, 'Admin', 'Public')")
@@ -204,8 +189,12 @@ Public Class DataTests
             lists.RichTextBox1.Modified = True
             lists.TreeView1.SelectedNode = node.Parent
             lists.TreeView1.SelectedNode = node.Parent.Nodes.Cast(Of TreeNode).Single(Function(n) CStr(n.Tag) = "NB")
+            lists.RichTextBox1.Text = "Ring in June"
+            lists.RichTextBox1.Modified = True
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lists.TreeView1, {EventArgs.Empty})
+            Assert.Equal("NB", lists.SelectedListId)
         End Using
-        Assert.Equal("Call in May", RRdata.DataServer.SQLQuery("Select Notes From Collections Where ListItemId = 'NA'").Rows(0)(0).ToString)
+        Assert.Equal({"Call in May", "Ring in June"}, RRdata.DataServer.SQLQuery("Select Notes From Collections Where ListItemId In ('NA', 'NB') Order By ListItemId").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
     End Sub
 
     ' For a core company the Public group shows as Key Clients; a user who is not the administrator
