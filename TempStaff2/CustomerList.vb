@@ -228,8 +228,9 @@ Public Class CustomerList
             BindingSource1.RemoveFilter()
             Exit Sub
         End If
-        ' Prefix match: typing "ac" gives the filter "Company Like 'ac*'".
-        BindingSource1.Filter = String.Format("Company Like '{0}*'", ToolStripTextBox1.Text.Trim.Replace("'", "''"))
+        ' Prefix match: typing "ac" gives the filter "Company Like 'ac*'". A typed * % [ or ] is
+        ' bracketed, so it is matched as itself.
+        BindingSource1.Filter = String.Format("Company Like '{0}*'", System.Text.RegularExpressions.Regex.Replace(ToolStripTextBox1.Text.Trim, "[*%\[\]]", "[$0]").Replace("'", "''"))
 
     End Sub
 

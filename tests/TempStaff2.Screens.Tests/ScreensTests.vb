@@ -188,6 +188,17 @@ Public Class ScreensTests
         End Using
     End Sub
 
+    ' A wildcard or bracket typed in the clients' search box is searched for as itself.
+    <Fact>
+    Public Sub TheClientSearchTakesWildcardsAndBracketsAsTyped()
+        Using main As TempsMain = Start()
+            Dim list As CustomerList = Ctl(Of SplitContainer)(main, "SplitContainer2").Panel2.Controls.OfType(Of CustomerList).Single()
+            Ctl(Of ToolStripTextBox)(list, "ToolStripTextBox1").Text = "Acme*["
+            GetType(CustomerList).GetMethod("ToolStripTextBox1_KeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {Nothing, Nothing})
+            Assert.Equal(0, Ctl(Of BindingSource)(list, "BindingSource1").Count)
+        End Using
+    End Sub
+
     ' Operatives > Delete Calendar Booking asks, as the calendar's own button does, about the booking
     ' on the day pressed in the calendar on screen: No keeps it, Yes removes its rows. Another
     ' operative's calendar, open behind it with its booked day pressed, keeps its booking.
