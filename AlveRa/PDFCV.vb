@@ -228,7 +228,10 @@ Public Class PDFCV
         Try
             Cursor.Current = Cursors.WaitCursor
 
-            FileServer.SaveToFileServer(tempFile, cvFile)
+            If Not FileServer.SaveToFileServer(tempFile, cvFile) Then
+                MessageBox.Show("Error transfering CV summary to database")
+                Exit Sub
+            End If
             Dim sr As DataTable = Datasource.ContactsTable
             Dim cRow As DataRow = Nothing
 

@@ -137,7 +137,7 @@ Public Class Contact2020Tests
     End Sub
 
     <Fact>
-    Public Sub AddingOrDeletingACVSummaryKeepsAnotherContactsSummary()
+    Public Sub AddingOrDeletingACVSummaryKeepsAnotherContactsSummaryAndAFailedUploadAddsNone()
         Desk.AddContact("V1", 2, "Val Vitae")
         RRdata.DataSave.SQLNonQuery("Insert Into Attachments (AttachmentId, Id, Type, AttachmentType, Ref) Values ('VS2', 'V2', 0, 63, 'CVSummaries\V2.pdf')")
         Dim form = Desk.OpenContact("V1", "Val Vitae")
@@ -149,6 +149,14 @@ Public Class Contact2020Tests
         Dim builder As New UglyToad.PdfPig.Writer.PdfDocumentBuilder
         builder.AddPage(UglyToad.PdfPig.Content.PageSize.A4).AddText("Val Vitae", 12, New UglyToad.PdfPig.Core.PdfPoint(25, 700), builder.AddStandard14Font(UglyToad.PdfPig.Fonts.Standard14Fonts.Standard14Font.Helvetica))
         IO.File.WriteAllBytes(cv, builder.Build())
+        ' a summary the file server does not take is not attached
+        Dim files = RRdata.DataFiles
+        Assert.Equal({"Error transfering CV summary to database"}, Dialogs.Answering(Sub()
+                                                                                      RRdata.DataFiles = Nothing
+                                                                                      CType(Desk.Part(form, "PDFCV"), PDFCV).AddPDFToTab(cv, "")
+                                                                                      RRdata.DataFiles = files
+                                                                                  End Sub))
+        Assert.Empty(data.AttachmentsTable.Select("Id = 'V1' AND AttachmentType = 63"))
         CType(Desk.Part(form, "PDFCV"), PDFCV).AddPDFToTab(cv, "")
         Assert.Single(data.AttachmentsTable.Select("Id = 'V1' AND AttachmentType = 63"))
         Assert.Single(data.AttachmentsTable.Select("AttachmentId = 'VS2'"))
