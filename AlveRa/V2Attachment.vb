@@ -715,7 +715,7 @@ Public Class V2Attachment
                         End If
                     End If
                     If dr.RowState <> DataRowState.Deleted Then
-                        If dr.RowState <> DataRowState.Modified Then dr.Delete()
+                        dr.Delete()
                         ListView1.Items(selectedIndices(0)).Remove()
                         ShowAttachments()
                     End If

@@ -100,6 +100,32 @@ Public Class AttachmentRemovalTests
         Assert.Equal("Signed copy", Assert.Single(Workspace.Stored("Attachments", "Filename = 'hr_terms.txt'"))("Text").ToString)
     End Sub
 
+    ' A company's document saved as it closes, picked on its Attachments tab opened again.
+    Private Shared Function Reopened(name As String) As V2Attachment
+        Dim attachments = CompanyAttachments(name)
+        Assert.Empty(Workspace.Answering(Sub() Workspace.Raise(attachments, "ListView1_DragDrop", New DragEventArgs(New DataObject(DataFormats.CommaSeparatedValue, $"2,Vacancies\Files\R\{name}.txt,Vacancies\Files\R,{name}.txt"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))))
+        Assert.True(Workspace.CloseActive())
+        Dim page = Workspace.OpenCompany(name).TabControl1.TabPages.Item("Attachments")
+        page.Selected = True
+        attachments = CType(page.Control, V2Attachment)
+        Assert.Single(Workspace.Part(Of ListView)(attachments, "ListView1").Items.Cast(Of ListViewItem)).Selected = True
+        Return attachments
+    End Function
+
+    ' A stored document given a note, then removed, is gone once the company is saved.
+    <Fact>
+    Public Sub ADocumentNotedThenRemovedIsGone()
+        Dim attachments = Reopened("Noted Removed Ltd")
+        Workspace.Filling(Of Form)(Sub(f)
+                                       f.Controls.OfType(Of TextBox).First.Text = "Old"
+                                       f.AcceptButton.PerformClick()
+                                   End Sub, Sub() Workspace.Raise(attachments, "MenuItem3_Click"))
+        Workspace.Part(Of ListView)(attachments, "ListView1").Items(0).Selected = True
+        Workspace.Raise(attachments, "MenuItem1_Click")
+        Assert.True(Workspace.CloseActive())
+        Assert.Empty(Workspace.Stored("Attachments", "Filename = 'Noted Removed Ltd.txt'"))
+    End Sub
+
     ' Add Social Media Link with a Twitter or a plain web address: listed under its label, and Show
     ' in Browser opens the address.
     <Theory>
