@@ -426,8 +426,8 @@ Partial Public Class SearchResults2
     End Sub
 
     ''' <summary>
-    ''' Returns the server path written, or Nothing after showing the error. Every caller tests for
-    ''' Nothing.
+    ''' Returns the server path written, or Nothing after showing the error or when the file server
+    ''' does not take the file. Every caller tests for Nothing.
     ''' </summary>
     Private Function SaveSearchList(fileRef As String) As String
 
@@ -452,7 +452,9 @@ Partial Public Class SearchResults2
                 fileRef = "Vacancies\SearchLists\" + APPLICATION.Factory.GetStringKey + ".xml"
             End If
 
-            FileServer.SaveToFileServer(tempFile, fileRef)
+            If Not FileServer.SaveToFileServer(tempFile, fileRef) Then
+                Return Nothing
+            End If
             File.Delete(tempFile)
 
             Return fileRef

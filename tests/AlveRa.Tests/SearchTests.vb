@@ -196,6 +196,25 @@ Public Class SearchTests
         Dialogs.Answering(Sub() Workspace.CloseActive())
     End Sub
 
+    ' Results saved to a vacancy while the file server takes no file are not attached to it, and
+    ' the user is told (SearchResults2.SaveVacancyToNewFile and SaveSearchList).
+    <Fact>
+    Public Sub ResultsTheFileServerDoesNotTakeAreNotAttachedToTheVacancy()
+        Dialogs.LogIn("Admin", "admin")
+        Workspace.Open()
+        RRdata.DataSave.SQLNonQuery("INSERT INTO Contacts (ContactId, Descriptor, FirstName, LastName, DisplayName, Location) VALUES ('SV-1', 2, 'Sal', 'Vane', 'Sal Vane', 'Savesby')")
+        Dim results = ResultsIn(2, "Savesby")
+        CType(RSObjectModel.Application.ActiveDocument.Inspector, SearchGUI).Controller.CurrentVacancy = "SV-V"
+        Dim files = RRdata.DataFiles
+        Assert.Equal({"Cannot save results to server"}, Dialogs.Answering(Sub()
+                                                                            RRdata.DataFiles = Nothing
+                                                                            results.Save(2)
+                                                                            RRdata.DataFiles = files
+                                                                        End Sub))
+        Assert.Empty(RRdata.DataServer.SQLQuery("SELECT * FROM Attachments WHERE Id = 'SV-V'").Rows)
+        Dialogs.Answering(Sub() Workspace.CloseActive())
+    End Sub
+
     ' The CV search assistant quotes each term as typed: a term holding the letters NOT stays whole
     ' (SearchAssistant's Search).
     <Fact>
