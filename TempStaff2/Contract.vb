@@ -79,6 +79,8 @@ Public Class Contract
     ''' </summary>
     Public Property IsLocked As Boolean
     Public Property AvailabilityId As String
+    ' The operative's open availability rows this new booking replaces, deleted by its first save.
+    <Browsable(False)> Public Property ReplacedAvailabilityIds As New List(Of String)
     Public Property Sector As String
     ''' <summary>
     ''' Resets this instance to a blank booking: a new key, today's date, the current login, and

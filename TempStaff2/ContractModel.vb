@@ -931,6 +931,9 @@ Public Class ContractModel
                 MessageBox.Show("Booking NOT saved")
                 Return False
             End If
+            For Each availabilityId As String In booking1.ReplacedAvailabilityIds
+                Application.DataService.Datasave.SQLNonQuery(String.Format("Delete From Availability Where AvailabilityId='{0}'", SqlText(availabilityId)))
+            Next
 
             ' The journal is cleared first so that only this one entry is saved.
             Controller.Journaliser1.Clear()

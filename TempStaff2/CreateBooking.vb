@@ -13,6 +13,7 @@ Public Class CreateBooking
     Private selected As List(Of SelectedItem)
     Private dayTiles1 As List(Of ClientViewItem)
     Private operativeId As String
+    Private replacedIds As New List(Of String)
 
     Public Sub New(ctrl As Controller, ByRef selection As List(Of SelectedItem), ByRef tiles As List(Of ClientViewItem))
         selected = selection
@@ -45,6 +46,7 @@ Public Class CreateBooking
 
         Dim bk As Contract = NewBooking(tile)
         If bk Is Nothing Then Return False
+        bk.ReplacedAvailabilityIds.AddRange(replacedIds)
         Controller1.OpenContractForm(bk)
 
         'ok we have booked it but we may not save it -
@@ -248,8 +250,8 @@ Public Class CreateBooking
                 Return True
             End If
 
-            ' By the time this prompt shows, open availability rows on earlier working days have
-            ' already been deleted, whatever the user answers.
+            ' Open availability rows found on earlier working days are only noted, so a No keeps
+            ' them; they go when the booking is saved.
             If CheckAvailability(item, filledDays) = True Then
                 Dim result As DialogResult = MessageBox.Show(item.OperativeName & " already has bookings/unavailable on these dates - Continue to book ?", "Availability Check", MessageBoxButtons.YesNo)
                 If result = DialogResult.Yes Then
@@ -273,8 +275,8 @@ Public Class CreateBooking
 
     ''' <summary>
     ''' Returns True at the first working day marked booked or unavailable, so later days are left
-    ''' unprocessed. Open availability rows on the days it passes are deleted as it goes. Exceptions
-    ''' are shown and give False.
+    ''' unprocessed. Open availability rows on the days it passes are noted, for the booking's save
+    ''' to delete. Exceptions are shown and give False.
     ''' </summary>
     Private Function CheckAvailability(item As ClientViewItem, filledDays As List(Of CalendarDayDetails)) As Boolean
         'Check for an existing availability or booked event for the requested period and selected operative
@@ -330,15 +332,14 @@ Public Class CreateBooking
                     Continue While
                 End If
 
-                'Delete any availability found ( to be replaced by our new entry)
+                'Note any availability found, to be deleted when our new entry replacing it is saved
                 'If an operative is "on leave or unavailable" flag the fact and give the user the option to save or not
                 'If the operative is already booked for another job then do not save
                 'If the date is valid then we can set set our event
                 'The designator can be Availability,Booked,Off or Leave
 
                 If calDay.Designator.ToLower.StartsWith("availabl") Then
-                    Dim sql As String = String.Format("Delete From Availability Where AvailabilityId='{0}'", calDay.AvailabilityId)
-                    Application.DataService.Datasave.SQLNonQuery(sql)
+                    replacedIds.Add(calDay.AvailabilityId)
                 Else
                     Select Case calDay.Designator.ToLower
                         Case "booked", "unavailable"

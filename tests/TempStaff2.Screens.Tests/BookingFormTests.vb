@@ -102,6 +102,18 @@ Public Class BookingFormTests
         End Using
     End Sub
 
+    ' The temp's open availability on a day booked stays while the new booking is unsaved, and goes with its save.
+    <Fact>
+    Public Sub TheTempsAvailabilityGoesOnlyWhenTheNewBookingIsSaved()
+        Seed("Availability", "AvailabilityId", "AV1", "Designator", "Available", "OperativeId", "T1", "StartDate", Monday.AddDays(21), "EndDate", Monday.AddDays(21))
+        Using Start()
+            Dim form As ContractForm = NewBooking("T1", "Spare Porter", Monday.AddDays(21))
+            Assert.Equal(1, Query("Select * From Availability Where AvailabilityId='AV1'").Rows.Count)
+            Assert.Contains("Booking saved", Dialogs.Answering(Sub() Ctl(Of ToolStripButton)(form, "SaveButton").PerformClick()))
+            Assert.Empty(Query("Select * From Availability Where AvailabilityId='AV1'").Rows)
+        End Using
+    End Sub
+
     ' The NI number lives in the Comments column; an existing booking's changed one is saved there.
     <Fact>
     Public Sub AChangedNINumberOfAnExistingBookingIsSaved()
