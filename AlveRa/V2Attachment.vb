@@ -752,7 +752,7 @@ Public Class V2Attachment
             Exit Sub
         Else
             Dim dr As DataRow = Datasource.AttachmentsTable.Rows.Find(ListView1.Items(selectedIndices(0)).Tag)
-            ToolTip1.SetToolTip(ListView1, CStr(dr("Text")))
+            ToolTip1.SetToolTip(ListView1, dr("Text").ToString)
         End If
     End Sub
 

@@ -100,17 +100,28 @@ Public Class AttachmentRemovalTests
         Assert.Equal("Signed copy", Assert.Single(Workspace.Stored("Attachments", "Filename = 'hr_terms.txt'"))("Text").ToString)
     End Sub
 
-    ' A company's document saved as it closes, picked on its Attachments tab opened again.
-    Private Shared Function Reopened(name As String) As V2Attachment
+    ' A company's document saved as it closes (its text then stored empty, as NULL, if asked),
+    ' picked on its Attachments tab opened again.
+    Private Shared Function Reopened(name As String, Optional noText As Boolean = False) As V2Attachment
         Dim attachments = CompanyAttachments(name)
         Assert.Empty(Workspace.Answering(Sub() Workspace.Raise(attachments, "ListView1_DragDrop", New DragEventArgs(New DataObject(DataFormats.CommaSeparatedValue, $"2,Vacancies\Files\R\{name}.txt,Vacancies\Files\R,{name}.txt"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))))
         Assert.True(Workspace.CloseActive())
+        If noText Then RRdata.DataSave.SQLNonQuery($"Update Attachments Set Text = NULL Where Filename = '{name}.txt'")
         Dim page = Workspace.OpenCompany(name).TabControl1.TabPages.Item("Attachments")
         page.Selected = True
         attachments = CType(page.Control, V2Attachment)
         Assert.Single(Workspace.Part(Of ListView)(attachments, "ListView1").Items.Cast(Of ListViewItem)).Selected = True
         Return attachments
     End Function
+
+    ' Show Notes on a document stored with no text shows no note.
+    <Fact>
+    Public Sub ShowNotesOfADocumentWithNoTextShowsNothing()
+        Dim attachments = Reopened("Noteless Ltd", True)
+        Workspace.Raise(attachments, "MenuItem4_Click")
+        Assert.Equal("", attachments.ToolTip1.GetToolTip(Workspace.Part(Of ListView)(attachments, "ListView1")))
+        Assert.True(Workspace.CloseActive())
+    End Sub
 
     ' A stored document given a note, then removed, is gone once the company is saved.
     <Fact>
