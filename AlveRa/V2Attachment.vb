@@ -839,7 +839,7 @@ Public Class V2Attachment
                     Try
                         Dim cRow As DataRow
                         cRow = Datasource.FindContact(dr("Ref"))
-                        ToolTip1.SetToolTip(ListView1, cRow("Type") + " " + cRow("DisplayName"))
+                        If cRow IsNot Nothing Then ToolTip1.SetToolTip(ListView1, cRow("Type") + " " + cRow("DisplayName"))
                     Catch ex As System.Net.Sockets.SocketException
                         MessageBox.Show(My.Resources.NoDataService)
                     End Try

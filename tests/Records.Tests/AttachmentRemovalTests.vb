@@ -100,13 +100,13 @@ Public Class AttachmentRemovalTests
         Assert.Equal("Signed copy", Assert.Single(Workspace.Stored("Attachments", "Filename = 'hr_terms.txt'"))("Text").ToString)
     End Sub
 
-    ' A company's document saved as it closes (its text then stored empty, as NULL, if asked),
+    ' A company's document saved as it closes (its stored row then given the values set, if any),
     ' picked on its Attachments tab opened again.
-    Private Shared Function Reopened(name As String, Optional noText As Boolean = False) As V2Attachment
+    Private Shared Function Reopened(name As String, Optional stored As String = Nothing) As V2Attachment
         Dim attachments = CompanyAttachments(name)
         Assert.Empty(Workspace.Answering(Sub() Workspace.Raise(attachments, "ListView1_DragDrop", New DragEventArgs(New DataObject(DataFormats.CommaSeparatedValue, $"2,Vacancies\Files\R\{name}.txt,Vacancies\Files\R,{name}.txt"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))))
         Assert.True(Workspace.CloseActive())
-        If noText Then RRdata.DataSave.SQLNonQuery($"Update Attachments Set Text = NULL Where Filename = '{name}.txt'")
+        If stored IsNot Nothing Then RRdata.DataSave.SQLNonQuery($"Update Attachments Set {stored} Where Filename = '{name}.txt'")
         Dim page = Workspace.OpenCompany(name).TabControl1.TabPages.Item("Attachments")
         page.Selected = True
         attachments = CType(page.Control, V2Attachment)
@@ -117,8 +117,17 @@ Public Class AttachmentRemovalTests
     ' Show Notes on a document stored with no text shows no note.
     <Fact>
     Public Sub ShowNotesOfADocumentWithNoTextShowsNothing()
-        Dim attachments = Reopened("Noteless Ltd", True)
+        Dim attachments = Reopened("Noteless Ltd", "Text = NULL")
         Workspace.Raise(attachments, "MenuItem4_Click")
+        Assert.Equal("", attachments.ToolTip1.GetToolTip(Workspace.Part(Of ListView)(attachments, "ListView1")))
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
+    ' Properties of a contact attachment whose contact is gone show nothing.
+    <Fact>
+    Public Sub PropertiesOfAnAttachedContactNoLongerThereShowNothing()
+        Dim attachments = Reopened("Gone Contact Ltd", "AttachmentType = 5, Ref = 'GONE1'")
+        Workspace.Raise(attachments, "MenuItem10_Click")
         Assert.Equal("", attachments.ToolTip1.GetToolTip(Workspace.Part(Of ListView)(attachments, "ListView1")))
         Assert.True(Workspace.CloseActive())
     End Sub
