@@ -910,16 +910,22 @@ Public Class V2Attachment
 
     ''' <summary>
     ''' Uploads edited temp copies back to the file server. tempfiles and newFiles are parallel
-    ''' lists: tempfiles(i) is saved over newFiles(i), so both must always be added to together. The
-    ''' result of SaveToFileServer is not checked, and each temp file is queued for deletion either
-    ''' way.
+    ''' lists: tempfiles(i) is saved over newFiles(i), so both must always be added to together. A
+    ''' temp file the server took is queued for deletion; one it did not take is kept for the next
+    ''' EndEdit, and the user is told.
     ''' </summary>
     Sub EndEdit()
         Try
+            Dim failedTemp As New ArrayList
+            Dim failedNew As New ArrayList
             If tempfiles.Count > 0 Then
                 For i As Integer = 0 To tempfiles.Count - 1
-                    RRdata.FileServer.SaveToFileServer(CStr(tempfiles(i)), CStr(newFiles(i)))
-                    Datasource.AddToDeleteList(CStr(tempfiles(i)))
+                    If RRdata.FileServer.SaveToFileServer(CStr(tempfiles(i)), CStr(newFiles(i))) Then
+                        Datasource.AddToDeleteList(CStr(tempfiles(i)))
+                    Else
+                        failedTemp.Add(tempfiles(i))
+                        failedNew.Add(newFiles(i))
+                    End If
                 Next
             End If
             ' These clears sit inside the Try after the loop. If any upload throws, neither list
@@ -927,6 +933,9 @@ Public Class V2Attachment
             ' again on the next EndEdit.
             tempfiles.Clear()
             newFiles.Clear()
+            tempfiles.AddRange(failedTemp)
+            newFiles.AddRange(failedNew)
+            If failedTemp.Count > 0 Then MessageBox.Show("One or more edited documents could not be saved to the server")
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try

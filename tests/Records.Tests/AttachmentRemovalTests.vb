@@ -132,6 +132,25 @@ Public Class AttachmentRemovalTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
+    ' An edited document the file server does not take is kept, the user told, and stored by the next EndEdit.
+    <Fact>
+    Public Sub AnEditedDocumentTheFileServerDoesNotTakeIsStoredLater()
+        Dim attachments = CompanyAttachments("Edited Later Ltd")
+        Dim edited = Path.Combine(folder, "edited_later.txt")
+        File.WriteAllText(edited, "Edited")
+        For Each list In {("tempfiles", edited), ("newFiles", "Vacancies\Files\EL\edited_later.txt")}
+            CType(GetType(V2Attachment).GetField(list.Item1, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(attachments), ArrayList).Add(list.Item2)
+        Next
+        Dim files = RRdata.DataFiles
+        RRdata.DataFiles = Nothing
+        Dim told = Workspace.Answering(AddressOf attachments.EndEdit)
+        RRdata.DataFiles = files
+        Assert.Equal({"One or more edited documents could not be saved to the server"}, told)
+        attachments.EndEdit()
+        Assert.Equal("Edited", RRdata.DataFiles.GetFileAsString("Vacancies\Files\EL\edited_later.txt"))
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
     ' A stored document given a note, then removed, is gone once the company is saved.
     <Fact>
     Public Sub ADocumentNotedThenRemovedIsGone()
