@@ -385,15 +385,23 @@ Public Class ContractorAttachments
 
             ' tempfiles and newFiles are parallel lists: tempfiles(x) is written to newFiles(x),
             ' so both must always grow together. Each temp copy is queued for deletion once it is
-            ' saved.
+            ' saved; one the server did not take is kept for the next EndEdit.
             If tempfiles.Count > 0 Then
-
+                Dim failedTemp As New List(Of String)
+                Dim failedNew As New List(Of String)
                 For x = 0 To tempfiles.Count - 1
-                    FileServer.SaveToFileServer(tempfiles(x), newFiles(x))
-                    Datasource.AddToDeleteList(tempfiles(x))
+                    If FileServer.SaveToFileServer(tempfiles(x), newFiles(x)) Then
+                        Datasource.AddToDeleteList(tempfiles(x))
+                    Else
+                        failedTemp.Add(tempfiles(x))
+                        failedNew.Add(newFiles(x))
+                    End If
                 Next
                 tempfiles.Clear()
                 newFiles.Clear()
+                tempfiles.AddRange(failedTemp)
+                newFiles.AddRange(failedNew)
+                If failedTemp.Count > 0 Then MessageBox.Show("One or more edited documents could not be saved to the server")
             End If
         Catch ex As Exception
             MessageBox.Show(ex.ToString)

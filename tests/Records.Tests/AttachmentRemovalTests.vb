@@ -132,22 +132,33 @@ Public Class AttachmentRemovalTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
-    ' An edited document the file server does not take is kept, the user told, and stored by the next EndEdit.
-    <Fact>
-    Public Sub AnEditedDocumentTheFileServerDoesNotTakeIsStoredLater()
-        Dim attachments = CompanyAttachments("Edited Later Ltd")
-        Dim edited = Path.Combine(folder, "edited_later.txt")
+    ' An edited document the file server does not take is kept, the user told, and stored by the
+    ' next EndEdit: on a company's Attachments tab, and on a contractor's Documents tab.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub AnEditedDocumentTheFileServerDoesNotTakeIsStoredLater(contractor As Boolean)
+        Dim attachments As Object
+        If contractor Then
+            Dim id = Workspace.NewContact(2, "Connie", "Contractor").Id
+            Assert.True(Workspace.CloseActive())
+            RRdata.DisplayForms.ShowForm(GetType(ContractorForm), "Connie Contractor", id)
+            attachments = Workspace.Active(Of ContractorForm)().TabControl1.TabPages.Item("Documents").Control
+        Else
+            attachments = CompanyAttachments("Edited Later Ltd")
+        End If
+        Dim edited = Path.Combine(folder, $"edited_{contractor}.txt")
         File.WriteAllText(edited, "Edited")
-        For Each list In {("tempfiles", edited), ("newFiles", "Vacancies\Files\EL\edited_later.txt")}
-            CType(GetType(V2Attachment).GetField(list.Item1, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(attachments), ArrayList).Add(list.Item2)
+        For Each list In {("tempfiles", edited), ("newFiles", $"Vacancies\Files\EL\edited_{contractor}.txt")}
+            CType(attachments.GetType().GetField(list.Item1, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(attachments), Collections.IList).Add(list.Item2)
         Next
         Dim files = RRdata.DataFiles
         RRdata.DataFiles = Nothing
-        Dim told = Workspace.Answering(AddressOf attachments.EndEdit)
+        Dim told = Workspace.Answering(Sub() attachments.EndEdit())
         RRdata.DataFiles = files
         Assert.Equal({"One or more edited documents could not be saved to the server"}, told)
         attachments.EndEdit()
-        Assert.Equal("Edited", RRdata.DataFiles.GetFileAsString("Vacancies\Files\EL\edited_later.txt"))
+        Assert.Equal("Edited", RRdata.DataFiles.GetFileAsString($"Vacancies\Files\EL\edited_{contractor}.txt"))
         Assert.True(Workspace.CloseActive())
     End Sub
 
