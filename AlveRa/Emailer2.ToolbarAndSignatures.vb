@@ -122,7 +122,10 @@ Partial Public Class Emailer2
             Dim path As String = IO.Path.GetTempPath & fileName & ".htm"
             WinFormHtmlEditor1.Content.SaveBodyHtmlToFile(path)
 
-            RRdata.FileServer.SaveToFileServer(path, "Templates\Emails\" & fileName & ".htm")
+            If Not RRdata.FileServer.SaveToFileServer(path, "Templates\Emails\" & fileName & ".htm") Then
+                MessageBox.Show("Error transfering email template to database")
+                Exit Sub
+            End If
             CType(BarEditItem1.Edit, RepositoryItemComboBox).Items.Add(fileName & ".htm")
 
         Catch ex As Exception

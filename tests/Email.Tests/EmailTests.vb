@@ -301,6 +301,32 @@ Public Class EmailTests
         Assert.DoesNotContain("\rtf", mail)
     End Sub
 
+    ' Save Template named in its box while the file server takes no file: the user is told, and the
+    ' template is not listed.
+    <Fact>
+    Public Sub ATemplateTheFileServerDoesNotTakeIsNotListed()
+        Using emailer As New Emailer2(Candidate("Tam", "tam@example.com"))
+            Show(emailer)
+            Dim files = RRdata.DataFiles
+            Dim seen As New List(Of String)
+            Dialogs.Handling(Sub(f)
+                                 If Dialogs.MessageText(f) IsNot Nothing Then
+                                     seen.Add(Dialogs.MessageText(f))
+                                     f.Close()
+                                 Else
+                                     f.Controls.OfType(Of TextBox).First.Text = "Lost"
+                                     f.AcceptButton.PerformClick()
+                                 End If
+                             End Sub, Sub()
+                                          RRdata.DataFiles = Nothing
+                                          emailer.BarButtonItem2.PerformClick()
+                                          RRdata.DataFiles = files
+                                      End Sub)
+            Assert.Equal({"Error transfering email template to database"}, seen)
+            Assert.False(emailer.RepositoryItemComboBox1.Items.Contains("Lost.htm"))
+        End Using
+    End Sub
+
     Private Shared Function OutlookMailTo(address As String) As List(Of String)
         Return Directory.GetFiles(outbox, "*.eml").Select(AddressOf File.ReadAllText).Where(Function(m) m.Contains("To: " & address)).ToList()
     End Function
