@@ -373,7 +373,7 @@ Public Class CVsGrid
                 If AssignedCVs = True Then DestinationFolder = "CandidatesCVs\"
 
                 For Each File In FileList
-                    RRdata.FileServer.SaveToFileServer(File, DestinationFolder & monthFolder & "\" & IO.Path.GetFileName(File))
+                    If Not RRdata.FileServer.SaveToFileServer(File, DestinationFolder & monthFolder & "\" & IO.Path.GetFileName(File)) Then MessageBox.Show("Error transfering " & IO.Path.GetFileName(File) & " to database")
                 Next
 
                 GetCVs(String.Format("DateAdded >= '{0}T00:00:00'", Date.Today.ToString("yyyy-MM-dd")))

@@ -55,6 +55,22 @@ Public Class CVJobsTests
         Assert.DoesNotContain("Cannot create candidate from CV from this file type - file transfered to CV database", made.Seen)
     End Sub
 
+    ' A CV dropped on the CVs explorer while the file server takes no file is reported.
+    <Fact>
+    Public Sub ACVDroppedOnTheCVsListThatTheFileServerDoesNotTakeIsReported()
+        Dim cv = Path.Combine(folder, "dan_dropped.txt")
+        File.WriteAllText(cv, "Dan Dropped")
+        Dim files = RRdata.DataFiles
+        Using list As New CVsGrid
+            list.Show()
+            Assert.Contains("Error transfering dan_dropped.txt to database", Workspace.Answering(Sub()
+                                                                                                  RRdata.DataFiles = Nothing
+                                                                                                  Workspace.Raise(list, "DataGridView1_DragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, {cv}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+                                                                                                  RRdata.DataFiles = files
+                                                                                              End Sub))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ACVInTheDatabaseIsFoundByItsText()
         Parser(Date.Today.AddDays(-1))
