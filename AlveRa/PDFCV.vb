@@ -95,6 +95,8 @@ Public Class PDFCV
             Cursor.Current = Cursors.WaitCursor
             If Not FileServer.SaveToFileServer(OpenFileDialog1.FileName, localName) Then
                 MessageBox.Show("Error transfering CV to database")
+                Cursor.Current = Cursors.Default
+                Exit Sub
             End If
 
             MakeAttachment(19, localName)

@@ -164,5 +164,24 @@ Public Class Contact2020Tests
         CType(Desk.Part(form, "PDFCV"), PDFCV).ToolStripButton4.PerformClick()
         Assert.Empty(data.AttachmentsTable.Select("Id = 'V1' AND AttachmentType = 63"))
         Assert.Single(data.AttachmentsTable.Select("AttachmentId = 'VS2'"))
+        ' a CV picked with Browse that the file server does not take is not attached
+        Dim seen As New List(Of String)
+        Dim field = Function(dialog As Object, name As String) GetType(FileDialog).GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dialog)
+        Dialogs.Handling(Sub(f)
+                             If Dialogs.MessageText(f) IsNot Nothing Then
+                                 seen.Add(Dialogs.MessageText(f))
+                                 f.Close()
+                             ElseIf TypeOf f.GetType().GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(f) Is FileDialog Then
+                                 Dim dialog = CType(Desk.Part(form, "PDFCV"), PDFCV).OpenFileDialog1
+                                 CType(field(dialog, "fileNameComboBox"), ComboBox).Text = cv
+                                 CType(field(dialog, "openSaveButton"), Button).PerformClick()
+                             End If
+                         End Sub, Sub()
+                                      RRdata.DataFiles = Nothing
+                                      CType(Desk.Part(form, "PDFCV"), PDFCV).ToolStripButton1.PerformClick()
+                                      RRdata.DataFiles = files
+                                  End Sub)
+        Assert.Equal({"Error transfering CV to database"}, seen)
+        Assert.Empty(data.AttachmentsTable.Select("Id = 'V1' AND AttachmentType = 19"))
     End Sub
 End Class
