@@ -448,6 +448,7 @@ Partial Public Class ListCandidates3
     End Sub
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
+        If BindingSource1.Current Is Nothing Then Exit Sub
         Dim drV As DataRow = dsData.Tables("Vacancies").Rows.Find(jobNumber)
 
         If drV IsNot Nothing Then

@@ -71,6 +71,15 @@ Public Class RecordRuleTests
     End Sub
 
     <Fact>
+    Public Sub PlacedOnAnEmptyShortlistDoesNothing()
+        Workspace.NewVacancy("Bare Bricks", "Bricklayer")
+        Dim page = Workspace.OpenVacancy("Bare Bricks").TabControl1.TabPages.Item("Candidates")
+        page.Selected = True
+        Workspace.Raise(page.Control, "Button1_Click")
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
+    <Fact>
     Public Sub ACompanyClosesAfterAnotherContactWindowHasClosed()
         Dim company = Workspace.NewCompany("Order Co")
         Workspace.NewContact(1, "Olga", "Other")
