@@ -203,9 +203,10 @@ Public Class OpAvailability
         If ToolStripTextBox2.TextLength = 0 Then
             BindingSource1.RemoveFilter()
         Else
-            ' Quotes are doubled so a surname like O'Neil stays a valid filter expression. The
-            ' trailing * makes this a prefix match.
-            BindingSource1.Filter = String.Format("LastName Like '{0}*'", ToolStripTextBox2.Text.Trim.Replace("'", "''"))
+            ' Quotes are doubled so a surname like O'Neil stays a valid filter expression, and a
+            ' typed * % [ or ] is bracketed so it is matched as itself. The trailing * makes this a
+            ' prefix match.
+            BindingSource1.Filter = String.Format("LastName Like '{0}*'", System.Text.RegularExpressions.Regex.Replace(ToolStripTextBox2.Text.Trim, "[*%\[\]]", "[$0]").Replace("'", "''"))
         End If
     End Sub
 
@@ -222,7 +223,7 @@ Public Class OpAvailability
             BindingSource1.RemoveFilter()
         Else
             ' This replaces any surname filter, because only one filter is active at a time.
-            BindingSource1.Filter = String.Format("JobTitle Like '{0}*'", ToolStripTextBox3.Text.Trim.Replace("'", "''"))
+            BindingSource1.Filter = String.Format("JobTitle Like '{0}*'", System.Text.RegularExpressions.Regex.Replace(ToolStripTextBox3.Text.Trim, "[*%\[\]]", "[$0]").Replace("'", "''"))
         End If
     End Sub
 

@@ -128,17 +128,20 @@ Public Class ScreensTests
         End Using
     End Sub
 
-    ' A surname typed in the search box that no operative has leaves the list empty; a double-click
-    ' on the empty list opens nothing.
+    ' A surname or job title typed in the search boxes that no operative has (a wildcard or bracket
+    ' in it searched for as itself) leaves the list empty; a double-click on the empty list opens nothing.
     <Fact>
     Public Sub ADoubleClickOnAnEmptyAvailabilityListDoesNothing()
         Using Start()
+            Query("Update Contacts Set LastName='Hand', JobTitle='Welder' Where ContactId='T3'")
             ControllerObj.OpenAvailability()
             Dim form As OpAvailability = Opened(Of OpAvailability)()
-            Ctl(Of ToolStripTextBox)(form, "ToolStripTextBox2").Text = "Nobody"
-            form.GetType().GetMethod("ToolStripTextBox2_KeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {Nothing, New KeyEventArgs(Keys.Y)})
             Dim grid As DataGridView = Ctl(Of DataGridView)(form, "DataGridView1")
-            Assert.Equal(0, grid.Rows.Count)
+            For Each box In {("ToolStripTextBox2", "Hand*"), ("ToolStripTextBox3", "Weld[")}
+                Ctl(Of ToolStripTextBox)(form, box.Item1).Text = box.Item2
+                form.GetType().GetMethod(box.Item1 & "_KeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {Nothing, New KeyEventArgs(Keys.Y)})
+                Assert.Equal(0, grid.Rows.Count)
+            Next
             GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {EventArgs.Empty})
         End Using
     End Sub
