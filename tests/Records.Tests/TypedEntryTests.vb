@@ -59,6 +59,19 @@ Public Class TypedEntryTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
+    ' A location filter with a bracket typed on a company's panel is searched for as typed: no
+    ' location has it, and no error shows.
+    <Fact>
+    Public Sub ALocationFilterWithABracketIsSearchedForAsTyped()
+        Dim typed = Sub(panel As Control, box As String, link As String)
+                        Workspace.Part(Of TextBox)(panel, box).Text = "Lon["
+                        Assert.Empty(Workspace.Answering(Sub() Workspace.Raise(panel, link, New LinkLabelLinkClickedEventArgs(Nothing))))
+                    End Sub
+        Dim company = Workspace.NewCompany("Bracket Builds")
+        typed(company.OutlookPanelEx2.Controls("CompanyPanel"), "TextBox6", "LinkLabel11_LinkClicked")
+        Workspace.Answering(Sub() Workspace.CloseActive())
+    End Sub
+
     ' An address of three lines copied with Windows line ends and a final one, pasted on a client:
     ' each line lands whole in its field.
     <Fact>
