@@ -59,8 +59,8 @@ Public Class TypedEntryTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
-    ' A location filter with a bracket typed on a company's panel is searched for as typed: no
-    ' location has it, and no error shows.
+    ' A location filter with a bracket typed, on a company's and its vacancy's panels, is searched
+    ' for as typed: no location has it, and no error shows.
     <Fact>
     Public Sub ALocationFilterWithABracketIsSearchedForAsTyped()
         Dim typed = Sub(panel As Control, box As String, link As String)
@@ -69,6 +69,7 @@ Public Class TypedEntryTests
                     End Sub
         Dim company = Workspace.NewCompany("Bracket Builds")
         typed(company.OutlookPanelEx2.Controls("CompanyPanel"), "TextBox6", "LinkLabel11_LinkClicked")
+        typed(company.OutlookPanelEx2.Controls("VacancySummary"), "TextBox6", "LinkLabel6_LinkClicked")
         Workspace.Answering(Sub() Workspace.CloseActive())
     End Sub
 
