@@ -59,8 +59,8 @@ Public Class TypedEntryTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
-    ' A location filter with a bracket typed, on a company's and its vacancy's panels, is searched
-    ' for as typed: no location has it, and no error shows.
+    ' A location filter with a bracket typed, on a company's and its vacancy's panels and on a
+    ' candidate, is searched for as typed: no location has it, and no error shows.
     <Fact>
     Public Sub ALocationFilterWithABracketIsSearchedForAsTyped()
         Dim typed = Sub(panel As Control, box As String, link As String)
@@ -70,6 +70,9 @@ Public Class TypedEntryTests
         Dim company = Workspace.NewCompany("Bracket Builds")
         typed(company.OutlookPanelEx2.Controls("CompanyPanel"), "TextBox6", "LinkLabel11_LinkClicked")
         typed(company.OutlookPanelEx2.Controls("VacancySummary"), "TextBox6", "LinkLabel6_LinkClicked")
+        Workspace.Answering(Sub() Workspace.CloseActive())
+        Dim candidate = Workspace.NewContact(2, "Brad", "Bracket")
+        typed(candidate.PersonalPanel, "TextBox12", "LinkLabel19_LinkClicked")
         Workspace.Answering(Sub() Workspace.CloseActive())
     End Sub
 
