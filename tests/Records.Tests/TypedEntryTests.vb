@@ -60,7 +60,7 @@ Public Class TypedEntryTests
     End Sub
 
     ' A location filter with a bracket typed, on a company's and its vacancy's panels and on a
-    ' candidate, is searched for as typed: no location has it, and no error shows.
+    ' candidate's and its details', is searched for as typed: no location has it, and no error shows.
     <Fact>
     Public Sub ALocationFilterWithABracketIsSearchedForAsTyped()
         Dim typed = Sub(panel As Control, box As String, link As String)
@@ -73,6 +73,7 @@ Public Class TypedEntryTests
         Workspace.Answering(Sub() Workspace.CloseActive())
         Dim candidate = Workspace.NewContact(2, "Brad", "Bracket")
         typed(candidate.PersonalPanel, "TextBox12", "LinkLabel19_LinkClicked")
+        typed(candidate.TabControl1.TabPages.Item("Details").Control, "TextBox8", "LinkLabel5_LinkClicked")
         Workspace.Answering(Sub() Workspace.CloseActive())
     End Sub
 
