@@ -252,4 +252,16 @@ Public Class DataTests
                            form.Close()
                        End Sub)
     End Sub
+
+    ' Find Key on the Data Manager's contacts takes a bracket in the key as typed.
+    <Fact>
+    Public Sub DataManagersFindKeyTakesABracketAsTyped()
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, DisplayName) Values ('DM[1]', 2, 'Dee Em')")
+        Using form = Shown(New DataManager)
+            form.ComboBox1.SelectedItem = "Contacts"
+            form.ToolStripButton1.PerformClick()
+            Assert.Empty(Dialogs.Answering(Sub() Typing("DM[1", Sub() form.ToolStripButton3.PerformClick())))
+            Assert.Equal({"DM[1]"}, CType(form.DataGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) r("ContactId").ToString))
+        End Using
+    End Sub
 End Class
