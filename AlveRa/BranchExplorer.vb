@@ -355,10 +355,8 @@ Public Class BranchExplorer
             If RSObjectModel.Application.Settings.ClientsById Then
                 dvContacts.RowFilter = String.Format("Descriptor = 1 AND (CompanyId = '{0}' AND (Restricted ='false' OR Restricted is null))", companyNode.Key)
             Else
-                ' AND binds tighter than OR. The Restricted test therefore limits only the name
-                ' match, and rows that match by CompanyId are shown whatever their Restricted
-                ' value.
-                dvContacts.RowFilter = String.Format("Descriptor = 1 AND (CompanyId = '{0}' OR Company = '{1}' AND (Restricted ='false' OR Restricted is null))", companyNode.Key, companyNode.Text.Replace("'", "''"))
+                ' The Restricted test limits the id match as well as the name match.
+                dvContacts.RowFilter = String.Format("Descriptor = 1 AND ((CompanyId = '{0}' OR Company = '{1}') AND (Restricted ='false' OR Restricted is null))", companyNode.Key, companyNode.Text.Replace("'", "''"))
             End If
 
             dvContacts.Sort = sortBy
@@ -406,7 +404,7 @@ Public Class BranchExplorer
             If RSObjectModel.Application.Settings.ClientsById Then
                 dvContacts.RowFilter = String.Format("Descriptor = 2 AND (CompanyId = '{0}' AND (Restricted ='false' OR Restricted is null))", companyNode.Key)
             Else
-                dvContacts.RowFilter = String.Format("Descriptor = 2 AND (CompanyId = '{0}' OR Company = '{1}' AND (Restricted ='false' OR Restricted is null))", companyNode.Key, companyNode.Text.Replace("'", "''"))
+                dvContacts.RowFilter = String.Format("Descriptor = 2 AND ((CompanyId = '{0}' OR Company = '{1}') AND (Restricted ='false' OR Restricted is null))", companyNode.Key, companyNode.Text.Replace("'", "''"))
             End If
 
             dvContacts.Sort = sortBy

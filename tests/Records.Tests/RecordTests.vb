@@ -250,6 +250,16 @@ Public Class RecordTests
         Workspace.Answering(Sub() Workspace.CloseActive(), DialogResult.No)
     End Sub
 
+    ' A restricted client linked by CompanyId (clients by id off) is left out of the company's tree.
+    <Fact>
+    Public Sub ARestrictedClientLinkedByIdIsLeftOutOfTheTree()
+        RRdata.DataSave.SQLNonQuery("Insert Into Companies (CompanyId, CompanyName) Values ('RS-C1', 'Rota Secure')")
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Company, CompanyId, Restricted) Values ('RS-1', 1, 'Hid', 'Hal Hid', 'Rota Secure', 'RS-C1', 'True')")
+        RRdata.DisplayForms.ShowForm(GetType(Company2), "Rota Secure", "RS-C1")
+        Assert.Null(Workspace.Active(Of Company2)().OutlookPanelEx1.Controls.OfType(Of BranchExplorer).Single().TreeControl2.GetNodeFromKey("RS-1"))
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
     ' A branch with an unsaved change merged into its parent company and kept (No to deleting it)
     ' keeps the change when the company is saved.
     <Fact>
