@@ -339,9 +339,10 @@ Public Class BranchExplorer
             'We need to grab all of the candidates that have the People as a Company
             Dim branch As Node
 
-            ' Matches on the node's display text. When locations are shown, that text includes the
-            ' " (Location)" suffix.
-            dvContacts.RowFilter = String.Format("Company = '{0}'", companyNode.Text.Replace("'", "''"))
+            ' Matches on the company's name, not the node text, which can carry a " (Location)"
+            ' suffix.
+            Dim companyName As String = If(companyNode Is mainCompanyNode, Controller.CompanyName, dsData.Tables("BranchCompanies").Select(String.Format("BranchCompanyId = '{0}'", companyNode.Key))(0)("CompanyName").ToString).Replace("'", "''")
+            dvContacts.RowFilter = String.Format("Company = '{0}'", companyName)
 
             For Each cRowView As DataRowView In dvContacts
                 ' Contacts linked only by company name get this node's key written as their
@@ -356,7 +357,7 @@ Public Class BranchExplorer
                 dvContacts.RowFilter = String.Format("Descriptor = 1 AND (CompanyId = '{0}' AND (Restricted ='false' OR Restricted is null))", companyNode.Key)
             Else
                 ' The Restricted test limits the id match as well as the name match.
-                dvContacts.RowFilter = String.Format("Descriptor = 1 AND ((CompanyId = '{0}' OR Company = '{1}') AND (Restricted ='false' OR Restricted is null))", companyNode.Key, companyNode.Text.Replace("'", "''"))
+                dvContacts.RowFilter = String.Format("Descriptor = 1 AND ((CompanyId = '{0}' OR Company = '{1}') AND (Restricted ='false' OR Restricted is null))", companyNode.Key, companyName)
             End If
 
             dvContacts.Sort = sortBy
@@ -404,7 +405,7 @@ Public Class BranchExplorer
             If RSObjectModel.Application.Settings.ClientsById Then
                 dvContacts.RowFilter = String.Format("Descriptor = 2 AND (CompanyId = '{0}' AND (Restricted ='false' OR Restricted is null))", companyNode.Key)
             Else
-                dvContacts.RowFilter = String.Format("Descriptor = 2 AND ((CompanyId = '{0}' OR Company = '{1}') AND (Restricted ='false' OR Restricted is null))", companyNode.Key, companyNode.Text.Replace("'", "''"))
+                dvContacts.RowFilter = String.Format("Descriptor = 2 AND ((CompanyId = '{0}' OR Company = '{1}') AND (Restricted ='false' OR Restricted is null))", companyNode.Key, companyName)
             End If
 
             dvContacts.Sort = sortBy
@@ -619,12 +620,13 @@ Public Class BranchExplorer
     Private Sub AddContactsByLocation(ByRef companyNode As Node)
 
         Try
+            Dim companyName As String = If(companyNode Is mainCompanyNode, Controller.CompanyName, dsData.Tables("BranchCompanies").Select(String.Format("BranchCompanyId = '{0}'", companyNode.Key))(0)("CompanyName").ToString).Replace("'", "''")
 
             '1 = clients
             If RSObjectModel.Application.Settings.ClientsById Then
                 dvContacts.RowFilter = String.Format("Descriptor = 1 AND (CompanyId = '{0}')", companyNode.Key)
             Else
-                dvContacts.RowFilter = String.Format("Descriptor = 1 AND (CompanyId = '{0}' OR Company = '{1}')", companyNode.Key, companyNode.Text.Replace("'", "''"))
+                dvContacts.RowFilter = String.Format("Descriptor = 1 AND (CompanyId = '{0}' OR Company = '{1}')", companyNode.Key, companyName)
             End If
 
             dvContacts.Sort = sortBy
@@ -680,7 +682,7 @@ Public Class BranchExplorer
             If RSObjectModel.Application.Settings.ClientsById Then
                 dvContacts.RowFilter = String.Format("Descriptor = 2 AND (CompanyId = '{0}')", companyNode.Key)
             Else
-                dvContacts.RowFilter = String.Format("Descriptor = 2 AND (CompanyId = '{0}' OR Company = '{1}')", companyNode.Key, companyNode.Text.Replace("'", "''"))
+                dvContacts.RowFilter = String.Format("Descriptor = 2 AND (CompanyId = '{0}' OR Company = '{1}')", companyNode.Key, companyName)
             End If
 
             dvContacts.Sort = sortBy

@@ -260,6 +260,21 @@ Public Class RecordTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
+    ' With locations shown on a company that has one, a client linked only by the company's name
+    ' (its CompanyId blank) is still listed.
+    <Fact>
+    Public Sub AClientLinkedByNameIsListedWithTheCompanysLocationShown()
+        RRdata.DataSave.SQLNonQuery("Insert Into Companies (CompanyId, CompanyName, Location) Values ('SL-C1', 'Shire Looms', 'Leeds')")
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Company, CompanyId) Values ('SL-1', 1, 'Named', 'Ned Named', 'Shire Looms', 'SL-C1')")
+        RRdata.DisplayForms.ShowForm(GetType(Company2), "Shire Looms", "SL-C1")
+        Dim window = Workspace.Active(Of Company2)()
+        CType(GetType(Company2).GetField("Controller", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(window), CompanyController).ShowLocations = True
+        window.DataSource.ContactsTable.Rows.Find("SL-1")("CompanyId") = DBNull.Value
+        window.DataSource.ReShow()
+        Assert.NotNull(window.OutlookPanelEx1.Controls.OfType(Of BranchExplorer).Single().TreeControl2.GetNodeFromKey("SL-1"))
+        Workspace.Answering(Sub() Workspace.CloseActive(), DialogResult.No)
+    End Sub
+
     ' A branch with an unsaved change merged into its parent company and kept (No to deleting it)
     ' keeps the change when the company is saved.
     <Fact>
