@@ -477,11 +477,11 @@ Public Class ContactNotes
     End Sub
 
     ''' <summary>
-    ''' This does nothing unless the text changed. Lastupdate is stamped before either save path
-    ''' runs.
+    ''' This does nothing unless the text changed and a record is open. Lastupdate is stamped
+    ''' before either save path runs.
     ''' </summary>
     Public Sub EndEdit()
-        If hasChanges = False Then Exit Sub
+        If hasChanges = False Or dr Is Nothing Then Exit Sub
         MyBase.Select()
         dr("Lastupdate") = DateTime.Now
 

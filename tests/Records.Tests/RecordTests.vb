@@ -184,6 +184,22 @@ Public Class RecordTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
+    ' A company's Employees tab, a client id not in the data opened and notes typed: Save Notes
+    ' on the notes menu does not fail.
+    <Fact>
+    Public Sub SaveNotesAfterAMissingClientIsClickedDoesNotFail()
+        RRdata.DataSave.SQLNonQuery("Insert Into Companies (CompanyId, CompanyName) Values ('MN-C1', 'Missing Notes Ltd')")
+        RRdata.DisplayForms.ShowForm(GetType(Company2), "Missing Notes Ltd", "MN-C1")
+        Dim window = Workspace.Active(Of Company2)()
+        Dim page = window.TabControl1.TabPages.Item("Employees")
+        page.Selected = True
+        Dim notes = Workspace.Part(Of ContactNotes)(page.Control, "ContactNotes")
+        notes.OpenContact("MN-9")
+        Workspace.Part(Of RichTextBox)(notes, "RichTextBox1").Text = "Rang back"
+        Workspace.Raise(notes, "ToolStripMenuItem3_Click")
+        Assert.True(Workspace.CloseActive())
+    End Sub
+
     ' A new candidate where two note templates are set for candidates (setting 79), the company's
     ' and a user's: the notes start with the user's template.
     <Fact>
