@@ -125,10 +125,10 @@ Public Class ContactNotes
                 EndEdit()
             End If
 
-            ' An empty Id clears the box and enables it, but dr and keyId keep the previous
-            ' record.
+            ' An empty Id clears the box and enables it, and leaves no record for the cleared or
+            ' typed text to be saved into.
             If Id = "" Then
-
+                dr = Nothing
                 RichTextBox1.Clear()
                 Me.Enabled = True
                 Return
@@ -184,7 +184,7 @@ Public Class ContactNotes
             End If
 
             If Id = "" Then
-
+                dr = Nothing
                 RichTextBox1.Clear()
                 Me.Enabled = True
                 Return
@@ -232,7 +232,7 @@ Public Class ContactNotes
             End If
 
             If Id = "" Then
-
+                dr = Nothing
                 RichTextBox1.Clear()
                 Me.Enabled = True
                 Return

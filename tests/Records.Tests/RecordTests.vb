@@ -184,6 +184,24 @@ Public Class RecordTests
         Assert.True(Workspace.CloseActive())
     End Sub
 
+    ' A company's Employees tab, a client with notes opened, then an empty id (as a vacancy without
+    ' a client sends) and another client: the first client's notes are kept.
+    <Fact>
+    Public Sub AClientsNotesAreKeptAfterAnEmptyIdIsOpened()
+        RRdata.DataSave.SQLNonQuery("Insert Into Companies (CompanyId, CompanyName) Values ('KN-C1', 'Kept Notes Ltd')")
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Company, CompanyId, Comments) Values ('KN-1', 1, 'Kept', 'Kit Kept', 'Kept Notes Ltd', 'KN-C1', 'Calls on Fridays'), ('KN-2', 1, 'Next', 'Nat Next', 'Kept Notes Ltd', 'KN-C1', '')")
+        RRdata.DisplayForms.ShowForm(GetType(Company2), "Kept Notes Ltd", "KN-C1")
+        Dim window = Workspace.Active(Of Company2)()
+        Dim page = window.TabControl1.TabPages.Item("Employees")
+        page.Selected = True
+        Dim notes = Workspace.Part(Of ContactNotes)(page.Control, "ContactNotes")
+        For Each id In {"KN-1", "", "KN-2"}
+            notes.OpenContact(id)
+        Next
+        Assert.Equal("Calls on Fridays", window.DataSource.ContactsTable.Rows.Find("KN-1")("Comments"))
+        Workspace.Answering(Sub() Workspace.CloseActive(), DialogResult.No)
+    End Sub
+
     ' A company's Employees tab, a client id not in the data opened and notes typed: Save Notes
     ' on the notes menu does not fail.
     <Fact>
