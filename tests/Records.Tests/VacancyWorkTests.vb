@@ -162,7 +162,7 @@ Public Class VacancyWorkTests
 
     <Fact>
     Public Sub MyCandidatesLeavesOutRestrictedCandidatesForAUserWithoutRestrictedAccess()
-        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Username, Restricted) Values ('RC-1', 2, 'Kept', 'Rita Kept', 'Admin', 'True')")
+        RRdata.DataSave.SQLNonQuery("Insert Into Contacts (ContactId, Descriptor, LastName, DisplayName, Username, Restricted) Values ('RK-1', 2, 'Kept', 'Rita Kept', 'Admin', 'True')")
         CType(RSObjectModel.Application.Settings, Settings).AllowRestrictedAccess = False
         RRdata.DisplayForms.ShowForm(GetType(Listing2), "My Candidates", 2)
         Dim candidates = Shown(Of ListContacts)(Workspace.Active(Of Listing2)())
