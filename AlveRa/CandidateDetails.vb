@@ -681,7 +681,7 @@ Public Class CandidateDetails
             If TextBox8.Text.Count < 3 Then
                 MessageBox.Show("Put in 3 or more characters as a filter") : source.Dispose() : Exit Sub
             Else
-                source.RowFilter = $"Location like '*{System.Text.RegularExpressions.Regex.Replace(TextBox8.Text, "[*%\[\]]", "[$0]").Replace("'", "''")}*'"
+                source.RowFilter = $"Location like '*{LikeText(TextBox8.Text)}*'"
                 If source.Count > 20 Then MessageBox.Show("Too many locations - please refine the filter") : source.Dispose() : Exit Sub
             End If
             For Each dv In source

@@ -180,7 +180,7 @@ Partial Public Class CompanyPanel
                 End If
                 ' The asterisks give a contains match anywhere in the name. The match is capped at
                 ' 20 entries so the menu stays usable.
-                objView.RowFilter = String.Format("Location like '*{0}*'", Replace(System.Text.RegularExpressions.Regex.Replace(TextBox6.Text, "[*%\[\]]", "[$0]"), "'", "''"))
+                objView.RowFilter = String.Format("Location like '*{0}*'", LikeText(TextBox6.Text))
                 If objView.Count > 20 Then
                     MessageBox.Show("Too many locations - please refine the filter")
                     objView.Dispose()

@@ -67,7 +67,7 @@ Partial Public Class DalroNor
                     view.Dispose()
                     Exit Sub
                 End If
-                view.RowFilter = String.Format("Location like '*{0}*'", System.Text.RegularExpressions.Regex.Replace(TextBox12.Text, "[*%\[\]]", "[$0]").Replace("'", "''"))
+                view.RowFilter = String.Format("Location like '*{0}*'", LikeText(TextBox12.Text))
                 If view.Count > 20 Then
                     MessageBox.Show("Too many locations - please refine the filter")
                     view.Dispose()

@@ -525,7 +525,7 @@ Public Class DataManager
             ' the previous RowFilter on the view.
             If sKeyType(iKey) Then
                 'ok it's a string key so find the beginning of it
-                dvList.RowFilter = String.Format("{0} LIKE '{1}*'", sKeys(iKey), System.Text.RegularExpressions.Regex.Replace(sKey, "[*%\[\]]", "[$0]").Replace("'", "''"))
+                dvList.RowFilter = String.Format("{0} LIKE '{1}*'", sKeys(iKey), LikeText(sKey))
 
             Else
                 dvList.RowFilter = String.Format("{0} = {1}", sKeys(iKey), sKey)

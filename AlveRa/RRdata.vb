@@ -163,6 +163,14 @@ Module RRdata
     End Enum
 
     ''' <summary>
+    ''' A typed value for a LIKE filter: * % [ and ] are bracketed, so each is matched as itself,
+    ''' and single quotes are doubled.
+    ''' </summary>
+    Friend Function LikeText(value As String) As String
+        Return System.Text.RegularExpressions.Regex.Replace(value, "[*%\[\]]", "[$0]").Replace("'", "''")
+    End Function
+
+    ''' <summary>
     ''' Copies one row into a new T by matching each column name to a public property of the same
     ''' name, case included. Columns with no matching property are ignored, and DBNull values are
     ''' skipped, so those properties keep whatever New T() gave them.

@@ -722,7 +722,7 @@ Public Class VacancySummary
                     dvLocations.Dispose()
                     Exit Sub
                 End If
-                dvLocations.RowFilter = $"Location like '*{System.Text.RegularExpressions.Regex.Replace(TextBox6.Text, "[*%\[\]]", "[$0]").Replace("'", "''")}*'"
+                dvLocations.RowFilter = $"Location like '*{LikeText(TextBox6.Text)}*'"
                 If dvLocations.Count > 20 Then
                     MessageBox.Show("Too many locations - please refine the filter")
                     dvLocations.Dispose()

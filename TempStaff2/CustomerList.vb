@@ -230,7 +230,7 @@ Public Class CustomerList
         End If
         ' Prefix match: typing "ac" gives the filter "Company Like 'ac*'". A typed * % [ or ] is
         ' bracketed, so it is matched as itself.
-        BindingSource1.Filter = String.Format("Company Like '{0}*'", System.Text.RegularExpressions.Regex.Replace(ToolStripTextBox1.Text.Trim, "[*%\[\]]", "[$0]").Replace("'", "''"))
+        BindingSource1.Filter = String.Format("Company Like '{0}*'", LikeText(ToolStripTextBox1.Text.Trim))
 
     End Sub
 

@@ -24,6 +24,14 @@ Public Module GlobalVariables
     End Function
 
     ''' <summary>
+    ''' A typed value for a LIKE filter: * % [ and ] are bracketed, so each is matched as itself,
+    ''' and single quotes are doubled.
+    ''' </summary>
+    Friend Function LikeText(value As String) As String
+        Return System.Text.RegularExpressions.Regex.Replace(value, "[*%\[\]]", "[$0]").Replace("'", "''")
+    End Function
+
+    ''' <summary>
     ''' Writes one new row through SaveData, so its values travel as data, not as SQL text. Columns
     ''' the table lacks (optional ones such as PendingContracts.Postcode) are left out.
     ''' </summary>

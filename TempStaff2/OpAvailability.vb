@@ -206,7 +206,7 @@ Public Class OpAvailability
             ' Quotes are doubled so a surname like O'Neil stays a valid filter expression, and a
             ' typed * % [ or ] is bracketed so it is matched as itself. The trailing * makes this a
             ' prefix match.
-            BindingSource1.Filter = String.Format("LastName Like '{0}*'", System.Text.RegularExpressions.Regex.Replace(ToolStripTextBox2.Text.Trim, "[*%\[\]]", "[$0]").Replace("'", "''"))
+            BindingSource1.Filter = String.Format("LastName Like '{0}*'", LikeText(ToolStripTextBox2.Text.Trim))
         End If
     End Sub
 
@@ -223,7 +223,7 @@ Public Class OpAvailability
             BindingSource1.RemoveFilter()
         Else
             ' This replaces any surname filter, because only one filter is active at a time.
-            BindingSource1.Filter = String.Format("JobTitle Like '{0}*'", System.Text.RegularExpressions.Regex.Replace(ToolStripTextBox3.Text.Trim, "[*%\[\]]", "[$0]").Replace("'", "''"))
+            BindingSource1.Filter = String.Format("JobTitle Like '{0}*'", LikeText(ToolStripTextBox3.Text.Trim))
         End If
     End Sub
 
