@@ -341,7 +341,7 @@ Public Class BranchExplorer
 
             ' Matches on the company's name, not the node text, which can carry a " (Location)"
             ' suffix.
-            Dim companyName As String = If(companyNode Is mainCompanyNode, Controller.CompanyName, dsData.Tables("BranchCompanies").Select(String.Format("BranchCompanyId = '{0}'", companyNode.Key))(0)("CompanyName").ToString).Replace("'", "''")
+            Dim companyName As String = CompanyNameOf(companyNode).Replace("'", "''")
             dvContacts.RowFilter = String.Format("Company = '{0}'", companyName)
 
             For Each cRowView As DataRowView In dvContacts
@@ -438,6 +438,14 @@ Public Class BranchExplorer
     ''' parent is looked up in the tree by key, so each branch node is added before its own branches
     ''' are walked.
     ''' </summary>
+    ''' <summary>
+    ''' The company's own name for the main node, and the branch's BranchCompanies name for a branch.
+    ''' </summary>
+    Private Function CompanyNameOf(companyNode As Node) As String
+        If companyNode Is mainCompanyNode Then Return Controller.CompanyName
+        Return dsData.Tables("BranchCompanies").Select(String.Format("BranchCompanyId = '{0}'", companyNode.Key))(0)("CompanyName").ToString
+    End Function
+
     Private Sub AddBranches(ByVal Id As String)
         Try
             ' The root id is recorded too, so a branch row that points back to it is not added
@@ -620,7 +628,7 @@ Public Class BranchExplorer
     Private Sub AddContactsByLocation(ByRef companyNode As Node)
 
         Try
-            Dim companyName As String = If(companyNode Is mainCompanyNode, Controller.CompanyName, dsData.Tables("BranchCompanies").Select(String.Format("BranchCompanyId = '{0}'", companyNode.Key))(0)("CompanyName").ToString).Replace("'", "''")
+            Dim companyName As String = CompanyNameOf(companyNode).Replace("'", "''")
 
             '1 = clients
             If RSObjectModel.Application.Settings.ClientsById Then
