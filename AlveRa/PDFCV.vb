@@ -95,13 +95,11 @@ Public Class PDFCV
             Cursor.Current = Cursors.WaitCursor
             If Not FileServer.SaveToFileServer(OpenFileDialog1.FileName, localName) Then
                 MessageBox.Show("Error transfering CV to database")
-                Cursor.Current = Cursors.Default
-                Exit Sub
+            Else
+                MakeAttachment(19, localName)
+                CreateSummaryFile(Path.GetFileName(OpenFileDialog1.FileName), OpenFileDialog1.FileName)
+                PdfViewer1.LoadDocument(OpenFileDialog1.FileName)
             End If
-
-            MakeAttachment(19, localName)
-            CreateSummaryFile(Path.GetFileName(OpenFileDialog1.FileName), OpenFileDialog1.FileName)
-            PdfViewer1.LoadDocument(OpenFileDialog1.FileName)
 
         End If
         Cursor.Current = Cursors.Default
